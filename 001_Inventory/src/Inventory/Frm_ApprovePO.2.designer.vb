@@ -1,0 +1,71 @@
+Namespace Inventory
+Partial Class Frm_ApprovePO
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents LblRight As System.Windows.Forms.Label
+    Friend WithEvents lblmode As System.Windows.Forms.Label
+    Friend WithEvents lbltitle As System.Windows.Forms.Label
+    Friend WithEvents lblsearch As System.Windows.Forms.Label
+    Friend WithEvents maipanel As System.Windows.Forms.Panel
+    Friend WithEvents LBLEFTemployeenm As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents LBLEFTpartynm As System.Windows.Forms.Label
+    Friend WithEvents lblrefno As System.Windows.Forms.Label
+    Friend WithEvents lblpono As System.Windows.Forms.Label
+    Friend WithEvents txtpocode As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents cmbpotype As System.Windows.Forms.ComboBox
+    Friend WithEvents txtpono As System.Windows.Forms.TextBox
+    Friend WithEvents txtrefno As System.Windows.Forms.TextBox
+    Friend WithEvents dtpicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents mktextboxdt As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents lblpodt As System.Windows.Forms.Label
+    Friend WithEvents chksaveprint As System.Windows.Forms.CheckBox
+    Friend WithEvents lbldepart As System.Windows.Forms.Label
+    Friend WithEvents chklistindentno As System.Windows.Forms.CheckedListBox
+    Friend WithEvents txtdesc As System.Windows.Forms.TextBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents rbdtnitemnm As System.Windows.Forms.RadioButton
+    Friend WithEvents rbdtnitemcd As System.Windows.Forms.RadioButton
+    Friend WithEvents cmbprint As System.Windows.Forms.ComboBox
+    Friend WithEvents lblprint As System.Windows.Forms.Label
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents btnexit1 As System.Windows.Forms.Button
+    Friend WithEvents btnnew1 As System.Windows.Forms.Button
+    Friend WithEvents btnsave1 As System.Windows.Forms.Button
+    Friend WithEvents btnsearch1 As System.Windows.Forms.Button
+    Friend WithEvents btndelete1 As System.Windows.Forms.Button
+    Friend WithEvents lblpo10 As System.Windows.Forms.Label
+    Friend WithEvents LBMessage As System.Windows.Forms.Label
+    Friend WithEvents lblpo7 As System.Windows.Forms.Label
+    Friend WithEvents lblpo1 As System.Windows.Forms.Label
+    Friend WithEvents lblpo5 As System.Windows.Forms.Label
+    Friend WithEvents lblpo6 As System.Windows.Forms.Label
+    Friend WithEvents lblpo3 As System.Windows.Forms.Label
+    Friend WithEvents lblpo2 As System.Windows.Forms.Label
+    Friend WithEvents lblpo4 As System.Windows.Forms.Label
+    Friend WithEvents lblpo8 As System.Windows.Forms.Label
+    Friend WithEvents lblpo9 As System.Windows.Forms.Label
+    Friend WithEvents MSF As AxMSFlexGridLib.AxMSFlexGrid
+    Friend WithEvents LBLEFTINFO As System.Windows.Forms.Label
+    Friend WithEvents lbltotal As System.Windows.Forms.Label
+    Friend WithEvents txtdispamt As System.Windows.Forms.TextBox
+    Friend WithEvents gridtxtpo1 As Inventory.gridtxt1
+    Friend WithEvents gridtxtpo2 As Inventory.gridtxt1
+    Friend WithEvents gridtxtpo4 As Inventory.gridtxt1
+    Friend WithEvents gridtxtpo3 As Inventory.gridtxt1
+    Friend WithEvents gridtxtpo10 As Inventory.gridtxt1
+    Friend WithEvents gridtxtpo9 As Inventory.gridtxt1
+    Friend WithEvents gridtxtpo8 As Inventory.gridtxt1
+    Friend WithEvents gridtxtpo7 As Inventory.gridtxt1
+    Friend WithEvents gridtxtpo6 As Inventory.gridtxt1
+    Friend WithEvents gridtxtpo5 As Inventory.gridtxt1
+    Friend WithEvents gridpartynm As Inventory.gridtxt1
+    Friend WithEvents gridtxtemployee As Inventory.gridtxt1
+    Friend WithEvents gridtxtseries As Inventory.gridtxt1
+    Friend WithEvents gridtxtdepartment As Inventory.gridtxt1
+    Friend WithEvents gridtxtentno As Inventory.gridtxt1
+    Friend WithEvents gridtxtitemcode As Inventory.gridtxt1
+    Friend WithEvents gridtxtitemname As Inventory.gridtxt1
+End Class
+End Namespace

@@ -1,0 +1,220 @@
+Namespace Inventory
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Frm_GRNItemWiseSpecialReport
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.ComboBox1 = New System.Windows.Forms.ComboBox()
+        Me.Panel4 = New System.Windows.Forms.Panel()
+        Me.lblfrom = New System.Windows.Forms.Label()
+        Me.dtpickerfrom = New System.Windows.Forms.DateTimePicker()
+        Me.lblto = New System.Windows.Forms.Label()
+        Me.dtpickerto = New System.Windows.Forms.DateTimePicker()
+        Me.Panel5 = New System.Windows.Forms.Panel()
+        Me.btnexit1 = New System.Windows.Forms.Button()
+        Me.btnprint1 = New System.Windows.Forms.Button()
+        Me.LblRight = New System.Windows.Forms.Label()
+        Me.lbltitle = New System.Windows.Forms.Label()
+        Me.ItmSZ = New System.Windows.Forms.TextBox()
+        Me.chkitemnm = New System.Windows.Forms.CheckBox()
+        Me.gridtxtitemnm = New Inventory.gridtxt1()
+        Me.Panel4.SuspendLayout()
+        Me.Panel5.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ComboBox1
+        '
+        Me.ComboBox1.FormattingEnabled = True
+        Me.ComboBox1.Items.AddRange(New Object() {"WIN", "DOS", "EXCEL"})
+        Me.ComboBox1.Location = New System.Drawing.Point(9, 241)
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Size = New System.Drawing.Size(86, 21)
+        Me.ComboBox1.TabIndex = 119
+        '
+        'Panel4
+        '
+        Me.Panel4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel4.Controls.Add(Me.lblfrom)
+        Me.Panel4.Controls.Add(Me.dtpickerfrom)
+        Me.Panel4.Controls.Add(Me.lblto)
+        Me.Panel4.Controls.Add(Me.dtpickerto)
+        Me.Panel4.Location = New System.Drawing.Point(101, 225)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(277, 37)
+        Me.Panel4.TabIndex = 117
+        '
+        'lblfrom
+        '
+        Me.lblfrom.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblfrom.Location = New System.Drawing.Point(7, 6)
+        Me.lblfrom.Name = "lblfrom"
+        Me.lblfrom.Size = New System.Drawing.Size(50, 21)
+        Me.lblfrom.TabIndex = 0
+        Me.lblfrom.Text = "From"
+        '
+        'dtpickerfrom
+        '
+        Me.dtpickerfrom.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dtpickerfrom.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpickerfrom.Location = New System.Drawing.Point(58, 5)
+        Me.dtpickerfrom.Name = "dtpickerfrom"
+        Me.dtpickerfrom.Size = New System.Drawing.Size(88, 22)
+        Me.dtpickerfrom.TabIndex = 2
+        '
+        'lblto
+        '
+        Me.lblto.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblto.Location = New System.Drawing.Point(145, 7)
+        Me.lblto.Name = "lblto"
+        Me.lblto.Size = New System.Drawing.Size(35, 21)
+        Me.lblto.TabIndex = 1
+        Me.lblto.Text = "To"
+        '
+        'dtpickerto
+        '
+        Me.dtpickerto.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dtpickerto.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpickerto.Location = New System.Drawing.Point(180, 5)
+        Me.dtpickerto.Name = "dtpickerto"
+        Me.dtpickerto.Size = New System.Drawing.Size(88, 22)
+        Me.dtpickerto.TabIndex = 3
+        '
+        'Panel5
+        '
+        Me.Panel5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel5.Controls.Add(Me.btnexit1)
+        Me.Panel5.Controls.Add(Me.btnprint1)
+        Me.Panel5.Location = New System.Drawing.Point(380, 225)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(200, 37)
+        Me.Panel5.TabIndex = 118
+        '
+        'btnexit1
+        '
+        Me.btnexit1.Location = New System.Drawing.Point(104, 5)
+        Me.btnexit1.Name = "btnexit1"
+        Me.btnexit1.Size = New System.Drawing.Size(75, 25)
+        Me.btnexit1.TabIndex = 47
+        Me.btnexit1.Text = "E X I T"
+        Me.btnexit1.UseVisualStyleBackColor = True
+        '
+        'btnprint1
+        '
+        Me.btnprint1.Location = New System.Drawing.Point(19, 5)
+        Me.btnprint1.Name = "btnprint1"
+        Me.btnprint1.Size = New System.Drawing.Size(75, 25)
+        Me.btnprint1.TabIndex = 22
+        Me.btnprint1.Text = "S H O W"
+        Me.btnprint1.UseVisualStyleBackColor = True
+        '
+        'LblRight
+        '
+        Me.LblRight.AutoSize = True
+        Me.LblRight.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LblRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.LblRight.Location = New System.Drawing.Point(4, 3)
+        Me.LblRight.Name = "LblRight"
+        Me.LblRight.Size = New System.Drawing.Size(55, 20)
+        Me.LblRight.TabIndex = 567
+        Me.LblRight.Text = "Rights"
+        '
+        'lbltitle
+        '
+        Me.lbltitle.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.lbltitle.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbltitle.ForeColor = System.Drawing.Color.Navy
+        Me.lbltitle.Location = New System.Drawing.Point(-9, -1)
+        Me.lbltitle.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lbltitle.Name = "lbltitle"
+        Me.lbltitle.Size = New System.Drawing.Size(635, 28)
+        Me.lbltitle.TabIndex = 566
+        Me.lbltitle.Text = "PURCHASE ITEM DETAIL REPORT"
+        Me.lbltitle.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'ItmSZ
+        '
+        Me.ItmSZ.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.ItmSZ.Location = New System.Drawing.Point(416, 33)
+        Me.ItmSZ.MaxLength = 2
+        Me.ItmSZ.Name = "ItmSZ"
+        Me.ItmSZ.Size = New System.Drawing.Size(35, 20)
+        Me.ItmSZ.TabIndex = 570
+        '
+        'chkitemnm
+        '
+        Me.chkitemnm.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkitemnm.Location = New System.Drawing.Point(8, 31)
+        Me.chkitemnm.Name = "chkitemnm"
+        Me.chkitemnm.Size = New System.Drawing.Size(110, 21)
+        Me.chkitemnm.TabIndex = 569
+        Me.chkitemnm.Text = "Item Name"
+        Me.chkitemnm.UseVisualStyleBackColor = True
+        '
+        'gridtxtitemnm
+        '
+        Me.gridtxtitemnm.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.gridtxtitemnm.CheckValue = False
+        Me.gridtxtitemnm.DbQuery = Nothing
+        Me.gridtxtitemnm.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.gridtxtitemnm.Location = New System.Drawing.Point(119, 31)
+        Me.gridtxtitemnm.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.gridtxtitemnm.Name = "gridtxtitemnm"
+        Me.gridtxtitemnm.Size = New System.Drawing.Size(290, 24)
+        Me.gridtxtitemnm.TabIndex = 568
+        Me.gridtxtitemnm.TabNm = Nothing
+        Me.gridtxtitemnm.TxtBkCo = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.gridtxtitemnm.TxtSeBkCo = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        '
+        'Frm_GRNItemWiseSpecialReport
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(588, 273)
+        Me.Controls.Add(Me.ItmSZ)
+        Me.Controls.Add(Me.chkitemnm)
+        Me.Controls.Add(Me.LblRight)
+        Me.Controls.Add(Me.lbltitle)
+        Me.Controls.Add(Me.ComboBox1)
+        Me.Controls.Add(Me.gridtxtitemnm)
+        Me.Controls.Add(Me.Panel4)
+        Me.Controls.Add(Me.Panel5)
+        Me.Name = "Frm_GRNItemWiseSpecialReport"
+        Me.Text = "Frm_GRNItemWiseSpecialReport"
+        Me.Panel4.ResumeLayout(False)
+        Me.Panel5.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents dtpickerto As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpickerfrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblto As System.Windows.Forms.Label
+    Friend WithEvents lblfrom As System.Windows.Forms.Label
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents btnexit1 As System.Windows.Forms.Button
+    Friend WithEvents btnprint1 As System.Windows.Forms.Button
+    Friend WithEvents LblRight As System.Windows.Forms.Label
+    Friend WithEvents lbltitle As System.Windows.Forms.Label
+    Friend WithEvents ItmSZ As System.Windows.Forms.TextBox
+    Friend WithEvents gridtxtitemnm As Inventory.gridtxt1
+    Friend WithEvents chkitemnm As System.Windows.Forms.CheckBox
+End Class
+End Namespace

@@ -1,0 +1,69 @@
+Namespace Inventory
+Partial Class Frm_IR
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lbltitle As System.Windows.Forms.Label
+    Friend WithEvents lblirdate As System.Windows.Forms.Label
+    Friend WithEvents lblirno As System.Windows.Forms.Label
+    Friend WithEvents lblminno As System.Windows.Forms.Label
+    Friend WithEvents txtirno As System.Windows.Forms.TextBox
+    Friend WithEvents mtbirdate As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents dtpicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents lblmindate As System.Windows.Forms.Label
+    Friend WithEvents txtmindate As System.Windows.Forms.TextBox
+    Friend WithEvents txtparty As System.Windows.Forms.TextBox
+    Friend WithEvents lblparty As System.Windows.Forms.Label
+    Friend WithEvents txttype As System.Windows.Forms.TextBox
+    Friend WithEvents lbltype As System.Windows.Forms.Label
+    Friend WithEvents txtrmks As System.Windows.Forms.TextBox
+    Friend WithEvents lblremarks As System.Windows.Forms.Label
+    Friend WithEvents txtdept As System.Windows.Forms.TextBox
+    Friend WithEvents lbldept As System.Windows.Forms.Label
+    Friend WithEvents txtbillno As System.Windows.Forms.TextBox
+    Friend WithEvents lblbillno As System.Windows.Forms.Label
+    Friend WithEvents lblbilldate As System.Windows.Forms.Label
+    Friend WithEvents txtchlnno As System.Windows.Forms.TextBox
+    Friend WithEvents lblchallanno As System.Windows.Forms.Label
+    Friend WithEvents txtchlndate As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtbilldate As System.Windows.Forms.TextBox
+    Friend WithEvents txtreceiveby As System.Windows.Forms.TextBox
+    Friend WithEvents lblreceiveby As System.Windows.Forms.Label
+    Friend WithEvents MSF As AxMSFlexGridLib.AxMSFlexGrid
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents txtsrchirno As System.Windows.Forms.TextBox
+    Friend WithEvents chkirno As System.Windows.Forms.CheckBox
+    Friend WithEvents chkdatewise As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents dtpickerto As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblto As System.Windows.Forms.Label
+    Friend WithEvents dtpickerfrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblfrom As System.Windows.Forms.Label
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents rbdescending As System.Windows.Forms.RadioButton
+    Friend WithEvents rbascending As System.Windows.Forms.RadioButton
+    Friend WithEvents chksaveprint As System.Windows.Forms.CheckBox
+    Friend WithEvents txtsrchserise As System.Windows.Forms.TextBox
+    Friend WithEvents txtremark As System.Windows.Forms.TextBox
+    Friend WithEvents lblremark As System.Windows.Forms.Label
+    Friend WithEvents gridtxtintimation As gridtxt1
+    Friend WithEvents lblintimationby As System.Windows.Forms.Label
+    Friend WithEvents chkdepartment As System.Windows.Forms.CheckBox
+    Friend WithEvents Gridtxtserchdepartment As gridtxt1
+    Friend WithEvents Gridtxtsrchpartyname As gridtxt1
+    Friend WithEvents chkpartyname As System.Windows.Forms.CheckBox
+    Friend WithEvents lblorderby As System.Windows.Forms.Label
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents rbsrchpartyname As System.Windows.Forms.RadioButton
+    Friend WithEvents rbsrchirno As System.Windows.Forms.RadioButton
+    Friend WithEvents rbsrchdepartment As System.Windows.Forms.RadioButton
+    Friend WithEvents LBMessage As System.Windows.Forms.Label
+    Friend WithEvents lblmode As System.Windows.Forms.Label
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents btnexit1 As System.Windows.Forms.Button
+    Friend WithEvents btnnew1 As System.Windows.Forms.Button
+    Friend WithEvents btnprint1 As System.Windows.Forms.Button
+End Class
+End Namespace

@@ -1,0 +1,39 @@
+using ERP.API;
+using ERP.Models;
+using Newtonsoft.Json;
+using System;
+using System.Threading.Tasks;
+using Xamarin.Forms;
+
+namespace ERP.Services
+{
+    /// <summary>
+    /// Thin wrapper that forwards check status calls to the API layer.
+    /// </summary>
+    public class CheckInOutService
+
+    {
+        public CheckInAPI checkinapi = new CheckInAPI();
+        /// <summary>
+        /// Status uses the CheckInOut codes 0, 1 and 2; returns null if the request fails.
+        /// </summary>
+        public async Task<CheckInOut> CheckInOut(int Status)
+        {
+
+            CheckInOut chk = await checkinapi.CheckInCheckOut(Status);
+
+            return chk;
+        }
+
+
+        /// <summary>
+        /// Returns null on any request failure, including an expired token.
+        /// </summary>
+        internal async Task<CheckInOut> CheckStatusAsync()
+        {
+            CheckInOut chk = await checkinapi.CheckStatusAsync();
+
+            return chk;
+        }
+    }
+}

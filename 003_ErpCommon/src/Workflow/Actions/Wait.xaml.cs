@@ -1,0 +1,8 @@
+using System.Activities;
+
+namespace Erp.Common.Workflow.Actions
+{
+    public partial class Wait : Activity
+    {
+    }
+}

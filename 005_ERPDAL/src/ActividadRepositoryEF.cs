@@ -1,0 +1,15 @@
+using ERP.DAL.Repositories;
+using ERP.Entities;
+
+namespace ERP.DAL
+{
+    public class ActividadRepositoryEF : RepositoryEF<actividad>
+    {
+
+        public ActividadRepositoryEF(UnitOfWorkEF uow) : base(uow)
+        {
+        }
+
+
+    }
+}

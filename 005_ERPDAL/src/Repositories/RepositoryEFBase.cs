@@ -1,0 +1,9 @@
+namespace ERP.DAL.Repositories
+{
+    public abstract class RepositoryEFBase
+    {
+        protected RepositoryEFBase()
+        {
+        }
+    }
+}

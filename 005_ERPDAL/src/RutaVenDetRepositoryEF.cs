@@ -1,0 +1,60 @@
+using ERP.DAL.Repositories;
+using ERP.Entities;
+using ERP.Entities.Results.Integration;
+using ERP.Entities.Results.Sales.Route;
+using Microsoft.EntityFrameworkCore;
+using Fennetix.Common.Serialization;
+
+namespace ERP.DAL
+{
+    public class RutaVenDetRepositoryEF : RepositoryEF<rutavendet>
+    {
+        public RutaVenDetRepositoryEF(UnitOfWorkEF uow) : base(uow)
+        {
+
+        }
+        public void ReOrdenarRuta(int rutaVEnID, int rutavendetmueveID, short diasemana, int ordenasignado)
+        {
+            int num = Math.Abs(ordenasignado);
+            DC.rutavendet.SingleOrDefault((rutavendet rtd) => rtd.id == rutavendetmueveID).orden = num;
+            List<rutavendet> list = DC.rutavendet.Where((rutavendet rtd) => rtd.rutavenID == rutaVEnID & rtd.diasemana == diasemana & rtd.orden >= num & rtd.id != rutavendetmueveID).OrderBy((rutavendet rtd) => rtd.orden).ToList();
+            int num2 = num;
+            foreach (rutavendet item in list)
+            {
+                num2++;
+                if (Math.Abs(num2) != item.orden)
+                {
+                    item.orden = num2;
+                }
+            }
+            try
+            {
+                BulkSaveChanges(waitToFinish: false);
+            }
+            catch (Exception ex)
+            {
+                throw new ApplicationException("Error guardando ruta reordenada", ex);
+            }
+        }
+        public void CopiarRutaVenDet(int copiarutaVEnDetID, short ConDiaSemana)
+        {
+            rutavendet rutavendet = DC.rutavendet.SingleOrDefault((rutavendet rtd) => rtd.id == copiarutaVEnDetID);
+            try
+            {
+                rutavendet entity = CloneHelper.Clone<rutavendet>(rutavendet, null, null, true);
+                Add(entity);
+                rutavendet.diasemana = ConDiaSemana;
+                DC.SaveChanges();
+            }
+            catch (Exception ex)
+            {
+                throw new ApplicationException("Error copiando visita", ex);
+            }
+        }
+        public async Task RemoveByID(int rutaVenDetID)
+        {
+            rutavendet entity = await DC.rutavendet.Where((rutavendet t) => t.id == rutaVenDetID).SingleOrDefaultAsync();
+            Remove(entity);
+        }
+    }
+}
