@@ -1,0 +1,6 @@
+namespace ERP.Model.Catalog
+{
+    public class OptionTitle
+    {
+    }
+}

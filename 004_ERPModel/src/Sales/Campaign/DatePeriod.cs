@@ -1,0 +1,8 @@
+namespace ERP.Model.Sales.Campaign
+{
+    public enum DatePeriod
+    {
+        None,
+        Weekly
+    }
+}
