@@ -1,4 +1,3 @@
-using Android.Views.InputMethods;
 using Newtonsoft.Json;
 using System;
 using System.Collections.Generic;
@@ -13,7 +12,11 @@ namespace ERP.API
     /// </summary>
     public abstract class BaseAPI
     {
-        public string BaseAddress { get { return "https://obsanor.example/Restapi/"; } }
+        /// <summary>
+        /// The REST server's address: the ERP_API_URL environment variable, else the server on this machine.
+        /// </summary>
+        public static string ServerAddress = Environment.GetEnvironmentVariable("ERP_API_URL") ?? "http://127.0.0.1:5080/Restapi/";
+        public string BaseAddress { get { return ServerAddress; } }
         /// <summary>
         /// Unknown JSON members and null values are ignored, so server changes to fields do not
         /// fail deserialisation.

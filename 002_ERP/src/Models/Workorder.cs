@@ -1,6 +1,5 @@
 using System.Runtime.CompilerServices;
 using ERP.ViewModels;
-using Java.Security;
 
 namespace ERP.Models
 {

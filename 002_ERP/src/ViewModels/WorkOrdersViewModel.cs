@@ -41,9 +41,9 @@ namespace ERP.ViewModels
 
         public async Task Send(string prn, string company)
         {
-            // Page size is 10; e.g. 25 loaded items gives page 2, so a partial page is requested
-            // again and may repeat rows.
-            int currentpagenumber = WorkOrders.Count / 10;
+            // Page size is 10; a partial last page (e.g. 25 loaded items) asks for the page after
+            // it, which is empty, so no row is loaded twice.
+            int currentpagenumber = (WorkOrders.Count + 9) / 10;
 
             List<Workorder> woresponse = await service.GetWorkOrder(prn, company, currentpagenumber);
 

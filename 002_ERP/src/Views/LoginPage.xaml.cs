@@ -67,10 +67,9 @@ namespace ERP.Views
         }
 
         /// <summary>
-        /// Returns Task rather than void so it can be written as async, but Clicked invokes it
-        /// without awaiting, so an exception from LoginAsync is not caught here.
+        /// Clicked invokes it without awaiting, so an exception from LoginAsync is not caught here.
         /// </summary>
-        private async Task LoginButton_Clicked(object sender, EventArgs e)
+        private async void LoginButton_Clicked(object sender, EventArgs e)
         {
             messageLabel.IsVisible = false;
             LoginActivityStack.IsVisible = true;

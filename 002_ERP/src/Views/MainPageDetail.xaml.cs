@@ -29,7 +29,7 @@ namespace ERP.Views
 			BindingContext = this;
 		}
 
-		async System.Threading.Tasks.Task TapGestureRecognizer_Tapped(object sender, System.EventArgs e)
+		async void TapGestureRecognizer_Tapped(object sender, System.EventArgs e)
 		{
 			var sl = sender as Xamarin.Forms.StackLayout;
 

@@ -21,7 +21,7 @@ namespace ERP.Views
             picker.Items.Insert(1, po_num);
         }
 
-        public async Task PickerPageAsync(Object sender, EventArgs e)
+        public async void PickerPageAsync(Object sender, EventArgs e)
         {
             switch (picker.SelectedItem)
             {

@@ -23,7 +23,7 @@ namespace ERP.Views
             await StockStack.RotateTo(360, 200, Easing.SinInOut);
         }
         //This method is used to navigate to other page
-        async Task TapGestureRecognizer_Tapped(object sender, EventArgs e)
+        async void TapGestureRecognizer_Tapped(object sender, EventArgs e)
         {
             StackLayout sl = sender as StackLayout;
             if (OutlookStack == sl) await Navigation.PushAsync(new OutlookPage());

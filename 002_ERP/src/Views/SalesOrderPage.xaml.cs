@@ -45,13 +45,13 @@ namespace ERP.Views
             SalesorderActivity.IsRunning = false;
         }
 
-        private async Task Button_Clicked(object sender, System.EventArgs e)
+        private async void Button_Clicked(object sender, System.EventArgs e)
         {
             salesorders.Clear();
             await GetSOAsync(cname.Text, po_num.Text);
         }
        
-        private async Task SalesorderView_ItemAppearing(object sender, ItemVisibilityEventArgs e)
+        private async void SalesorderView_ItemAppearing(object sender, ItemVisibilityEventArgs e)
         {
             var item = e.Item as Salesorder;
             int ItemIndex = salesorders.IndexOf(item);
@@ -65,10 +65,10 @@ namespace ERP.Views
             SalesorderView.ScrollTo(salesorders[ItemIndex], ScrollToPosition.End, true);
         }
 
-        private async Task SalesorderView_Refreshing(object sender, EventArgs e)
+        private void SalesorderView_Refreshing(object sender, EventArgs e)
         {
             SalesorderView.EndRefresh();
-            await Button_Clicked(null, null);
+            Button_Clicked(null, null);
         }
 
     }

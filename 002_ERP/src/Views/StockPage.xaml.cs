@@ -40,7 +40,7 @@ namespace ERP.Views
             Overlay.IsVisible = false;
             Overlay.HeightRequest = 0;
         }
-        private async Task Button_Clicked(object sender, EventArgs e)
+        private async void Button_Clicked(object sender, EventArgs e)
         {
             await GetStockReport(CRNNumber.Text);
         }

@@ -41,7 +41,7 @@ namespace ERP.Views
             Overlay.HeightRequest = 0;
         }
 
-        async Task Button_Clicked(Object sender, TextChangedEventArgs e)
+        async void Button_Clicked(Object sender, EventArgs e)
         {
             wovm.WorkOrders.Clear();
             var crn_num = CRNNumber.Text;
@@ -63,7 +63,7 @@ namespace ERP.Views
             }
         }
 
-        async Task WorkorderView_ItemSelected(object sender, SelectedItemChangedEventArgs e)
+        async void WorkorderView_ItemSelected(object sender, SelectedItemChangedEventArgs e)
         {
             var woNumber = e.SelectedItem as Workorder;
 
@@ -74,7 +74,7 @@ namespace ERP.Views
             });
         }
 
-        async Task WorkorderView_ItemAppearing(object sender, ItemVisibilityEventArgs e)
+        async void WorkorderView_ItemAppearing(object sender, ItemVisibilityEventArgs e)
         {
             var item = e.Item as Workorder;
             if(wovm.WorkOrders.Count < 10)
@@ -93,10 +93,10 @@ namespace ERP.Views
 
         }
 
-        async Task WorkorderView_Refreshing(Object sender, EventArgs e )
+        void WorkorderView_Refreshing(Object sender, EventArgs e )
         {
             WorkorderView.EndRefresh();
-            await Button_Clicked(null, null); 
+            Button_Clicked(null, null); 
         }
         void ViewCell_Appearing(Object sender, EventArgs e)
         {
