@@ -4,8 +4,6 @@ Namespace Inventory
 Partial Public Class Frm108_EmpMaster
     Inherits System.Windows.Forms.Form
 
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
 
     Private Sub lboxregistration_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lboxregistration.SelectedIndexChanged
         Dim adate As String

@@ -60,17 +60,6 @@ Partial Public Class Frm108_EmpMaster
     Private u As Integer
     Private birth As String
     Private join As String
-    ''' <summary>
-    ''' The Unicode (W) entry point is bound, so section, key, value and file name are all passed as
-    ''' UTF-16 strings.
-    ''' </summary>
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    ''' <summary>
-    ''' nSize counts characters, not bytes, because the Unicode (W) entry point is bound. The
-    ''' returned string must already hold at least that many characters. The return value is the
-    ''' number of characters copied, without the terminating null, so trim the buffer to it.
-    ''' </summary>
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Private epname As String
     Private desigid As String
     Private retrdisg As String

@@ -55,7 +55,6 @@ Partial Public Class Frm109_ManufacturingEquipment
     ''' <summary>
     ''' Both g and v are Integer here, since the As clause covers every name in the list.
     ''' </summary>
-    Dim v As Integer
     Private cmd As SqlCommand
     Private cmd1 As SqlCommand
     Private cmd2 As SqlCommand

@@ -468,8 +468,8 @@ Public Class Frm111_PropertyMst
     End Sub
 
     Private Sub btnChkData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChkData.Click
-        Frm_CheckData.MdiParent = MDIParent1
-        Frm_CheckData.Show()
+        Frm_MisMatchReport.MdiParent = MDIParent1
+        Frm_MisMatchReport.Show()
     End Sub
 
     Private Sub btnPhysicalDispatch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPhysicalDispatch.Click

@@ -34,8 +34,6 @@ Partial Public Class Frm_GRN
 #Region " FOR INI FILE "
     'File handle variable
     'API functions to create/read data from an ini file
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Private Sub GridtxtRegCol_TTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridtxtRegCol.TTextChanged
         ' A cleared box writes "FORM-16" instead, so the Reg.Col key is never left empty.
         If GridtxtRegCol.TextBox1.Text = "" Then

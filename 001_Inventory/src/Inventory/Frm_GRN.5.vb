@@ -290,6 +290,18 @@ Partial Public Class Frm_GRN
         ' Only netamt and ModAmt are updated. None of the text boxes change.
         netamt = Amnt
     End Sub
+    ''' <summary>
+    ''' Hides the r_id columns (the odd ones) of the item grid, and the discount and VAT columns 16
+    ''' to 24 unless cbimtoimvat is ticked; the Enter walk skips the same columns.
+    ''' </summary>
+    Private Sub flx_Gr()
+        For c As Integer = 1 To MSF.Cols - 1 Step 2
+            MSF.set_ColWidth(c, 0)
+        Next
+        For c As Integer = 16 To 24 Step 2
+            If c < MSF.Cols Then MSF.set_ColWidth(c, If(cbimtoimvat.Checked, 870, 0))
+        Next
+    End Sub
     Private Sub flx_Gr1()
         MSF1.ColWidth(1) = 0
         MSF1.ColWidth(3) = 0

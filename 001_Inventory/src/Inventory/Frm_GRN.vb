@@ -116,27 +116,7 @@ Partial Public Class Frm_GRN
     '15-05-07
     Dim sValue As String
     Dim rejectionno As String
-    ''' <summary>
-    ''' The Unicode declaration maps to WritePrivateProfileStringW, so strings go out as UTF-16. A
-    ''' zero return means the write failed; nothing is raised unless the caller checks it.
-    ''' </summary>
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" _
-	(ByVal lpApplicationName As String, ByVal lpKeyName As String, _
-	ByVal lpString As String, ByVal lpFileName As String) As Integer
-    ''' <summary>
-    ''' GetPrivateProfileStringW writes into the string passed as lpReturnedString, so callers must
-    ''' pass a string already padded to nSize characters. The return value is the count of
-    ''' characters copied, not counting the terminator, so the result must be cut to that length
-    ''' before use. nSize counts characters here, not bytes, because this is the Unicode entry
-    ''' point.
-    ''' </summary>
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" _
-   Alias "GetPrivateProfileStringW" _
-   (ByVal lpApplicationName As String, ByVal lpKeyName As String, _
-   ByVal lpDefault As String, ByVal lpReturnedString As String, _
-   ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     'Variables and Data Type Collection
-    Const MaxLine As Integer = 34
     Dim f2 As StreamWriter
     '*************************** 19-12-2008 For Grn_Head*****************************
     Dim IsGRNHead As Boolean

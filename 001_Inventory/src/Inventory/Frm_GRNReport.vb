@@ -54,6 +54,11 @@ Partial Public Class Frm_GRNReport
     ''' </summary>
     Dim dr As SqlClient.SqlDataReader
     Dim i As Integer
+    ''' <summary>Values of the URights fields (0 = not granted).</summary>
+    Private Enum Permission As Byte
+        No = 0
+        Yes = 1
+    End Enum
     Dim hfqry As String
     Dim genname As String
     Dim sql11 As String

@@ -59,6 +59,11 @@ Partial Public Class Frm_GetPassReturn
     Friend WithEvents GPType As System.Windows.Forms.DataGridViewTextBoxColumn
 
     Dim cmd As SqlCommand
+    ''' <summary>Values of the URights fields.</summary>
+    Private Enum UR As Byte
+        NotAllowed = 0
+        Allowed = 1
+    End Enum
     ''' <summary>
     ''' A SqlDataReader keeps its connection busy until it is closed; since this reader lives at
     ''' form level, close it before reusing the connection for another command.

@@ -479,8 +479,8 @@ Public Class Frm_InProcess
                 ElseIf Me.ComboBox1.Text = "DOS" Then
 
                     t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
-                    rrr.Text_Rpt(oRs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, rptHeadWidth, 1, 0, 0)
-                    Call Print_Text_Dot_Matrix("C:\temp1\2.txt")
+                    rrr.Text_Rpt(oRs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
 
                 ElseIf Me.ComboBox1.Text = "EXCEL" Then
                     t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""

@@ -322,8 +322,8 @@ Partial Public Class Frm_Indent
             wrtr.WriteLine("</td>")
             wrtr.WriteLine("</tr> ")
             i += 1 : Pline += 1
-            ' The printed time comes from ServerDateTime(), not from the local clock.
-            wrtr.WriteLine(" <tr> <td class =""lblHead"" style=""width: 635px;font-size :small"" align=""Left"">" & ServerDateTime() & "</td> </tr>")
+            ' The printed time comes from ServerDateTime, not from the local clock.
+            wrtr.WriteLine(" <tr> <td class =""lblHead"" style=""width: 635px;font-size :small"" align=""Left"">" & ServerDateTime & "</td> </tr>")
             i += 1 : Pline += 1
             i = 0 : Pline = 0
             wrtr.WriteLine("</table>")

@@ -75,6 +75,11 @@ Partial Public Class Frm_Indent
     Private dr As SqlDataReader
     Private da As SqlDataAdapter
     Dim u As Integer
+    Dim flag As Integer
+    ''' <summary>Columns of the item grid MSF.</summary>
+    Private Enum FillColumn
+        ItemNameForGrid = 4
+    End Enum
 
     Dim Budget001 As Integer
     Dim ChkBud_Val As Integer
@@ -105,18 +110,5 @@ Partial Public Class Frm_Indent
 
     Dim CMD As SqlClient.SqlCommand
 
-    ''' <summary>
-    ''' Unicode matches the W entry point, so strings are marshalled as UTF-16. The call writes or
-    ''' replaces one key in a section of an INI file and returns zero on failure. A file name
-    ''' without a path is looked up in the Windows directory.
-    ''' </summary>
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    ''' <summary>
-    ''' lpReturnedString must already hold at least nSize characters, because the API writes into
-    ''' that buffer. The return value is the number of characters copied, not counting the
-    ''' terminating null, so only that many leading characters are the result. A return of nSize - 1
-    ''' means the text was cut short. When the key is missing, lpDefault is copied instead.
-    ''' </summary>
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
 End Class
 End Namespace

@@ -3,7 +3,6 @@ Imports System.Data.OleDb
 Imports System.Data.OleDb.OleDbConnection
 Imports System.Data.OleDb.OleDbCommand
 Imports System.Data.OleDb.OleDbDataAdapter
-Imports System.Data.OleDb.OleDbDataReader
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 

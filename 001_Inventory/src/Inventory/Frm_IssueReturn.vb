@@ -56,7 +56,6 @@ Partial Public Class Frm_IssueReturn
     Dim ins As Integer
     Dim upd As Integer
     Dim del As Integer
-    Dim v As Integer
     Dim issretentno As String
     Dim URights As URR
 

@@ -34,6 +34,18 @@ Partial Public Class Frm_MIN
         End If
         cn.Close()
     End Function
+    ''' <summary>
+    ''' Hides the r_id columns (the odd ones) of the item grid, and the discount and VAT columns 26
+    ''' to 34 unless cbimtoimvat is ticked; the Enter walk skips the same columns.
+    ''' </summary>
+    Private Sub flx_Gr()
+        For c As Integer = 1 To MSF.Cols - 1 Step 2
+            MSF.set_ColWidth(c, 0)
+        Next
+        For c As Integer = 26 To 34 Step 2
+            If c < MSF.Cols Then MSF.set_ColWidth(c, If(cbimtoimvat.Checked, 870, 0))
+        Next
+    End Sub
     Private Sub flx_Gr1()
         ' Width 0 hides a column while TextMatrix still reads and writes its text.
         MSF1.set_ColWidth(1, 0)

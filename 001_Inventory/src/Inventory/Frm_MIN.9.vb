@@ -6,6 +6,14 @@ Partial Public Class Frm_MIN
 #Region " Windows Form Designer generated code "
 
     ''' <summary>
+    ''' Takes the next free entry number again just before a new MIN is saved, so that an entry
+    ''' saved meanwhile from another workstation does not hold the same EntNo.
+    ''' </summary>
+    Private Sub chkEntryLock()
+        If lblmode.Text = "INSERT MODE" Then codegenerate()
+    End Sub
+
+    ''' <summary>
     ''' Saves a new MIN (header, tax slots and item lines) and updates the linked PO, gate-pass and
     ''' stock figures in one transaction on ConCommit. It returns early, with nothing written, when
     ''' validation fails or the MIN number already exists for the supplier.

@@ -55,27 +55,10 @@ Partial Public Class Frm_MIN
     Dim avat As Double
     Dim sValue As String
     Private URights As Module1.URR
-    ''' <summary>
-    ''' Declare Unicode marshals strings as UTF-16, which matches the W entry point named in Alias.
-    ''' Pairing ANSI marshaling with a W alias would pass mangled text. A nonzero return means the
-    ''' key was written.
-    ''' </summary>
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" (ByVal lpApplicationName As String, _
-        ByVal lpKeyName As String, _
-        ByVal lpString As String, _
-        ByVal lpFileName As String) As Integer
-    ''' <summary>
-    ''' lpReturnedString must already hold at least nSize characters, since the API writes into that
-    ''' buffer. The return value is the count of characters copied, not counting the terminator.
-    ''' Only that many leading characters are the value; the rest of the buffer is padding.
-    ''' </summary>
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, _
-      ByVal lpKeyName As String, _
-      ByVal lpDefault As String, _
-      ByVal lpReturnedString As String, _
-      ByVal nSize As Integer, _
-      ByVal lpFileName As String) As Integer
     Dim EnggOff As Integer
+    Dim LN As Boolean
+    Dim fl As Integer
+    Dim flag As Boolean
     Dim dr1 As SqlDataReader
 #Region "Windows Form Designer generated code "
 

@@ -75,6 +75,7 @@ Public Class Frm_MinimumItemStockReport
         If btnprint1.Enabled <> True Then Exit Sub
         Dim rsCmp As Recordset = New Recordset
         Dim rs1 As Recordset = New Recordset
+        Dim rs As Recordset = New Recordset
 
         hfqry = ""
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "

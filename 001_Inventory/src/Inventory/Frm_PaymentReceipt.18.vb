@@ -9,6 +9,7 @@ Partial Public Class Frm_PaymentReceipt
     ''' This is both the base size of the letter array and the divisor used to size it.
     ''' </summary>
     Private Const MaxLine As Integer = 34
+    Private Const ESC As String = Chr(27)
     ''' <summary>
     ''' Builds the payment advice letter line by line into adv, writes it to C:\Temp1\payrec.txt and
     ''' hands the file to dpnt.exe to print. Pline and t rise together, so Pline ends equal to the

@@ -378,7 +378,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
         If Asc(e.KeyChar) = 13 Then
             ' An empty mask trims to "/  /", and that case falls back to the server date.
             If mtbphysicaldispdate.Text.Trim = "/  /" Then
-                mtbphysicaldispdate.Text = ServerDateTime()
+                mtbphysicaldispdate.Text = ServerDateTime
             End If
             GridtxtdispatchPartyNm.TextBox1.Focus()
         End If

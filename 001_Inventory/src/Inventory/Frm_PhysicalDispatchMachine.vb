@@ -52,8 +52,6 @@ Partial Public Class Frm_PhysicalDispatchMachine
     Dim sValue As String
     'line printing variables end------
 
-    Dim k As Integer
-    Dim j As Integer
     Dim oldcode As String
     Dim URights As URR
 End Class

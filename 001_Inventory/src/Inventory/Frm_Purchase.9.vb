@@ -14,7 +14,7 @@ Partial Public Class Frm_Purchase
     ''' entry, because each query opens it.
     ''' </summary>
     Public Sub filltextbox(ByVal no As Integer)
-        txtpurno.Text = ""
+        txtinvoiceno.Text = ""
 
         Dim Value As Double
         Dim Entset As String

@@ -85,19 +85,6 @@ Partial Public Class Frm_Purchase
     Dim k As Integer, j As Integer
     Dim CdNo As Integer
     ''' <summary>
-    ''' Unicode marshals strings as UTF-16 to match the W entry point. Passing Nothing as the key
-    ''' removes the whole section from the file.
-    ''' </summary>
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    ''' <summary>
-    ''' The returned string must be pre-filled to at least nSize characters before the call. The
-    ''' result is the count of characters copied, without the terminating null, so only that many
-    ''' leading characters are valid. For example, with a 255-character buffer and a result of 12,
-    ''' take Left(buffer, 12).
-    ''' </summary>
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As _
-     String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
-    ''' <summary>
     ''' In VB.NET every name in the list takes the trailing type, so all eight are Decimal and start
     ''' at 0; none is Object.
     ''' </summary>
@@ -126,13 +113,8 @@ Partial Public Class Frm_Purchase
     ''' converts on each assignment.
     ''' </summary>
     Dim skiper As Double
-    Dim skiamt As Double
     Dim vtper As Double
-    Dim vtamt As Double
     Dim avtper As Double
-    Dim avtamt As Double
-    Dim Gen_Code As String
-    Dim CdCredit As String
     Dim URights As Module1.URR
 
     'Form overrides dispose to clean up the component list.

@@ -1,4 +1,3 @@
-Imports ADODB.DataTypeEnum
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
 Imports System.IO
@@ -8,8 +7,6 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Namespace Inventory
 Partial Public Class Frm_PurchaseOrder
     Inherits System.Windows.Forms.Form
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Private Sub btnprint1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnprint1.Click
         ' Rights are checked on every click; Printing = 0 disables the button.
         btnprint1.Enabled = IIf(URights.Printing = 0, False, True)

@@ -5,6 +5,11 @@ Namespace Inventory
 Partial Public Class Frm_PurchaseOrder
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>The item name of a grid cell without the spaces around it.</summary>
+    Private Function TrimCode(ByVal ItemName As String) As String
+        Return Trim(ItemName)
+    End Function
+
 #Region "savebutton"
     Private Sub btnsave1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnsave1.Click
         ' The month-close check runs first, so nothing is validated or written for a closed month.

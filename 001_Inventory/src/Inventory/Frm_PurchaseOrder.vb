@@ -33,6 +33,7 @@ Partial Public Class Frm_PurchaseOrder
     ''' earlier use stay on it until they are reset.
     ''' </summary>
     Dim cmd As SqlCommand
+    Dim cmd1 As SqlCommand
 
     ''' <summary>
     ''' One reader is shared by the whole form. It must be closed before another command runs on the
@@ -52,19 +53,6 @@ Partial Public Class Frm_PurchaseOrder
     Dim entpodo As Integer
     Dim entnocd As Integer
     Dim retseries As String
-    ''' <summary>
-    ''' The W entry point matches Declare Unicode. Pairing it with an Ansi declare would garble
-    ''' every string. A lpFileName with no directory is looked up in the Windows directory, not the
-    ''' application folder.
-    ''' </summary>
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    ''' <summary>
-    ''' lpReturnedString is a fixed buffer that the API writes into, so the caller must pre-size it
-    ''' (for example with Space(n)) and pass that length in characters as nSize. The return value is
-    ''' the count of characters copied, excluding the terminating null, and the buffer should be cut
-    ''' to that count.
-    ''' </summary>
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
 
     'First Line for printing PO 
     Const MaxLine As Integer = 60

@@ -5,8 +5,8 @@ Partial Class Frm_Purchasereport
     Friend WithEvents btnshow As System.Windows.Forms.Button
     Friend WithEvents chkpartynm As System.Windows.Forms.CheckBox
     Friend WithEvents chkitmnm As System.Windows.Forms.CheckBox
-    Friend WithEvents gridpartynm As ERP.gridtxt1
-    Friend WithEvents griditemnm As ERP.gridtxt1
+    Friend WithEvents gridpartynm As Inventory.gridtxt1
+    Friend WithEvents griditemnm As Inventory.gridtxt1
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents chksummary As System.Windows.Forms.CheckBox
     Friend WithEvents rdbtnmonthdetail As System.Windows.Forms.RadioButton
@@ -20,7 +20,7 @@ Partial Class Frm_Purchasereport
     Friend WithEvents lblfrom As System.Windows.Forms.Label
     Friend WithEvents btnexit As System.Windows.Forms.Button
     Friend WithEvents chkacchead As System.Windows.Forms.CheckBox
-    Friend WithEvents gridacchead As ERP.gridtxt1
+    Friend WithEvents gridacchead As Inventory.gridtxt1
     Friend WithEvents rdbtnheadwise As System.Windows.Forms.RadioButton
     Friend WithEvents rdbtnitemwise As System.Windows.Forms.RadioButton
     Friend WithEvents chkrate As System.Windows.Forms.CheckBox
@@ -45,7 +45,7 @@ Partial Class Frm_Purchasereport
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
     Friend WithEvents rbdtnprintguj As System.Windows.Forms.RadioButton
     Friend WithEvents rbdtnprinteng As System.Windows.Forms.RadioButton
-    Friend WithEvents griditemgroup As ERP.gridtxt1
+    Friend WithEvents griditemgroup As Inventory.gridtxt1
     Friend WithEvents chkitemgrp As System.Windows.Forms.CheckBox
     Friend WithEvents lbltitle As System.Windows.Forms.Label
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox

@@ -22,6 +22,9 @@ Partial Public Class Frm_SaleEntry
     ''' both.
     ''' </summary>
     Private i As Integer
+    Private SalTyp1 As String
+    Private cn1trn As ADODB.Connection
+    Private cmd1trn As ADODB.Command
     Private cn1 As SqlConnection
     ''' <summary>
     ''' A SqlConnection allows only one open SqlDataReader at a time unless MARS is enabled, so each
@@ -39,7 +42,6 @@ Partial Public Class Frm_SaleEntry
     Private da1 As SqlDataAdapter
     Private dt As DataTable
     Private dat As String
-    Private j As Integer
     Private tot As Decimal
     Private CdNo As Integer
     Private disamt As Decimal
@@ -53,11 +55,6 @@ Partial Public Class Frm_SaleEntry
     Private currskimamt As Decimal
     Private currvatamt As Decimal
     Private tot1 As Decimal
-    Private f As Integer
-    Private g As Integer
-    Private o As Integer
-    Private p As Integer
-    Private u As Integer
     Private bno As String
     Private Saletype As String
     Private dispSaltyp As String
@@ -82,12 +79,8 @@ Partial Public Class Frm_SaleEntry
     Private finalamt As Decimal
     Private sValue As String
     Private skiper As Double
-    Private skiamt As Double
     Private vtper As Double
-    Private vtamt As Double
     Private avtper As Double
-    Private avtamt As Double
-    Private CdCredit As String
     ''' <summary>
     ''' Fixed at compile time, so changing it means rebuilding; every comparison against it moves
     ''' with it.
@@ -95,20 +88,6 @@ Partial Public Class Frm_SaleEntry
     Private Const MaxLine As Integer = 34
     Private URights As Module1.URR
 
-    ''' <summary>
-    ''' The W entry point with Declare Unicode passes UTF-16 strings. Writing to a file that does
-    ''' not exist creates it. A Nothing key removes the whole section, and a Nothing value removes
-    ''' only that key. A nonzero return means success.
-    ''' </summary>
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    ''' <summary>
-    ''' The caller must pass lpReturnedString already sized to at least nSize characters, for
-    ''' example Space(255) with nSize 255. The return value is the number of characters copied,
-    ''' without the terminating null, so trim the buffer to that length. A value longer than the
-    ''' buffer is cut short. When the key is missing, lpDefault is copied instead. A file name
-    ''' without a path is looked up in the Windows directory.
-    ''' </summary>
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

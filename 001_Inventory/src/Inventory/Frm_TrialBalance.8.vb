@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports System.Data.SqlClient
 Imports Microsoft.VisualBasic.Compatibility
-Imports Excel
+Imports Microsoft.Office.Interop.Excel
 Namespace Inventory
 Partial Public Class Frm_TrialBalance
     Inherits System.Windows.Forms.Form

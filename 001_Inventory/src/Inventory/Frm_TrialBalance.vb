@@ -23,8 +23,6 @@ Partial Public Class Frm_TrialBalance
     Dim temno As Integer
     Dim hfqry1 As String
     Dim sValue As String
-    Dim totdr As Double
-    Dim totc As Double
     Dim lnm, xlnm As String
     Dim crdr3 As String
     Dim totdr1, totdr4 As Double

@@ -77,7 +77,7 @@ Partial Public Class MDIParent1
         sql = sql & "delete from master.dbo.onlineuser where guid='" & Replace(iGuid, "'", "''") & "'"
         ' host_name() limits the delete to this workstation, so a row for the same user name from
         ' another machine is left in place.
-        sql = "delete from tempdb.dbo.TempLog1 where username='" & Replace(UserNm, "'", "''") & "' and hostname = host_name() "
+        sql = sql & vbCrLf & "delete from tempdb.dbo.TempLog1 where username='" & Replace(UserNm, "'", "''") & "' and hostname = host_name() "
         commexe(sql, "")
 
         ' logoff stays 0 when the window is closed any way other than Log Off. Then the login form

@@ -4,7 +4,7 @@ Imports System.Text
 
 
 Namespace Inventory
-Module Module1
+Partial Module Module1
 
     Public Structure URR
         Public Add As Byte
@@ -163,13 +163,6 @@ Module Module1
     (ByVal lpRootPathName As String, ByVal lpSectorsPerCluster As Long, ByVal _
      lpBytesPerSector As Long, ByVal lpNumberOfFreeClusters As Long, ByVal lpTotalNumberOfClusters As Long) As Long
 
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" ( _
-                                    ByVal lpApplicationName As String, ByVal lpKeyName As String, _
-                                    ByVal lpString As String, ByVal lpFileName As String) As Integer
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" ( _
-                                    ByVal lpApplicationName As String, ByVal lpKeyName As String, _
-                                    ByVal lpDefault As String, ByVal lpReturnedString As String, _
-                                    ByVal nSize As Integer, ByVal lpFileName As String) As Integer
 
     Public Sub Get_cmpShortNm()
         Dim cmd As New SqlClient.SqlCommand("SELECT ShortName FROM MstCmp where CmpNo=@CmpNo", cn)
@@ -309,13 +302,13 @@ Module Module1
         TmpFoler = "C:\Temp1"
 
         If DirExists("c:\temp1\") = False Then
-            MkDir("C:\Temp1")
+            System.IO.Directory.CreateDirectory("C:\Temp1")
         End If
 
     End Sub
 
     Public Function DirExists(ByVal OrigFile As String)
-        Return CreateObject("Scripting.FileSystemObject").folderexists(OrigFile)
+        Return System.IO.Directory.Exists(OrigFile)
     End Function
 
     Public Function GetCoputerNameUserName(ByVal OnlyName As Byte) As String

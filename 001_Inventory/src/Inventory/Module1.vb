@@ -19,7 +19,7 @@ Partial Module Module1
     Public ACDB, ACDB_Open, ACDBC, ACCN, connstring As String
     Public cb As Boolean
     Public through_D_Click As Boolean
-    Public drCN As OleDb.OleDbDataReader, ACDBCN As New OleDb.OleDbConnection()
+    Public drCN As OleDb.OleDbDataReader, ACDBCN As OleDb.OleDbConnection
     Public drCN_Open As Boolean
     Public dbc As String = "\\fileserver.example\Users\demo\Documents\Visual Studio 2010\Projects\IMS Latest\Attachment"
     Public down_up_stk As Boolean
@@ -30,7 +30,6 @@ Partial Module Module1
     Public nb As New NaBa()
     Public auto As String
     Public nmt As String
-    Public str As String
     Public str1 As String
     Public str2 As String
     Public str3 As String

@@ -118,19 +118,6 @@ Partial Public Class frm103_LedgerMaster
 
 #End Region
 
-    ''' <summary>
-    ''' Unicode Declare with the W alias passes strings as UTF-16, so section, key and file names
-    ''' are not converted to the ANSI code page. A return value of zero means the write failed. A
-    ''' Nothing key removes the whole section.
-    ''' </summary>
-    Private Declare Unicode Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    ''' <summary>
-    ''' The API writes the value into lpReturnedString, so the string passed in must already hold at
-    ''' least nSize characters. The return value is the number of characters copied, not counting
-    ''' the terminating null, so the result has to be cut to that length before use. If the key is
-    ''' missing, lpDefault is copied instead.
-    ''' </summary>
-    Private Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
 
 End Class
 End Namespace
