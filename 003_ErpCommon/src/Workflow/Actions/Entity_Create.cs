@@ -64,7 +64,7 @@ namespace Erp.Common.Workflow.Actions
                 var CompanyID = nfo.CompanyID;
                 var EntityID = entity.EntityName;
                 var ItemID = entity.RecordID;
-                var UserID = WfUser.Get(context).RecordID;
+                var UserID = (WfUser.Get(context) ?? Util.GetUserEntity(context)).RecordID;
                 var ParentWFID = context.WorkflowInstanceId.ToString();
                 WorkflowManager wfm = new WorkflowManager();
                 wfm.EntityID = EntityID;

@@ -106,7 +106,7 @@ namespace Erp.Common.Workflow.Actions
                             parameters["@id" + i] = ids[i];
                         }
                         entities_ = entities_.Trim(new char[] { ',', ' ' });
-                        SQL = "select *," + SqlLiteral(entityPidColumn) + " as __pidColumn," + SqlLiteral(entityID) + " as __entityNamen from " +
+                        SQL = "select *," + SqlLiteral(entityPidColumn) + " as __pidColumn," + SqlLiteral(entityID) + " as __entityName from " +
                                SqlName(entityID) + " where " + SqlName(entityPidColumn) + " in (" + entities_ + ")";
                     }
                     else
@@ -120,7 +120,7 @@ namespace Erp.Common.Workflow.Actions
                             parameters["@id" + i] = ids[i];
                         }
                         entities_ = entities_.Trim(new char[] { ',', ' ' });
-                        SQL = "select *,'" + entityPidColumn + "' as __pidColumn,'" + EntityID.Get(context) + "' as __entityNamen from " +
+                        SQL = "select *,'" + entityPidColumn + "' as __pidColumn,'" + EntityID.Get(context) + "' as __entityName from " +
                             EntityID.Get(context) + " where [" + entityPidColumn + "] in (" + entities_ + ")";
                     }
                     SQL = SQL.Replace("@Users.CompanyID", "@CompanyID").Replace("@Users.UserID", "@UserID");

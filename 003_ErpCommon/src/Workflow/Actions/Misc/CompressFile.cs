@@ -72,19 +72,19 @@ namespace Erp.Common.Workflow.Actions.Misc
                 }
                 fn = FileIO.SanitizeFileName(fn + Guid.NewGuid().ToString().Replace("-", "") + ".zip");
 
-                fn = Path.Combine(ai.StorageDirectory + "\\" + fn);
+                string path = Path.Combine(ai.StorageDirectory, fn);
                 if (data is Byte[])
-                    Compression.Zip((Byte[])data, FriendlyName.Get(context), fn, Password.Get(context),ref error);
+                    Compression.Zip((Byte[])data, FriendlyName.Get(context), path, Password.Get(context),ref error);
                 else if (data is List<string>)
                 {
                     List<string> val = (List<string>)data;
-                    Compression.Zip(val, fn,Password.Get(context), ref error);
+                    Compression.Zip(val, path,Password.Get(context), ref error);
                 }
                 else if (data is string)
-                    Compression.Zip(data.C2Str(), fn, Password.Get(context), ref error);
+                    Compression.Zip(data.C2Str(), path, Password.Get(context), ref error);
 
                 ErrorMessage.Set(context, error);
-                FileName.Set(context, fn);
+                FileName.Set(context, path);
                 AbsoluteURL.Set(context, ai.StorageUrl + "/" + fn);
             }
             catch(Exception e)

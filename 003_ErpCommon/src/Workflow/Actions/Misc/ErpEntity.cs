@@ -134,7 +134,7 @@ public sealed class _ForEachListReload : NativeActivity {
             var grpEntTables = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
             for (int i = 0; i < ents.Count; i++) {
                 var ent = ents[i];
-                grpEnts[ent.EntityName] = (grpEnts.ContainsKey(ent.EntityName) ? grpEnts[ent.EntityName].Trim(new char[] { ' ', ',' }) : ",") + "'" + ent.RecordID.C2Str().Replace("'", "''") + "'";
+                grpEnts[ent.EntityName] = (grpEnts.ContainsKey(ent.EntityName) ? grpEnts[ent.EntityName].Trim(new char[] { ' ', ',' }) + "," : ",") + "'" + ent.RecordID.C2Str().Replace("'", "''") + "'";
                 grpEntTables[ent.EntityName] = ent.PkColumn;
             }
 

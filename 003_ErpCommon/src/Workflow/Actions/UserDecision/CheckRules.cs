@@ -32,7 +32,7 @@ namespace Erp.Common.Workflow.Actions.UserDecision
             var userCount = UserCount.Get(context);
             // With one user being enough, the decision is taken at once with LastAction as its
             // result, and the counts are ignored.
-            if (urc.Rule1 == UserActionRule1.One_User_Is_Enough)
+            if (urc.Rule1 == UserActionRule1.AnyUser)
             {
                 DecisionTaken.Set(context, true);
                 DecisionResult.Set(context, LastAction.Get(context));
@@ -66,7 +66,7 @@ namespace Erp.Common.Workflow.Actions.UserDecision
                             }
                         }
                     }
-                    else if (urc.Rule2 == UserActionRule2.Most_Count_Wins)
+                    else if (urc.Rule2 == UserActionRule2.Majority_Of_Any_Decision)
                     {
 
                         string FD = "";

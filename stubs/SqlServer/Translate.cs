@@ -1,0 +1,516 @@
+// Stand-in for Microsoft SQL Server: turns parsed T-SQL expressions and queries (ScriptDom) into SQLite SQL.
+using System.Text;
+using Microsoft.Data.Sqlite;
+using Microsoft.SqlServer.TransactSql.ScriptDom;
+
+namespace SqlServerStandIn;
+
+/// <summary>A table in scope of a query: its alias and the real table, for typing column references.</summary>
+record ScopeTable(string Alias, string Db, string Table);
+
+class Translator
+{
+    readonly Engine E; readonly Session S; readonly Scope Sc;
+    public readonly List<SqliteParameter> Pars = new();
+    readonly List<List<ScopeTable>> scopes = new();
+    int n;
+    public Translator(Scope sc) { Sc = sc; S = sc.Session; E = S.Engine; }
+
+    public string Param(object v)
+    {
+        var name = "$p" + Pars.Count;
+        Pars.Add(new SqliteParameter(name, Values.ToSqlite(v) ?? DBNull.Value));
+        return name;
+    }
+
+    public static string Q(string id) => "`" + id.Replace("`", "``") + "`";
+    public static string Lit(string s) => "'" + s.Replace("'", "''") + "'";
+
+    // ---------- names ----------
+    /// <summary>Resolves a table name to (sqlite schema, table name, default alias); null db = catalog view.</summary>
+    public (string db, string table, string alias) Table(SchemaObjectName o)
+    {
+        string baseName = o.BaseIdentifier.Value, schema = o.SchemaIdentifier?.Value, db = o.DatabaseIdentifier?.Value;
+        if (baseName.StartsWith("#")) return ("temp", S.TempName(baseName), baseName);
+        db = E.Attach(db ?? S.Db);
+        string t = string.IsNullOrEmpty(schema) || schema.Equals("dbo", StringComparison.OrdinalIgnoreCase) ? baseName : schema + "." + baseName;
+        return (db, t, baseName);
+    }
+
+    string TableSql(SchemaObjectName o, string alias, List<ScopeTable> scope)
+    {
+        var (db, t, a) = Table(o);
+        alias ??= a;
+        var cat = Catalog.View(E, S, o, db);
+        if (cat != null) { scope?.Add(new ScopeTable(alias, null, null)); return "(" + cat + ") AS " + Q(alias); }
+        if (!E.TableExists(db, t) && E.ViewSql(db, t) is string view) { scope?.Add(new ScopeTable(alias, null, null)); return "(" + view + ") AS " + Q(alias); }
+        scope?.Add(new ScopeTable(alias, db, t));
+        return Q(db) + "." + Q(t) + " AS " + Q(alias);
+    }
+
+    // ---------- queries ----------
+    public List<string> Names; // column names of the outermost select (null for *)
+    public List<string> Types;
+
+    public string Select(SelectStatement s) => Query(s.QueryExpression, true, s.WithCtesAndXmlNamespaces);
+
+    public string Query(QueryExpression q, bool top = false, WithCtesAndXmlNamespaces with = null)
+    {
+        var sb = new StringBuilder();
+        if (with != null && with.CommonTableExpressions.Count > 0)
+        {
+            sb.Append("WITH ");
+            sb.Append(string.Join(", ", with.CommonTableExpressions.Select(c => Q(c.ExpressionName.Value) + (c.Columns.Count > 0 ? "(" + string.Join(",", c.Columns.Select(x => Q(x.Value))) + ")" : "") + " AS (" + Query(c.QueryExpression) + ")")));
+            sb.Append(' ');
+        }
+        sb.Append(QueryBody(q, top));
+        return sb.ToString();
+    }
+
+    string QueryBody(QueryExpression q, bool top)
+    {
+        string body; QuerySpecification spec = q as QuerySpecification;
+        switch (q)
+        {
+            case QuerySpecification qs: body = Spec(qs, top); break;
+            case BinaryQueryExpression b:
+                {
+                    string op = b.BinaryQueryExpressionType switch { BinaryQueryExpressionType.Union => b.All ? "UNION ALL" : "UNION", BinaryQueryExpressionType.Except => "EXCEPT", _ => "INTERSECT" };
+                    body = Operand(b.FirstQueryExpression, top) + " " + op + " " + Operand(b.SecondQueryExpression, false);
+                    break;
+                }
+            case QueryParenthesisExpression p: body = "SELECT * FROM (" + Query(p.QueryExpression, top) + ")"; break;
+            default: throw Unsupported(q);
+        }
+        var sb = new StringBuilder(body);
+        if (q.OrderByClause != null)
+        {
+            if (spec != null) scopes.Add(specScope);
+            sb.Append(" ORDER BY ").Append(string.Join(", ", q.OrderByClause.OrderByElements.Select(o => OrderItem(o, spec))));
+            if (spec != null) scopes.RemoveAt(scopes.Count - 1);
+        }
+        var topf = spec?.TopRowFilter;
+        if (q.OffsetClause != null)
+            sb.Append(" LIMIT ").Append(Expr(q.OffsetClause.FetchExpression)).Append(" OFFSET ").Append(Expr(q.OffsetClause.OffsetExpression));
+        else if (topf != null)
+        {
+            string nexpr = Expr(topf.Expression);
+            if (topf.Percent)
+                return "SELECT * FROM (" + sb + ") LIMIT (SELECT CAST((COUNT(*) * (" + nexpr + ") + 99.999) / 100 AS INTEGER) FROM (" + body + "))";
+            sb.Append(" LIMIT ").Append(nexpr);
+        }
+        return sb.ToString();
+    }
+
+    string Operand(QueryExpression q, bool top)
+    {
+        var s = QueryBody(q, top);
+        return q.OrderByClause != null || (q is QuerySpecification qs && qs.TopRowFilter != null) || q is QueryParenthesisExpression ? "SELECT * FROM (" + s + ")" : s;
+    }
+
+    List<ScopeTable> specScope = new();
+
+    string OrderItem(ExpressionWithSortOrder o, QuerySpecification spec)
+    {
+        string e;
+        if (o.Expression is IntegerLiteral il) e = il.Value;
+        else e = Expr(o.Expression);
+        return e + (o.SortOrder == SortOrder.Descending ? " DESC" : "");
+    }
+
+    public string Spec(QuerySpecification qs, bool top)
+    {
+        var scope = new List<ScopeTable>();
+        scopes.Add(scope);
+        var sb = new StringBuilder("SELECT ");
+        if (qs.UniqueRowFilter == UniqueRowFilter.Distinct) sb.Append("DISTINCT ");
+        string from = qs.FromClause != null ? From(qs.FromClause, scope) : null;
+        var names = new List<string>(); var types = new List<string>(); var items = new List<string>();
+        foreach (var el in qs.SelectElements)
+        {
+            switch (el)
+            {
+                case SelectScalarExpression se:
+                    {
+                        string name = se.ColumnName?.Value ?? (se.Expression is ColumnReferenceExpression cr && cr.ColumnType == ColumnType.Regular ? cr.MultiPartIdentifier.Identifiers.Last().Value : "");
+                        items.Add(Expr(se.Expression) + " AS " + Q(name == "" ? "__e" + (n++) : name));
+                        names?.Add(name); types.Add(TypeOf(se.Expression));
+                        break;
+                    }
+                case SelectStarExpression star:
+                    {
+                        var q = star.Qualifier?.Identifiers.Last().Value;
+                        var tabs = scope.Where(x => q == null || x.Alias.Equals(q, StringComparison.OrdinalIgnoreCase)).ToList();
+                        if (names == null || tabs.Count == 0 || tabs.Any(x => x.Table == null || E.Columns(x.Db, x.Table).Count == 0)) { items.Add(q != null ? Q(q) + ".*" : "*"); names = null; break; }
+                        foreach (var x in tabs)
+                            foreach (var (col, type) in E.Columns(x.Db, x.Table))
+                            { items.Add(Q(x.Alias) + "." + Q(col) + " AS " + Q(col)); names.Add(col); types.Add(type == "INTEGER" ? "int" : type); }
+                        break;
+                    }
+                case SelectSetVariable sv:
+                    items.Add(Expr(sv.Expression) + " AS " + Q(sv.Variable.Name));
+                    names?.Add(sv.Variable.Name); types.Add(TypeOf(sv.Expression)); break;
+                default: throw Unsupported(el);
+            }
+        }
+        sb.Append(string.Join(", ", items));
+        if (from != null) sb.Append(" FROM ").Append(from);
+        if (qs.WhereClause != null) sb.Append(" WHERE ").Append(Bool(qs.WhereClause.SearchCondition));
+        if (qs.GroupByClause != null)
+            sb.Append(" GROUP BY ").Append(string.Join(", ", qs.GroupByClause.GroupingSpecifications.Select(g => g is ExpressionGroupingSpecification eg ? Expr(eg.Expression) : throw Unsupported(g))));
+        if (qs.HavingClause != null) sb.Append(" HAVING ").Append(Bool(qs.HavingClause.SearchCondition));
+        scopes.RemoveAt(scopes.Count - 1);
+        specScope = scope;
+        if (top && Names == null) { Names = names; Types = names == null ? null : types; }
+        return sb.ToString();
+    }
+
+    public string From(FromClause f, List<ScopeTable> scope) => string.Join(", ", f.TableReferences.Select(t => TableRef(t, scope)));
+
+    public string TableRef(TableReference t, List<ScopeTable> scope)
+    {
+        switch (t)
+        {
+            case NamedTableReference nt: return TableSql(nt.SchemaObject, nt.Alias?.Value, scope);
+            case QualifiedJoin j:
+                {
+                    string kind = j.QualifiedJoinType switch { QualifiedJoinType.Inner => "JOIN", QualifiedJoinType.LeftOuter => "LEFT JOIN", QualifiedJoinType.RightOuter => "RIGHT JOIN", _ => "FULL JOIN" };
+                    string l = TableRef(j.FirstTableReference, scope), r = TableRef(j.SecondTableReference, scope);
+                    if (j.SecondTableReference is JoinTableReference) r = "(" + r + ")";
+                    return l + " " + kind + " " + r + " ON " + Bool(j.SearchCondition);
+                }
+            case UnqualifiedJoin u:
+                {
+                    string l = TableRef(u.FirstTableReference, scope), r = TableRef(u.SecondTableReference, scope);
+                    if (u.SecondTableReference is JoinTableReference) r = "(" + r + ")";
+                    return l + (u.UnqualifiedJoinType == UnqualifiedJoinType.OuterApply ? " LEFT JOIN " + r + " ON 1" : " CROSS JOIN " + r);
+                }
+            case JoinParenthesisTableReference jp: return "(" + TableRef(jp.Join, scope) + ")";
+            case QueryDerivedTable qd:
+                {
+                    scope.Add(new ScopeTable(qd.Alias.Value, null, null));
+                    string sql = Query(qd.QueryExpression);
+                    if (qd.Columns.Count > 0)
+                        return "(SELECT * FROM (" + sql + ")) AS " + Q(qd.Alias.Value); // column renames are rare
+                    return "(" + sql + ") AS " + Q(qd.Alias.Value);
+                }
+            case InlineDerivedTable id:
+                {
+                    scope.Add(new ScopeTable(id.Alias.Value, null, null));
+                    var rows = id.RowValues.Select(r => "(" + string.Join(", ", r.ColumnValues.Select(Expr)) + ")");
+                    var cols = id.Columns.Select((c, i) => "column" + (i + 1) + " AS " + Q(c.Value));
+                    return "(SELECT " + string.Join(", ", cols) + " FROM (VALUES " + string.Join(", ", rows) + ")) AS " + Q(id.Alias.Value);
+                }
+            case GlobalFunctionTableReference g when g.Name.Value.Equals("string_split", StringComparison.OrdinalIgnoreCase):
+                {
+                    string alias = g.Alias?.Value ?? "string_split"; scope.Add(new ScopeTable(alias, null, null));
+                    return "(SELECT value FROM json_each(t_splitjson(" + Expr(g.Parameters[0]) + ", " + Expr(g.Parameters[1]) + "))) AS " + Q(alias);
+                }
+            case SchemaObjectFunctionTableReference sf:
+                {
+                    string alias = sf.Alias?.Value ?? sf.SchemaObject.BaseIdentifier.Value; scope.Add(new ScopeTable(alias, null, null));
+                    var args = sf.Parameters.Select(p => Sc.Eval(p)).ToArray();
+                    string tmp = E.TableFunction(Sc, sf.SchemaObject, args);
+                    return tmp + " AS " + Q(alias);
+                }
+            case VariableTableReference vt:
+                {
+                    string alias = vt.Alias?.Value ?? vt.Variable.Name; scope.Add(new ScopeTable(alias, "temp", S.TempName(vt.Variable.Name)));
+                    return "temp." + Q(S.TempName(vt.Variable.Name)) + " AS " + Q(alias);
+                }
+            default: throw Unsupported(t);
+        }
+    }
+
+    // ---------- boolean ----------
+    public string Bool(BooleanExpression b)
+    {
+        switch (b)
+        {
+            case BooleanBinaryExpression bb: return "(" + Bool(bb.FirstExpression) + (bb.BinaryExpressionType == BooleanBinaryExpressionType.And ? " AND " : " OR ") + Bool(bb.SecondExpression) + ")";
+            case BooleanNotExpression nb: return "NOT (" + Bool(nb.Expression) + ")";
+            case BooleanParenthesisExpression pb: return "(" + Bool(pb.Expression) + ")";
+            case BooleanIsNullExpression isn: return Expr(isn.Expression) + (isn.IsNot ? " IS NOT NULL" : " IS NULL");
+            case BooleanComparisonExpression c:
+                {
+                    string op = c.ComparisonType switch
+                    {
+                        BooleanComparisonType.Equals => "=", BooleanComparisonType.GreaterThan => ">", BooleanComparisonType.LessThan => "<",
+                        BooleanComparisonType.GreaterThanOrEqualTo or BooleanComparisonType.NotLessThan => ">=",
+                        BooleanComparisonType.LessThanOrEqualTo or BooleanComparisonType.NotGreaterThan => "<=", _ => "<>"
+                    };
+                    var (l, r) = Pair(c.FirstExpression, c.SecondExpression);
+                    return l + " " + op + " " + r;
+                }
+            case BooleanTernaryExpression t:
+                {
+                    bool dt = IsDate(t.FirstExpression);
+                    string a = Expr(t.FirstExpression), lo = DateWrap(t.SecondExpression, dt), hi = DateWrap(t.ThirdExpression, dt);
+                    return a + (t.TernaryExpressionType == BooleanTernaryExpressionType.NotBetween ? " NOT" : "") + " BETWEEN " + lo + " AND " + hi;
+                }
+            case InPredicate ip:
+                {
+                    bool dt = IsDate(ip.Expression);
+                    string list = ip.Subquery != null ? Query(ip.Subquery.QueryExpression) : string.Join(", ", ip.Values.Select(v => DateWrap(v, dt)));
+                    return Expr(ip.Expression) + (ip.NotDefined ? " NOT IN (" : " IN (") + list + ")";
+                }
+            case LikePredicate lp:
+                return Expr(lp.FirstExpression) + (lp.NotDefined ? " NOT LIKE " : " LIKE ") + "t_likepat(" + Expr(lp.SecondExpression) + ")" + (lp.EscapeExpression != null ? " ESCAPE " + Expr(lp.EscapeExpression) : "");
+            case ExistsPredicate ep: return "EXISTS (" + Query(ep.Subquery.QueryExpression) + ")";
+            case SubqueryComparisonPredicate sq:
+                {
+                    string op = sq.ComparisonType switch { BooleanComparisonType.Equals => "=", BooleanComparisonType.GreaterThan => ">", BooleanComparisonType.LessThan => "<", BooleanComparisonType.GreaterThanOrEqualTo => ">=", BooleanComparisonType.LessThanOrEqualTo => "<=", _ => "<>" };
+                    string agg = (sq.SubqueryComparisonPredicateType == SubqueryComparisonPredicateType.All) == (op == ">" || op == ">=") ? "MAX" : "MIN";
+                    if (op == "=" ) return Expr(sq.Expression) + " IN (" + Query(sq.Subquery.QueryExpression) + ")";
+                    return Expr(sq.Expression) + " " + op + " (SELECT " + agg + "(x) FROM (" + Query(sq.Subquery.QueryExpression) + ") AS sq(x))";
+                }
+            default: throw Unsupported(b);
+        }
+    }
+
+    (string, string) Pair(ScalarExpression a, ScalarExpression b)
+    {
+        bool da = IsDate(a), db = IsDate(b);
+        return (DateWrap(a, db && !da), DateWrap(b, da && !db));
+    }
+    string DateWrap(ScalarExpression e, bool wrap) => wrap ? "t_dt(" + Expr(e) + ")" : Expr(e);
+    bool IsDate(ScalarExpression e) { var t = TypeOf(e); return t != null && (t.StartsWith("date") || t.StartsWith("smalldate")); }
+
+    // ---------- scalar ----------
+    public string Expr(ScalarExpression e)
+    {
+        switch (e)
+        {
+            case null: return "NULL";
+            case IntegerLiteral i: return i.Value;
+            case NumericLiteral nl: return nl.Value;
+            case RealLiteral rl: return rl.Value;
+            case MoneyLiteral ml: return ml.Value.TrimStart('$');
+            case StringLiteral s: return Lit(s.Value);
+            case NullLiteral: return "NULL";
+            case BinaryLiteral bl: return "X'" + bl.Value[2..] + (bl.Value.Length % 2 == 1 ? "0" : "") + "'";
+            case DefaultLiteral: return "DEFAULT";
+            case VariableReference v: return Param(Sc.Get(v.Name));
+            case GlobalVariableExpression g: return Param(Sc.Global(g.Name));
+            case ParenthesisExpression p: return "(" + Expr(p.Expression) + ")";
+            case UnaryExpression u: return (u.UnaryExpressionType == UnaryExpressionType.Negative ? "-" : u.UnaryExpressionType == UnaryExpressionType.BitwiseNot ? "~" : "") + Expr(u.Expression);
+            case ColumnReferenceExpression c: return Column(c);
+            case BinaryExpression b: return Binary(b);
+            case ScalarSubquery sq: return "(" + Query(sq.QueryExpression) + ")";
+            case SearchedCaseExpression sc:
+                return "CASE " + string.Join(" ", sc.WhenClauses.Select(w => "WHEN " + Bool(w.WhenExpression) + " THEN " + Expr(w.ThenExpression))) + (sc.ElseExpression != null ? " ELSE " + Expr(sc.ElseExpression) : "") + " END";
+            case SimpleCaseExpression sc:
+                return "CASE " + Expr(sc.InputExpression) + " " + string.Join(" ", sc.WhenClauses.Select(w => "WHEN " + Expr(w.WhenExpression) + " THEN " + Expr(w.ThenExpression))) + (sc.ElseExpression != null ? " ELSE " + Expr(sc.ElseExpression) : "") + " END";
+            case CoalesceExpression co: return "coalesce(" + string.Join(", ", co.Expressions.Select(Expr)) + ")";
+            case NullIfExpression ni: return "nullif(" + Expr(ni.FirstExpression) + ", " + Expr(ni.SecondExpression) + ")";
+            case IIfCall ii: return "CASE WHEN " + Bool(ii.Predicate) + " THEN " + Expr(ii.ThenExpression) + " ELSE " + Expr(ii.ElseExpression) + " END";
+            case CastCall cc: return Convert(cc.DataType, cc.Parameter, null, false);
+            case TryCastCall tc: return Convert(tc.DataType, tc.Parameter, null, true);
+            case ConvertCall cv: return Convert(cv.DataType, cv.Parameter, cv.Style, false);
+            case TryConvertCall tv: return Convert(tv.DataType, tv.Parameter, tv.Style, true);
+            case LeftFunctionCall lf: return "substr(" + Expr(lf.Parameters[0]) + ", 1, " + Expr(lf.Parameters[1]) + ")";
+            case RightFunctionCall rf: return "t_right(" + Expr(rf.Parameters[0]) + ", " + Expr(rf.Parameters[1]) + ")";
+            case ParameterlessCall pc: return pc.ParameterlessCallType == ParameterlessCallType.CurrentTimestamp ? "t_getdate()" : "'dbo'";
+            case FunctionCall f: return Function(f);
+            default: throw Unsupported(e);
+        }
+    }
+
+    string Column(ColumnReferenceExpression c)
+    {
+        if (c.ColumnType == ColumnType.Wildcard) return c.MultiPartIdentifier == null ? "*" : Q(c.MultiPartIdentifier.Identifiers.Last().Value) + ".*";
+        if (c.ColumnType == ColumnType.IdentityCol || c.ColumnType == ColumnType.RowGuidCol) return "rowid";
+        var ids = c.MultiPartIdentifier.Identifiers;
+        if (ids.Count == 1 && Qualify != null)
+            for (int i = scopes.Count - 1; i >= 0; i--)
+            {
+                var owner = scopes[i].FirstOrDefault(x => x.Table == null || E.ColumnTypeOf(x.Db, x.Table, ids[0].Value) != null);
+                if (owner == null) continue;
+                if (owner.Table != null && owner.Alias.Equals(Qualify, StringComparison.OrdinalIgnoreCase)) return Q(owner.Alias) + "." + Q(ids[0].Value);
+                break;
+            }
+        if (ids.Count == 1) return Q(ids[0].Value);
+        string tab = ids[ids.Count - 2].Value;
+        if (tab.StartsWith("@")) tab = S.TempAliasOf(tab);
+        return Q(tab) + "." + Q(ids[^1].Value);
+    }
+
+    string Binary(BinaryExpression b)
+    {
+        string l = Expr(b.FirstExpression), r = Expr(b.SecondExpression);
+        switch (b.BinaryExpressionType)
+        {
+            case BinaryExpressionType.Add:
+                {
+                    string tl = TypeOf(b.FirstExpression), tr = TypeOf(b.SecondExpression);
+                    if (Values.IsDateType(tl) && Values.IsNumericType(tr)) return "t_dateadd('day', " + r + ", " + l + ")";
+                    if (Values.IsStringType(tl) && Values.IsStringType(tr)) return "(" + l + " || " + r + ")";
+                    if (Values.IsNumericType(tl) && Values.IsNumericType(tr)) return "(" + l + " + " + r + ")";
+                    return "t_add(" + l + ", " + r + ")";
+                }
+            case BinaryExpressionType.Subtract:
+                if (Values.IsDateType(TypeOf(b.FirstExpression)) && Values.IsNumericType(TypeOf(b.SecondExpression))) return "t_dateadd('day', -(" + r + "), " + l + ")";
+                return "(" + l + " - " + r + ")";
+            case BinaryExpressionType.Multiply: return "(" + l + " * " + r + ")";
+            case BinaryExpressionType.Divide: return "t_div(" + l + ", " + r + ")";
+            case BinaryExpressionType.Modulo: return "(" + l + " % " + r + ")";
+            case BinaryExpressionType.BitwiseAnd: return "(" + l + " & " + r + ")";
+            case BinaryExpressionType.BitwiseOr: return "(" + l + " | " + r + ")";
+            default: return "((" + l + " | " + r + ") - (" + l + " & " + r + "))";
+        }
+    }
+
+    public static string TypeName(DataTypeReference dt)
+    {
+        string name = dt.Name.BaseIdentifier.Value.ToLowerInvariant();
+        if (dt is ParameterizedDataTypeReference p && p.Parameters.Count > 0) name += "(" + string.Join(",", p.Parameters.Select(x => x.Value.ToLowerInvariant())) + ")";
+        return name;
+    }
+
+    string Convert(DataTypeReference dt, ScalarExpression v, ScalarExpression style, bool tryConv)
+        => "t_convert(" + Lit(TypeName(dt)) + ", " + Expr(v) + ", " + (style != null ? Expr(style) : "NULL") + ", " + Lit(TypeOf(v) ?? "") + ", " + (tryConv ? 1 : 0) + ")";
+
+    static readonly HashSet<string> DateParts = new(StringComparer.OrdinalIgnoreCase) { "year", "yy", "yyyy", "quarter", "qq", "q", "month", "mm", "m", "dayofyear", "dy", "y", "day", "dd", "d", "week", "wk", "ww", "weekday", "dw", "w", "hour", "hh", "minute", "mi", "n", "second", "ss", "s", "millisecond", "ms" };
+    string Part(ScalarExpression e) => e is ColumnReferenceExpression c && c.MultiPartIdentifier.Identifiers.Count == 1 ? Lit(c.MultiPartIdentifier.Identifiers[0].Value.ToLowerInvariant()) : e is IdentifierLiteral il ? Lit(il.Value.ToLowerInvariant()) : Expr(e);
+
+    string Function(FunctionCall f)
+    {
+        string name = f.FunctionName.Value.ToLowerInvariant();
+        var a = f.Parameters;
+        string A(int i) => Expr(a[i]);
+        string All() => string.Join(", ", a.Select(Expr));
+        if (f.CallTarget != null)
+        {
+            var target = ((MultiPartIdentifierCallTarget)f.CallTarget).MultiPartIdentifier.Identifiers;
+            string db = target.Count >= 2 ? target[^2].Value : S.Db;
+            return "t_udf(" + Lit(E.Attach(db) + "." + f.FunctionName.Value) + (a.Count > 0 ? ", " + All() : "") + ")";
+        }
+        string over = f.OverClause != null ? " OVER (" + (f.OverClause.Partitions.Count > 0 ? "PARTITION BY " + string.Join(", ", f.OverClause.Partitions.Select(Expr)) : "") + (f.OverClause.OrderByClause != null ? " ORDER BY " + string.Join(", ", f.OverClause.OrderByClause.OrderByElements.Select(o => OrderItem(o, null))) : "") + ")" : "";
+        string distinct = f.UniqueRowFilter == UniqueRowFilter.Distinct ? "DISTINCT " : "";
+        switch (name)
+        {
+            case "isnull": return "ifnull(" + A(0) + ", " + A(1) + ")";
+            case "getdate": case "sysdatetime": case "current_timestamp": return "t_getdate()";
+            case "getutcdate": case "sysutcdatetime": return "t_getutcdate()";
+            case "datediff": case "datediff_big": return "t_datediff(" + Part(a[0]) + ", " + A(1) + ", " + A(2) + ")";
+            case "dateadd": return "t_dateadd(" + Part(a[0]) + ", " + A(1) + ", " + A(2) + ")";
+            case "datepart": return "t_datepart(" + Part(a[0]) + ", " + A(1) + ")";
+            case "datename": return "t_datename(" + Part(a[0]) + ", " + A(1) + ")";
+            case "year": case "month": case "day": return "t_datepart('" + name + "', " + A(0) + ")";
+            case "len": return "t_len(" + A(0) + ")";
+            case "datalength": return "length(CAST(" + A(0) + " AS BLOB))";
+            case "ltrim": return "ltrim(" + A(0) + ", ' ')";
+            case "rtrim": return "rtrim(" + A(0) + ", ' ')";
+            case "trim": return "trim(" + A(0) + ", ' ')";
+            case "substring": return "substr(" + All() + ")";
+            case "charindex": return "t_charindex(" + All() + ")";
+            case "upper": case "lower": case "abs": case "coalesce": case "nullif": case "reverse": case "sign": case "sqrt": case "exp": case "pi":
+                return name + "(" + All() + ")";
+            case "replace": case "replicate": case "space": case "str": case "round": case "ceiling": case "floor": case "power": case "isnumeric": case "isdate": case "format": case "newid": case "object_id": case "db_id": case "ident_current": case "quotename":
+                return "t_" + name + "(" + All() + ")";
+            case "serverproperty": case "databasepropertyex": return "t_property(" + A(a.Count - 1) + ")";
+            case "concat": return "(" + string.Join(" || ", a.Select(x => "ifnull(" + Expr(x) + ", '')")) + ")";
+            case "host_name": return Lit(S.Host);
+            case "db_name": return a.Count == 0 ? Lit(S.Db) : "t_db_name(" + A(0) + ")";
+            case "suser_sname": case "suser_name": case "user_name": case "current_user": case "system_user": return "'sa'";
+            case "app_name": return Lit(S.AppName ?? "");
+            case "scope_identity": case "@@identity": return Param(S.Identity);
+            case "count": return "count(" + distinct + (a.Count == 0 || a[0] is ColumnReferenceExpression { ColumnType: ColumnType.Wildcard } ? "*" : A(0)) + ")" + over;
+            case "count_big": return "count(" + distinct + (a[0] is ColumnReferenceExpression { ColumnType: ColumnType.Wildcard } ? "*" : A(0)) + ")" + over;
+            case "sum": case "max": case "min": case "avg": return name + "(" + distinct + A(0) + ")" + over;
+            case "row_number": case "rank": case "dense_rank": case "ntile": case "lag": case "lead": case "first_value": case "last_value": return name + "(" + All() + ")" + over;
+            case "string_agg": return "group_concat(" + A(0) + ", " + A(1) + ")";
+            default:
+                if (E.FunctionExists(S.Db, f.FunctionName.Value)) return "t_udf(" + Lit(E.Attach(S.Db) + "." + f.FunctionName.Value) + (a.Count > 0 ? ", " + All() : "") + ")";
+                throw new SqlError(195, $"'{f.FunctionName.Value}' is not a recognized built-in function name.");
+        }
+    }
+
+    // ---------- types ----------
+    /// <summary>The SQL Server type of an expression where it can be told without running it (null: decided from the values).</summary>
+    public string TypeOf(ScalarExpression e)
+    {
+        switch (e)
+        {
+            case IntegerLiteral: return "int";
+            case NumericLiteral nl: { int dot = nl.Value.IndexOf('.'); return $"numeric({nl.Value.Length},{(dot < 0 ? 0 : nl.Value.Length - dot - 1)})"; }
+            case RealLiteral: return "float";
+            case MoneyLiteral: return "money";
+            case StringLiteral s: return s.IsNational ? "nvarchar" : "varchar";
+            case ParenthesisExpression p: return TypeOf(p.Expression);
+            case UnaryExpression u: return TypeOf(u.Expression);
+            case VariableReference v: return Sc.TypeOf(v.Name);
+            case GlobalVariableExpression g: return g.Name.ToLowerInvariant() is "@@identity" or "@@version" or "@@servername" ? (g.Name.Length > 10 ? "nvarchar" : "numeric(38,0)") : "int";
+            case CastCall c: return TypeName(c.DataType);
+            case ConvertCall c: return TypeName(c.DataType);
+            case TryCastCall c: return TypeName(c.DataType);
+            case TryConvertCall c: return TypeName(c.DataType);
+            case ColumnReferenceExpression c: return ColumnTypeOfRef(c);
+            case ScalarSubquery sq when sq.QueryExpression is QuerySpecification qs && qs.SelectElements.Count == 1 && qs.SelectElements[0] is SelectScalarExpression se:
+                {
+                    var scope = new List<ScopeTable>(); scopes.Add(scope);
+                    try { if (qs.FromClause != null) new Translator(Sc).From(qs.FromClause, scope); return TypeOf(se.Expression); }
+                    catch { return null; } finally { scopes.Remove(scope); }
+                }
+            case SearchedCaseExpression sc: return sc.WhenClauses.Select(w => TypeOf(w.ThenExpression)).FirstOrDefault(t => t != null) ?? TypeOf(sc.ElseExpression);
+            case SimpleCaseExpression sc: return sc.WhenClauses.Select(w => TypeOf(w.ThenExpression)).FirstOrDefault(t => t != null) ?? TypeOf(sc.ElseExpression);
+            case CoalesceExpression co: return co.Expressions.Select(TypeOf).FirstOrDefault(t => t != null);
+            case NullIfExpression ni: return TypeOf(ni.FirstExpression);
+            case IIfCall ii: return TypeOf(ii.ThenExpression) ?? TypeOf(ii.ElseExpression);
+            case LeftFunctionCall or RightFunctionCall: return "varchar";
+            case BinaryExpression b:
+                {
+                    string l = TypeOf(b.FirstExpression), r = TypeOf(b.SecondExpression);
+                    if (b.BinaryExpressionType == BinaryExpressionType.Add && (Values.IsStringType(l) && (Values.IsStringType(r) || r == null) || l == null && Values.IsStringType(r))) return "varchar";
+                    if (Values.IsDateType(l) && (b.BinaryExpressionType == BinaryExpressionType.Add || b.BinaryExpressionType == BinaryExpressionType.Subtract) && !Values.IsDateType(r)) return l;
+                    if (l == null || r == null || !Values.IsNumericType(l) || !Values.IsNumericType(r)) return null;
+                    return Values.Wider(l, r);
+                }
+            case FunctionCall f:
+                {
+                    string name = f.FunctionName.Value.ToLowerInvariant(); var a = f.Parameters;
+                    switch (name)
+                    {
+                        case "count": case "len": case "charindex": case "datediff": case "datepart": case "year": case "month": case "day": case "row_number": case "rank": case "dense_rank": case "object_id": case "db_id": case "isnumeric": case "isdate": case "sign" when a.Count > 0 && Values.IsIntType(TypeOf(a[0])): return "int";
+                        case "count_big": return "bigint";
+                        case "getdate": case "sysdatetime": case "getutcdate": return "datetime";
+                        case "dateadd": return Values.IsDateType(TypeOf(a[2])) ? TypeOf(a[2]) : "datetime";
+                        case "isnull": case "max": case "min": case "abs": case "round": case "ceiling": case "floor": return a.Count > 0 ? TypeOf(a[0]) : null;
+                        case "sum": { var t = a.Count > 0 ? TypeOf(a[0]) : null; return t == null ? null : Values.IsIntType(t) ? (t == "bigint" ? "bigint" : "int") : t.StartsWith("decimal") || t.StartsWith("numeric") ? "decimal(38," + TdsType.Of(t).Scale + ")" : t; }
+                        case "avg": { var t = a.Count > 0 ? TypeOf(a[0]) : null; return t == null ? null : t.StartsWith("decimal") || t.StartsWith("numeric") ? "decimal(38,6)" : t; }
+                        case "str": case "ltrim": case "rtrim": case "trim": case "substring": case "upper": case "lower": case "replace": case "replicate": case "space": case "datename": case "host_name": case "db_name": case "format": case "concat": case "reverse": case "quotename": return "varchar";
+                        case "newid": return "uniqueidentifier";
+                        case "scope_identity": case "ident_current": return "numeric(38,0)";
+                        case "power": case "sqrt": case "exp": return "float";
+                    }
+                    return null;
+                }
+        }
+        return null;
+    }
+
+    string ColumnTypeOfRef(ColumnReferenceExpression c)
+    {
+        if (c.ColumnType != ColumnType.Regular) return null;
+        var ids = c.MultiPartIdentifier.Identifiers; string col = ids[^1].Value;
+        for (int i = scopes.Count - 1; i >= 0; i--)
+            foreach (var t in scopes[i])
+            {
+                if (ids.Count > 1 && !t.Alias.Equals(ids[^2].Value, StringComparison.OrdinalIgnoreCase)) continue;
+                if (t.Table == null) { if (ids.Count > 1) return null; continue; }
+                var type = E.ColumnTypeOf(t.Db, t.Table, col);
+                if (type != null) return type;
+            }
+        return null;
+    }
+
+    public string TempName(string n) => S.TempName(n);
+    /// <summary>UPDATE .. FROM: the target's row in the FROM list, to which unqualified columns of the target are tied.</summary>
+    public string Qualify;
+    public void PushScope(List<ScopeTable> s) => scopes.Add(s);
+    public void PopScope() => scopes.RemoveAt(scopes.Count - 1);
+
+    public static SqlError Unsupported(TSqlFragment f) => new(102, $"Incorrect syntax near '{(f.FirstTokenIndex >= 0 ? f.ScriptTokenStream[f.FirstTokenIndex].Text : f.GetType().Name)}' (not supported by this server: {f.GetType().Name}).");
+}
+
+static class FragmentExt { public static T As<T>(this TSqlFragment f) where T : TSqlFragment => (T)f; }
