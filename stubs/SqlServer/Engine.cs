@@ -153,7 +153,15 @@ partial class Engine
         if (db == "temp") return db;
         if (attached.Contains(db)) return db;
         if (!File.Exists(FileOf(db))) throw new SqlError(911, $"Database '{db}' does not exist. Make sure that the name is entered correctly.");
-        Exec($"ATTACH DATABASE {Lit(FileOf(db))} AS {Q(db)}");
+        try { Exec($"ATTACH DATABASE {Lit(FileOf(db))} AS {Q(db)}"); }
+        catch (SqliteException e) when (e.Message.Contains("too many attached"))
+        {
+            // SQLite attaches at most 10 files: let go of one that this statement does not use
+            var spare = attached.FirstOrDefault(x => x != "master" && x != "tempdb" && !Sessions.Any(s => s.Db.Equals(x, StringComparison.OrdinalIgnoreCase)));
+            if (spare == null) throw;
+            Exec($"DETACH DATABASE {Q(spare)}"); attached.Remove(spare);
+            Exec($"ATTACH DATABASE {Lit(FileOf(db))} AS {Q(db)}");
+        }
         attached.Add(db);
         return db;
     }

@@ -107,7 +107,6 @@ static class Values
         return null;
     }
 
-    static readonly string[] Mon = CultureInfo.InvariantCulture.DateTimeFormat.AbbreviatedMonthNames;
     public static string FormatDate(DateTime d, int style)
     {
         string h12 = (d.Hour % 12 == 0 ? 12 : d.Hour % 12).ToString().PadLeft(2), ampm = d.Hour < 12 ? "AM" : "PM";
@@ -225,7 +224,6 @@ static class Functions
             "engineedition" => (object)3L, "productversion" => "16.0.1000.6", "productlevel" => "RTM", "edition" => "Developer Edition (64-bit)",
             "servername" or "machinename" => Environment.MachineName, "collation" => "SQL_Latin1_General_CP1_CI_AS", "status" => "ONLINE", "updateability" => "READ_WRITE", _ => null
         }, true);
-        c.CreateFunction("t_likepat", (object p) => N(p), true);
         c.CreateFunction("t_replicate", (object s, object n) => N(s) == null || N(n) == null ? null : string.Concat(Enumerable.Repeat(Values.ToStr(s), (int)Math.Max(0, Values.ToLong(n)))), true);
         c.CreateFunction("t_space", (object n) => N(n) == null ? null : new string(' ', (int)Math.Max(0, Values.ToLong(n))), true);
         c.CreateFunction("t_str", (object[] a) =>
@@ -257,15 +255,12 @@ static class Functions
             return Values.ToDecimal(a[0]).ToString(f, CultureInfo.InvariantCulture);
         }, true);
         c.CreateFunction("t_newid", () => Guid.NewGuid().ToString().ToUpperInvariant(), false);
-        c.CreateFunction("t_quotename", (object s) => N(s) == null ? null : "[" + Values.ToStr(s).Replace("]", "]]") + "]", true);
         c.CreateFunction("t_splitjson", (object s, object sep) => N(s) == null ? "[]" : System.Text.Json.JsonSerializer.Serialize(Values.ToStr(s).Split(Values.ToStr(sep))), true);
         c.CreateFunction("t_objid", (string db, string name) => (long)(Hash(db + "." + name) & 0x3FFFFFFF) + 1000, true);
         c.CreateFunction("t_typepart", (string type, long part) => TypePart(type, (int)part), true);
         c.CreateFunction("t_udf", (object[] a) => e.CallFunction((string)a[0], a.Skip(1).Select(N).ToArray()), false);
         c.CreateFunction("t_object_id", (object[] a) => ObjectId(e, Values.ToStr(N(a[0]))), false);
         c.CreateFunction("t_ident_current", (object t) => { var (db, nm) = Split(e, Values.ToStr(N(t))); return e.Scalar($"SELECT seq FROM {Q(db)}.sqlite_sequence WHERE name={Lit(nm)} COLLATE NOCASE", null); }, false);
-        c.CreateFunction("t_db_id", (object[] a) => (long)(e.Databases().ToList().IndexOf(a.Length > 0 ? Values.ToStr(N(a[0]))?.ToLowerInvariant() : e.Current.Db.ToLowerInvariant()) + 1), false);
-        c.CreateFunction("t_db_name", (object id) => e.Databases().ElementAtOrDefault((int)Values.ToLong(N(id)) - 1), false);
     }
 
     static uint Hash(string s) { uint h = 2166136261; foreach (var ch in s.ToLowerInvariant()) h = (h ^ ch) * 16777619; return h; }
@@ -417,6 +412,8 @@ static class Catalog
             case "sysdatabases": case "databases": return dbs;
             case "schemas": return "SELECT 'dbo' AS name, 1 AS schema_id UNION ALL SELECT 'sys', 4";
             case "sysfiles": case "database_files": return $"SELECT {L} AS name, {Lit(Path.Combine(e.DataDir, db + ".sqlite"))} AS filename, {Lit(Path.Combine(e.DataDir, db + ".sqlite"))} AS physical_name, 1 AS fileid, 1 AS file_id";
+            case "foreign_keys": return "SELECT 0 AS object_id, 0 AS parent_object_id, 0 AS referenced_object_id, '' AS name WHERE 0";
+            case "foreign_key_columns": return "SELECT 0 AS constraint_object_id, 0 AS parent_object_id, 0 AS parent_column_id, 0 AS referenced_object_id, 0 AS referenced_column_id WHERE 0";
             case "extended_properties": return "SELECT 0 AS major_id, 0 AS minor_id, 0 AS class, '' AS name, '' AS value WHERE 0";
             case "indexes": case "sysindexes":
                 return $"SELECT t_objid({L}, tbl_name) AS object_id, t_objid({L}, tbl_name) AS id, substr(name, instr(name, '.') + 1) COLLATE NOCASE AS name, 2 AS index_id, 2 AS indid, 2 AS type, 0 AS is_primary_key, sql LIKE 'CREATE UNIQUE%' AS is_unique, 0 AS is_disabled FROM {D}.sqlite_master WHERE type = 'index' AND sql IS NOT NULL";

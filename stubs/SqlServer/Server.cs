@@ -2,6 +2,7 @@
 // This file: the TDS side (PRELOGIN without encryption, LOGIN7, SQL batches, RPC, transaction-manager requests, attention).
 // Statements are parsed with ScriptDom and executed on SQLite by Engine.cs / Translate.cs.
 // Start: dotnet run --project stubs/SqlServer -- --port 14330 --data /tmp/sqldata [--init schema.sql ...]
+// Clients: "Server=127.0.0.1,14330;Database=db;User Id=sa;Password=x" (any login is taken); Microsoft.Data.SqlClient also needs Encrypt=False.
 using System.Net;
 using System.Net.Sockets;
 using System.Text;
@@ -374,7 +375,6 @@ class TdsConnection
         {
             var (name, pars) = r.ReadCall();
             tw.InProc = true; tw.Failed = false;
-            var outs = new List<RpcParam>();
             int status = 0;
             Execute(tw, () => status = engine.RunRpc(session, name, pars, tw));
             tw.ReturnStatus(status);

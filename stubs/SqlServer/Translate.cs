@@ -6,7 +6,7 @@ using Microsoft.SqlServer.TransactSql.ScriptDom;
 namespace SqlServerStandIn;
 
 /// <summary>A table in scope of a query: its alias and the real table, for typing column references.</summary>
-record ScopeTable(string Alias, string Db, string Table);
+record ScopeTable(string Alias, string Db, string Table, Dictionary<string, string> Cols = null);
 
 class Translator
 {
@@ -179,6 +179,17 @@ class Translator
                     if (j.SecondTableReference is JoinTableReference) r = "(" + r + ")";
                     return l + " " + kind + " " + r + " ON " + Bool(j.SearchCondition);
                 }
+            case UnqualifiedJoin u when u.UnqualifiedJoinType is UnqualifiedJoinType.CrossApply or UnqualifiedJoinType.OuterApply && u.SecondTableReference is QueryDerivedTable qd:
+                {
+                    // SQLite has no LATERAL: the correlated rows travel as a JSON array that json_each may take from the tables on its left
+                    string l = TableRef(u.FirstTableReference, scope), alias = qd.Alias.Value;
+                    var qs = qd.QueryExpression as QuerySpecification ?? throw Unsupported(qd);
+                    var (cols, types) = Shape(qs);
+                    string sql = Query(qd.QueryExpression);
+                    scope.Add(new ScopeTable(alias, null, null)); Applied[alias] = (cols, types);
+                    string r = "json_each((SELECT json_group_array(json_array(" + string.Join(", ", cols.Select((c, i) => "`__a`.`" + (c == "" ? "__e" : c) + "`")) + ")) FROM (" + sql + ") AS `__a`)) AS " + Q(alias);
+                    return l + (u.UnqualifiedJoinType == UnqualifiedJoinType.OuterApply ? " LEFT JOIN " + r + " ON 1" : " CROSS JOIN " + r);
+                }
             case UnqualifiedJoin u:
                 {
                     string l = TableRef(u.FirstTableReference, scope), r = TableRef(u.SecondTableReference, scope);
@@ -188,7 +199,10 @@ class Translator
             case JoinParenthesisTableReference jp: return "(" + TableRef(jp.Join, scope) + ")";
             case QueryDerivedTable qd:
                 {
-                    scope.Add(new ScopeTable(qd.Alias.Value, null, null));
+                    var (dc, dt) = Shape(qd.QueryExpression);
+                    var shape = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
+                    for (int i = 0; i < dc.Count; i++) shape.TryAdd(qd.Columns.Count > i ? qd.Columns[i].Value : dc[i], dt[i]);
+                    scope.Add(new ScopeTable(qd.Alias.Value, null, null, shape));
                     string sql = Query(qd.QueryExpression);
                     if (qd.Columns.Count > 0)
                         return "(SELECT * FROM (" + sql + ")) AS " + Q(qd.Alias.Value); // column renames are rare
@@ -255,7 +269,7 @@ class Translator
                     return Expr(ip.Expression) + (ip.NotDefined ? " NOT IN (" : " IN (") + list + ")";
                 }
             case LikePredicate lp:
-                return Expr(lp.FirstExpression) + (lp.NotDefined ? " NOT LIKE " : " LIKE ") + "t_likepat(" + Expr(lp.SecondExpression) + ")" + (lp.EscapeExpression != null ? " ESCAPE " + Expr(lp.EscapeExpression) : "");
+                return Expr(lp.FirstExpression) + (lp.NotDefined ? " NOT LIKE " : " LIKE ") + Expr(lp.SecondExpression) + (lp.EscapeExpression != null ? " ESCAPE " + Expr(lp.EscapeExpression) : "");
             case ExistsPredicate ep: return "EXISTS (" + Query(ep.Subquery.QueryExpression) + ")";
             case SubqueryComparisonPredicate sq:
                 {
@@ -321,6 +335,7 @@ class Translator
         if (c.ColumnType == ColumnType.Wildcard) return c.MultiPartIdentifier == null ? "*" : Q(c.MultiPartIdentifier.Identifiers.Last().Value) + ".*";
         if (c.ColumnType == ColumnType.IdentityCol || c.ColumnType == ColumnType.RowGuidCol) return "rowid";
         var ids = c.MultiPartIdentifier.Identifiers;
+        if (Applied.Count > 0 && AppliedColumn(ids) is (string ap, int ai) && ap != null) return "json_extract(" + Q(ap) + ".value, '$[" + ai + "]')";
         if (ids.Count == 1 && Qualify != null)
             for (int i = scopes.Count - 1; i >= 0; i--)
             {
@@ -406,12 +421,15 @@ class Translator
             case "charindex": return "t_charindex(" + All() + ")";
             case "upper": case "lower": case "abs": case "coalesce": case "nullif": case "reverse": case "sign": case "sqrt": case "exp": case "pi":
                 return name + "(" + All() + ")";
-            case "replace": case "replicate": case "space": case "str": case "round": case "ceiling": case "floor": case "power": case "isnumeric": case "isdate": case "format": case "newid": case "object_id": case "db_id": case "ident_current": case "quotename":
+            case "replace": case "replicate": case "space": case "str": case "round": case "ceiling": case "floor": case "power": case "isnumeric": case "isdate": case "format": case "newid": case "object_id": case "ident_current":
                 return "t_" + name + "(" + All() + ")";
             case "serverproperty": case "databasepropertyex": return "t_property(" + A(a.Count - 1) + ")";
             case "concat": return "(" + string.Join(" || ", a.Select(x => "ifnull(" + Expr(x) + ", '')")) + ")";
             case "host_name": return Lit(S.Host);
-            case "db_name": return a.Count == 0 ? Lit(S.Db) : "t_db_name(" + A(0) + ")";
+            case "db_name": return Lit(S.Db);
+            case "is_member": case "is_srvrolemember": return "1";
+            case "object_schema_name": case "schema_name": return "'dbo'";
+            case "object_name": return "(SELECT name FROM (" + Catalog.View(E, S, new SchemaObjectName { Identifiers = { new Identifier { Value = "sysobjects" } } }, E.Attach(S.Db)) + ") WHERE id = " + A(0) + ")";
             case "suser_sname": case "suser_name": case "user_name": case "current_user": case "system_user": return "'sa'";
             case "app_name": return Lit(S.AppName ?? "");
             case "scope_identity": case "@@identity": return Param(S.Identity);
@@ -445,6 +463,7 @@ class Translator
             case ConvertCall c: return TypeName(c.DataType);
             case TryCastCall c: return TypeName(c.DataType);
             case TryConvertCall c: return TypeName(c.DataType);
+            case ColumnReferenceExpression c when Applied.Count > 0 && AppliedColumn(c.MultiPartIdentifier.Identifiers) is (string ap, int ai) && ap != null: return Applied[ap].types[ai];
             case ColumnReferenceExpression c: return ColumnTypeOfRef(c);
             case ScalarSubquery sq when sq.QueryExpression is QuerySpecification qs && qs.SelectElements.Count == 1 && qs.SelectElements[0] is SelectScalarExpression se:
                 {
@@ -471,14 +490,14 @@ class Translator
                     string name = f.FunctionName.Value.ToLowerInvariant(); var a = f.Parameters;
                     switch (name)
                     {
-                        case "count": case "len": case "charindex": case "datediff": case "datepart": case "year": case "month": case "day": case "row_number": case "rank": case "dense_rank": case "object_id": case "db_id": case "isnumeric": case "isdate": case "sign" when a.Count > 0 && Values.IsIntType(TypeOf(a[0])): return "int";
+                        case "count": case "len": case "charindex": case "datediff": case "datepart": case "year": case "month": case "day": case "row_number": case "rank": case "dense_rank": case "object_id": case "isnumeric": case "isdate": case "sign" when a.Count > 0 && Values.IsIntType(TypeOf(a[0])): return "int";
                         case "count_big": return "bigint";
                         case "getdate": case "sysdatetime": case "getutcdate": return "datetime";
                         case "dateadd": return Values.IsDateType(TypeOf(a[2])) ? TypeOf(a[2]) : "datetime";
                         case "isnull": case "max": case "min": case "abs": case "round": case "ceiling": case "floor": return a.Count > 0 ? TypeOf(a[0]) : null;
                         case "sum": { var t = a.Count > 0 ? TypeOf(a[0]) : null; return t == null ? null : Values.IsIntType(t) ? (t == "bigint" ? "bigint" : "int") : t.StartsWith("decimal") || t.StartsWith("numeric") ? "decimal(38," + TdsType.Of(t).Scale + ")" : t; }
                         case "avg": { var t = a.Count > 0 ? TypeOf(a[0]) : null; return t == null ? null : t.StartsWith("decimal") || t.StartsWith("numeric") ? "decimal(38,6)" : t; }
-                        case "str": case "ltrim": case "rtrim": case "trim": case "substring": case "upper": case "lower": case "replace": case "replicate": case "space": case "datename": case "host_name": case "db_name": case "format": case "concat": case "reverse": case "quotename": return "varchar";
+                        case "str": case "ltrim": case "rtrim": case "trim": case "substring": case "upper": case "lower": case "replace": case "replicate": case "space": case "datename": case "host_name": case "db_name": case "format": case "concat": case "reverse": return "varchar";
                         case "newid": return "uniqueidentifier";
                         case "scope_identity": case "ident_current": return "numeric(38,0)";
                         case "power": case "sqrt": case "exp": return "float";
@@ -497,7 +516,7 @@ class Translator
             foreach (var t in scopes[i])
             {
                 if (ids.Count > 1 && !t.Alias.Equals(ids[^2].Value, StringComparison.OrdinalIgnoreCase)) continue;
-                if (t.Table == null) { if (ids.Count > 1) return null; continue; }
+                if (t.Table == null) { if (t.Cols != null && t.Cols.TryGetValue(col, out var dtype)) return dtype; if (ids.Count > 1) return null; continue; }
                 var type = E.ColumnTypeOf(t.Db, t.Table, col);
                 if (type != null) return type;
             }
@@ -505,8 +524,39 @@ class Translator
     }
 
     public string TempName(string n) => S.TempName(n);
+    /// <summary>CROSS/OUTER APPLY derived tables: their column names and types, read from json_each's value.</summary>
+    readonly Dictionary<string, (List<string> cols, List<string> types)> Applied = new(StringComparer.OrdinalIgnoreCase);
+    (string alias, int i) AppliedColumn(IList<Identifier> ids)
+    {
+        if (ids == null) return (null, -1);
+        foreach (var (alias, (cols, _)) in Applied)
+            if (ids.Count == 1 || ids[^2].Value.Equals(alias, StringComparison.OrdinalIgnoreCase))
+            {
+                int i = cols.FindIndex(c => c.Equals(ids[^1].Value, StringComparison.OrdinalIgnoreCase));
+                if (i >= 0) return (alias, i);
+            }
+        return (null, -1);
+    }
     /// <summary>UPDATE .. FROM: the target's row in the FROM list, to which unqualified columns of the target are tied.</summary>
     public string Qualify;
+    /// <summary>Column names and types of a derived table's select list.</summary>
+    (List<string>, List<string>) Shape(QueryExpression q)
+    {
+        while (q is BinaryQueryExpression b) q = b.FirstQueryExpression;
+        if (q is QueryParenthesisExpression p) return Shape(p.QueryExpression);
+        var cols = new List<string>(); var types = new List<string>();
+        if (q is not QuerySpecification qs) return (cols, types);
+        var inner = new List<ScopeTable>();
+        try { if (qs.FromClause != null) new Translator(Sc).From(qs.FromClause, inner); } catch (SqlError) { }
+        scopes.Add(inner);
+        foreach (var e in qs.SelectElements)
+            if (e is SelectScalarExpression se) { cols.Add(se.ColumnName?.Value ?? (se.Expression as ColumnReferenceExpression)?.MultiPartIdentifier?.Identifiers[^1].Value ?? ""); types.Add(TypeOf(se.Expression)); }
+            else if (e is SelectStarExpression)
+                foreach (var t in inner.Where(t => t.Table != null)) foreach (var (c, ty) in E.Columns(t.Db, t.Table)) { cols.Add(c); types.Add(ty); }
+        scopes.Remove(inner);
+        return (cols, types);
+    }
+
     public void PushScope(List<ScopeTable> s) => scopes.Add(s);
     public void PopScope() => scopes.RemoveAt(scopes.Count - 1);
 
