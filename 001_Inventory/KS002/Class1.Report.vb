@@ -247,7 +247,7 @@ Namespace KS002
                                      Next
                                      If texts(0) = "" Then texts(0) = "Page Total"
                                      sb.AppendLine(dash)
-                                     sb.AppendLine(TextRow(texts, False))
+                                     sb.AppendLine(TextRow(texts, False, texts(0) = "Page Total"))
                                  End Sub
             Dim footerRoom As Integer = If(hasPageTotal, 2, 0)
 
@@ -260,7 +260,7 @@ Namespace KS002
                     writeHeader()
                 End If
                 If line.Kind <> LineKind.Data Then sb.AppendLine(dash) : used += 1
-                sb.AppendLine(TextRow(line.Texts, False))
+                sb.AppendLine(TextRow(line.Texts, False, line.Kind <> LineKind.Data AndAlso Not (mColumns(0).IsNumber AndAlso line.Values(0) IsNot Nothing)))
                 used += 1
                 If line.Kind = LineKind.Data Then
                     For i As Integer = 0 To mColumns.Count - 1
@@ -278,24 +278,42 @@ Namespace KS002
             Next
             EnsureFolder(FileName)
             If NewFile = 0 Then
-                File.AppendAllText(FileName, sb.ToString(), Encoding.Default)
+                File.AppendAllText(FileName, sb.ToString(), Ansi)
             Else
-                File.WriteAllText(FileName, sb.ToString(), Encoding.Default)
+                File.WriteAllText(FileName, sb.ToString(), Ansi)
             End If
         End Sub
 
-        Private Function TextRow(ByVal texts As String(), ByVal heading As Boolean) As String
+        ''' <summary>One line of text columns. heading: the column heads (numbers' heads right-aligned);
+        ''' label: texts(0) is a total's label, left-aligned whatever the first column is.</summary>
+        Private Function TextRow(ByVal texts As String(), ByVal heading As Boolean, Optional ByVal label As Boolean = False) As String
             Dim sb As New StringBuilder()
-            For i As Integer = 0 To mColumns.Count - 1
+            Dim i As Integer = 0
+            While i < mColumns.Count
                 Dim c As Column = mColumns(i)
                 Dim s As String = If(texts(i), "")
-                Select Case If(heading AndAlso c.IsNumber, "R", c.Align)
+                If heading Then s = Left(s, c.Size)
+                Dim align As String = If(heading AndAlso c.IsNumber, "R", If(label AndAlso i = 0, "L", c.Align))
+                If align <> "R" AndAlso align <> "C" AndAlso s.Length > c.Size AndAlso i + 1 < mColumns.Count AndAlso String.IsNullOrEmpty(texts(i + 1)) Then
+                    ' a long left-aligned text (a total's label) runs on over the empty columns after it
+                    Dim width As Integer = c.Size + c.Spc
+                    Dim j As Integer = i + 1
+                    While j < mColumns.Count AndAlso String.IsNullOrEmpty(texts(j)) AndAlso width - mColumns(j - 1).Spc < s.Length
+                        width += mColumns(j).Size + mColumns(j).Spc
+                        j += 1
+                    End While
+                    sb.Append(TxtL(s, width - mColumns(j - 1).Spc)).Append(Space(mColumns(j - 1).Spc))
+                    i = j
+                    Continue While
+                End If
+                Select Case align
                     Case "R" : sb.Append(TxtR(s, c.Size))
                     Case "C" : sb.Append(StrCenter(s, c.Size))
                     Case Else : sb.Append(TxtL(s, c.Size))
                 End Select
                 sb.Append(Space(c.Spc))
-            Next
+                i += 1
+            End While
             Return sb.ToString().TrimEnd()
         End Function
 
@@ -317,7 +335,7 @@ Namespace KS002
             For i As Integer = 0 To 4
                 If String.IsNullOrEmpty(ts(i)) Then Continue For
                 Dim style As String = "text-align:center;" & If(i = 0, "font-weight:bold;font-size:" & Pt(FontSize + 6) & ";", If(i = 1, "font-weight:bold;font-size:" & Pt(FontSize + 2) & ";", ""))
-                If Not String.IsNullOrEmpty(titleFonts(i)) Then style &= "font-family:'" & Html(titleFonts(i)) & "';"
+                If Not String.IsNullOrEmpty(titleFonts(i)) Then style &= "font-family:'" & Attr(titleFonts(i)) & "';"
                 body.AppendLine("<div style=""" & style & """>" & Html(ts(i)) & "</div>")
             Next
             body.AppendLine("<table>")
@@ -361,7 +379,7 @@ Namespace KS002
             Else
                 Dim head As New StringBuilder()
                 head.AppendLine("<!DOCTYPE html>")
-                head.AppendLine("<html><head><meta charset=""utf-8""/><title>" & Html(If(t2, "")) & "</title><style>")
+                head.AppendLine("<html><head><meta charset=""utf-8""/><title>" & Attr(If(t2, "")) & "</title><style>")
                 head.AppendLine("body{font-family:Arial,sans-serif;font-size:" & Pt(FontSize) & ";}")
                 head.AppendLine("table{border-collapse:collapse;font-size:" & Pt(FontSize) & ";margin-top:6px;}")
                 head.AppendLine("th,td{padding:1px 5px;white-space:nowrap;} th{border-top:1px solid black;border-bottom:1px solid black;text-align:left;}")
@@ -383,14 +401,20 @@ Namespace KS002
         End Function
 
         Private Shared Function FontStyle(ByVal c As Column) As String
-            Return If(c.Font = "", "", "font-family:'" & Html(c.Font) & "';")
+            Return If(c.Font = "", "", "font-family:'" & Attr(c.Font) & "';")
         End Function
 
         Private Shared Function Pt(ByVal size As Single) As String
             Return size.ToString(Globalization.CultureInfo.InvariantCulture) & "pt"
         End Function
 
+        ''' <summary>Titles and values go into the page as they are: the program puts HTML markup (&lt;b&gt;) into
+        ''' report rows and titles for this page.</summary>
         Private Shared Function Html(ByVal s As String) As String
+            Return If(s, "")
+        End Function
+
+        Private Shared Function Attr(ByVal s As String) As String
             Return WebUtility.HtmlEncode(If(s, ""))
         End Function
 

@@ -74,8 +74,17 @@ Namespace KS002
         ''' <summary>Adds the text to the end of the file (no line break is added), creating the file and its folder.</summary>
         Public Sub Appendtxt(ByVal FileName As String, ByVal Text As String)
             EnsureFolder(FileName)
-            File.AppendAllText(FileName, If(Text, ""), Encoding.Default)
+            File.AppendAllText(FileName, If(Text, ""), Ansi)
         End Sub
+
+        ''' <summary>The machine's ANSI text encoding, without a byte-order mark (Mono's default has one).</summary>
+        Friend Shared ReadOnly Property Ansi As Encoding
+            Get
+                Dim e As Encoding = Encoding.Default
+                If e.GetPreamble().Length > 0 Then Return New UTF8Encoding(False)
+                Return e
+            End Get
+        End Property
 
         Friend Shared Sub EnsureFolder(ByVal fileName As String)
             Dim dir As String = Path.GetDirectoryName(fileName)
@@ -87,7 +96,7 @@ Namespace KS002
         Public Function ReadIniValue(ByVal FileName As String, ByVal Section As String, ByVal Key As String, ByVal DefaultValue As Object) As String
             If File.Exists(FileName) Then
                 Dim inSection As Boolean
-                For Each raw As String In File.ReadAllLines(FileName, Encoding.Default)
+                For Each raw As String In File.ReadAllLines(FileName, Ansi)
                     Dim line As String = raw.Trim()
                     If line.StartsWith("[") AndAlso line.EndsWith("]") Then
                         inSection = String.Equals(line.Substring(1, line.Length - 2).Trim(), CStr(Section), StringComparison.OrdinalIgnoreCase)
@@ -105,7 +114,7 @@ Namespace KS002
         ''' <summary>Sets Key in [Section] of an INI file, adding the key, the section or the file as needed.</summary>
         Public Sub WriteIniValue(ByVal FileName As String, ByVal Section As String, ByVal Key As String, ByVal Value As Object)
             Dim lines As New List(Of String)
-            If File.Exists(FileName) Then lines.AddRange(File.ReadAllLines(FileName, Encoding.Default))
+            If File.Exists(FileName) Then lines.AddRange(File.ReadAllLines(FileName, Ansi))
             Dim text As String = AsText(Value)
             Dim sectionStart As Integer = -1, sectionEnd As Integer = lines.Count
             For i As Integer = 0 To lines.Count - 1
@@ -138,7 +147,7 @@ Namespace KS002
                 End If
             End If
             EnsureFolder(FileName)
-            File.WriteAllLines(FileName, lines, Encoding.Default)
+            File.WriteAllLines(FileName, lines, Ansi)
         End Sub
 
         ''' <summary>Enciphers a password with a key: a random 4-byte nonce, then the UTF-8 text XORed with a

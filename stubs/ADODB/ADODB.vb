@@ -792,10 +792,14 @@ Namespace ADODB
             Dim m As Match = Regex.Match(mSource, "\bFROM\s+((\[[^\]]+\]|[\w#]+)(\.(\[[^\]]+\]|\w*))*)", RegexOptions.IgnoreCase)
             If Not m.Success Then Throw New InvalidOperationException("Insufficient base table information for updating or refreshing.")
             Dim target As String = m.Groups(1).Value
+            ' The query's own condition (a one-table query without an alias) narrows the rows further.
+            Dim rest As Match = Regex.Match(mSource.Substring(m.Index + m.Length), "^\s+WHERE\s+(.*?)(\s+ORDER\s+BY\s.*)?$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            Dim sourceWhere As String = If(rest.Success, "(" & rest.Groups(1).Value & ")", Nothing)
             For Each row As DataRow In Table.Rows.Cast(Of DataRow)().ToList()
                 If row.RowState = DataRowState.Unchanged Then Continue For
                 Dim cmd As SqlCommand = mConnection.NewCommand("")
                 Dim names As New List(Of String), values As New List(Of String), where As New List(Of String)
+                If sourceWhere IsNot Nothing Then where.Add(sourceWhere)
                 Dim n As Integer = 0
                 For Each col As DataColumn In Table.Columns
                     Dim name As String = "[" & col.ColumnName.Replace("]", "]]") & "]"
@@ -829,7 +833,9 @@ Namespace ADODB
                         cmd.CommandText = "UPDATE " & target & " SET " & String.Join(",", names.Select(Function(x, i) x & "=" & values(i))) &
                                           " WHERE " & String.Join(" AND ", where)
                 End Select
-                If cmd.ExecuteNonQuery() = 0 Then Throw New InvalidOperationException("Row cannot be located for updating. Some values may have been changed since it was last read.")
+                Dim affected As Integer = cmd.ExecuteNonQuery()
+                If affected = 0 Then Throw New InvalidOperationException("Row cannot be located for updating. Some values may have been changed since it was last read.")
+                If affected > 1 Then Throw New InvalidOperationException("Key column information is insufficient or incorrect. Too many rows were affected by update.")
                 row.AcceptChanges()
             Next
         End Sub
