@@ -32,6 +32,33 @@ public partial class AreaDatosRepositoryEF : RepositoryEF<areadatos>
         return GetAreaDatosQueryResult(areadatosID_, null, false, true).ToList();
     }
 
+    /// <summary>
+    /// Áreas de datos de la empresa actual; salvo que se omitan, limitadas a las permitidas al usuario.
+    /// </summary>
+    private IQueryable<AreaDatosResult> GetAreaDatosQueryResult(int? areadatosID, int? areadatosExcluID, bool? esNif, bool OmitirRestricciones)
+    {
+        var query = DC.areadatos.Where(ad => ad.empresaID == DC.CurrentTransactionEnterpriseID);
+        if (areadatosID != null)
+            query = query.Where(ad => ad.id == areadatosID);
+        if (areadatosExcluID != null)
+            query = query.Where(ad => ad.id != areadatosExcluID);
+        if (esNif != null)
+            query = query.Where(ad => ad.esnif == esNif);
+        if (!OmitirRestricciones && DC.AllowedDataAreasForCurrentUser.Count > 0)
+        {
+            var permitidas = DC.AllowedDataAreasForCurrentUser;
+            query = query.Where(ad => permitidas.Contains(ad.id));
+        }
+        return query.OrderBy(ad => ad.nombre).Select(ad => new AreaDatosResult
+        {
+            id = ad.id,
+            nombre = ad.nombre,
+            esnif = ad.esnif,
+            padreID = ad.padreID,
+            empresaID = ad.empresaID
+        });
+    }
+
     public static int GetAreadatosniifID(ERPContext DC, int? areadatosbaseID)
     {
         // NOTA: Se está omitiendo la ejecución de la lógica de restricciones de areadatos.getid_, ésto puede ser un esfuerzo práctico

@@ -37,5 +37,15 @@ namespace ERP.DAL
                 .Select(q => new ArtOpcionesValorTipoAtributoResult(q.t))
                 .ToList();
         }
+
+        /// <summary>Opciones de valor (texto) de todos los tipos de atributo.</summary>
+        public List<ArtOpcionesValorTipoAtributoResult> GetArtOpcionesValorTextoTipoatributoResults2()
+        {
+            return DC.artopcionesvalortipoatributo
+                .OrderBy(t => t.tipoatributoID).ThenBy(t => t.valorID)
+                .ToList()
+                .Select(t => new ArtOpcionesValorTipoAtributoResult(t))
+                .ToList();
+        }
     }
 }

@@ -29,5 +29,24 @@ namespace ERP.DAL
                             .ToList();
             return query;
         }
+
+        /// <summary>Valores de atributo de un artículo maestro, con los nombres del atributo y del valor.</summary>
+        public List<ArtValorAtributoArticuloMaestro_Result> GetvaloratributoArticuloMaestroResults2(int articulobasemaestroID)
+        {
+            return DC.artvaloratributoarticulomaestro
+                .Where(t => t.articulobasemaestroID == articulobasemaestroID)
+                .OrderBy(t => t.atributoID).ThenBy(t => t.valorID)
+                .Select(t => new ArtValorAtributoArticuloMaestro_Result
+                {
+                    id = t.id,
+                    articulobasemaestroID = t.articulobasemaestroID,
+                    atributoID = t.atributoID,
+                    valorID = t.valorID,
+                    nomatributo = t.artatributo.nombre,
+                    nomvaloratributo = t.artvalor.artvalortexto.valortexto,
+                    nomarticulomaestro = t.articulobasemaestro.nombrebusqueda
+                })
+                .ToList();
+        }
     }
 }

@@ -21,6 +21,27 @@ namespace ERP.DAL
 		}
 		#endregion
 
+		/// <summary>
+		/// Combinaciones (atributo, valor) de las variantes hijas de un artículo maestro.
+		/// </summary>
+		private List<ArtVarianteCombinacion_Result> GetArtVarianteCombinacionHijosResults(int articulobasemaestroID)
+		{
+			return DC.artvariantecombinacion
+				.Where(t => t.articulobase.articulobasepadreID == articulobasemaestroID)
+				.OrderBy(t => t.articulobasevarianteID).ThenBy(t => t.atributoID)
+				.Select(t => new ArtVarianteCombinacion_Result
+				{
+					id = t.id,
+					articulobasevarianteID = t.articulobasevarianteID,
+					atributoID = t.atributoID,
+					valorID = t.valorID,
+					empresaID = t.empresaID,
+					Existente = true,
+					Crear = false
+				})
+				.ToList();
+		}
+
 		public List<ArtVarianteCombinacion_Result> SugerirCombinacionesWoocom(int articulobaemaestroID)
 		{
 			List<ArtVarianteCombinacion_Result> ListaProductosCreados = new List<ArtVarianteCombinacion_Result>();

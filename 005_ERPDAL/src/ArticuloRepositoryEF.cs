@@ -71,12 +71,12 @@ namespace ERP.DAL
 
         public void RemoveWithIncludeArticuloBase(articulo item)
         {
-            if (GetRepositoryEntityState(item) != Fennetix.Common.Data.Core.Repositories.RepositoryEntityState.Deleted)
+            if (GetRepositoryEntityState(item) != RepositoryEntityState.Deleted)
             {
                 var articuloBase = item.articulobase;
                 DBSet.Remove(item);
                 if (UOW.ArticuloBaseRepo.GetRepositoryEntityState(articuloBase) !=
-                    Fennetix.Common.Data.Core.Repositories.RepositoryEntityState.Deleted)
+                    RepositoryEntityState.Deleted)
                     UOW.ArticuloBaseRepo.Remove(articuloBase);
             }
         }
@@ -771,6 +771,21 @@ namespace ERP.DAL
             return artbase;
         }
 
+
+        /// <summary>
+        /// Variantes (artículos cuyo artículo base es hijo del artículo base del maestro) de un artículo maestro.
+        /// </summary>
+        public List<VariantsArticle_Result> GetVariantsArticle(string articuloID)
+        {
+            var maestro = DC.articulo.Where(a => a.codigo == articuloID).Select(a => new { a.articulobaseID }).SingleOrDefault();
+            if (maestro == null)
+                return new List<VariantsArticle_Result>();
+            return DC.articulo
+                .Where(a => a.articulobase.articulobasepadreID == maestro.articulobaseID)
+                .OrderBy(a => a.codigo)
+                .Select(a => new VariantsArticle_Result { articuloID = a.codigo, nombre = a.nombre, articulobaseID = a.articulobaseID })
+                .ToList();
+        }
 
         /// <summary>
         /// Obtiene el articulo base que represneta a la variante predeterminada en los documentos comerciales cuando se selecciona un maestro

@@ -79,6 +79,20 @@ namespace ERP.DAL
 
         }
 
+        public List<Articulobase_Result> GetArticulobase()
+        {
+            return DC.articulobase.OrderBy(t => t.id).Select(q => new Articulobase_Result()
+            {
+                id = q.id,
+                codigo = q.codigo,
+                relacioninstanciatipo = q.relacioninstanciatipo,
+                tipoproducto = q.tipoproducto,
+                nombrebusqueda = q.nombrebusqueda,
+                articulobasepadreID = q.articulobasepadreID,
+                empresaID = q.empresaID
+            }).ToList();
+        }
+
         public articulobase CrearArticulobaseHijo(ERP.Entities.articulo articuloMaestro, string codigo, string combinacion, bool crearNombreVarianteSoloConCombinacion)
         {
             articulobase artbase = new articulobase();

@@ -32,7 +32,7 @@ namespace ERP.DAL
 
         public List<AtfFactorConsumoResult> GetAtffactorconsumoResults(string atffactorconsumoID = null)
         {
-            var query = from t in DC.atffactorconsumo orderby t.nombre select t;
+            IQueryable<atffactorconsumo> query = from t in DC.atffactorconsumo orderby t.nombre select t;
             if (atffactorconsumoID != null)
             {
                 query = query.Where(q => q.id == Convert.ToInt64(atffactorconsumoID));

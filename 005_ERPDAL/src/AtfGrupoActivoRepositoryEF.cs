@@ -18,7 +18,7 @@ namespace ERP.DAL
 
 		public List<AtfGrupoActivoResult> GetAtfGrupoActivoResults(string atfgrupoactivoID  = null)
         {
-            var query = from t in DC.atfgrupoactivo orderby t.nombre select t;
+            IQueryable<atfgrupoactivo> query = from t in DC.atfgrupoactivo orderby t.nombre select t;
             if(atfgrupoactivoID != null)
             {
                query = query.Where(q => q.id == Convert.ToInt64(atfgrupoactivoID));

@@ -18,7 +18,7 @@ namespace ERP.DAL
 
 		public List<AtfLibroDepreciaResult> GetAtfLibroDepreciaResults(string atflibrodepreciaID  = null)
         {
-            var query = from t in DC.atflibrodeprecia orderby t.nombre select t;
+            IQueryable<atflibrodeprecia> query = from t in DC.atflibrodeprecia orderby t.nombre select t;
             if(atflibrodepreciaID != null)
             {
                query = query.Where(q => q.id == Convert.ToInt64(atflibrodepreciaID));

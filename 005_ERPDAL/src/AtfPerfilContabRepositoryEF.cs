@@ -19,7 +19,7 @@ namespace ERP.DAL
 
 		public List<AtfPerfilContabResult> GetAtfPerfilContabResults(string atfperfilcontabID  = null)
         {
-            var query = from t in DC.atfperfilcontab orderby t.nombre select t;
+            IQueryable<atfperfilcontab> query = from t in DC.atfperfilcontab orderby t.nombre select t;
             if(atfperfilcontabID != null)
             {
                query = query.Where(q => q.id == Convert.ToInt64(atfperfilcontabID));

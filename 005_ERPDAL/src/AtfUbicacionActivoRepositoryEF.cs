@@ -17,7 +17,7 @@ namespace ERP.DAL
 
 		public List<AtfUbicacionActivoResult> GetAtfUbicacionActivoResults(long? atfubicacionactivoID = null)
         {
-            var query = from t in DC.atfubicacionactivo  orderby t.nombre select t;
+            IQueryable<atfubicacionactivo> query = from t in DC.atfubicacionactivo  orderby t.nombre select t;
             if(atfubicacionactivoID.HasValue)
             {
                query = query.Where(q => q.id == atfubicacionactivoID);

@@ -21,7 +21,7 @@ namespace ERP.DAL
 
         private IQueryable<bodega> GetBodegasQueryable(int? areadatosID, bool excluirInactivas = false, List<string> incluirBodegasUsadasIDs = null, bool incluirTodasLasBodegasDelClusterEmpresarial = false, bool evaluarPermisosBodega_entidad = true)
         {
-            var query = from b in DC.bodega
+            IQueryable<bodega> query = from b in DC.bodega
                         orderby b.areadatosID, b.nombre
                         select b;
             

@@ -19,7 +19,7 @@ namespace ERP.DAL
     /// Provee los métodos necesarios para: (1) acceder/manipular datos (dominio: Document); y, (2) para las validaciones preliminares asociad(os/as) a algún objeto de tipo Documento.
     /// La clase implementa la interface <code>IDocumentoRepository</code>.
     /// </summary>
-    public class DocumentRepositoryEF : RepositoryEF<documento>, IDocumentoRepository
+    public partial class DocumentRepositoryEF : RepositoryEF<documento>, IDocumentoRepository
     {
         public async Task<List<DocumentoCircularizacionClienteResult>> GetDocumentoCircularizacionClienteAsync(DateTime Fecha1, DateTime Fecha2, string cuentas, string Asunto, string Mensaje)
         {
@@ -108,13 +108,13 @@ namespace ERP.DAL
                                 documentoTotalOle = doc.totalOLE,
                                 documentoTotalImpuesto = doc.cxpventasML + doc.cxpventasMLOr + ic.DebeTotalImpuesto,
                                 DocumentoTotal = doc.totalML,
-                                DocumentoVendedorNit = doc.vendedor,
+                                DocumentoVendedorNit = doc.vendedorID,
                                 documentoiVA = doc.ivaOT,
                                 documentoBaseOriginal = doc.baseOt,
                                 costoOtrDoc = doc.costoOtrDoc,
                                 documentonroInterno = doc.nroInterno,
                                 documentoTietosterceroid = doc.terceroID,
-                                documentoVendedor = doc.vendedor,
+                                documentoVendedor = doc.vendedorID,
                                 tasaCambioRelativa = doc.documentotasa.relativa,
                                 documentoBase = doc.@base,
                                 documentoIvaml = doc.ivaML,
@@ -132,7 +132,7 @@ namespace ERP.DAL
                                 moneda = doc.monedaP.nombre,
                                 ciudadId = doc.ciudadReteivaID,
                                 ciudadnombre = doc.ciudadP.nombre,
-                                nitCliente = doc.tercero,
+                                nitCliente = doc.terceroID,
                                 nombreCliente = doc.terceroP.nombrecompleto,
                                 puntoVenta = doc.puntoVenta,
                                 CostoTotal = doc.costoTotalML + doc.costoTotalOrML,
@@ -185,7 +185,7 @@ namespace ERP.DAL
         {
             //Creación de la consulta principal para obtener documentos
             var query = from doc in from d in DC.documento
-                                    join tc in DC.tercero on d.tercero equals tc.id
+                                    join tc in DC.tercero on d.terceroID equals tc.id
                                     join em in DC.tercero on d.empleado equals em.id
                                     join c in DC.itcomprobante on d.id equals c.documentoID into compb
                                     from c in compb.DefaultIfEmpty()
@@ -196,8 +196,8 @@ namespace ERP.DAL
                                         Id = d.id,
                                         Fecha = d.fecha,
                                         Nrointerno = d.nroInterno,
-                                        Documento = d.documento,
-                                        Nit = d.tercero,
+                                        Documento = d.concatenado,
+                                        Nit = d.terceroID,
                                         Tercero = tc.nombrecompleto,
                                         Concepto = c.vl_1,
                                         Empleado = d.empleado,
@@ -270,7 +270,7 @@ namespace ERP.DAL
         {
             // creacion de query para obtener documentos
             var query = from doc in from d in DC.documento
-                                    join tc in DC.tercero on d.tercero equals tc.id
+                                    join tc in DC.tercero on d.terceroID equals tc.id
                                     join em in DC.tercero on d.empleado equals em.id
                                     join c in DC.itcomprobante on d.id equals c.documentoID into compb
                                     from c in compb.DefaultIfEmpty()
@@ -281,8 +281,8 @@ namespace ERP.DAL
                                         Id = d.id,
                                         Fecha = d.fecha,
                                         Nrointerno = d.nroInterno,
-                                        Documento = d.documento,
-                                        Nit = d.tercero,
+                                        Documento = d.concatenado,
+                                        Nit = d.terceroID,
                                         Tercero = tc.nombrecompleto,
                                         Concepto = c.vl_1,
                                         Empleado = d.empleado,

@@ -89,6 +89,25 @@ namespace ERP.DAL
                 
         }
 
+        /// <summary>Documentos (todos, o el dado) en el estado local dado.</summary>
+        private List<DocumentoInfo_Result> GetListDTO(int? documentoID, string estadolocal)
+        {
+            short? estado = estadolocal == null ? null : short.Parse(estadolocal);
+            return DC.documento
+                .Where(d => (documentoID == null || d.id == documentoID) && (estado == null || d.estadolocal == estado))
+                .OrderBy(d => d.id)
+                .Select(d => new DocumentoInfo_Result
+                {
+                    id = d.id,
+                    tipo = d.tipo,
+                    numero = d.numero,
+                    fecha = d.fecha,
+                    estadolocal = d.estadolocal,
+                    vrtotal = d.vrtotal
+                })
+                .ToList();
+        }
+
         List<DocumentoInfo_Result> IDocumentoRepository.GetListResult(int? documentoID, string estadolocal)
         {
             return GetListDTO(documentoID, estadolocal);
@@ -254,7 +273,7 @@ namespace ERP.DAL
                     .Where(doc => doc.tipodoc.clasedoc == clasedoc
                                   && doc.anulado == false
                                   && doc.aprobado == false
-                                  && doc.estado == (int) EstadoDocumento.COM
+                                  && doc.estado == EstadoDocumento.COM
                                   && doc.fecha >= fechaini.Date && fechafin.Date >= doc.fecha
                                   && (docsID == null || docsID.Contains(doc.id))
                                   && doc.itarts.Any(it => it.itartfuturos.Any())
@@ -321,7 +340,7 @@ namespace ERP.DAL
                         t.documento.tipodoc.clasedoc == clasedoc
                         && t.documento.anulado == false
                         && t.documento.aprobado == false
-                        && t.documento.estado == (int) EstadoDocumento.COM
+                        && t.documento.estado == EstadoDocumento.COM
                         && t.documento.fecha >= fechaini.Date && fechafin.Date >= t.documento.fecha
 
                         && (stateOrderApprovalView != StateOrderApprovalView.Approve || t.aprobado)
@@ -412,7 +431,7 @@ namespace ERP.DAL
         /// </summary>
         public async Task<List<PedidoVentaAprobaResult>> GetSalesOrderByStateResults(DateTime fechaini, DateTime fechafin, string clasedoc, EstadoDocumento[] estados, bool filtraEstadoANivelItart = false, int? documentoID = null, bool validarItartsConOrdenCompra = false)
         {
-            IQueryable<documento> queryDocumento = DC.documento.Where(doc => doc.estado == (int) EstadoDocumento.COM 
+            IQueryable<documento> queryDocumento = DC.documento.Where(doc => doc.estado == EstadoDocumento.COM 
                                                                          && doc.tipodoc.clasedoc == clasedoc
                                                                          && estados.Select(e=> (short)e).Contains(doc.estadolocal)
                                                                          && doc.anulado == false 
@@ -486,7 +505,7 @@ namespace ERP.DAL
         {
             var pendlist = await DC.documento.Where(doc => clasedocs.Contains(doc.tipodoc.clasedoc)
                                                 && doc.anulado == false
-                                                && doc.estado == (int) EstadoDocumento.COM
+                                                && doc.estado == EstadoDocumento.COM
                                                 && doc.fecha >= fechaini.Date && fechafin.Date >= doc.fecha
                                                 && (docsID == null || docsID.Contains(doc.id))
                                                 && doc.flujodocs.Any(fl => fl.nomestadotarea == estadoFludoc 
@@ -511,7 +530,7 @@ namespace ERP.DAL
         public async Task<List<PedidoVentaAprobaResult>> GetDocumentsWithReservedInventoryResults(DateTime fechaini, DateTime fechafin)
         {
             IQueryable<documento> queryDocumento = DC.documento.Where(doc => doc.tipodoc.clasedoc == "PV"
-                        && doc.estado == (int)EstadoDocumento.COM
+                        && doc.estado == EstadoDocumento.COM
                         && doc.anulado == false 
                         && doc.fecha >= fechaini.Date && fechafin.Date >= doc.fecha);
 

@@ -334,6 +334,19 @@ namespace ERP.DAL
 
         }
 
+        /// <summary>Proyección de la información básica de un documento.</summary>
+        private static readonly System.Linq.Expressions.Expression<Func<ERP.Entities.documento, Entities.Results.Document.DocumentInfoResult>> SelectorDocinfo =
+            d => new Entities.Results.Document.DocumentInfoResult
+            {
+                id = d.id,
+                tipo = d.tipo,
+                numero = d.numero,
+                fecha = d.fecha,
+                terceroID = d.terceroID,
+                vrtotal = d.vrtotal,
+                anulado = d.anulado
+            };
+
         public Entities.Results.Document.DocumentInfoResult GetInfoDoc(int documentoID)
         {
             var qm = (from d in DC.documento

@@ -34,6 +34,27 @@ namespace ERP.DAL
                     }).ToList();
         }
 
+        /// <summary>Documento dado (o sus documentos hijos, por docrela1ID) con los datos que usa la contabilización.</summary>
+        private List<DocumentContabResult> GetDocumentosForContabResults(int documentID, bool hijos = false)
+        {
+            return DC.documento
+                .Where(d => hijos ? d.docrela1ID == documentID : d.id == documentID)
+                .OrderBy(d => d.id)
+                .Select(d => new DocumentContabResult
+                {
+                    id = d.id,
+                    tipo = d.tipo,
+                    numero = d.numero,
+                    fecha = d.fecha,
+                    empresaID = d.empresaID,
+                    areadatosID = d.areadatosID,
+                    terceroID = d.terceroID,
+                    vrtotal = d.vrtotal,
+                    anulado = d.anulado
+                })
+                .ToList();
+        }
+
         public DocumentContabResult GetDocumentForContabResult(int documentID)
         {
             return GetDocumentosForContabResults(documentID).Single();
@@ -253,14 +274,14 @@ namespace ERP.DAL
                             (d.tercero != null
                             && (d.tercero.tipoid != null && d.tercero.codigoter != "999999999999")
                             && (d.tercero.tipoid != null && d.tercero.tipoid.codigo != "0" && d.tercero.numid != null && d.tercero.numid != string.Empty)
-                            && d.tipodoc != null && !string.IsNullOrEmpty(d.tipodoc.codigo) && d.numero > 0 && EF.Functions.Like(stringclaseDocs, '%' + d.tipodoc.clasedoc + '%'))
+                            && d.tipodoc != null && !string.IsNullOrEmpty(d.tipodoc.codigo) && string.Compare(d.numero, "0") > 0 && EF.Functions.Like(stringclaseDocs, '%' + d.tipodoc.clasedoc + '%'))
                             ||
                             (d.departamento.tercerodeptofe != null && d.departamento.tercerodeptofe.tipoid != null && d.departamento.tercerodeptofe.tipoid.codigo != "0" && d.departamento.tercerodeptofe.numid != null && d.departamento.tercerodeptofe.numid != string.Empty
                             && (d.tipodoc != null && d.tipodoc.clasedoc == TiposClaseComprobante.Pos.Codigo && EmitirDocumentosPOSComoElectronico)
-                            && d.tipodoc != null && !string.IsNullOrEmpty(d.tipodoc.codigo) && d.numero > 0)
+                            && d.tipodoc != null && !string.IsNullOrEmpty(d.tipodoc.codigo) && string.Compare(d.numero, "0") > 0)
                             || (d.departamento.tercerodeptofe != null && d.departamento.tercerodeptofe.tipoid != null && d.departamento.tercerodeptofe.tipoid.codigo != "0" && d.departamento.tercerodeptofe.numid != null && d.departamento.tercerodeptofe.numid != string.Empty
                             && (d.tipodoc != null && d.tipodoc.clasedoc == TiposClaseComprobante.Nomina.Codigo)
-                            && d.tipodoc != null && !string.IsNullOrEmpty(d.tipodoc.codigo) && d.numero > 0
+                            && d.tipodoc != null && !string.IsNullOrEmpty(d.tipodoc.codigo) && string.Compare(d.numero, "0") > 0
                             && (d.tercero != null && d.tercero.tipoid != null && d.tercero.tipoid.codigo != null && d.tercero.tipoid.codigo != string.Empty && d.tercero.numid != null && d.tercero.numid != string.Empty))
                             select new DocumentElectronicBillingResult()
                             {
@@ -553,7 +574,7 @@ namespace ERP.DAL
         }
         public async System.Threading.Tasks.Task<ResultadoConsultaDocsPeriocidadDifContrato> GetDocsPeriocidadDiferenteAPeriocidadContrato(bool soloConteo = true, bool soloDocumentos = true)
         {
-            var docsProgramacion = (from dct in DC.documento.Where(d => d.anulado == false && d.numero > 0)
+            var docsProgramacion = (from dct in DC.documento.Where(d => d.anulado == false && string.Compare(d.numero, "0") > 0)
                                     join td in DC.tipodoc.Where(d => d.nivel == 0) on dct.tipo equals td.codigo
                                     join dnf in DC.nomitercofirma on dct.id equals dnf.docnomicontratoID
                                     join it in DC.ittran.Where(t => t.tipomovcontable == true && t.valorempresa != 0) on dct.id equals it.documentoid
@@ -574,7 +595,7 @@ namespace ERP.DAL
                              {
                                  g.tc,
                                  g.tzc,
-                                 docsQuincenales = from dct in DC.documento.Where(d => d.anulado == false && d.numero > 0)
+                                 docsQuincenales = from dct in DC.documento.Where(d => d.anulado == false && string.Compare(d.numero, "0") > 0)
                                                    join td in DC.tipodoc.Where(d => d.nivel == 0) on dct.tipo equals td.codigo
                                                    join dnf in DC.nomitercofirma on dct.id equals dnf.docnomicontratoID
                                                    join it in DC.ittran.Where(t => t.tipomovcontable == true && t.valorempresa != 0) on dct.id equals it.documentoid
@@ -664,6 +685,15 @@ namespace ERP.DAL
                 }
             }
             return result;
+        }
+
+        /// <summary>Documentos de traslado de inventario (de la clase dada) de la empresa en el rango de fechas.</summary>
+        private IQueryable<DocSoliciTrasladoInventResult> GetAllTrasladoInventarioQueryable(string claseDoc, DateTime fechaini, DateTime fechafin, int empresaID)
+        {
+            return from d in DC.documento
+                   join td in DC.tipodoc on d.tipo equals td.codigo
+                   where td.clasedoc == claseDoc && d.anulado == false && d.empresaID == empresaID && d.fecha >= fechaini && d.fecha <= fechafin
+                   select new DocSoliciTrasladoInventResult { d = d, nomtipodoc = td.nombre };
         }
 
         public IQueryable<DocSoliciTrasladoInventResult> GetSolicitudesTrasladoInventarioPendientesQueryable(string claseDoc, DateTime fechaini, DateTime fechafin, int empresaID)

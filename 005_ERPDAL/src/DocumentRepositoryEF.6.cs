@@ -72,6 +72,25 @@ namespace ERP.DAL
             return true;
         }
 
+        /// <summary>Ítems de artículo con los datos del documento al que pertenecen.</summary>
+        private IQueryable<ItartGeneralResult> GetItartGeneralResultQuery()
+        {
+            return from t in DC.itart
+                   join d in DC.documento on t.documentID equals d.id
+                   select new ItartGeneralResult
+                   {
+                       id = t.id,
+                       itartrID = t.itartrID,
+                       documentID = d.id,
+                       articuloID = t.articuloID,
+                       cantidad = t.cantidad,
+                       estado = d.estado,
+                       despachodirecto = d.despachodirecto,
+                       ordenpadre = d.ordenpadre,
+                       empresaID = d.empresaID
+                   };
+        }
+
         public async Task<List<ItartGeneralResult>> GetItartGeneralResults(List<int> itartIds, List<int> itartRIds = null) {
 
             var query = GetItartGeneralResultQuery();

@@ -238,6 +238,8 @@ namespace ERP.DAL
                        x.Tipo == y.Tipo &&
                        x.Numero == y.Numero;
             }
+
+            public int GetHashCode(DetalleDocumentoPeriocidad obj) => HashCode.Combine(obj.DocumentID, obj.PeriodonomiDocID, obj.PeriocidadDocumentoID, obj.Tipo, obj.Numero);
         }     
     }
 }

@@ -22,6 +22,35 @@ namespace ERP.DAL
     /// </summary>
     public partial class DocumentRepositoryEF : RepositoryEF<documento>, IDocumentoRepository
     {
+        public DocumentRepositoryEF(UnitOfWorkEF uow) : base(uow) { }
+
+        /// <summary>Borra el documento y sus detalles.</summary>
+        public async Task<int> DeleteWithDetailsAsync(int id)
+        {
+            int rows = await DC.itart.Where(t => t.documentID == id).ExecuteDeleteAsync();
+            rows += await DC.itfpago.Where(t => t.documentID == id).ExecuteDeleteAsync();
+            rows += await DC.itcontab.Where(t => t.documentID == id).ExecuteDeleteAsync();
+            rows += await DC.flujodoc.Where(t => t.documentID == id).ExecuteDeleteAsync();
+            rows += await DC.itinvent.Where(t => t.documentID == id).ExecuteDeleteAsync();
+            rows += await DC.itestadofe.Where(t => t.documentID == id).ExecuteDeleteAsync();
+            rows += await DC.itemscambio.Where(t => t.documentID == id).ExecuteDeleteAsync();
+            rows += await DC.documento.Where(t => t.id == id).ExecuteDeleteAsync();
+            return rows;
+        }
+
+        /// <summary>Borra todos los documentos y sus detalles.</summary>
+        public async Task<int> DeleteAllWithDetailsAsync()
+        {
+            int rows = await DC.itart.ExecuteDeleteAsync();
+            rows += await DC.itfpago.ExecuteDeleteAsync();
+            rows += await DC.itcontab.ExecuteDeleteAsync();
+            rows += await DC.flujodoc.ExecuteDeleteAsync();
+            rows += await DC.itinvent.ExecuteDeleteAsync();
+            rows += await DC.itestadofe.ExecuteDeleteAsync();
+            rows += await DC.itemscambio.ExecuteDeleteAsync();
+            rows += await DC.documento.ExecuteDeleteAsync();
+            return rows;
+        }
 
         private Tuple<IQueryable<documento>, IQueryable<itart>, IQueryable<itfpago>, IQueryable<itcontab>, IQueryable<flujodoc>, IQueryable<itinvent>, IQueryable<itestadofe>> GetInternalQueryWithDetails(int id, bool reloadData, bool includeItarts, bool includeArts, bool includeItfpagos, bool includeFpagos, bool includeCheques, bool includeItcontabs, bool includeItcontabsAuto, bool includeItinvents, bool includeFlujodocs, bool includeItemsCambio, bool includeArtsWithoutPreciosAndPresentaciones, bool includeItEstadoFe)
         {

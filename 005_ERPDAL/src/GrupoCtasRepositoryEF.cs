@@ -14,7 +14,7 @@ public class GrupoCtasRepositoryEF : RepositoryEF<grupoctas>
     public List<GrupoCtasResult> GetGrupoCtasResults(string grupoctasID = null, string[]
         clases = null)
     {
-        var query = DC.grupoctas.OrderBy(gc => gc.nombre);
+        IQueryable<grupoctas> query = DC.grupoctas.OrderBy(gc => gc.nombre);
 
         if (grupoctasID != null)
         {

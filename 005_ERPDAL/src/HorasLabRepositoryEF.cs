@@ -10,6 +10,7 @@ using System.Collections.Generic;
 using System.Globalization;
 using System.Linq;
 using ERP.DAL;
+using ERP.Entities;
 using ERP.Entities.DTO;
 
 namespace ERP.DAL

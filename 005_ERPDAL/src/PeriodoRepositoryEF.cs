@@ -6,6 +6,7 @@ using System.Linq;
 using System.Threading.Tasks;
 using Binapps.Common.Core.Extensions;
 using System.Transactions;
+using Microsoft.EntityFrameworkCore;
 namespace ERP.DAL {
     public class PeriodoRepositoryEF : RepositoryEF<periodos> {
 

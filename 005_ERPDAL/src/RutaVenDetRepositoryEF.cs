@@ -29,7 +29,7 @@ namespace ERP.DAL
             }
             try
             {
-                BulkSaveChanges(waitToFinish: false);
+                BulkSaveChanges(false);
             }
             catch (Exception ex)
             {

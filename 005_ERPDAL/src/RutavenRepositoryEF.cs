@@ -114,6 +114,27 @@ namespace ERP.DAL
             return 1;
         }
 
+        /// <summary>
+        /// Clientes de la ruta programados para el día dado, en el orden de visita.
+        /// </summary>
+        public List<Rutaven_result> GetRouteDay(DateTime fechadiaseleccionado, int rutavenseleccionadaID)
+        {
+            var dia = fechadiaseleccionado.Date;
+            return (from p in DC.rutavenprogramacion
+                    join d in DC.rutavendet on p.rutavendetID equals d.id
+                    where d.rutavenID == rutavenseleccionadaID && p.fechainicio <= dia && (p.fechafin == null || p.fechafin >= dia)
+                    orderby d.orden
+                    select new Rutaven_result
+                    {
+                        rutavenID = d.rutavenID,
+                        rutavendetID = d.id,
+                        clienteID = d.clienteID,
+                        nomcliente = d.tercero.nombrecompleto,
+                        orden = d.orden,
+                        fecha = dia
+                    }).ToList();
+        }
+
         public List<DiaSemanaResult> GetDiasSemanaResults()
         {            
 

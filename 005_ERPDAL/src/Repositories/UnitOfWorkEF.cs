@@ -20,6 +20,7 @@ namespace ERP.DAL.Repositories
         {
             get => _DC;
         }
+        public ERPContext DbContext => _DC;
 
         public UnitOfWorkEF(ERPContext dc)
         {

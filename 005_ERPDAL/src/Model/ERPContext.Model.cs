@@ -1,0 +1,168 @@
+using System.Reflection;
+using ERP.Entities;
+using ERP.Entities.Results;
+using ERP.Entities.Results.AccountsReceivable;
+using ERP.Entities.Results.Accounting;
+using ERP.Entities.Results.Inventory;
+using ERP.Entities.Results.Payroll;
+using Microsoft.EntityFrameworkCore;
+
+namespace ERP.DAL.Core
+{
+    /// <summary>
+    /// Configuración del modelo: cada clase de ERP.Entities es una tabla de dbo con su nombre; la llave es "id", si no "codigo",
+    /// y si la clase no tiene ninguna de las dos, una columna "id" identidad que no expone la clase.
+    /// Los resultados de consultas SQL, vistas y funciones son tipos sin llave y sin tabla.
+    /// </summary>
+    public partial class ERPContext
+    {
+        /// <summary>Resultados que se leen con Set&lt;T&gt;().FromSqlRaw o de funciones de la base de datos.</summary>
+        private static readonly Type[] ResultadosSinLlave =
+        {
+            typeof(ERP.Entities.Results.Inventory.ArticuloBusquedaResult), typeof(ArticuloFKField), typeof(ERP.Entities.Results.Inventory.ArticuloResult),
+            typeof(ERP.Entities.Results.Locale.BarrioResult), typeof(ERP.Entities.Results.Locale.CiudadResult), typeof(ERP.Entities.Results.Article.CodBarResult),
+            typeof(ERP.Entities.Results.Locale.CorregimientoResult), typeof(DocumentFKAndFields), typeof(DocumentFKField),
+            typeof(DocumentoNominaResult), typeof(ERP.Entities.Results.Locale.DptoResult), typeof(ERP.Entities.Results.Integration.Vision.ExamDoc_Result), typeof(FindArticuloByCodbar_Result),
+            typeof(FindArticulo_Result), typeof(InfoTableRelationsResult), typeof(ERP.Entities.Results.Document.ItRecaudoVerifica_Result), typeof(NomiResuLiquidaNomina_Result),
+            typeof(ERP.Entities.Results.Article.ProvArtResult), typeof(ERP.Entities.Results.Sales.Route.RutaVenProgramacionDiaResult), typeof(SaldosArt_V),
+            typeof(SaldosCXCPTer_Result), typeof(ERP.Entities.Results.Locale.ZonaResult),
+            typeof(NomiSalarioBase_Result), typeof(SaldosArtBod_Result), typeof(SaldosArtKitProd_Result), typeof(CtasTipo_Result), typeof(SaldoCuenta_Result),
+            typeof(SaldosParaDepreciar_Result), typeof(Contrato_Result), typeof(CRMIncidencias_Result), typeof(PromedioSalarios_Result)
+        };
+
+        /// <summary>Funciones de tabla de dbo que el contexto expone como métodos.</summary>
+        private static readonly (string Metodo, string Funcion)[] Funciones =
+        {
+            (nameof(GetZonasVendedor), "fnZonasVendedor"), (nameof(GetNomiSalarioBase), "fnNomiSalarioBase"), (nameof(GetSaldosArtBod), "fnSaldosArtBod"),
+            (nameof(GetSaldosArtKitProd), "fnSaldosArtKitProd"), (nameof(GetCtasTipo), "fnCtasTipo"), (nameof(GetCtasSeleccion), "fnCtasSeleccion"),
+            (nameof(GetSaldoCuenta), "fnSaldoCuenta"), (nameof(GetSaldosParaDepreciar), "fnSaldosParaDepreciar"), (nameof(ContratosVigentes), "fnContrato"),
+            (nameof(GetCRMIncidencias), "fnCRMIncidencias"), (nameof(adm__promediosalarios), "adm__promediosalarios")
+        };
+
+        protected override void OnModelCreating(ModelBuilder modelBuilder)
+        {
+            var entidades = typeof(documento).Assembly.GetTypes()
+                .Where(t => t.Namespace == "ERP.Entities" && t.IsClass && !t.IsAbstract && !t.IsGenericType && char.IsLower(t.Name[0]) && !t.IsNested)
+                .ToList();
+
+            foreach (var tipo in entidades)
+            {
+                var entidad = modelBuilder.Entity(tipo);
+                entidad.ToTable(tipo.Name, "dbo");
+                var columnas = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
+                foreach (var p in tipo.GetProperties(BindingFlags.Public | BindingFlags.Instance))
+                {
+                    if (!EsColumna(p.PropertyType) && !EsNavegacion(p.PropertyType, entidades))
+                        entidad.Ignore(p.Name);
+                    else if (EsColumna(p.PropertyType) && !columnas.Add(p.Name))
+                        entidad.Property(p.Name).HasColumnName(p.Name + "_2"); // SQL Server no distingue mayúsculas en los nombres de columna
+                }
+
+                var llave = tipo.GetProperty("id") ?? tipo.GetProperty("ID") ?? tipo.GetProperty("Id") ?? tipo.GetProperty("codigo");
+                if (llave != null && EsColumna(llave.PropertyType) && Nullable.GetUnderlyingType(llave.PropertyType) == null)
+                {
+                    entidad.HasKey(llave.Name);
+                }
+                else
+                {
+                    if (llave != null)
+                        entidad.Ignore(llave.Name);
+                    entidad.Property<int>("id").ValueGeneratedOnAdd();
+                    entidad.HasKey("id");
+                }
+            }
+
+            foreach (var tipo in entidades)
+                ConfigurarRelaciones(modelBuilder, tipo, entidades);
+
+            // tablas con triggers de seguimiento de cambios (POS/Scripts/DbCentral/EnableCTTriggers.sql)
+            modelBuilder.Entity<articulo>().ToTable(t => t.HasTrigger("trCtArticulo"));
+            modelBuilder.Entity<tercero>().ToTable(t => t.HasTrigger("trCtTercero"));
+
+            foreach (var tipo in ResultadosSinLlave)
+            {
+                var resultado = modelBuilder.Entity(tipo);
+                resultado.HasNoKey().ToView(null);
+                foreach (var p in tipo.GetProperties(BindingFlags.Public | BindingFlags.Instance))
+                {
+                    if (!EsColumna(p.PropertyType))
+                        resultado.Ignore(p.Name);
+                }
+            }
+
+            foreach (var (metodo, funcion) in Funciones)
+                modelBuilder.HasDbFunction(typeof(ERPContext).GetMethod(metodo)).HasName(funcion).HasSchema("dbo");
+        }
+
+        /// <summary>
+        /// Relaciones: la llave foránea de una navegación "x" es la propiedad "xID" (o "xid") del mismo tipo que la llave del principal;
+        /// si no existe, una columna oculta "x_id". Una colección y la navegación inversa única forman una sola relación.
+        /// </summary>
+        private static void ConfigurarRelaciones(ModelBuilder modelBuilder, Type tipo, List<Type> entidades)
+        {
+            var entidad = modelBuilder.Entity(tipo);
+            foreach (var p in tipo.GetProperties(BindingFlags.Public | BindingFlags.Instance))
+            {
+                if (entidades.Contains(p.PropertyType))
+                {
+                    var principal = p.PropertyType;
+                    var inversas = principal.GetProperties().Where(c => c.PropertyType.IsGenericType && c.PropertyType.GetGenericArguments()[0] == tipo && EsNavegacion(c.PropertyType, entidades)).ToList();
+                    if (inversas.Count == 1 && tipo.GetProperties().Count(r => r.PropertyType == principal) == 1)
+                        continue; // la configura la colección del principal
+                    var fk = LlaveForanea(modelBuilder, tipo, p.Name, principal, porTipo: false);
+                    entidad.HasOne(principal, p.Name).WithMany().HasForeignKey(fk).IsRequired(false);
+                }
+                else if (EsNavegacion(p.PropertyType, entidades))
+                {
+                    var dependiente = p.PropertyType.GetGenericArguments()[0];
+                    var inversas = dependiente.GetProperties().Where(r => r.PropertyType == tipo).ToList();
+                    var inversa = inversas.Count == 1 && tipo.GetProperties().Count(c => c.PropertyType.IsGenericType && c.PropertyType.GetGenericArguments()[0] == dependiente) == 1 ? inversas[0].Name : null;
+                    var fk = inversa != null ? LlaveForanea(modelBuilder, dependiente, inversa, tipo) : LlaveForanea(modelBuilder, dependiente, tipo.Name, tipo);
+                    entidad.HasMany(dependiente, p.Name).WithOne(inversa).HasForeignKey(fk).IsRequired(false);
+                }
+            }
+        }
+
+        private static string LlaveForanea(ModelBuilder modelBuilder, Type dependiente, string navegacion, Type principal, bool porTipo = true)
+        {
+            var llave = modelBuilder.Entity(principal).Metadata.FindPrimaryKey().Properties[0].ClrType;
+            var candidatos = porTipo
+                ? new[] { navegacion + "ID", navegacion + "id", navegacion + "Id", principal.Name + "ID", principal.Name + "id" }
+                : new[] { navegacion + "ID", navegacion + "id", navegacion + "Id" };
+            foreach (var nombre in candidatos)
+            {
+                var prop = dependiente.GetProperty(nombre);
+                if (prop != null && (Nullable.GetUnderlyingType(prop.PropertyType) ?? prop.PropertyType) == llave)
+                    return prop.Name;
+            }
+            if (porTipo)
+            {
+                // p. ej. itart.documentID para documento: la única columna "<inicio del nombre>...id" del tipo de la llave
+                var inicio = principal.Name.Substring(0, Math.Min(principal.Name.Length, 8));
+                var parecidas = dependiente.GetProperties().Where(pr => pr.Name.StartsWith(inicio, StringComparison.OrdinalIgnoreCase)
+                    && pr.Name.EndsWith("id", StringComparison.OrdinalIgnoreCase) && (Nullable.GetUnderlyingType(pr.PropertyType) ?? pr.PropertyType) == llave).ToList();
+                if (parecidas.Count == 1)
+                    return parecidas[0].Name;
+            }
+            var sombra = navegacion + "_id";
+            var tipoSombra = llave.IsValueType ? typeof(Nullable<>).MakeGenericType(llave) : llave;
+            modelBuilder.Entity(dependiente).Property(tipoSombra, sombra);
+            return sombra;
+        }
+
+        private static bool EsColumna(Type tipo)
+        {
+            var t = Nullable.GetUnderlyingType(tipo) ?? tipo;
+            return t.IsPrimitive || t.IsEnum || t == typeof(string) || t == typeof(decimal) || t == typeof(DateTime) || t == typeof(DateTimeOffset)
+                || t == typeof(TimeSpan) || t == typeof(Guid) || t == typeof(byte[]);
+        }
+
+        private static bool EsNavegacion(Type tipo, List<Type> entidades)
+        {
+            if (entidades.Contains(tipo))
+                return true;
+            var coleccion = tipo.IsGenericType ? tipo.GetGenericArguments()[0] : null;
+            return coleccion != null && entidades.Contains(coleccion) && typeof(System.Collections.IEnumerable).IsAssignableFrom(tipo);
+        }
+    }
+}

@@ -1,0 +1,79 @@
+using ERP.DAL.POS;
+using ERP.Entities;
+using ERP.Entities.Results.Payroll;
+using Microsoft.Data.SqlClient;
+using Xunit;
+
+namespace ERPDAL.Tests
+{
+    [Collection("dal")]
+    public class InventoryAndTaxTests
+    {
+        private readonly DalHost _host;
+
+        public InventoryAndTaxTests(DalHost host) => _host = host;
+
+        [Fact]
+        public void StockBalance_IsEntriesLessIssuesUpToTheDate()
+        {
+            using (var uow = _host.NewUnitOfWork())
+            {
+                uow.ItInventRepo.Add(new[]
+                {
+                    new itinvent { articuloID = "SAL-1", bodegaID = "B1", empresaID = 1, fecha = new DateTime(2034, 1, 5), movimiento = true, cantidad = 10 },
+                    new itinvent { articuloID = "SAL-1", bodegaID = "B2", empresaID = 1, fecha = new DateTime(2034, 1, 6), movimiento = true, cantidad = 4 },
+                    new itinvent { articuloID = "SAL-1", bodegaID = "B1", empresaID = 1, fecha = new DateTime(2034, 1, 20), movimiento = false, cantidad = 3 },
+                    new itinvent { articuloID = "SAL-1", bodegaID = "B1", empresaID = 2, fecha = new DateTime(2034, 1, 7), movimiento = true, cantidad = 99 }
+                });
+                uow.Save();
+            }
+
+            using (var uow = _host.NewUnitOfWork())
+            {
+                Assert.Equal(11m, uow.ArticuloRepo.Saldo("SAL-1", null, new DateTime(2034, 1, 31)));
+                Assert.Equal(7m, uow.ArticuloRepo.Saldo("SAL-1", "B1", new DateTime(2034, 1, 31)));
+                Assert.Equal(4m, uow.ArticuloRepo.Saldo("SAL-1", "B2", new DateTime(2034, 1, 31)));
+                Assert.Equal(0m, uow.ArticuloRepo.Saldo("OTRO", null, new DateTime(2034, 1, 31)));
+            }
+        }
+
+        [Fact]
+        public void WithholdingLimit_IsThePercentageOrTheValueOfTheMatchingClass()
+        {
+            using var uow = _host.NewUnitOfWork();
+            var limites = new List<LimiteResult>
+            {
+                new LimiteResult { Clase = 1, Subclase = null, EsPorcentaje = true, Limitesup = 40m },
+                new LimiteResult { Clase = 1, Subclase = 2, EsPorcentaje = false, Limitesup = 1340m },
+                new LimiteResult { Clase = 3, Subclase = null, EsPorcentaje = false, Limitesup = 790m }
+            };
+            Assert.Equal(0.40m, uow.LimiteRepo.fnReteLimite(limites, 1));
+            Assert.Equal(1340m, uow.LimiteRepo.fnReteLimite(limites, 1, 2));
+            Assert.Equal(790m, uow.LimiteRepo.fnReteLimite(limites, 3));
+        }
+
+        [Fact]
+        public void AccountHierarchy_ListsEachLevelOnce()
+        {
+            using var uow = _host.NewUnitOfWork();
+            var jerarquia = uow.CuentaRepo.ObtenerJerarquiaCta(new List<string> { "110505001", "110510" });
+            Assert.Equal(new[] { "1", "11", "1105", "110505", "110505001", "110510" }, jerarquia);
+            Assert.Equal("1105", uow.CuentaRepo.ExtraerMayor("110505"));
+        }
+
+        [Fact]
+        public void ChangeTrackingTriggers_AreInstalledOncePerVersion()
+        {
+            using var cn = new SqlConnection(_host.ConnectionString);
+            cn.Open();
+            new EnableCTTriggersDB(3, cn).Update();
+            using (var cambios = new SqlCommand("INSERT INTO dbo.ctcambio (tabla, llave, operacion) VALUES ('articulo', 'CT-1', 'I')", cn))
+                cambios.ExecuteNonQuery();
+            new EnableCTTriggersDB(3, cn).Update(); // already at version 3: the script does not run again
+            using var version = new SqlCommand("SELECT dbo.fnParamconfigLeerInt('VersionCTTriggers')", cn);
+            Assert.Equal(3, (int)version.ExecuteScalar());
+            using var filas = new SqlCommand("SELECT COUNT(*) FROM dbo.ctcambio", cn);
+            Assert.Equal(1, (int)filas.ExecuteScalar());
+        }
+    }
+}
