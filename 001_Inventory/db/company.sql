@@ -47,7 +47,9 @@ CREATE TABLE [dbo].[Master] (
     [dnm2] varchar(50) NULL,
     [dnm3] varchar(50) NULL,
     [Det1] varchar(50) NULL,
-    [Det2] varchar(50) NULL
+    [Det2] varchar(50) NULL,
+    [Duplicate1] varchar(1) NULL,
+    [Duplicate2] varchar(1) NULL
 );
 GO
 
@@ -79,6 +81,8 @@ CREATE TABLE [dbo].[MstAddUser] (
 );
 GO
 
+-- Frm107_CompanyMaster reads SELECT * by position (Sno 7, GstNo 23 … Per1 34, CmpTyp 36, Database1 44, Hide1 45, ShortName 47),
+-- and Frm_PaymentReceipt reads 23-25 the same way; the SpareN columns only keep those positions.
 CREATE TABLE [dbo].[MstCmp] (
     [AutoNo] int IDENTITY(1,1) NOT NULL,
     [CdCmp] int NULL,
@@ -86,9 +90,9 @@ CREATE TABLE [dbo].[MstCmp] (
     [CmpNme] varchar(100) NULL,
     [CmpNmg] varchar(100) NULL,
     [CmpAliasE] varchar(255) NULL,
-    [Sno] varchar(255) NULL,
-    [ShortName] varchar(255) NULL,
-    [CmpTyp] varchar(255) NULL,
+    [CmpAliasG] varchar(255) NULL,
+    [Sno] smallint NULL,
+    [Spare8] varchar(255) NULL,
     [Add1] varchar(70) NULL,
     [Add2] varchar(70) NULL,
     [Add3] varchar(70) NULL,
@@ -101,8 +105,8 @@ CREATE TABLE [dbo].[MstCmp] (
     [OCity] varchar(50) NULL,
     [OPhone] varchar(50) NULL,
     [Omobile] varchar(50) NULL,
-    [Per1] datetime NULL,
-    [Per2] datetime NULL,
+    [Spare21] varchar(255) NULL,
+    [Spare22] varchar(255) NULL,
     [GstNo] varchar(255) NULL,
     [GstDt] datetime NULL,
     [CstNo] varchar(255) NULL,
@@ -112,11 +116,22 @@ CREATE TABLE [dbo].[MstCmp] (
     [StxNo] varchar(255) NULL,
     [StxDt] datetime NULL,
     [LicNo] varchar(255) NULL,
+    [Spare32] varchar(255) NULL,
     [PanNo] varchar(255) NULL,
+    [Per1] datetime NULL,
+    [Per2] datetime NULL,
+    [CmpTyp] varchar(255) NULL,
     [CdUser] int NULL,
     [Host] int NULL,
-    [Database1] varchar(255) NULL,
-    [Hide1] varchar(255) NULL
+    [Spare39] varchar(255) NULL,
+    [Spare40] varchar(255) NULL,
+    [Spare41] varchar(255) NULL,
+    [Spare42] varchar(255) NULL,
+    [Spare43] varchar(255) NULL,
+    [Database1] int NULL,
+    [Hide1] tinyint NULL,
+    [Spare46] varchar(255) NULL,
+    [ShortName] varchar(255) NULL
 );
 GO
 
@@ -202,7 +217,7 @@ CREATE TABLE [dbo].[MstGen] (
     [CdUser] int NULL,
     [Host] int NULL,
     [SysStatus] varchar(10) NULL,
-    [UserDt] datetime NULL
+    [UserDt] datetime NULL DEFAULT (getdate())
 );
 GO
 
@@ -248,6 +263,19 @@ CREATE TABLE [dbo].[MstIntPer] (
 );
 GO
 
+-- frm104_GeneralMaster checks a UNIT entry against DispatchItem.Unit of the company database before deleting it.
+CREATE TABLE [dbo].[DispatchItem] (
+    [AutoNo] int IDENTITY(1,1) NOT NULL,
+    [ItemCode] bigint NULL,
+    [ItemNo] varchar(255) NULL,
+    [ItemNmE] varchar(255) NULL,
+    [Unit] varchar(255) NULL,
+    [Qty] float NULL,
+    [Weight] float NULL,
+    [YesORNo] varchar(255) NULL,
+    [Data] varchar(5) NULL,
+    [InwQty] float NULL
+);
 CREATE TABLE [dbo].[MstItm] (
     [AutoNo] bigint IDENTITY(1,1) NOT NULL,
     [CdItem] bigint NULL,
@@ -288,7 +316,7 @@ CREATE TABLE [dbo].[MstItm] (
     [Status] varchar(1) NULL,
     [SysStatus] varchar(1) NULL,
     [CdUser] bigint NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [Host] bigint NULL,
     [Remk] varchar(100) NULL,
     [CurrStock] float NULL,
@@ -326,7 +354,8 @@ CREATE TABLE [dbo].[MstItm] (
     [MaxQtyZero] varchar(255) NULL,
     [PhyDisp] varchar(255) NULL,
     [IssueCount] varchar(255) NULL,
-    [Deactive] varchar(255) NULL
+    [Deactive] varchar(255) NULL,
+    [CdLocation] bigint NULL
 );
 GO
 
@@ -397,7 +426,7 @@ CREATE TABLE [dbo].[MstLedger] (
     [Status] varchar(10) NULL,
     [SysStatus] varchar(10) NULL,
     [CdUser] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [Remk] varchar(255) NULL,
     [Host] int NULL,
     [Creditlimit] float NULL,
@@ -474,7 +503,7 @@ CREATE TABLE [dbo].[MstTax] (
     [TaxAliase] varchar(100) NULL,
     [TaxCd] bigint NULL,
     [CdUser] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [Host] int NULL
 );
 GO
@@ -641,7 +670,7 @@ CREATE TABLE [dbo].[TrnBudget] (
     [IsEditDel] varchar(1) NULL,
     [EntNo] bigint NULL,
     [Host] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [CdUser] int NULL,
     [DelUserDt] datetime NULL,
     [DelHost] int NULL,
@@ -687,7 +716,7 @@ CREATE TABLE [dbo].[TrnDispatch] (
     [DelUserDt] datetime NULL,
     [DelHost] int NULL,
     [CdOldEnt] bigint NULL,
-    [UserDt] datetime NULL
+    [UserDt] datetime NULL DEFAULT (getdate())
 );
 GO
 
@@ -704,7 +733,7 @@ CREATE TABLE [dbo].[TrnEQP] (
     [ExpCompDt] datetime NULL,
     [SysStatus] varchar(1) NULL,
     [CdUser] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [Host] int NULL,
     [IsEditDel] varchar(1) NULL,
     [CdOldEnt] bigint NULL,
@@ -771,7 +800,7 @@ CREATE TABLE [dbo].[TrnFGIInward] (
     [DelCdUser] int NULL,
     [DelUserDt] datetime NULL,
     [DelHost] int NULL,
-    [UserDt] datetime NULL
+    [UserDt] datetime NULL DEFAULT (getdate())
 );
 GO
 
@@ -829,7 +858,7 @@ CREATE TABLE [dbo].[TrnGPR] (
     [Host] int NULL,
     [CdOldEnt] bigint NULL,
     [ICNo] bigint NULL,
-    [UserDt] datetime NULL
+    [UserDt] datetime NULL DEFAULT (getdate())
 );
 GO
 
@@ -892,7 +921,7 @@ CREATE TABLE [dbo].[TrnGRN] (
     [PassingAmt] float NULL,
     [SysStatus] varchar(1) NULL,
     [CdUser] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [Host] int NULL,
     [IsEditDel] varchar(1) NULL,
     [CdOldEnt] bigint NULL,
@@ -937,7 +966,7 @@ CREATE TABLE [dbo].[TrnGRNENC] (
     [Host] int NULL,
     [Data] varchar(5) NULL,
     [CdOldEnt] bigint NULL,
-    [UserDt] datetime NULL
+    [UserDt] datetime NULL DEFAULT (getdate())
 );
 GO
 
@@ -1010,7 +1039,7 @@ CREATE TABLE [dbo].[TrnIndent] (
     [EntNo] bigint NULL,
     [CdDept] bigint NULL,
     [IsEditDel] varchar(1) NULL,
-    [IndBy] varchar(255) NULL,
+    [IndBy] bigint NULL,
     [CdIndNo] bigint NULL,
     [IndDate] datetime NULL,
     [Branchno] varchar(255) NULL,
@@ -1031,7 +1060,7 @@ CREATE TABLE [dbo].[TrnIndent] (
     [AppUserDt] datetime NULL,
     [AppHost] int NULL,
     [CdOldEnt] bigint NULL,
-    [UserDt] datetime NULL
+    [UserDt] datetime NULL DEFAULT (getdate())
 );
 GO
 
@@ -1178,7 +1207,7 @@ CREATE TABLE [dbo].[TrnIssue] (
     [DelCdUser] int NULL,
     [DelUserDt] datetime NULL,
     [DelHost] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [Typ] varchar(255) NULL
 );
 GO
@@ -1208,7 +1237,7 @@ CREATE TABLE [dbo].[TrnItemRate] (
     [CdUser] int NULL,
     [Approve] varchar(255) NULL,
     [Host] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [ModuleName] varchar(255) NULL
 );
 GO
@@ -1242,7 +1271,7 @@ CREATE TABLE [dbo].[TrnLog] (
     [CdOldEnt] bigint NULL,
     [EntNo] bigint NULL,
     [Host] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [IsEditDel] varchar(1) NULL,
     [CdUser] int NULL
 );
@@ -1302,7 +1331,7 @@ CREATE TABLE [dbo].[TrnMIN] (
     [TotAmt] float NULL,
     [SysStatus] varchar(1) NULL,
     [CdUser] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [Host] int NULL,
     [IsEditDel] varchar(1) NULL,
     [CdOldEnt] bigint NULL,
@@ -1407,7 +1436,7 @@ CREATE TABLE [dbo].[TrnPayRec] (
     [CdUser] int NULL,
     [Host] int NULL,
     [IsEditDel] varchar(1) NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [DelCdUser] int NULL,
     [DelUserDt] datetime NULL,
     [DelHost] int NULL,
@@ -1436,7 +1465,7 @@ CREATE TABLE [dbo].[TrnPhysicalDispatch] (
     [CdUser] int NULL,
     [Host] int NULL,
     [CdOldEnt] bigint NULL,
-    [UserDt] datetime NULL
+    [UserDt] datetime NULL DEFAULT (getdate())
 );
 GO
 
@@ -1569,7 +1598,7 @@ CREATE TABLE [dbo].[TrnPur] (
     [Add1] varchar(255) NULL,
     [CdUser] int NULL,
     [Hostid] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [BtoB] varchar(255) NULL,
     [AllBox] varchar(255) NULL,
     [Add2] varchar(255) NULL,
@@ -1609,7 +1638,7 @@ CREATE TABLE [dbo].[TrnPurchaseOrder] (
     [PODate] datetime NULL,
     [PoTyp] varchar(255) NULL,
     [RefNo] varchar(255) NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [Host] int NULL,
     [CdUser] int NULL,
     [ApproveDt] datetime NULL,
@@ -1680,7 +1709,7 @@ CREATE TABLE [dbo].[TrnReturn] (
     [Host] int NULL,
     [Data] varchar(5) NULL,
     [CdOldEnt] bigint NULL,
-    [UserDt] datetime NULL
+    [UserDt] datetime NULL DEFAULT (getdate())
 );
 GO
 
@@ -1775,7 +1804,7 @@ CREATE TABLE [dbo].[TrnSale] (
     [CdUser] int NULL,
     [Hostid] int NULL,
     [SalTyp] varchar(255) NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [ToAmt] float NULL
 );
 GO
@@ -1827,7 +1856,7 @@ CREATE TABLE [dbo].[TrnScrapReturn] (
     [DelHost] int NULL,
     [CdUser] int NULL,
     [Host] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [CdOldEnt] bigint NULL
 );
 GO
@@ -1909,7 +1938,7 @@ CREATE TABLE [dbo].[TrnWorkOrder] (
     [ItoI] varchar(255) NULL,
     [CdDept] bigint NULL,
     [Hostid] int NULL,
-    [UserDt] datetime NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
     [CdUser] int NULL,
     [DelUserDt] datetime NULL,
     [Capacity] varchar(255) NULL,
@@ -2172,4 +2201,46 @@ BEGIN
 DELETE FROM MstTaxL WHERE CdTax = @cdtax
 EXEC (@qry)
 END
+GO
+
+-- [helper-13, issue 9] Update_PendingMIN2: Frm_MIN calls it for each open PO of the supplier before listing them. Its text is
+-- MDIParent1.Create_Update_PendingMin2's, which nothing calls.
+CREATE PROCEDURE [dbo].[Update_PendingMIN2]  @PoEntno int 
+as
+DECLARE @Qty float
+DECLARE @entno int
+DECLARE @item int
+DECLARE @is char 
+DECLARE @Frdt as smalldatetime 
+DECLARE @Podt as smalldatetime 
+select @frdt=per1 from MstCmp 
+DECLARE Entno_C CURSOR FOR
+SELECT cditem from TrnPurchaseOrder as P ,trnpol as L  WHERE iseditdel ='c'  and p.entno = l.entno and l.entno = @PoEntno
+OPEN Entno_C;
+FETCH NEXT FROM Entno_C into @item;
+WHILE @@FETCH_STATUS = 0
+BEGIN
+declare iseditdel cursor for 
+select iseditdel from trnminl where  poentno = @PoEntno and cditem = @item 
+open iseditdel;
+fetch next from iseditdel into @is;
+ while @@fetch_status=0
+ BEGIN
+ set @qty = (select isnull(sum(recdqty),0) from trnminl where (iseditdel = 'c' OR iseditdel ='A') and poentno = @PoEntno and cditem = @item)
+ if (@is = 'C')
+ select @podt=podate from trnpurchaseorder where entno=@poentno 
+ BEGIN
+ if @podt<@frdt
+ update trnpol set pendMin1 = prepoqty - @qty where cditem = @item and entno = @PoEntno 
+ Else 
+ update trnpol set pendMin1 = poqty - @qty where cditem = @item and entno = @PoEntno 
+ End
+ fetch next from iseditdel into @is;
+ End
+ close iseditdel;
+ deallocate iseditdel;
+ FETCH NEXT FROM Entno_C into @item;
+ End
+ CLOSE Entno_C;
+ DEALLOCATE Entno_C;
 GO

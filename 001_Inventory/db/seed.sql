@@ -25,6 +25,8 @@ INSERT INTO Master (Master) VALUES ('GRN HEAD');
 INSERT INTO Master (Master) VALUES ('ISSUE HEAD');
 INSERT INTO Master (Master) VALUES ('MODVATE TYPE');
 INSERT INTO Master (Master) VALUES ('REGCOLOUM');
+-- frm104_GeneralMaster reads Duplicate1/Duplicate2 with GetString before each save: Y lets Det2/Det3 repeat.
+UPDATE Master SET Duplicate1 = 'Y', Duplicate2 = 'Y';
 INSERT INTO MenuMst (Id, MenuMain, SubMenu) VALUES (101, 'Master', 'Group');
 INSERT INTO MenuMst (Id, MenuMain, SubMenu) VALUES (102, 'Master', 'Sub Group');
 INSERT INTO MenuMst (Id, MenuMain, SubMenu) VALUES (103, 'Master', 'Account');
@@ -131,7 +133,7 @@ INSERT INTO MenuMst (Id, MenuMain, SubMenu) VALUES (721, 'Accounts', 'Purchase S
 -- Pwd holds KS002.Class1.EncryptText("admin", "ENCRYPTION_KEY_PLACEHOLDER") (computed once with KS002 Class1.vb; the key Frm_Login and Frm_AddUser use).
 INSERT INTO MstAddUser (CdUser, UserNm, Pwd, UserTy, Desig, Host) VALUES (1, 'admin', '4797EBB196E63FB4A8', 'Admin', 'Administrator', 1);
 INSERT INTO MstCmp (CdCmp, CmpNo, CmpNmE, CmpAliasE, ShortName, Sno, Add1, Add2, Add3, City, Phone, Mobile, Email, Per1, Per2, CmpTyp, CdUser, Host, Database1, Hide1)
-VALUES (1, '001', 'Demo Company', 'Demo', 'DEMO', '1', 'Address line 1', 'Address line 2', 'Address line 3', 'City', '', '', '', '2026-04-01', '2027-03-31', 'Inventory', 1, 1, 'Inventory', 'False');
+VALUES (1, '001', 'Demo Company', 'Demo', 'DEMO', '1', 'Address line 1', 'Address line 2', 'Address line 3', 'City', '', '', '', '2026-04-01', '2027-03-31', 'Inventory', 1, 1, 1, 1);
 INSERT INTO URights (UserID, MenuID, YearID, BranchID, CmpID, Fshow, UAdd, UModify, UDelete, UView, Uprinting, POAppLim, moduletype) VALUES (1, 101, 1, '1', 1, 1, 1, 1, 1, 1, 1, 99999999, 1);
 INSERT INTO URights (UserID, MenuID, YearID, BranchID, CmpID, Fshow, UAdd, UModify, UDelete, UView, Uprinting, POAppLim, moduletype) VALUES (1, 102, 1, '1', 1, 1, 1, 1, 1, 1, 1, 99999999, 1);
 INSERT INTO URights (UserID, MenuID, YearID, BranchID, CmpID, Fshow, UAdd, UModify, UDelete, UView, Uprinting, POAppLim, moduletype) VALUES (1, 103, 1, '1', 1, 1, 1, 1, 1, 1, 1, 99999999, 1);
@@ -307,3 +309,68 @@ INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'GENERAL', 'PRODUCT GRO
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'GENERAL', 'ITEM CATEGORY');
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'GENERAL', 'COMMODITY');
 GO
+
+-- [helper-13, issue 9] settings the purchase screens read with changecheck (ProForm MIN / PURCHASE, ProDsp LN): without a row it returns "" and their grids fail to load.
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('MIN', 'Check_Rate', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'REGU_ADD_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'REGU_DISC_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'REGU_DISC_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'REGU_FREEPICES', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'REGU_SKIM_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'REGU_SKIM_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'REGU_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'REGU_VAT_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'FOOD_ADD_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'FOOD_DISC_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'FOOD_DISC_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'FOOD_FREEPICES', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'FOOD_SKIM_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'FOOD_SKIM_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'FOOD_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'FOOD_VAT_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'PEST_ADD_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'PEST_DISC_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'PEST_DISC_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'PEST_FREEPICES', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'PEST_SKIM_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'PEST_SKIM_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'PEST_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'PEST_VAT_PER', 'LN', 0, NULL, '2000-01-01');
+-- GRN's Load reads MstCmp.StxNo into a String (the company's sales-tax number).
+UPDATE MstCmp SET StxNo = '' WHERE StxNo IS NULL;
+GO
+
+-- [helper-14, issue 10] settings the sale screen reads with changecheck (ProForm Sale, ProDsp LN; a missing row stops its Load) and its 'Sale' commodity.
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'REGU_ADD_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'REGU_DISC_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'REGU_DISC_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'REGU_FREEPICES', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'REGU_SKIM_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'REGU_SKIM_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'REGU_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'REGU_VAT_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'PEST_ADD_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'PEST_DISC_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'PEST_DISC_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'PEST_FREEPICES', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'PEST_SKIM_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'PEST_SKIM_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'PEST_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'PEST_VAT_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'FOOD_ADD_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'FOOD_DISC_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'FOOD_DISC_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'FOOD_FREEPICES', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'FOOD_SKIM_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'FOOD_SKIM_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'FOOD_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'FOOD_VAT_PER', 'LN', 0, NULL, '2000-01-01');
+INSERT INTO MstGen (MstID, Name, MstName, Det2Eng) VALUES (10002, 'Sale', 'COMMODITY', 'Sal');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'COMMIDITY_TYPE', 'FT', NULL, 'Sale', '2000-01-01');
+GO
+
+-- Masters (helper of issue 8): frm103_LedgerMaster's Load reads changecheck("Bill_To_Bill") as a number.
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('LEDGER', 'Bill_To_Bill', 'LN', 0, NULL, '2000-01-01');
+-- Frm108_EmpMaster checks the employee's category and designation against these general-master lists.
+INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'PERMANENT', 'CATEGORY');
+INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'OPERATOR', 'DESIGNATION');

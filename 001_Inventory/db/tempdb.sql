@@ -356,3 +356,34 @@ CREATE TABLE [dbo].[TmpLedger] (
     [Crbl] varchar(255) NULL
 );
 GO
+
+-- [helper-13, issue 9] NEw_entno: the entry-number claim that the entry screens' saves run (`use tempdb exec NEw_entno ...`).
+-- Its text is MDIParent1.new_entno's; nothing in the program calls that routine, and tempdb starts empty.
+CREATE PROCEDURE NEw_entno @Typ varchar(15) , @Entno int , @dbName varchar(50)
+as
+declare @Cont int
+ waitfor delay '00:00:01'
+SET LOCK_TIMEOUT 1000
+BEGIN TRANSACTION InProc
+set @Cont =(select count(entno) from ins_Entno_Dup_Cheking WITH (NOLOCK) where Typ=@Typ and entno=@Entno and db=@dbName )
+if @Cont = 0
+begin
+insert into ins_Entno_Dup_Cheking (Entno,Typ,host,dt,db) values (@entno,@Typ,host_name(),getdate(),@dbName)
+End
+Else
+ begin
+ COMMIT  TRANSACTION InProc
+ Select -2
+ Return 0
+End
+if (select count(entno) from ins_Entno_Dup_Cheking WITH (NOLOCK) where Typ=@Typ and entno=@Entno and db=@dbName) > 1
+begin
+ROLLBACK TRANSACTION InProc
+Select 0
+End
+else
+begin
+COMMIT  TRANSACTION InProc
+select @Entno
+End
+GO

@@ -85,7 +85,7 @@ Partial Public Class Frm106_Itemmaster
             cn.Close()
         End If
     End Sub
-    Private Sub combounit_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub combounit_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles combounit.GotFocus
         combounit.BackColor = go_txt
     End Sub
     Private Sub combounit_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)

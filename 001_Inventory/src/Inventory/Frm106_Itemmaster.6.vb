@@ -134,7 +134,7 @@ Partial Public Class Frm106_Itemmaster
 
     End Sub
 
-    Private Sub txtminqty_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtminqty_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtminqty.GotFocus
         txtminqty.BackColor = go_txt
 
     End Sub
@@ -144,7 +144,7 @@ Partial Public Class Frm106_Itemmaster
         e.KeyChar = Chr(onlynumber(Asc(e.KeyChar), txtminqty))
     End Sub
 
-    Private Sub txtmaxqty_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtmaxqty_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtmaxqty.GotFocus
         txtmaxqty.BackColor = go_txt
     End Sub
 
@@ -191,7 +191,7 @@ Partial Public Class Frm106_Itemmaster
         txtaliase.BackColor = lo_txt
     End Sub
 
-    Private Sub combounit_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub combounit_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles combounit.LostFocus
         combounit.BackColor = lo_txt
 
     End Sub
@@ -218,11 +218,11 @@ Partial Public Class Frm106_Itemmaster
 
     End Sub
 
-    Private Sub txtmaxqty_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtmaxqty_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtmaxqty.LostFocus
         txtmaxqty.BackColor = lo_txt
     End Sub
 
-    Private Sub txtminqty_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtminqty_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtminqty.LostFocus
         txtminqty.BackColor = lo_txt
     End Sub
 
@@ -235,11 +235,11 @@ Partial Public Class Frm106_Itemmaster
         txtdesc.BackColor = lo_txt
     End Sub
 
-    Private Sub txtreorderlvl_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtreorderlvl_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtreorderlvl.GotFocus
         txtreorderlvl.BackColor = go_txt
     End Sub
 
-    Private Sub txtreorderlvl_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtreorderlvl_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtreorderlvl.LostFocus
         txtreorderlvl.BackColor = lo_txt
     End Sub
 

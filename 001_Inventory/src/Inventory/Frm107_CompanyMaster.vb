@@ -662,7 +662,7 @@ Public Class Frm107_CompanyMaster
             Else
                 DataGridView1.DataSource = Nothing
                 DataGridView1.DataSource = dset.Tables(0)
-                DataGridView1.Columns(2).Width = 0
+                DataGridView1.Columns(2).Width = DataGridView1.Columns(2).MinimumWidth
                 DataGridView1.Columns(0).Width = 100
                 DataGridView1.Columns(1).Width = 640
             End If
@@ -738,7 +738,7 @@ Public Class Frm107_CompanyMaster
                 Else
                     DataGridView1.DataSource = Nothing
                     DataGridView1.DataSource = dset.Tables(0)
-                    DataGridView1.Columns(2).Width = 0
+                    DataGridView1.Columns(2).Width = DataGridView1.Columns(2).MinimumWidth
                     DataGridView1.Columns(0).Width = 100
                     DataGridView1.Columns(1).Width = 640
                 End If

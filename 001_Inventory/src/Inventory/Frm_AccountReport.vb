@@ -46,7 +46,7 @@ Public Class Frm_AccountReport
         ' defaults to the year end.
         If Now >= fromdate And Now <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate
@@ -883,7 +883,7 @@ Public Class Frm_AccountReport
 
     End Sub
 
-    Private Sub chkall_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkall_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkall.CheckedChanged
         If chkall.Checked = True Then
             chksaletyp.Checked = True
             chkpurtyp.Checked = True
@@ -899,7 +899,7 @@ Public Class Frm_AccountReport
         End If
     End Sub
 
-    Private Sub rbdtnsummary_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) 
+    Private Sub rbdtnsummary_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbdtnsummary.CheckedChanged
         If rbdtnsummary.Checked = True Then
             chkledger.Enabled = False
             gridledger.TextBox1.Enabled = False
@@ -908,7 +908,7 @@ Public Class Frm_AccountReport
         End If
     End Sub
 
-    Private Sub rbdtndetail_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) 
+    Private Sub rbdtndetail_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbdtndetail.CheckedChanged
         chkledger.Enabled = True
         gridledger.TextBox1.Enabled = True
         gridledger.TextBox1.Text = ""

@@ -546,7 +546,7 @@ Partial Public Class Frm_ApprovePO
     Private Sub Frm_ApprovePO_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         chkdatewise.Checked = False
         ' The approval date defaults to the server's time rather than the local clock.
-        dtpickerapproveddt.Text = Convert.ToString(ServerDateTime)
+        dtpickerapproveddt.Value = CDate(ServerDateTime)
 
     End Sub
 End Class

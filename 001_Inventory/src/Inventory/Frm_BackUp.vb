@@ -19,6 +19,26 @@ Public Class Frm_BackUp
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Backs up the company database into the folder chosen in Dir1, as the year-end process backs
+    ''' it up (BACKUP DATABASE to a .bak file), and says when it is done.
+    ''' </summary>
+    Private Sub btnbackup1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnbackup1.Click
+        Dim file As String = System.IO.Path.Combine(Dir1.Path, DbName & ".bak")
+        Try
+            Dim cmd As New SqlClient.SqlCommand("BACKUP DATABASE [" & DbName & "] TO DISK = @file", ConCommit)
+            cmd.Parameters.AddWithValue("@file", file)
+            cmd.CommandTimeout = 0
+            If ConCommit.State = ConnectionState.Closed Then ConCommit.Open()
+            cmd.ExecuteNonQuery()
+            ConCommit.Close()
+            MsgBox("BackUp Completed In " & file, MsgBoxStyle.Information, MsgTitle)
+        Catch ex As Exception
+            ConCommit.Close()
+            MsgBox("BackUp Not Completed " & Chr(13) & ex.Message, MsgBoxStyle.Critical, MsgTitle)
+        End Try
+    End Sub
+
     Private Sub Drive1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Drive1.TextChanged
         ' Shows the folders of the newly picked drive, so any folder chosen earlier is dropped.
         Dir1.Path = Drive1.Drive

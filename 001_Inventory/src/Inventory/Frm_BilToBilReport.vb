@@ -44,7 +44,7 @@ Public Class Frm_BilToBilReport
         ' Otherwise the whole period is shown.
         If Now >= fromdate And Now <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

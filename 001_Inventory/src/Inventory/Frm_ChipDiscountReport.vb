@@ -13,7 +13,7 @@ Public Class Frm_ChipDiscountReport
         ' the full fromdate to todate span is shown.
         If ServerDateTime >= fromdate And ServerDateTime <= todate Then
             dtpickerfrom.Text = CDate(fromdate)
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = CDate(fromdate)
             dtpickerto.Text = CDate(todate)

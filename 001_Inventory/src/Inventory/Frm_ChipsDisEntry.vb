@@ -45,7 +45,7 @@ Partial Public Class Frm_ChipsDisEntry
 
         If Convert.ToDateTime(ServerDateTime).Date >= fromdate And Convert.ToDateTime(ServerDateTime).Date <= todate Then
             DtTimeFrom.Text = fromdate
-            DtTimeTo.Text = ServerDateTime
+            DtTimeTo.Value = CDate(ServerDateTime)
         Else
             DtTimeFrom.Text = fromdate
             DtTimeTo.Text = todate
@@ -120,14 +120,14 @@ Partial Public Class Frm_ChipsDisEntry
         rbascending.Checked = True
         btnprint1.Enabled = False
         chkpartyname.Checked = False
-        DtTimeDiscDt.Text = ServerDateTime
+        DtTimeDiscDt.Value = CDate(ServerDateTime)
         lblmode.Text = "INSERT MODE"
         gridtxtPartnm.TextBox1.Clear()
         gridtxtitemnm.TextBox1.Clear()
         gridtxtitemnm.gridvis()
         If Convert.ToDateTime(ServerDateTime).Date >= fromdate And Convert.ToDateTime(ServerDateTime).Date <= todate Then
             DtTimeFrom.Text = fromdate
-            DtTimeTo.Text = ServerDateTime
+            DtTimeTo.Value = CDate(ServerDateTime)
         Else
             DtTimeFrom.Text = fromdate
             DtTimeTo.Text = todate
@@ -433,8 +433,8 @@ Partial Public Class Frm_ChipsDisEntry
             dtpickerto.Enabled = True
             dtpickerfrom.Focus()
         Else
-            dtpickerto.Text = ServerDateTime
-            dtpickerfrom.Text = ServerDateTime
+            dtpickerto.Value = CDate(ServerDateTime)
+            dtpickerfrom.Value = CDate(ServerDateTime)
             dtpickerfrom.Enabled = False
             dtpickerto.Enabled = False
         End If

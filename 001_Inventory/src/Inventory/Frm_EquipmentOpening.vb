@@ -377,7 +377,7 @@ Public Class Frm_EquipmentOpening
     If MSF.get_TextMatrix(MSF.Row, 7) <> "" Then builddata(MSF.get_TextMatrix(MSF.Row, 7)) Else Exit Sub
   End Sub
 
-  Private Sub MSF_KeyPressEvent(ByVal sender As Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_KeyPressEvent)
+  Private Sub MSF_KeyPressEvent(ByVal sender As Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_KeyPressEvent) Handles MSF.KeyPressEvent
     If e.keyAscii = Keys.Enter Then
       oldcode = MSF.get_TextMatrix(MSF.Row, 7)
       row = MSF.Row

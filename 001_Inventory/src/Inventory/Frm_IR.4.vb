@@ -533,8 +533,8 @@ Partial Public Class Frm_IR
             dtpickerto.Enabled = True
             dtpickerfrom.Focus()
         Else
-            dtpickerto.Text = ServerDateTime
-            dtpickerfrom.Text = ServerDateTime
+            dtpickerto.Value = CDate(ServerDateTime)
+            dtpickerfrom.Value = CDate(ServerDateTime)
             dtpickerfrom.Enabled = False
             dtpickerto.Enabled = False
         End If

@@ -50,7 +50,7 @@ Public Class Frm_InProcess
         ' range is shown.
         If Now() >= fromdate And Now() <= todate Then
             Me.dtpickerfrom.Text = fromdate
-            Me.dtpickerto.Text = Convert.ToString(ServerDateTime)
+            Me.dtpickerto.Value = CDate(ServerDateTime)
         Else
             Me.dtpickerfrom.Text = fromdate
             Me.dtpickerto.Text = todate
@@ -512,7 +512,7 @@ Public Class Frm_InProcess
         End If
     End Sub
 
-    Private Sub gridtxtmacnm_DGVKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub gridtxtmacnm_DGVKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles gridtxtmacnm.DGVKeyUp
 
     End Sub
 End Class

@@ -242,7 +242,7 @@ Partial Public Class Frm_Indent
         Gridtxtserchdepartment.TextBox1.Enabled = False
         txtserchindentno.Enabled = False
         txtsrchserise.Enabled = False
-        dtpicker.Text = ServerDateTime
+        dtpicker.Value = CDate(ServerDateTime)
         ' OriginalDate holds the server date as the picker shows it, taken after the picker is
         ' set.
         OriginalDate = dtpicker.Text
@@ -250,9 +250,9 @@ Partial Public Class Frm_Indent
             ' Only entry mode blanks this date; approval mode starts at the server time.
             dtpickerapproveddt.Text = vbNullString 'Approved Date and Indent Date must be differ
         Else
-            dtpickerapproveddt.Text = ServerDateTime
+            dtpickerapproveddt.Value = CDate(ServerDateTime)
         End If
-        dtpmsf.Text = ServerDateTime
+        dtpmsf.Value = CDate(ServerDateTime)
         ' This runs after the mode branches, so the indent type always ends as "P.O." on load.
         cmbindenttype.Text = "P.O."
         cmbindenttype.Enabled = True

@@ -625,7 +625,7 @@ Partial Public Class Frm_Indent
 
     End Sub
 
-    Private Sub griditemcode_TTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub griditemcode_TTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles griditemcode.TTextChanged
     End Sub
 
     Private Sub griditemname_TKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles griditemname.TKeyPress

@@ -504,7 +504,7 @@ Partial Public Class Frm_Indent
 
         ' Approve mode resets the approved date to the server time.
         If flagapproveindent = 1 Then
-            dtpickerapproveddt.Text = Convert.ToString(ServerDateTime)
+            dtpickerapproveddt.Value = CDate(ServerDateTime)
         End If
 
     End Sub

@@ -142,7 +142,7 @@ Partial Public Class Frm_Indent
                 Else
                     ' An approval date that has not been stored yet defaults to the server's
                     ' current time.
-                    dtpickerapproveddt.Text = Convert.ToString(ServerDateTime)
+                    dtpickerapproveddt.Value = CDate(ServerDateTime)
                 End If
 
             End If

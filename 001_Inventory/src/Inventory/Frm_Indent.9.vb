@@ -180,7 +180,7 @@ Partial Public Class Frm_Indent
         fillseries()
         gridtxtentno.Visible = False
 
-        dtpicker.Text = Convert.ToString(ServerDateTime)
+        dtpicker.Value = CDate(ServerDateTime)
 
         ' Save stays disabled when the user's Add right is 0.
         btnsave1.Enabled = IIf(URights.Add = 0, False, True)

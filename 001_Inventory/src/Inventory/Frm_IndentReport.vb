@@ -49,7 +49,7 @@ Public Class Frm_IndentReport
         ' to todate otherwise. The from date is always fromdate.
         If Convert.ToDateTime(ServerDateTime).Date >= fromdate And Convert.ToDateTime(ServerDateTime).Date <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate
@@ -104,7 +104,7 @@ Public Class Frm_IndentReport
         If URights.Edit = 0 And URights.Add = 0 Then Exit Sub
 
     End Sub
-    Private Sub rbIndentRegister_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbIndentRegister_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbIndentRegister.CheckedChanged
         If rbIndentRegister.Checked = True Then
             chkappqty.Visible = False
             chkrecdqty.Visible = False
@@ -936,7 +936,7 @@ Public Class Frm_IndentReport
             Else
                 If Now >= fromdate And Now <= todate Then
                     dtpickerfrom.Text = fromdate
-                    dtpickerto.Text = Convert.ToString(ServerDateTime)
+                    dtpickerto.Value = CDate(ServerDateTime)
                 Else
                     dtpickerfrom.Text = fromdate
                     dtpickerto.Text = todate
@@ -954,7 +954,7 @@ Public Class Frm_IndentReport
             dtpickerto.Enabled = True
             If Now >= fromdate And Now <= todate Then
                 dtpickerfrom.Text = fromdate
-                dtpickerto.Text = Convert.ToString(ServerDateTime)
+                dtpickerto.Value = CDate(ServerDateTime)
             Else
                 dtpickerfrom.Text = fromdate
                 dtpickerto.Text = todate

@@ -223,8 +223,8 @@ Partial Public Class Frm_Inspection_Clearance
             dtpickerfrom.Focus()
         Else
             ' Unchecking resets both pickers to the server date.
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
-            dtpickerfrom.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
+            dtpickerfrom.Value = CDate(ServerDateTime)
             dtpickerfrom.Enabled = False
 
             dtpickerto.Enabled = False

@@ -465,8 +465,8 @@ Partial Public Class Frm_Issue
             dtpickerfrom.Focus()
         Else
             ' Unchecking resets both dates to the server date through its text form.
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
-            dtpickerfrom.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
+            dtpickerfrom.Value = CDate(ServerDateTime)
             dtpickerfrom.Enabled = False
             dtpickerto.Enabled = False
         End If

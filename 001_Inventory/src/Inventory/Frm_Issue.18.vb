@@ -356,7 +356,7 @@ Partial Public Class Frm_Issue
         End If
     End Sub
 
-    Private Sub chkSavePrint_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkSavePrint_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSavePrint.CheckedChanged
         If chkSavePrint.Checked = True Then
             ' The choice is stored in the settings file under section chkPurOrder, key printchk.
             INIWrite(sPath, "chkPurOrder", "printchk", "True")

@@ -93,7 +93,7 @@ Partial Public Class Frm_Issue
             End If
             ' A blank date falls back to the server date.
             If mktissuedt.Text.Trim = "/  /" Then
-                dtpickerissuedt.Text = Convert.ToString(ServerDateTime)
+                dtpickerissuedt.Value = CDate(ServerDateTime)
                 LBMessage.Text = "Please Enter The Slip No."
                 txtslipno.Focus()
             Else

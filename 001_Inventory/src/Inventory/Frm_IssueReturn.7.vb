@@ -289,8 +289,8 @@ Partial Public Class Frm_IssueReturn
             dtpickerfrom.Focus()
         Else
             ' Unticking resets both dates to the server date.
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
-            dtpickerfrom.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
+            dtpickerfrom.Value = CDate(ServerDateTime)
             dtpickerfrom.Enabled = False
             dtpickerto.Enabled = False
         End If

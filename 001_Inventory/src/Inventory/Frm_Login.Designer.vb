@@ -133,7 +133,6 @@ Partial Class Frm_Login
         '
         'Frm_Login
         '
-        Me.AcceptButton = Me.btnlogin
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(382, 180)

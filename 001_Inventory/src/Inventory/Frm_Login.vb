@@ -38,6 +38,13 @@ Public Class Frm_Login
         End If
     End Sub
 
+    Private Sub txtpassword_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtpassword.KeyPress
+        If Asc(e.KeyChar) = 13 Then
+            e.Handled = True
+            btnlogin.PerformClick()
+        End If
+    End Sub
+
     Private Sub btnexit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnexit.Click
         Me.Close()
     End Sub

@@ -43,5 +43,9 @@ Namespace Inventory
     Dim sql11 As String
     Dim sValue As String
 	Dim URights As URR
+
+    Private Sub btnexit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnexit1.Click
+        Me.Close()
+    End Sub
 End Class
 End Namespace

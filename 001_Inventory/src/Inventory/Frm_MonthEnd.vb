@@ -76,7 +76,7 @@ Public Class Frm_MonthEnd
             cmbmodule.Text = cmbmodule.Items(0).ToString()
             cmbstatus.Text = cmbstatus.Items(0).ToString()
             txtremark.Text = ""
-            dtpmonyear.Text = ServerDateTime
+            dtpmonyear.Value = CDate(ServerDateTime)
             lblmode.Text = "Insert Mode"
             filllGrid()
         End Sub
@@ -162,7 +162,7 @@ Public Class Frm_MonthEnd
             ' The EntryCode column stays in the data, hidden, so a row's code can still be read
             ' from Cells(0). The visible widths of 175 + 90 add up to the 265-pixel grid width.
             dgvmonyearstatus.Columns(0).Visible = False
-            dgvmonyearstatus.Columns(0).Width = 0
+            dgvmonyearstatus.Columns(0).Width = dgvmonyearstatus.Columns(0).MinimumWidth
             dgvmonyearstatus.Columns(1).Width = 175
             dgvmonyearstatus.Columns(2).Width = 90
             cn.Close()

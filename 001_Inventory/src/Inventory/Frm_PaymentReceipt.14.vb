@@ -233,7 +233,7 @@ Partial Public Class Frm_PaymentReceipt
         End If
     End Sub
 
-    Private Sub chkvoucher_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkvoucher_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkvoucher.CheckedChanged
         If chkvoucher.Checked = True Then
             txtsearchvoucher.Enabled = True
             txtsearchvoucher.Focus()
@@ -243,7 +243,7 @@ Partial Public Class Frm_PaymentReceipt
         End If
     End Sub
 
-    Private Sub chkamt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkamt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkamt.CheckedChanged
         If chkamt.Checked = True Then
             txtsearchamt.Enabled = True
             txtsearchamt.Focus()
@@ -253,7 +253,7 @@ Partial Public Class Frm_PaymentReceipt
         End If
     End Sub
 
-    Private Sub chkcashcheque_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkcashcheque_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkcashcheque.CheckedChanged
         If chkcashcheque.Checked = True Then
             cmbsearchcc.Enabled = True
             cmbsearchcc.Focus()
@@ -265,7 +265,7 @@ Partial Public Class Frm_PaymentReceipt
         End If
     End Sub
 
-    Private Sub cmbsearchcc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbsearchcc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbsearchcc.SelectedIndexChanged
         ' Any selection other than "Cash" enables the cheque number box.
         If cmbsearchcc.Text = "Cash" Then
             txtsearchcheque.Enabled = False
@@ -280,7 +280,7 @@ Partial Public Class Frm_PaymentReceipt
     ''' Switching tabs resets both entry areas and recomputes the voucher number and balances. Only
     ''' the tab text "Payment/Contra" means payment. Every other tab is treated as receipt.
     ''' </summary>
-    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         clear()
         Clear1()
         cmbpaycashbank.Focus()

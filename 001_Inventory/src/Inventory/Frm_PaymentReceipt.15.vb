@@ -88,7 +88,7 @@ Partial Public Class Frm_PaymentReceipt
 
 
 
-    Private Sub dgvsearch_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dgvsearch_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvsearch.DoubleClick
         Dim search As String
 
         search = dgvsearch.CurrentRow.Index
@@ -307,7 +307,7 @@ Partial Public Class Frm_PaymentReceipt
 
     End Sub
 
-    Private Sub dtpikerdate_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dtpikerdate_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpikerdate.GotFocus
         mktpaydate.Text = dtpikerdate.Text
     End Sub
 

@@ -274,11 +274,11 @@ Partial Public Class Frm_PaymentReceipt
         FormRePaint(Me)
     End Sub
 
-    Private Sub panelsearch_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs)
+    Private Sub panelsearch_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles panelsearch.Paint
         GropboxRePaint(panelsearch)
     End Sub
 
-    Private Sub panelmain_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs)
+    Private Sub panelmain_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles panelmain.Paint
         GropboxRePaint(panelmain)
     End Sub
   
@@ -294,7 +294,7 @@ Partial Public Class Frm_PaymentReceipt
         GropboxRePaint(Panel1)
     End Sub
   
-    Private Sub Panel7_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Panel7_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Panel7.Paint
         GropboxRePaint(Panel7)
     End Sub
 
@@ -302,7 +302,7 @@ Partial Public Class Frm_PaymentReceipt
         GropboxRePaint(Panel6)
     End Sub
 
-    Private Sub Panel8_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Panel8_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Panel8.Paint
         GropboxRePaint(Panel8)
     End Sub
 

@@ -293,7 +293,7 @@ Partial Public Class Frm_PaymentReceipt
             INIWrite(sPath, "PayRecchk", "PayRec_chk", "False")
         End If
     End Sub
-    Private Sub TabControl1_TabIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TabControl1_TabIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TabControl1.TabIndexChanged
         showbal1()
         showbal()
     End Sub
@@ -304,7 +304,7 @@ Partial Public Class Frm_PaymentReceipt
     ''' Only cash payments on the Payment/Contra tab are checked. An amount equal to the balance
     ''' passes, and Val turns non-numeric text into 0.
     ''' </summary>
-    Private Sub txtpayamt_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txtpayamt_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txtpayamt.Validating
         If TabControl1.SelectedTab.Text.Trim = "Payment/Contra" Then
             If cmbpaycashbank.Text = "Cash" Then
                 If Val(txtpayamt.Text) <= Val(lblbal1.Text) Then
@@ -317,7 +317,7 @@ Partial Public Class Frm_PaymentReceipt
             End If
         End If
     End Sub
-    Private Sub cmbpaydetail_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmbpaydetail_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbpaydetail.SelectedIndexChanged
         showbal1()
         ' A ledger equal to the party already chosen is rejected, and focus returns to the party
         ' field.
@@ -398,31 +398,31 @@ Partial Public Class Frm_PaymentReceipt
         FrmChequePrint.Show()
     End Sub
 
-    Private Sub dgvsearch_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvsearch_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvsearch.CellContentClick
 
     End Sub
 
-    Private Sub txtpaycheque_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txtpaycheque_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtpaycheque.TextChanged
 
     End Sub
 
-    Private Sub txtpayamt_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txtpayamt_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtpayamt.TextChanged
 
     End Sub
 
-    Private Sub gridpaypartynm_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub gridpaypartynm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles gridpaypartynm.Load
 
     End Sub
 
-    Private Sub lblbal1_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub lblbal1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lblbal1.Click
 
     End Sub
 
-    Private Sub TextBox4_BorderStyleChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TextBox4_BorderStyleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TextBox4.BorderStyleChanged
 
     End Sub
 
-    Private Sub txtcode_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txtcode_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtcode.TextChanged
 
     End Sub
 

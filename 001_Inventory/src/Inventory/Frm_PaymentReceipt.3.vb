@@ -242,7 +242,7 @@ Partial Public Class Frm_PaymentReceipt
         End If
         cn.Close()
     End Sub
-    Private Sub cmbpaycashbank_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbpaycashbank_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbpaycashbank.SelectedIndexChanged
         ' Cash books disable the cheque number and keep the date locked for non-admins. Bank books
         ' enable the cheque number and unlock the date for everyone.
         If cmbpaycashbank.Text = "Cash" Then
@@ -292,7 +292,7 @@ Partial Public Class Frm_PaymentReceipt
             cn.Close()
         End If
     End Sub
-    Private Sub cmbpaycashbank_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub cmbpaycashbank_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbpaycashbank.KeyPress
         If Asc(e.KeyChar) = 13 Then
             cmbpaydetail.Focus()
             ' Assumes at least one book is listed, since index 0 on an empty list throws.
@@ -301,7 +301,7 @@ Partial Public Class Frm_PaymentReceipt
         End If
     End Sub
 
-    Private Sub cmbpaydetail_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub cmbpaydetail_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbpaydetail.KeyPress
         If Asc(e.KeyChar) = 13 Then
             ' Enter with no book selected stops here, because the balance needs a book name.
             If cmbpaydetail.SelectedItem = "" Then

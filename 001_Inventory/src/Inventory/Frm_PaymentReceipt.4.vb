@@ -74,7 +74,7 @@ Partial Public Class Frm_PaymentReceipt
         txtset.Visible = False
     End Sub
 
-    Private Sub gridpaypartynm_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub gridpaypartynm_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles gridpaypartynm.Leave
         ' An empty selection skips the same-ledger check and goes straight to showbal.
         If cmbpaydetail.SelectedItem = "" Then
         ElseIf cmbpaydetail.SelectedItem = gridpaypartynm.TextBox1.Text Then
@@ -85,7 +85,7 @@ Partial Public Class Frm_PaymentReceipt
         showbal()
     End Sub
 
-    Private Sub gridpaypartynm_TKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub gridpaypartynm_TKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles gridpaypartynm.TKeyPress
         If Asc(e.KeyChar) = 13 Then
             If gridpaypartynm.TextBox1.Text = "" Then
                 MsgBox("Enter Party Name ", , MsgTitle)
@@ -126,7 +126,7 @@ Partial Public Class Frm_PaymentReceipt
         End If
     End Sub
 
-    Private Sub mktpaydate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub mktpaydate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles mktpaydate.KeyPress
         If Asc(e.KeyChar) = 13 Then
             Dim str() As String
 
@@ -160,14 +160,14 @@ Partial Public Class Frm_PaymentReceipt
         End If
     End Sub
 
-    Private Sub txtpayvoucher_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtpayvoucher_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtpayvoucher.KeyPress
         e.KeyChar = Chr(onlynum(Asc(e.KeyChar)))
         If Asc(e.KeyChar) = 13 Then
             txtpayamt.Focus()
         End If
     End Sub
 
-    Private Sub txtpayamt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtpayamt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtpayamt.KeyPress
         ' onlynumber filters the keystroke before the Enter check, so Enter has to come through
         ' that filter.
         e.KeyChar = Chr(onlynumber(Asc(e.KeyChar), txtpayamt))
@@ -227,7 +227,7 @@ Partial Public Class Frm_PaymentReceipt
 
     End Sub
 
-    Private Sub txtpaycheque_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtpaycheque_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtpaycheque.KeyPress
         If Asc(e.KeyChar) = 13 Then
             txtpayremarks.Focus()
         End If
@@ -240,7 +240,7 @@ Partial Public Class Frm_PaymentReceipt
     End Sub
 
 
-    Private Sub TabControl1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TabControl1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TabControl1.KeyPress
         If Asc(e.KeyChar) = 13 Then
             If TabControl1.SelectedTab.Text.Trim = "Payment/Contra" Then
                 lbltitle.Text = "P  A  Y  M  E  N  T"

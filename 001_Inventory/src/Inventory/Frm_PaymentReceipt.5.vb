@@ -252,7 +252,7 @@ Partial Public Class Frm_PaymentReceipt
     ''' Rebuilds the Against list for the chosen tab. Only the Receipt tab offers AgreementNo and
     ''' shows the agreement number field.
     ''' </summary>
-    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
 
         If TabControl1.SelectedTab.Text.Trim = "Payment/Contra" Then
             lbltitle.Text = "P  A  Y  M  E  N  T"
@@ -282,7 +282,7 @@ Partial Public Class Frm_PaymentReceipt
 
     End Sub
 
-    Private Sub txtpayremarks_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtpayremarks_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtpayremarks.KeyPress
         ' Backspace (8) does not trigger the length warning. At 250 characters the warning is
         ' shown, but the key is still accepted.
         If Asc(e.KeyChar) = 8 Then

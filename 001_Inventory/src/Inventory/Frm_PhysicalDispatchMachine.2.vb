@@ -199,7 +199,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
         ' Max over no rows still returns one row holding NULL, so a new series or branch starts at
         ' 1.
         If dr.Read() Then
-            If Not CStr(dr.GetValue(0)) = " " And Not dr.IsDBNull(0) Then
+            If Not Convert.ToString(dr.GetValue(0)) = " " And Not dr.IsDBNull(0) Then
                 No = dr.GetInt64(0)
                 No = No + 1
                 txtphysicaldispno.Text = CStr(No)

@@ -186,7 +186,7 @@ Partial Public Class Frm_SaleEntry
             If Not chkimtoimvat.Checked Then
                 Tax_Calc()
             End If
-            netamt = Convert.ToDecimal(txtnetamt.Text)
+            netamt = Val(txtnetamt.Text)
             Tot_Amt(Val(txtassval.Text))
         End If
         netamt = Convert.ToDecimal(txtnetamt.Text)

@@ -503,15 +503,9 @@ Partial Public Class Frm_SaleEntry
     Private Sub DGV_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGV.MouseDoubleClick
 
         Dim rowIdx As String
-        ' DataGridViewRow.ToString gives "DataGridViewRow { Index=n }", with 24 characters before
-        ' the digits and 2 after, so the row index is cut out of that text. For "DataGridViewRow {
-        ' Index=12 }" (28 characters), Substring(24, 2) yields "12". A one-digit index gives the
-        ' 27-character case. At least one row must be selected, or SelectedRows(0) throws.
-        If Convert.ToString(DGV.SelectedRows(0)).Length = 27 Then
-            rowIdx = Convert.ToString(DGV.SelectedRows(0)).Substring(24, 1)
-        Else
-            rowIdx = Convert.ToString(DGV.SelectedRows(0)).Substring(24, Convert.ToString(DGV.SelectedRows(0)).Length - 26)
-        End If
+        ' The selected row's index (its ToString text differs between runtimes). At least one row
+        ' must be selected, or SelectedRows(0) throws.
+        rowIdx = DGV.SelectedRows(0).Index.ToString
         ' Convert.ToInt16 limits the row index to 32767; a larger index overflows.
         rowIdx = Convert.ToString(Convert.ToInt16(rowIdx))
         CdNo = DGV.Rows(rowIdx).Cells(0).Value

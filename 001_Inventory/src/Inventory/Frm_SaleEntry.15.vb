@@ -151,7 +151,7 @@ loop1:
         Panel7.Visible = False
         MSF1.Rows = 1
         MSF1.Rows = 2
-        cmbcomd.Text = ""
+        cmbcomd.SelectedIndex = -1
         cmbcashcredit.Text = "CREDIT"
         Call changegridtype("GRID_TYPE")
         cmbSaltype.SelectedItem = "REGULAR"

@@ -20,7 +20,7 @@ Public Sub findrecords()
             j = 0
             DGV.Rows.Add()
             DGV.Rows(k).HeaderCell.Value = (k + 1).ToString
-            If Convert.ToString(dr.GetValue(0)) <> " " And dr.IsDBNull(0) = False Then DGV.Rows(k).Cells(j).Value = dr.GetInt32(0)
+            If Convert.ToString(dr.GetValue(0)) <> " " And dr.IsDBNull(0) = False Then DGV.Rows(k).Cells(j).Value = dr.GetInt64(0)
             ' Columns are filled with gaps, so reader columns 0 to 8 land in cells 0, 2, 4, 6, 8,
             ' 10, 11, 12 and 14.
             j += 2
@@ -77,13 +77,8 @@ Public Sub findrecords()
     Private Sub DGV_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DGV.KeyPress
         Dim a As String
         If Asc(e.KeyChar) = 13 Then
-            ' DataGridViewRow.ToString gives "DataGridViewRow { Index=N }"; the index starts at
-            ' character 24, and a length of 27 means one digit.
-            If Convert.ToString(DGV.SelectedRows(0)).Length = 27 Then
-                a = Convert.ToString(DGV.SelectedRows(0)).Substring(24, 1)
-            Else
-                a = Convert.ToString(DGV.SelectedRows(0)).Substring(24, 2)
-            End If
+            ' The selected row's index (its ToString text differs between runtimes).
+            a = DGV.SelectedRows(0).Index.ToString
             ' Enter has already moved the selection down one row, so subtracting 1 gets back to
             ' the row the user was on.
             a = Convert.ToString(Convert.ToInt16(a) - 1)

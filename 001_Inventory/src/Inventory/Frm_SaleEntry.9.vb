@@ -45,10 +45,10 @@ Partial Public Class Frm_SaleEntry
                 ' Only a cell holding exactly one space, or a NULL, is skipped. A skipped field
                 ' leaves whatever text the grid cell already held. An empty string still passes.
                 If Convert.ToString(dr1.GetValue(0)) <> " " And dr1.IsDBNull(0) = False Then
-                    ' GetInt32 and GetDouble need the stored column type to match exactly: int for
-                    ' the code, float for the amounts. Otherwise the reader throws
+                    ' GetInt64 and GetDouble need the stored column type to match exactly: bigint
+                    ' for the code, float for the amounts. Otherwise the reader throws
                     ' InvalidCastException.
-                    s = CType(dr1.GetInt32(0), String)
+                    s = CType(dr1.GetInt64(0), String)
                     MSF.set_TextMatrix(MSF.Row, 0, s.ToString)
                 End If
 
@@ -167,7 +167,7 @@ Partial Public Class Frm_SaleEntry
             dr1 = cmd1.ExecuteReader()
             Do While dr1.Read = True
                 If Convert.ToString(dr1.GetValue(0)) <> " " And dr1.IsDBNull(0) = False Then
-                    itnam = CType(dr1.GetInt32(0), String)
+                    itnam = CType(dr1.GetInt64(0), String)
                     MSF.set_TextMatrix(MSF.Row, 0, itnam.ToString)
                 End If
 
@@ -290,7 +290,7 @@ Partial Public Class Frm_SaleEntry
             Do While dr1.Read = True
 
                 If Convert.ToString(dr1.GetValue(0)) <> " " And dr1.IsDBNull(0) = False Then
-                    a = CType(dr1.GetInt32(0), String)
+                    a = CType(dr1.GetInt64(0), String)
                     MSF.set_TextMatrix(MSF.Row, 0, a.ToString)
                 End If
                 If Convert.ToString(dr1.GetValue(1)) <> " " And dr1.IsDBNull(1) = False Then

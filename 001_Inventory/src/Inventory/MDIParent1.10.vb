@@ -432,28 +432,28 @@ Partial Public Class MDIParent1
         Frm_GeneralPurchaseEntry.Show()
     End Sub
 
-    Private Sub BillToBillReportToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub BillToBillReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BillToBillReportToolStripMenuItem.Click
         Frm_BilToBilReport.MdiParent = Me
         Get_Right(UserCode, BillToBillReportToolStripMenuItem.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub
         Frm_BilToBilReport.Show()
     End Sub
 
-    Private Sub VatReportToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub VatReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VatReportToolStripMenuItem.Click
         frm_VatReports.MdiParent = Me
         Get_Right(UserCode, VatReportToolStripMenuItem.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub
         frm_VatReports.Show()
     End Sub
 
-    Private Sub MisMatchReportToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub MisMatchReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MisMatchReportToolStripMenuItem.Click
         Frm_MisMatchReport.MdiParent = Me
         Get_Right(UserCode, MisMatchReportToolStripMenuItem.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub
         Frm_MisMatchReport.Show()
     End Sub
 
-    Private Sub LedgerListReportToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub LedgerListReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LedgerListReportToolStripMenuItem.Click
         Frm_LedgerListReport.MdiParent = Me
         Get_Right(UserCode, LedgerListReportToolStripMenuItem.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub

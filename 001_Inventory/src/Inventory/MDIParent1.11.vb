@@ -4,7 +4,7 @@ Namespace Inventory
 Partial Public Class MDIParent1
     Inherits System.Windows.Forms.Form
 
-    Private Sub BillToBillOpening_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BillToBillOpening_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BillToBillOpening.Click
         ' The parent is set before the right check, so a refused user still has the form attached
         ' but never shown.
         Frm_BillToBillOpening.MdiParent = Me
@@ -15,21 +15,21 @@ Partial Public Class MDIParent1
         Frm_BillToBillOpening.Show()
     End Sub
 
-    Private Sub PurchaseSaleStatusToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PurchaseSaleStatusToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PurchaseSaleStatusToolStripMenuItem.Click
         PurchaseSaleStatus.MdiParent = Me
         Get_Right(UserCode, PurchaseSaleStatusToolStripMenuItem.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub
         PurchaseSaleStatus.Show()
     End Sub
 
-    Private Sub TermAndCondition_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TermAndCondition_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TermAndCondition.Click
         Frm_TermAndConditionMaster.MdiParent = Me
         Get_Right(UserCode, TermAndCondition.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub
         Frm_TermAndConditionMaster.Show()
     End Sub
 
-    Private Sub ChipsDiscountReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChipsDiscountReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChipsDiscountReportToolStripMenuItem.Click
         Frm_ChipDiscountReport.MdiParent = Me
         Get_Right(UserCode, ChipsDiscountReportToolStripMenuItem.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub
@@ -57,7 +57,7 @@ Partial Public Class MDIParent1
         End If
     End Sub
 
-    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         Dim sql As String
         ' Purges this app's sessions whose CurTime is more than one minute old by DATEDIFF minute
         ' boundaries, so a client that stopped ticking drops out of the count that OnlineUser
@@ -93,7 +93,7 @@ Partial Public Class MDIParent1
 
     End Sub
 
-    Private Sub SendSMSToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SendSMSToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendSMSToolStripMenuItem.Click
         Frm_SendSMS.MdiParent = Me
         Get_Right(UserCode, SendSMSToolStripMenuItem.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub
@@ -101,19 +101,19 @@ Partial Public Class MDIParent1
 
     End Sub
 
-    Private Sub SMSDetailToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SMSDetailToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SMSDetailToolStripMenuItem.Click
         Frm_SMSDetail.MdiParent = Me
         Get_Right(UserCode, SMSDetailToolStripMenuItem.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub
         Frm_SMSDetail.Show()
     End Sub
 
-    Private Sub TenderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TenderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TenderToolStripMenuItem.Click
         Frm_NewWorkOrder.MdiParent = Me
         Frm_NewWorkOrder.Show()
     End Sub
 
-    Private Sub NewWorkOrderToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewWorkOrderToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewWorkOrderToolStripMenuItem1.Click
 
         Frm_NewWorkOrder.MdiParent = Me
         Get_Right(UserCode, NewWorkOrderToolStripMenuItem1.Tag, branch, 1, URights)
@@ -126,7 +126,7 @@ Partial Public Class MDIParent1
         End If
     End Sub
 
-    Private Sub WorkOrderClearenceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub WorkOrderClearenceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WorkOrderClearenceToolStripMenuItem.Click
         Frm_WorkOrderClearence.MdiParent = Me
         Get_Right(UserCode, WorkOrderClearenceToolStripMenuItem.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub
@@ -136,7 +136,7 @@ Partial Public Class MDIParent1
 
     End Sub
 
-    Private Sub WorkOrderReportToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub WorkOrderReportToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WorkOrderReportToolStripMenuItem1.Click
         NewWorkOrderRpt.MdiParent = Me
         Get_Right(UserCode, WorkOrderReportToolStripMenuItem1.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub
@@ -145,14 +145,14 @@ Partial Public Class MDIParent1
         End If
     End Sub
 
-    Private Sub StockCalculationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StockCalculationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StockCalculationToolStripMenuItem.Click
         Frm_StockProcedure.MdiParent = Me
         Get_Right(UserCode, StockCalculationToolStripMenuItem.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub
         Frm_StockProcedure.Show()
     End Sub
 
-    Private Sub MultiReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MultiReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MultiReportToolStripMenuItem.Click
         NEWRep.MdiParent = Me
         Get_Right(UserCode, MultiReportToolStripMenuItem.Tag, branch, 1, URights)
         If URights.Fshow = 0 Then Exit Sub

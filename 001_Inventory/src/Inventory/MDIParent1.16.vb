@@ -6,7 +6,8 @@ Partial Public Class MDIParent1
     ''' <summary>
     ''' Opens the session window after the company is chosen: the chosen account period becomes the
     ''' period the entry screens check dates against, the title shows company, year and user (Timer1
-    ''' adds the minutes since login), and the online-user limit is checked.
+    ''' adds the minutes since login), the online-user limit is checked, and Timer2 starts keeping this
+    ''' session's row in master's OnlineUser, which that check counts.
     ''' </summary>
     Private Sub MDIParent1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         stdate = fromdate
@@ -19,6 +20,7 @@ Partial Public Class MDIParent1
         cmd = New SqlCommand
         mdiscreensetting()
         OnlineUser()
+        Timer2.Enabled = True
     End Sub
 
     ''' <summary>The timers stop before the session is closed, so no tick runs against a closed session.</summary>

@@ -234,6 +234,7 @@ Partial Module Module1
 
     Sub takedata()
         Dim strPath As String = Application.ExecutablePath
+        lastpath = ""
 
         Dim strTok As String
         Dim intIndx As Integer

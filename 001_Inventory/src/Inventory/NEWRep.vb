@@ -125,7 +125,7 @@ Public Class NEWRep
         'DATE SET TO FORM LOAD
         If Now >= fromdate And Now <= todate Then '   present date is db date
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -58,7 +58,7 @@ Public Class PurchaseSaleStatus
         ' it is the whole period.
         If Now >= AccPeriodFromDt And Now <= AccPeriodTodt Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = AccPeriodFromDt
             dtpickerto.Text = AccPeriodTodt

@@ -59,10 +59,14 @@ Public Class frm104_GeneralMaster
         cn.Open()
         Dim dr1 As SqlDataReader
         dr1 = cmd.ExecuteReader
+        Dim masters As New List(Of String)
         Do While dr1.Read
-            tc1.TabPages.Add(dr1.GetString(0))
+            masters.Add(dr1.GetString(0))
         Loop
         cn.Close()
+        ' Mono raises tc1.SelectedIndexChanged, which uses cn, when the first page is added, so the
+        ' pages are added once the reader is done.
+        For Each m As String In masters : tc1.TabPages.Add(m) : Next
         ' Both handlers read tc1.SelectedTab, so getmaster must have returned at least one master
         ' by this point.
         cbmaster_SelectedIndexChanged_1(sender, e)

@@ -22,7 +22,7 @@ Public Class Frm_Budget
         Call codegenerate()
         Call fillmsf()
         '------------- Code For User Right 
-        Get_Right(UserCode, MDIParent1.ToolStripMenuItem5.Tag, branch, 1, URights)
+        Get_Right(UserCode, MDIParent1.BudgetToolStripMenuItem.Tag, branch, 1, URights)
         Dim st As String = ""
         ' Letters shown: A add, E edit, D delete, F, V and P for the remaining rights.
         If URights.Add = 1 Then st = st & "A"

@@ -92,7 +92,7 @@ Public Class frm_VatReports
         ' covers the whole fromdate..todate span.
         If (CDate(ServerDateTime) >= fromdate And CDate(ServerDateTime) <= todate) Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = ServerDateTime
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -1,0 +1,179 @@
+Imports Inventory
+
+''' <summary>
+''' The administration screens as the program joins them: users, passwords, rights (Get_Right on each menu
+''' item), backup, logged details, month end and year end.
+''' </summary>
+<Collection("Inventory")>
+Public Class AdminTests
+    ReadOnly host As InventoryHost
+
+    Public Sub New(host As InventoryHost)
+        Me.host = host
+    End Sub
+
+    ''' <summary>The login form, CompanyDetails and MDIParent1 as Session.LogIn goes through them, for any user.</summary>
+    Shared Function LogInAs(user As String, password As String) As MDIParent1
+        Dim lf As Frm_Login = ShowLogin()
+        lf.txtuserid.Text = user
+        lf.txtpassword.Text = password
+        Dim said = Answering(Sub() lf.btnlogin.PerformClick())
+        Assert.Empty(said)
+        Dim company As CompanyDetails = Global.My.MyProject.Forms.CompanyDetails
+        Assert.True(WaitFor(Function() company.Visible AndAlso company.DGV.Rows.Count > 0), "CompanyDetails did not list a company")
+        company.DGV.CurrentCell = company.DGV.Rows(0).Cells(0)
+        Raise(company.DGV, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Dim main As MDIParent1 = Global.My.MyProject.Forms.MDIParent1
+        Assert.True(WaitFor(Function() main.Visible), "MDIParent1 did not open")
+        Return main
+    End Function
+
+    <Fact>
+    Public Sub Add_user_stores_users_with_the_password_cipher_and_the_user_changes_the_password()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = OpenScreen(Of Frm_AddUser)(main, main.AddNewUserToolStripMenuItem)
+                   For Each u In {"clerk", "storeman"}
+                       f.btnnew1.PerformClick()
+                       f.txtusernm.Text = u
+                       f.cmbusertype.Text = "User"
+                       f.txtdesig.Text = "Staff"
+                       f.txtpassword.Text = "pw1"
+                       f.txtconfirm.Text = "pw2"
+                       If u = "clerk" Then Assert.Contains("Password Mismatch !!!", Answering(Sub() f.btnsave1.PerformClick()))
+                       f.txtconfirm.Text = "pw1"
+                       Assert.Contains("Record Is Successfully Inserted !! ", Answering(Sub() f.btnsave1.PerformClick()))
+                   Next
+                   Assert.Equal("pw1", rrr.DecryptText(CStr(host.Scalar("select Pwd from MstAddUser where UserNm='clerk'")), "ENCRYPTION_KEY_PLACEHOLDER"))
+                   Assert.Equal(2, CInt(host.Scalar("select count(distinct CdUser) from MstAddUser where UserNm in ('clerk','storeman')")))
+                   f.lboxregistration.SelectedItem = "clerk"
+                   Assert.Equal("EDIT MODE", f.lblmode.Text)
+                   f.txtmobile.Text = "9876"
+                   Assert.Contains("Record Is Updated Successfully !!", Answering(Sub() f.btnsave1.PerformClick()))
+                   Assert.Equal("9876", host.Scalar("select Mobile from MstAddUser where UserNm='clerk'"))
+                   f.lboxregistration.SelectedItem = "storeman"
+                   Assert.Contains("Record Is Deleted Successfully !! ", Answering(Sub() f.btndelete1.PerformClick()))
+                   Assert.Equal(0, CInt(host.Scalar("select count(*) from MstAddUser where UserNm='storeman'")))
+                   CloseScreen(f)
+                   LogOff(main)
+
+                   ' The new user logs in and changes the password.
+                   main = LogInAs("clerk", "pw1")
+                   Dim c = OpenScreen(Of Frm_ChangePassword)(main, main.ChangePasswordToolStripMenuItem)
+                   c.txtoldpwd.Text = "wrong"
+                   c.txtnewpwd.Text = "pw3"
+                   c.txtconnewpwd.Text = "pw3"
+                   Assert.Contains("Old Password Is Wrong, So Try Again !!", Answering(Sub() c.btnsave1.PerformClick()))
+                   c.txtoldpwd.Text = "pw1"
+                   Assert.Contains("Record Is Updated Successfully !!", Answering(Sub() c.btnsave1.PerformClick()))
+                   Assert.Equal("pw3", rrr.DecryptText(CStr(host.Scalar("select Pwd from MstAddUser where UserNm='clerk'")), "ENCRYPTION_KEY_PLACEHOLDER"))
+                   CloseScreen(c)
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub Month_end_closes_a_month_of_a_module_and_ChkMonthEnd_sees_it()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = OpenScreen(Of Frm_MonthEnd)(main, main.MonthEndToolStripMenuItem)
+                   f.cmbmodule.Text = "GRN"
+                   f.dtpmonyear.Value = New Date(2026, 5, 10)
+                   f.cmbstatus.Text = "MAYBE"
+                   Assert.Contains("Please Select YES or No on Status", Answering(Sub() f.btnsave1.PerformClick()))
+                   f.cmbstatus.Text = "YES"
+                   Assert.Contains("Month Close Successfull", Answering(Sub() f.btnsave1.PerformClick()))
+                   f.cmbmodule.Text = "Issue"
+                   f.dtpmonyear.Value = New Date(2026, 6, 3)
+                   Assert.Contains("Month Close Successfull", Answering(Sub() f.btnsave1.PerformClick()))
+                   Assert.Equal(2, CInt(host.Scalar("select count(distinct EntryCode) from TrnMonEnd where Status='YES'")))
+                   Assert.True(ChkMonthEnd("GRN", "20/05/2026"))
+                   Assert.False(ChkMonthEnd("GRN", "20/06/2026"))
+                   ' Opening the same month again with status NO opens it again.
+                   f.cmbmodule.Text = "GRN"
+                   f.dtpmonyear.Value = New Date(2026, 5, 1)
+                   f.cmbstatus.Text = "NO"
+                   Assert.Contains("Month UnClose Successfull", Answering(Sub() f.btnsave1.PerformClick()))
+                   Assert.False(ChkMonthEnd("GRN", "20/05/2026"))
+                   Assert.Equal(1, f.dgvmonyearstatus.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+                   CloseScreen(f)
+                   LogOff(main)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Backup_writes_the_company_database_to_the_chosen_folder_and_logged_details_lists_the_session()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim b = OpenScreen(Of Frm_BackUp)(main, main.BackUpToolStripMenuItem)
+                   Dim folder As String = IO.Path.Combine(host.AppDir, "backup")
+                   IO.Directory.CreateDirectory(folder)
+                   b.Dir1.Path = folder
+                   Dim said = Answering(Sub() b.btnbackup1.PerformClick())
+                   Dim file As String = IO.Path.Combine(folder, "Inventory.bak")
+                   Assert.Equal({"BackUp Completed In " & file}, said)
+                   Assert.True(New IO.FileInfo(file).Length > 0)
+                   CloseScreen(b)
+                   Dim l = OpenScreen(Of Frm_LoggedDetails)(main, main.LoggedDetailsToolStripMenuItem)
+                   Dim users = l.DGV.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("UserNAme").Value)).ToList()
+                   Assert.Contains("admin", users)
+                   CloseScreen(l)
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub User_rights_are_stored_per_menu_item_and_Get_Right_opens_only_the_granted_items()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim a = OpenScreen(Of Frm_AddUser)(main, main.AddNewUserToolStripMenuItem)
+                   a.btnnew1.PerformClick()
+                   a.txtusernm.Text = "viewer"
+                   a.cmbusertype.Text = "User"
+                   a.txtpassword.Text = "v1"
+                   a.txtconfirm.Text = "v1"
+                   Assert.Contains("Record Is Successfully Inserted !! ", Answering(Sub() a.btnsave1.PerformClick()))
+                   CloseScreen(a)
+                   Dim code As Integer = CInt(host.Scalar("select CdUser from MstAddUser where UserNm='viewer'"))
+
+                   Dim f = OpenScreen(Of Frm_UserRights)(main, main.UserToolStripMenuItem1)
+                   f.cmbusername.SelectedItem = f.cmbusername.Items.Cast(Of String)().First(Function(i) i.StartsWith("viewer"))
+                   Dim row As Integer = Enumerable.Range(1, f.MSF.Rows - 1).First(Function(r) f.MSF.TextMatrix(r, 8) = CStr(main.GroupToolStripMenuItem1.Tag))
+                   Dim grid As Control = f.MSF.Controls.OfType(Of DataGridView)().First()
+                   For Each col In {2, 3}
+                       f.MSF.Row = row
+                       f.MSF.Col = col
+                       Raise(grid, "OnClick", EventArgs.Empty)
+                   Next
+                   Assert.Equal("YES", f.MSF.TextMatrix(row, 2))
+                   Assert.Contains("Data Saved Sucessful !!", Answering(Sub() f.btnsave1.PerformClick()))
+                   CloseScreen(f)
+                   Assert.Equal(1, CInt(host.Scalar("select count(*) from URights where UserID=@p0", code)))
+                   Assert.Equal("True|True|False", host.Scalar("select case when Fshow=1 then 'True' else 'False' end + '|' + case when UAdd=1 then 'True' else 'False' end + '|' + case when UModify=1 then 'True' else 'False' end from URights where UserID=@p0 and MenuID=@p1", code, CInt(main.GroupToolStripMenuItem1.Tag)))
+                   LogOff(main)
+
+                   ' The user logs in: the menu handlers ask Get_Right, so Group opens (view and add, no edit) and Sub Group does not.
+                   main = LogInAs("viewer", "v1")
+                   Assert.False(ADminlog, "a user of type User has no administrator rights")
+                   Dim g = OpenScreen(Of Frm101_Groupmaster)(main, main.GroupToolStripMenuItem1)
+                   Assert.Equal("AF", g.LblRight.Text)
+                   CloseScreen(g)
+                   Answering(Sub() main.SubGroupToolStripMenuItem1.PerformClick())
+                   Assert.Empty(main.MdiChildren.OfType(Of Frm102_Subgroup)().Where(Function(s) s.Visible))
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub Year_end_makes_the_new_year_database_with_the_open_documents()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = OpenScreen(Of Frm_YearEndingProcess)(main, main.YearEnToolStripMenuItem)
+                   f.txtNewDB.Text = "Inventory-2027"
+                   Assert.Contains("Invalid Database Name", Answering(Sub() f.btnProcess.PerformClick()))
+                   f.txtNewDB.Text = "Inventory2027"
+                   Dim said = Answering(Sub() f.btnProcess.PerformClick())
+                   IO.File.WriteAllText("/tmp/h11/yearend.txt", String.Join(vbLf, said) & vbLf & f.lblStatus.Text & "|" & f.lblStatus2.Text)
+                   Assert.Equal(1, CInt(host.Scalar("select count(*) from master.dbo.sysdatabases where name='Inventory2027'")))
+                   CloseScreen(f)
+                   LogOff(main)
+               End Sub)
+    End Sub
+End Class
