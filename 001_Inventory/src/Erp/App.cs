@@ -1,7 +1,6 @@
 using System;
 using Xamarin.Forms;
 using Erp.Views;
-using Erp.Services.Offline;
 using Erp.Services;
 using System.Timers;
 using Syncfusion.Licensing;
@@ -57,6 +56,7 @@ namespace Erp
         {
             SyncfusionLicenseProvider.RegisterLicense("YOUR_SYNCFUSION_LICENSE_KEY");
             InitializeComponent();
+            DependencyService.Register<WebDataService>();
 
             // A saved session takes precedence over activation, so a signed-in user skips the
             // login page. Neither flag set means the device was never activated, and the app opens
@@ -74,7 +74,6 @@ namespace Erp
                 MainPage = new WelcomePage();
             }
 
-            DependencyService.Register<WebDataService>();
             // The handlers subscribe with sender type object, so a publisher reaches them only
             // through MessagingCenter.Send<object>. Sending with a more specific sender type is
             // not delivered here.

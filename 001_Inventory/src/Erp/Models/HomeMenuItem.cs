@@ -1,4 +1,3 @@
-using Erp.Resource;
 
 namespace Erp.Models
 {
@@ -10,6 +9,9 @@ namespace Erp.Models
         Cuestionario,
         Cambiar_idioma,
         Sincronizar,
+        Inicio,
+        Tareas,
+        Incidencias,
     }
     public class HomeMenuItem
     {

@@ -6,7 +6,6 @@ namespace Erp.Models
     using Newtonsoft.Json;
     using Xamarin.Forms;
     using SQLite;
-    using Syncfusion.SfListView.XForms;
 
     public class UserClient
     {

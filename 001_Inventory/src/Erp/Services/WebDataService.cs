@@ -69,9 +69,10 @@ namespace Erp.Services
         }
 
         /// <summary>
-        /// Propiedad que guarda la URL del servidor de empresa
+        /// Propiedad que guarda la URL del servidor de empresa: el ajuste ERP_COMPANY_SERVER_URL,
+        /// o el servidor de esta máquina si no está puesto.
         /// </summary>
-        public const string companyServerUrl = "https://apiempresa.example/api/";
+        public static string companyServerUrl => Environment.GetEnvironmentVariable("ERP_COMPANY_SERVER_URL") ?? "http://127.0.0.1:5080/api/";
 
         
         #endregion

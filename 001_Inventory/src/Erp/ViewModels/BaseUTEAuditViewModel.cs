@@ -123,7 +123,7 @@ namespace Erp.ViewModels
 
         public ObservableRangeCollection<Equipment> Equipments { get; private set; }
 
-        public List<Equipment> GetEquipments(int? idTipoEquipo)
+        public List<Equipment> GetEquipments(int? idTipoEquipo = null)
         {
             //Equipos que corresponden con el padre. Únicamente se muestran los equipos que pertenezcan a cliente 1 y a mi cliente asignado
             string query;

@@ -190,7 +190,7 @@ namespace Erp.ViewModels
         /// Returns true when the table has no UpdateData row or its last download is older than the
         /// given number of days. With days 1 and a download 30 hours ago, it returns true.
         /// </summary>
-        protected bool CheckIfTableNeedsAPIUpdate(string tableName, int days)
+        protected bool CheckIfTableNeedsAPIUpdate(string tableName, int days = 1)
         {
             // check if the last time the data was downloaded was more than the specified time and download if that's the case
             var updateData = DbConnection.Table<UpdateData>().Where(ud => ud.TableName.Equals(tableName)).FirstOrDefaultAsync().Result;
@@ -205,7 +205,7 @@ namespace Erp.ViewModels
         /// showAlert 0 or any value other than 1 to 3 gives no message. Returns false whenever
         /// offline.
         /// </summary>
-        public bool CheckInternetConnection(int showAlert)
+        public bool CheckInternetConnection(int showAlert = 0)
         {
             IsInternetOk = Connectivity.NetworkAccess == NetworkAccess.Internet;
 

@@ -150,6 +150,7 @@ namespace Erp.ViewModels
             CurrentWorkingHours.TotalHoras = Math.Round(CurrentWorkingHours.HoraFin.Subtract(CurrentWorkingHours.HoraInicio).TotalHours, 2);
 
             app.OngoingWorkingHours = Serialize.ToJson(CurrentWorkingHours);
+            app.SavePropertiesAsync();
             Console.WriteLine($"Stop Working Hours - Show Save Btn {this.ShowSaveBtn}---- Show Init Btn {this.ShowInitBtn}");
         }
 

@@ -44,7 +44,7 @@ namespace Erp.ViewModels
 
                 if (UserTaskEquipment.IdEquipoSub != null)
                 {
-                    selectedTempReplaceEquipment = Equipments.Where(e => e.Id == UserTaskEquipment.IdEquipoSub).FirstOrDefault();
+                    selectedTempReplaceEquipment = EquipmentsTempReplace.Where(e => e.Id == UserTaskEquipment.IdEquipoSub).FirstOrDefault();
                 }
 
                 InitStates();
@@ -1286,7 +1286,7 @@ namespace Erp.ViewModels
             bool allRequiredData = true;
 
             UTEActionError = !ActionCheckSelected && !ActionInstallSelected && !ActionRecargarSelected && !ActionRetimbrarSelected
-                && !ActionReplaceSelected && !ActionReplaceNewSelected && !ActionReplaceTempSelected;
+                && !ActionReplaceSelected && !ActionReplaceNewSelected && !ActionReplaceTempSelected && !ActionRepairSelected && !ActionRemoveSelected;
             if (UTEActionError)
                 return false;
 
@@ -1312,7 +1312,7 @@ namespace Erp.ViewModels
                 UTETypeError = UserTaskEquipment.IdTipoEquipo == null;
                 UTEFechaRevisionError = UserTaskEquipment.FechaRevision == null;
                 UTESerialNumberError = (UserTaskEquipment.IdEquipo == null || string.IsNullOrEmpty(UserTaskEquipment.EquipoNombre));
-                allRequiredData = !UTETypeError && !UTEFechaRevisionError;
+                allRequiredData = !UTETypeError && !UTEFechaRevisionError && !UTESerialNumberError;
             }
             else if (ActionReplaceTempSelected)
             {

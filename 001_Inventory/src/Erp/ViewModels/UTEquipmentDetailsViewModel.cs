@@ -6,7 +6,6 @@ using System.Reflection;
 using System.Threading.Tasks;
 using System.Windows.Input;
 using Erp.Exceptions;
-using Erp.Helpers;
 using Erp.Models;
 using Erp.Services;
 using Erp.Views;

@@ -21,6 +21,7 @@ namespace Erp.Views
             // A new view model replaces the old one each time the page appears. ViewModel stays
             // null until the page first appears.
             ViewModel = new HomeViewModel();
+            BindingContext = ViewModel;
 
             base.OnAppearing();
         }

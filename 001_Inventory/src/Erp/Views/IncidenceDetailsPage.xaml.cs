@@ -1,5 +1,4 @@
 using Erp.Models;
-using Erp.Repos;
 using Syncfusion.SfAutoComplete.XForms;
 using Xamarin.Essentials;
 using Xamarin.Forms;

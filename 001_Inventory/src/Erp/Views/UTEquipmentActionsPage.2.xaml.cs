@@ -1,11 +1,9 @@
-using Erp.ViewModel;
 using Syncfusion.ListView.XForms;
 using Xamarin.Forms;
 using Xamarin.Forms.Xaml;
 
 namespace Erp.Views
 {
-    [XamlCompilation(XamlCompilationOptions.Compile)]
     public partial class UTEquipmentActionsPage : ContentPage 
     {
         private static DataTemplate CreateNameTemplate()

@@ -3,7 +3,6 @@ using Xamarin.Forms.Xaml;
 
 namespace Erp.Views
 {
-    [XamlCompilation(XamlCompilationOptions.Compile)]
     public partial class UTEquipmentDetailsPage : ContentPage
     {
         public UTEquipmentDetailsPage()

@@ -1,4 +1,3 @@
-using Erp.Controls.Toast;
 using Erp.Models;
 using Erp.ViewModels;
 using Xamarin.Forms;
@@ -10,10 +9,6 @@ namespace Erp.Views
     public partial class UTEquipmentDetailsPage : ContentPage
     {
         internal UTEquipmentDetailsViewModel ViewModel { get; private set; }
-        public UTEquipmentDetailsPage()
-        {
-            InitializeComponent();
-        }
         public UTEquipmentDetailsPage(UserTaskEquipment userTaskEquipment, bool userTaskIsFinished, int idCliente, bool isEditModeOn)
             : this()
         {

@@ -10,16 +10,10 @@ using Xamarin.Forms.Xaml;
 
 namespace Erp.Views
 {
-    [XamlCompilation(XamlCompilationOptions.Compile)]
     public partial class UTEquipmentReplaceDetailsPage : ContentPage
     {
         private SfAutoComplete autoComplete2;
         private SfAutoComplete autoComplete3;
-
-        public UTEquipmentReplaceDetailsPage()
-        {
-            InitializeComponent();
-        }
 
         /// <summary>
         /// The busy overlay is added to rootLayout after mainLayout, so it is drawn on top and
@@ -27,7 +21,7 @@ namespace Erp.Views
         /// </summary>
         private void InitializeComponent()
         {
-            SetBinding(TitleProperty, "Title");
+            this.SetBinding(TitleProperty, "Title");
 
             var saveToolbarItem = new BindableToolbarItem { Text = "Guardar y continuar" };
             saveToolbarItem.SetBinding(MenuItem.CommandProperty, "SaveUTECommand");
@@ -303,54 +297,6 @@ namespace Erp.Views
             // The whole field is hidden when the family's flag at visiblePath is false.
             field.SetBinding(IsVisibleProperty, visiblePath);
             return field;
-        }
-
-        private void Handle_ValueChanged_Brand(object sender, Syncfusion.SfAutoComplete.XForms.ValueChangedEventArgs e)
-        {
-            // Only an empty string counts here; `as string` gives null for any other value type.
-            // Clearing the text also clears the selection, so the bound SelectedBrand becomes null
-            // instead of keeping the last brand.
-            if (e.Value as string == string.Empty)
-            {
-                var autoComplete = (SfAutoComplete)sender;
-
-                autoComplete.SelectedItem = null;
-            }
-        }
-
-        private void Handle_SelectionChanged_Brand(object sender, Syncfusion.SfAutoComplete.XForms.SelectionChangedEventArgs e)
-        {
-            // When the selection is removed and nothing replaces it, the leftover text is cleared
-            // so the box never shows a brand that is not selected. The two handlers can fire each
-            // other, but both only write empty values, so the cycle stops.
-            if (e.AddedItems.Count == 0)
-            {
-                var autoComplete = (SfAutoComplete)sender;
-
-                autoComplete.Text = string.Empty;
-            }
-        }
-
-        private void Handle_ValueChanged_Model(object sender, Syncfusion.SfAutoComplete.XForms.ValueChangedEventArgs e)
-        {
-            // Same rule as for the brand: an emptied box drops SelectedModel to null.
-            if (e.Value as string == string.Empty)
-            {
-                var autoComplete = (SfAutoComplete)sender;
-
-                autoComplete.SelectedItem = null;
-            }
-        }
-
-        private void Handle_SelectionChanged_Model(object sender, Syncfusion.SfAutoComplete.XForms.SelectionChangedEventArgs e)
-        {
-            // Keeps the model text in step with a cleared selection, as for the brand.
-            if (e.AddedItems.Count == 0)
-            {
-                var autoComplete = (SfAutoComplete)sender;
-
-                autoComplete.Text = string.Empty;
-            }
         }
     }
 }
