@@ -155,6 +155,8 @@ Namespace KS002
                         If Not first AndAlso Object.Equals(dk, lastDup(i)) Then line.Texts(i) = "" : line.Values(i) = Nothing
                         lastDup(i) = dk
                     End If
+                    ' totals count a value as often as it is printed
+                    v = line.Values(i)
                     If c.IsNumber Then
                         Dim d As Double = Val(AsText(v))
                         If TypeOf v Is IConvertible AndAlso Not TypeOf v Is String AndAlso Not TypeOf v Is Date Then d = Convert.ToDouble(v)

@@ -1373,7 +1373,7 @@ CREATE TABLE [dbo].[TrnMINL] (
     [POEntNo] bigint NULL,
     [Data] varchar(5) NULL,
     [Issueunitqty] float NULL,
-    [IssRQty] float NULL,
+    [IssRQty] float NULL DEFAULT (0),
     [UnitQty] float NULL,
     [Urate] float NULL,
     [Purchissueqty] float NULL,
@@ -1388,12 +1388,12 @@ CREATE TABLE [dbo].[TrnMINL] (
     [CdUnit] bigint NULL,
     [PendingMIN] float NULL,
     [NewUrate] float NULL,
-    [NewRate] float NULL,
+    [NewRate] float NULL DEFAULT (0),
     [IssueQty] float NULL,
     [Chips_Disc] float NULL,
     [CdOldEnt] bigint NULL,
-    [PreYearIssue] float NULL,
-    [PreYearReturn] float NULL,
+    [PreYearIssue] float NULL DEFAULT (0),
+    [PreYearReturn] float NULL DEFAULT (0),
     [MIN_dt] datetime NULL,
     [IssQty] float NULL,
     [OldRate] float NULL,
@@ -1872,7 +1872,7 @@ CREATE TABLE [dbo].[TrnSubIssueL] (
     [PQty] float NULL,
     [EntNo] bigint NULL,
     [Issue] float NULL,
-    [POEntNo] bigint NULL,
+    [POEntNo] float NULL,
     [Stock] float NULL,
     [IssueStock] float NULL,
     [MINDt] datetime NULL,
@@ -2243,4 +2243,22 @@ fetch next from iseditdel into @is;
  End
  CLOSE Entno_C;
  DEALLOCATE Entno_C;
+GO
+
+-- ==== helper-16 (report forms): MstItm has no ItGrp, OpQtyMonth, OpAmtMonth, InwUpdate, IssUpdate or CloQty column in the code that
+-- runs (only the uncalled Module1.checktab names them); Frm_RowMaterialStatment copies MstItm.* with columns of those names into tempdb. ====
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [ItGrp];
+GO
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [OpQtyMonth];
+GO
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [OpAmtMonth];
+GO
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [InwUpdate];
+GO
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [IssUpdate];
+GO
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [CloQty];
+GO
+-- NEWRep reads each multi-report's query from R_Set_H.sql (select sql,sp from R_Set_H).
+ALTER TABLE [dbo].[R_Set_H] ADD [sql] varchar(4000) NULL;
 GO

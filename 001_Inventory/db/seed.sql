@@ -336,6 +336,11 @@ INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'PEST_SKIM_PER', 'LN', 0, NULL, '2000-01-01');
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'PEST_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'PEST_VAT_PER', 'LN', 0, NULL, '2000-01-01');
+-- The commodity that MIN and GRN start with (changecommidity reads ProDsp FT); their commodity list is the COMMODITY rows whose Det2Eng is MIN.
+-- Without it their tax grid keeps one blank row and the save fails on its slot number.
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('MIN', 'COMMIDITY_TYPE', 'FT', NULL, 'GENERAL', '2000-01-01');
+INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('GRN', 'COMMIDITY_TYPE', 'FT', NULL, 'GENERAL', '2000-01-01');
+UPDATE MstGen SET Det2Eng = 'MIN' WHERE MstName = 'COMMODITY' AND Name = 'GENERAL';
 -- GRN's Load reads MstCmp.StxNo into a String (the company's sales-tax number).
 UPDATE MstCmp SET StxNo = '' WHERE StxNo IS NULL;
 GO
@@ -367,6 +372,8 @@ INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'FOOD_VAT_PER', 'LN', 0, NULL, '2000-01-01');
 INSERT INTO MstGen (MstID, Name, MstName, Det2Eng) VALUES (10002, 'Sale', 'COMMODITY', 'Sal');
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'COMMIDITY_TYPE', 'FT', NULL, 'Sale', '2000-01-01');
+-- The sale register (GridtxtRegCol's default REGULAR) that TrnSale.RegCol holds; the sale report joins it.
+INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'REGULAR', 'REGCOLOUM');
 GO
 
 -- Masters (helper of issue 8): frm103_LedgerMaster's Load reads changecheck("Bill_To_Bill") as a number.
@@ -374,3 +381,7 @@ INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES
 -- Frm108_EmpMaster checks the employee's category and designation against these general-master lists.
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'PERMANENT', 'CATEGORY');
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'OPERATOR', 'DESIGNATION');
+-- Frm106_Itemmaster draws the next item code from the branch's highest CdItem (CdItem/1000000 = branch) and cannot open
+-- without one: the first item of branch 1.
+INSERT INTO MstItm (CdItem, ItemNo, ItemNmE, ItemAliasE, Unit, ITCATE, ItGrCd, ItPGrCd, LocNm, PurchaseUnit, ChkActInact, Approve, Data, Rate, UnitStock, PurUnitStock)
+VALUES (1000001, '0001', 'GENERAL ITEM', 'GENERAL ITEM', 'NOS', 'GENERAL', 10001, 10001, 10001, 10001, 0, '1', 'ITM', 0, 0, 0);

@@ -96,6 +96,16 @@ CREATE TABLE [dbo].[MstLedger] (
     [Salebal] float NULL,
     [Saleretbal] float NULL,
     [Receiptbal] float NULL,
-    [Paymentbal] float NULL
+    [Paymentbal] float NULL,
+    [FolioNo] varchar(255) NULL,
+    [SalTp] varchar(255) NULL,
+    [SalSta] varchar(255) NULL,
+    [Status] varchar(10) NULL,
+    [SysStatus] varchar(10) NULL,
+    [CdUser] int NULL,
+    [UserDt] datetime NULL DEFAULT (getdate()),
+    [Remk] varchar(255) NULL,
+    [Host] int NULL,
+    [SaleStaId] bigint NULL
 );
 GO

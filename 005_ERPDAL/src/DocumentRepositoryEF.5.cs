@@ -371,7 +371,7 @@ namespace ERP.DAL
                                                       ItemID = ittran.itemid,
                                                       TercDocDependenID = ittran.terceroid,
                                                       ValorVerificador = (decimal?)ad.VALORVERIFICADOR
-                                                  }),
+                                                  }).ToList(),
                                 Provider = ""
                             };
 

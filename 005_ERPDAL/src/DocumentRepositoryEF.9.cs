@@ -13,8 +13,8 @@ using System.Threading.Tasks;
 namespace ERP.DAL
 {
     public partial class DocumentRepositoryEF : RepositoryEF<documento>, IDocumentoRepository {
-        public async Task<List<DocumentoNominaResult>> GetDocumentosNomina(List<int> documentosID) => await DC.Set<DocumentoNominaResult>()
-            .FromSqlRaw("[dbo].[st_GetDocumentoExportacionNomina] @p0", documentosID)
+        public async Task<List<DocumentoNominaResult>> GetDocumentosNomina(List<int> documentosID) => (await DC.Set<DocumentoNominaResult>()
+            .FromSqlRaw("[dbo].[st_GetDocumentoExportacionNomina] @p0", documentosID).ToListAsync())
             .Select(d => new DocumentoNominaResult
             {
                 Anulado = d.Anulado,
@@ -27,7 +27,7 @@ namespace ERP.DAL
                 Tipodoc = d.Tipodoc,
                 Vrtotal = d.Vrtotal
             })
-            .ToListAsync();
+            .ToList();
 
         public async Task<List<DocumentoNoInventariadoResult>> GetDocumentosNoInventariadosList(List<int> documentIds, bool inventariado, int topRows) {
             string[] claseDocsInventored = ClasesComprobante.Coleccion.Where(c => c.Afectainventario > 0).Select(c => c.Clasedoc).ToArray();

@@ -52,7 +52,7 @@ namespace ERP.DAL
                 fechafin = per.fechafin
             }).SingleOrDefault();
 
-            return DC.horaslab.Join(DC.contrato, hl => hl.contratoID, con => con.id, (hl, con) => new Entities.DTO.Payroll.HorasLabDTO
+            return DC.horaslab.Where(hl => hl.periodonomiID == periodonomiID && hl.contratoID == contratoID).Join(DC.contrato, hl => hl.contratoID, con => con.id, (hl, con) => new Entities.DTO.Payroll.HorasLabDTO
             {
                 empresaID = con.empresaID,
                 periodonomiID = periodonomiID,

@@ -201,6 +201,7 @@ namespace ERP.DAL {
                             {
                                 ano = Ano,
                                 mes = mesACrear,
+                                empresaID = OC.CurrentTransactionEnterpriseID,
                                 fecha = new DateTime(Ano, mesACrear, 1).FechaUltimoDia(),
                                 cerrado = true,
                                 escierre = false
@@ -215,6 +216,7 @@ namespace ERP.DAL {
                             {
                                 ano = Ano,
                                 mes = mesACrear,
+                                empresaID = OC.CurrentTransactionEnterpriseID,
                                 fecha = new DateTime(Ano, mesACrear, 1).FechaUltimoDia(),
                                 escierre = true,
                                 cerrado = true

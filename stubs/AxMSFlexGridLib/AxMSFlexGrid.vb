@@ -155,6 +155,9 @@ Namespace AxMSFlexGridLib
                     For r As Integer = first To value - 1
                         StyleRow(r)
                     Next
+                    ' Rows added to a grid that had only its fixed row: the current cell moves into the first of them,
+                    ' so "Rows = 1 : Rows = 2" followed by writes at Row fills row 1.
+                    If first <= 1 AndAlso mRow = 0 Then mRow = 1
                 End If
                 If mRow >= value Then mRow = Math.Max(0, value - 1)
                 If mRowSel >= value Then mRowSel = mRow

@@ -134,6 +134,15 @@ partial class Engine
     }
 
     string FileOf(string db) => Path.Combine(DataDir, db.ToLowerInvariant() + ".sqlite");
+    /// <summary>A backup file named as on the server's Windows disk (C:\temp1\x.bak): kept under the data folder.</summary>
+    string DiskPath(object name)
+    {
+        var p = Values.ToStr(name);
+        if (!p.Contains('\\') && !(p.Length > 1 && p[1] == ':')) return p;
+        p = Path.Combine(DataDir, "disk", p.Replace(":", "").Replace('\\', '/').TrimStart('/'));
+        Directory.CreateDirectory(Path.GetDirectoryName(p));
+        return p;
+    }
     public bool DatabaseExists(string db) => attached.Contains(db) || File.Exists(FileOf(db));
     public IEnumerable<string> Databases() => Directory.GetFiles(DataDir, "*.sqlite").Select(f => Path.GetFileNameWithoutExtension(f)).OrderBy(x => x == "master" ? 0 : x == "tempdb" ? 1 : 2).ThenBy(x => x);
 
@@ -227,11 +236,12 @@ partial class Engine
             for (int i = 0; i < n; i++)
             {
                 string nm = names != null && names.Count == n ? names[i] : r.GetName(i);
-                rs.Names.Add(System.Text.RegularExpressions.Regex.IsMatch(nm, "^__e[0-9]*$") ? "" : nm);
+                rs.Names.Add(Regex.IsMatch(nm, "^__e[0-9]*$") ? "" : nm);
                 string t = types != null && types.Count == n ? types[i] : null;
-                if (t == "varchar" || t == "nvarchar") t = null;
+                bool str = t is "varchar" or "nvarchar"; // a string whose length the values tell
+                if (str) t = null;
                 if (t == null && decl[i] != null && decl[i] != "INTEGER" && decl[i] != "REAL" && decl[i] != "TEXT" && decl[i] != "BLOB" && decl[i] != "") t = decl[i];
-                rs.Types.Add(t ?? (rs.Rows.Count == 0 ? "nvarchar(4000)" : Values.Infer(rs.Rows.Select(x => x[i]))));
+                rs.Types.Add(t ?? (rs.Rows.Count == 0 ? "nvarchar(4000)" : Values.Infer(rs.Rows.Select(x => x[i]), str ? "nvarchar(4000)" : "int")));
             }
         }
         catch (SqliteException e) { throw Map(e); }
@@ -247,7 +257,7 @@ partial class Engine
 
     public static SqlError Map(SqliteException e)
     {
-        var mm = System.Text.RegularExpressions.Regex.Match(e.Message, "^SQLite Error \\d+: '(.*)'\\.?$", System.Text.RegularExpressions.RegexOptions.Singleline);
+        var mm = Regex.Match(e.Message, "^SQLite Error \\d+: '(.*)'\\.?$", RegexOptions.Singleline);
         string m = mm.Success ? mm.Groups[1].Value : e.Message;
         if (SqlError.Last != null && m == SqlError.Last.Message) return SqlError.Last;
         string Last(string prefix) { var s = m[(m.IndexOf(prefix) + prefix.Length)..].Trim(); var parts = s.Split('.'); return parts[^1].Split('~')[0]; }
@@ -280,7 +290,8 @@ partial class Engine
         var key = db + "." + t;
         if (columnCache.TryGetValue(key, out var c)) return c;
         c = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
-        foreach (var row in Query($"SELECT name, type FROM pragma_table_info({Lit(t)}, {Lit(db)})", null).Rows) c[(string)row[0]] = (string)row[1];
+        // SQLite gives INT, INTEGER (identity), REAL and TEXT in capitals
+        foreach (var row in Query($"SELECT name, type FROM pragma_table_info({Lit(t)}, {Lit(db)})", null).Rows) c[(string)row[0]] = (string)row[1] is "INTEGER" ? "int" : ((string)row[1]).ToLowerInvariant();
         if (c.Count > 0 && db != "temp")
             foreach (var row in Query($"SELECT col, type FROM {Q(db)}.__ident WHERE tbl={Lit(t)}", null).Rows) c[(string)row[0]] = (string)row[1];
         else if (c.Count > 0)
@@ -289,7 +300,7 @@ partial class Engine
         return c;
     }
     public readonly Dictionary<(string t, string c), string> TempIdent = new();
-    public string ColumnTypeOf(string db, string t, string col) => Columns(db, t).TryGetValue(col, out var ty) ? (ty == "INTEGER" ? "int" : ty) : null;
+    public string ColumnTypeOf(string db, string t, string col) => Columns(db, t).TryGetValue(col, out var ty) ? ty : null;
     public void SchemaChanged() => columnCache.Clear();
 
     public string IdentityColumn(string db, string t)
@@ -305,14 +316,23 @@ partial class Engine
     }
     public bool FunctionExists(string db, string name) => Module(Attach(db), name).type is "FN" or "IF" or "TF";
 
-    public string ViewSql(string db, string name)
+    /// <summary>A view's query in SQLite and its column names and types (null: no such view).</summary>
+    public (string sql, Dictionary<string, string> cols)? ViewSql(string db, string name)
     {
         var (type, def) = Module(db, name);
         if (type != "V") return null;
         var st = Parse(def).OfType<ViewStatementBody>().First();
         var t = new Translator(new Scope(Current, null));
         var old = Current.Db; Current.Db = db;
-        try { return t.Query(st.SelectStatement.QueryExpression, false, st.SelectStatement.WithCtesAndXmlNamespaces); }
+        try
+        {
+            var (dc, dt) = t.Shape(st.SelectStatement.QueryExpression);
+            var cols = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
+            for (int i = 0; i < dc.Count; i++) cols.TryAdd(st.Columns.Count > i ? st.Columns[i].Value : dc[i], dt[i]);
+            string sql = t.Query(st.SelectStatement.QueryExpression, false, st.SelectStatement.WithCtesAndXmlNamespaces);
+            if (st.Columns.Count > 0) sql = "WITH `__d`(" + string.Join(", ", st.Columns.Select(c => Q(c.Value))) + ") AS (" + sql + ") SELECT * FROM `__d`";
+            return (sql, cols);
+        }
         finally { Current.Db = old; }
     }
 
@@ -358,7 +378,7 @@ partial class Engine
         {
             var e = errors[0];
             var near = sql.Length > e.Offset ? new string(sql.Skip(e.Offset).TakeWhile(ch => !char.IsWhiteSpace(ch)).Take(30).ToArray()) : "";
-            var m = System.Text.RegularExpressions.Regex.Match(e.Message, "near (.*?)\\.?$");
+            var m = Regex.Match(e.Message, "near (.*?)\\.?$");
             throw new SqlError(102, $"Incorrect syntax near '{(m.Success ? m.Groups[1].Value.Trim('\'') : near)}'.", 15);
         }
         return script.Batches.SelectMany(b => b.Statements).ToList();
@@ -370,7 +390,7 @@ partial class Engine
         {
             if (!Sessions.Contains(s)) Sessions.Add(s);
             Current = s;
-            var bulk = System.Text.RegularExpressions.Regex.Match(sql, @"^\s*insert\s+bulk\s+(.+?)\s*\(", System.Text.RegularExpressions.RegexOptions.IgnoreCase | System.Text.RegularExpressions.RegexOptions.Singleline);
+            var bulk = Regex.Match(sql, @"^\s*insert\s+bulk\s+(.+?)\s*\(", RegexOptions.IgnoreCase | RegexOptions.Singleline);
             if (bulk.Success) { s.BulkTarget = bulk.Groups[1].Value; return; }
             var parser = new TSql160Parser(true);
             var script = (TSqlScript)parser.Parse(new StringReader(sql), out var errors);
@@ -432,7 +452,7 @@ partial class Engine
     {
         var d = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
         if (string.IsNullOrWhiteSpace(decl)) return d;
-        foreach (System.Text.RegularExpressions.Match m in System.Text.RegularExpressions.Regex.Matches(decl, @"(@\w+)\s+(\w+(\s*\([^)]*\))?)"))
+        foreach (Match m in Regex.Matches(decl, @"(@\w+)\s+(\w+(\s*\([^)]*\))?)"))
             d[m.Groups[1].Value] = m.Groups[2].Value.ToLowerInvariant().Replace(" ", "");
         return d;
     }

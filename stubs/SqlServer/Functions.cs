@@ -44,7 +44,7 @@ static class Values
             case 'G': return ToStr(v);
             default:
                 {
-                    var s = ToStr(v); var m = System.Text.RegularExpressions.Regex.Match(type, @"\((\d+)\)");
+                    var s = ToStr(v); var m = Regex.Match(type, @"\((\d+)\)");
                     if (m.Success && s.Length > int.Parse(m.Groups[1].Value)) s = s[..int.Parse(m.Groups[1].Value)];
                     return s;
                 }
@@ -54,6 +54,7 @@ static class Values
     public static long ToLong(object v) => v switch
     {
         null => 0, long l => l, int i => i, bool b => b ? 1 : 0, double d => (long)Math.Truncate(d), decimal m => (long)Math.Truncate(m),
+        string s when s.Trim() == "" => 0, // as SQL Server: CONVERT(int, '') = 0
         string s => long.TryParse(s.Trim(), NumberStyles.Integer, Inv, out var x) ? x : s.Trim().Equals("true", StringComparison.OrdinalIgnoreCase) ? 1 : s.Trim().Equals("false", StringComparison.OrdinalIgnoreCase) ? 0
             : throw new SqlError(245, $"Conversion failed when converting the varchar value '{s}' to data type int."),
         DateTime d => (long)(d - new DateTime(1900, 1, 1)).TotalDays,
@@ -61,7 +62,7 @@ static class Values
     };
     public static double ToDouble(object v) => v switch
     {
-        null => 0, double d => d, long l => l, string s => double.TryParse(s.Trim(), NumberStyles.Float, Inv, out var x) ? x : throw new SqlError(8114, "Error converting data type varchar to float."),
+        null => 0, double d => d, long l => l, string s when s.Trim() == "" => 0, string s => double.TryParse(s.Trim(), NumberStyles.Float, Inv, out var x) ? x : throw new SqlError(8114, "Error converting data type varchar to float."),
         DateTime d => (d - new DateTime(1900, 1, 1)).TotalDays, _ => Convert.ToDouble(v, Inv)
     };
     public static decimal ToDecimal(object v) => v switch
@@ -142,7 +143,7 @@ static class Values
         DateTime => "datetime", byte[] => "varbinary(max)", bool => "bit", _ => "nvarchar(4000)"
     };
 
-    public static string Infer(IEnumerable<object> values)
+    public static string Infer(IEnumerable<object> values, string allNull)
     {
         string t = null;
         foreach (var v in values)
@@ -152,7 +153,7 @@ static class Values
             if (t == null || t == "int" && g != "int") t = g;
             if (t == "nvarchar") break;
         }
-        return t ?? "int";
+        return t ?? allNull;
     }
 
     public static object Add(object a, object b)
@@ -255,12 +256,15 @@ static class Functions
             return Values.ToDecimal(a[0]).ToString(f, CultureInfo.InvariantCulture);
         }, true);
         c.CreateFunction("t_newid", () => Guid.NewGuid().ToString().ToUpperInvariant(), false);
+        c.CreateFunction("t_quotename", (object s) => N(s) == null ? null : "[" + Values.ToStr(s).Replace("]", "]]") + "]", true);
         c.CreateFunction("t_splitjson", (object s, object sep) => N(s) == null ? "[]" : System.Text.Json.JsonSerializer.Serialize(Values.ToStr(s).Split(Values.ToStr(sep))), true);
         c.CreateFunction("t_objid", (string db, string name) => (long)(Hash(db + "." + name) & 0x3FFFFFFF) + 1000, true);
         c.CreateFunction("t_typepart", (string type, long part) => TypePart(type, (int)part), true);
         c.CreateFunction("t_udf", (object[] a) => e.CallFunction((string)a[0], a.Skip(1).Select(N).ToArray()), false);
         c.CreateFunction("t_object_id", (object[] a) => ObjectId(e, Values.ToStr(N(a[0]))), false);
         c.CreateFunction("t_ident_current", (object t) => { var (db, nm) = Split(e, Values.ToStr(N(t))); return e.Scalar($"SELECT seq FROM {Q(db)}.sqlite_sequence WHERE name={Lit(nm)} COLLATE NOCASE", null); }, false);
+        c.CreateFunction("t_db_id", (object[] a) => e.Databases().ToList().IndexOf(a.Length > 0 ? Values.ToStr(N(a[0]))?.ToLowerInvariant() : e.Current.Db.ToLowerInvariant()) is int i and >= 0 ? (object)(long)(i + 1) : null, false);
+        c.CreateFunction("t_db_name", (object id) => e.Databases().ElementAtOrDefault((int)Values.ToLong(N(id)) - 1), false);
     }
 
     static uint Hash(string s) { uint h = 2166136261; foreach (var ch in s.ToLowerInvariant()) h = (h ^ ch) * 16777619; return h; }
@@ -269,7 +273,8 @@ static class Functions
     {
         var parts = full.Replace("[", "").Replace("]", "").Split('.');
         string db = parts.Length >= 3 && parts[0] != "" ? parts[0] : e.Current.Db;
-        return (db.ToLowerInvariant(), parts[^1]);
+        string schema = parts.Length >= 2 ? parts[^2] : "";
+        return (db.ToLowerInvariant(), schema == "" || schema.Equals("dbo", StringComparison.OrdinalIgnoreCase) ? parts[^1] : schema + "." + parts[^1]);
     }
 
     static object ObjectId(Engine e, string full)
@@ -363,7 +368,7 @@ static class Functions
                         }
                         else if (v is long l && TdsType.Of(srcType ?? "int").Kind == 'D') s = ((decimal)l).ToString("F" + TdsType.Of(srcType).Scale, CultureInfo.InvariantCulture);
                         else s = Values.ToStr(v);
-                        var m = System.Text.RegularExpressions.Regex.Match(type, @"\((\d+)\)");
+                        var m = Regex.Match(type, @"\((\d+)\)");
                         int len = m.Success ? int.Parse(m.Groups[1].Value) : type.Contains("max") ? int.MaxValue : 30;
                         if (s.Length > len) s = s[..len];
                         if ((type.StartsWith("char") || type.StartsWith("nchar")) && m.Success) s = s.PadRight(len);
@@ -393,15 +398,15 @@ static class Catalog
 {
     public static string View(Engine e, Session s, SchemaObjectName o, string db)
     {
-        string schema = o.SchemaIdentifier?.Value.ToLowerInvariant(), name = o.BaseIdentifier.Value.ToLowerInvariant();
+        string schema = o.SchemaIdentifier?.Value is { Length: > 0 } sv ? sv.ToLowerInvariant() : null, name = o.BaseIdentifier.Value.ToLowerInvariant();
         if (schema != null && schema != "dbo" && schema != "sys" && schema != "information_schema") return null;
         if (schema == null || schema == "dbo") { if (!name.StartsWith("sys")) return null; if (e.TableExists(db, name)) return null; }
         string D = Q(db), L = Lit(db);
-        string tables = $"SELECT name, 'U' AS xtype, 'USER_TABLE' AS type_desc, NULL AS created FROM {D}.sqlite_master WHERE type='table' AND name NOT LIKE 'sqlite%' AND name NOT LIKE '\\_\\_%' ESCAPE '\\'";
+        string tables = $"SELECT name, 'U' AS xtype, 'USER_TABLE' AS type_desc, NULL AS created FROM {D}.sqlite_master WHERE type='table' AND name NOT LIKE 'sqlite%' AND name NOT IN ('__modules', '__ident')";
         if (db == "tempdb") tables += $" UNION ALL SELECT substr(name, 1, instr(name, '~') - 1) || '____' || substr(name, instr(name, '~') + 1), 'U', 'USER_TABLE', NULL FROM temp.sqlite_master WHERE type='table' AND name LIKE '#%'";
         string objects = $"SELECT name COLLATE NOCASE AS name, t_objid({L}, name) AS id, t_objid({L}, name) AS object_id, xtype COLLATE NOCASE AS xtype, xtype COLLATE NOCASE AS type, type_desc, 1 AS uid, 1 AS schema_id, 0 AS parent_obj, 0 AS parent_object_id, created AS crdate, created AS create_date, created AS modify_date, 0 AS is_ms_shipped, 0 AS category, 0 AS status FROM ({tables} UNION ALL SELECT name, type, CASE type WHEN 'P' THEN 'SQL_STORED_PROCEDURE' WHEN 'V' THEN 'VIEW' WHEN 'FN' THEN 'SQL_SCALAR_FUNCTION' WHEN 'IF' THEN 'SQL_INLINE_TABLE_VALUED_FUNCTION' ELSE 'SQL_TABLE_VALUED_FUNCTION' END, created FROM {D}.__modules)";
-        string columns = $"SELECT p.name COLLATE NOCASE AS name, t_objid({L}, m.name) AS id, t_objid({L}, m.name) AS object_id, p.cid + 1 AS colid, p.cid + 1 AS column_id, 1 - p.`notnull` AS isnullable, 1 - p.`notnull` AS is_nullable, t_typepart(p.type, 0) AS type_name, ifnull(t_typepart(p.type, 1), 8) AS length, ifnull(t_typepart(p.type, 1), 8) AS max_length, ifnull(t_typepart(p.type, 2), 0) AS prec, ifnull(t_typepart(p.type, 2), 0) AS precision, ifnull(t_typepart(p.type, 3), 0) AS scale, p.pk AS is_identity, m.name COLLATE NOCASE AS table_name FROM {D}.sqlite_master m JOIN pragma_table_info(m.name, {L}) p WHERE m.type = 'table' AND m.name NOT LIKE '\\_\\_%' ESCAPE '\\'";
-        string dbs = string.Join(" UNION ALL ", e.Databases().Select((d, i) => $"SELECT {Lit(d)} COLLATE NOCASE AS name, {i + 1} AS dbid, {i + 1} AS database_id, {Lit(Path.Combine(e.DataDir, d + ".sqlite"))} AS filename, {Lit(Path.Combine(e.DataDir, d + ".sqlite"))} AS physical_name, NULL AS crdate, NULL AS create_date, 0 AS state, 'ONLINE' AS state_desc, 0 AS status"));
+        string columns = $"SELECT p.name COLLATE NOCASE AS name, t_objid({L}, m.name) AS id, t_objid({L}, m.name) AS object_id, p.cid + 1 AS colid, p.cid + 1 AS column_id, 1 - p.`notnull` AS isnullable, 1 - p.`notnull` AS is_nullable, t_typepart(p.type, 0) AS type_name, ifnull(t_typepart(p.type, 1), 8) AS length, ifnull(t_typepart(p.type, 1), 8) AS max_length, ifnull(t_typepart(p.type, 2), 0) AS prec, ifnull(t_typepart(p.type, 2), 0) AS precision, ifnull(t_typepart(p.type, 3), 0) AS scale, p.pk AS is_identity, m.name COLLATE NOCASE AS table_name FROM {D}.sqlite_master m JOIN pragma_table_info(m.name, {L}) p WHERE m.type = 'table' AND m.name NOT IN ('__modules', '__ident')";
+        string dbs = string.Join(" UNION ALL ", e.Databases().Select((d, i) => $"SELECT {Lit(d)} COLLATE NOCASE AS name, {i + 1} AS dbid, {i + 1} AS database_id, {Lit(Path.Combine(e.DataDir, d + ".sqlite"))} AS filename, {Lit(Path.Combine(e.DataDir, d + ".sqlite"))} AS physical_name, NULL AS crdate, NULL AS create_date, 0 AS state, 'ONLINE' AS state_desc, 0 AS status, 0 AS mode"));
         switch ((schema == "information_schema" ? "is." : "") + name)
         {
             case "sysobjects": case "objects": case "all_objects": return objects;
@@ -422,7 +427,7 @@ static class Catalog
             case "is.tables":
                 return $"SELECT {L} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name COLLATE NOCASE AS TABLE_NAME, CASE xtype WHEN 'V' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM ({objects}) WHERE xtype IN ('U', 'V')";
             case "is.columns":
-                return $"SELECT {L} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE NOCASE AS TABLE_NAME, p.name COLLATE NOCASE AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, p.dflt_value AS COLUMN_DEFAULT, CASE p.`notnull` WHEN 1 THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, t_typepart(p.type, 0) AS DATA_TYPE, t_typepart(p.type, 1) AS CHARACTER_MAXIMUM_LENGTH, t_typepart(p.type, 2) AS NUMERIC_PRECISION, t_typepart(p.type, 3) AS NUMERIC_SCALE FROM {D}.sqlite_master m JOIN pragma_table_info(m.name, {L}) p WHERE m.type = 'table' AND m.name NOT LIKE 'sqlite%' AND m.name NOT LIKE '\\_\\_%' ESCAPE '\\'";
+                return $"SELECT {L} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE NOCASE AS TABLE_NAME, p.name COLLATE NOCASE AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, p.dflt_value AS COLUMN_DEFAULT, CASE p.`notnull` WHEN 1 THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, t_typepart(p.type, 0) AS DATA_TYPE, t_typepart(p.type, 1) AS CHARACTER_MAXIMUM_LENGTH, t_typepart(p.type, 2) AS NUMERIC_PRECISION, t_typepart(p.type, 3) AS NUMERIC_SCALE FROM {D}.sqlite_master m JOIN pragma_table_info(m.name, {L}) p WHERE m.type = 'table' AND m.name NOT LIKE 'sqlite%' AND m.name NOT IN ('__modules', '__ident')";
             case "is.routines":
                 return $"SELECT {L} AS ROUTINE_CATALOG, 'dbo' AS ROUTINE_SCHEMA, name COLLATE NOCASE AS ROUTINE_NAME, CASE type WHEN 'P' THEN 'PROCEDURE' ELSE 'FUNCTION' END AS ROUTINE_TYPE FROM {D}.__modules WHERE type <> 'V'";
         }

@@ -21,7 +21,7 @@ public static class Program
         {
             var s = new Session(engine, "master", "init");
             try { engine.RunBatch(s, File.ReadAllText(f), null, new NullOut()); }
-            catch (SqlError e) { Console.Error.WriteLine($"{f}: Msg {e.Number}: {e.Message}"); return 1; }
+            catch (Exception e) { var se = e as SqlError; Console.Error.WriteLine($"{f}: Msg {se?.Number ?? 50000}: {e.Message}"); return 1; }
         }
         var listener = new TcpListener(IPAddress.Loopback, port);
         listener.Start();
@@ -29,7 +29,14 @@ public static class Program
         while (true)
         {
             var client = listener.AcceptTcpClient();
-            new Thread(() => { try { new TdsConnection(engine, client).Run(); } catch (Exception e) when (e is IOException || e is SocketException || e is EndOfStreamException) { } finally { client.Close(); } }) { IsBackground = true }.Start();
+            new Thread(() =>
+            {
+                try { new TdsConnection(engine, client).Run(); }
+                catch (Exception e) when (e is IOException || e is SocketException || e is EndOfStreamException) { }
+                catch (Exception e) { Console.Error.WriteLine(e); } // a fault in one connection never stops the server
+                finally { client.Close(); }
+            })
+            { IsBackground = true }.Start();
         }
     }
 }
@@ -229,14 +236,14 @@ class TdsConnection
     readonly int spid = Interlocked.Increment(ref nextSpid);
     public TdsConnection(Engine e, TcpClient c) { engine = e; stream = c.GetStream(); c.NoDelay = true; }
 
-    bool reset;
+    int reset; // 0x08: reset the connection, 0x10: reset it but keep its transaction (enlisted in a TransactionScope)
     (byte type, byte[] data) ReadMessage()
     {
         var ms = new MemoryStream(); byte type = 0; var hdr = new byte[8];
         while (true)
         {
             stream.ReadExactly(hdr);
-            if (ms.Length == 0) reset = (hdr[1] & 0x18) != 0; // a pooled connection taken again
+            if (ms.Length == 0) reset = hdr[1] & 0x18; // a pooled connection taken again
             type = hdr[0]; int len = (hdr[2] << 8) | hdr[3];
             var body = new byte[len - 8]; stream.ReadExactly(body); ms.Write(body);
             if ((hdr[1] & 1) != 0) return (type, ms.ToArray());
@@ -267,9 +274,9 @@ class TdsConnection
         {
             var (type, data) = ReadMessage();
             var tw = new TokenWriter();
-            if (reset && session != null)
+            if (reset != 0 && session != null)
             {
-                var db = session.Db; engine.Reset(session, type != 0x0E);
+                var db = session.Db; engine.Reset(session, type != 0x0E && reset == 0x08);
                 if (!db.Equals(session.Db, StringComparison.OrdinalIgnoreCase)) tw.EnvDatabase(session.Db, db);
                 tw.Env(18, Array.Empty<byte>(), Array.Empty<byte>());
             }

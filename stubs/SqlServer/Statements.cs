@@ -56,7 +56,8 @@ partial class Engine
                     break;
                 }
             case AlterTableAddTableElementStatement at: AlterAdd(sc, at); break;
-            case AlterTableAlterColumnStatement: break; // SQLite keeps any value in any column; the declared size does not bind
+            case AlterTableAlterColumnStatement ac when ac.DataType != null: AlterColumn(sc, ac); break;
+            case AlterTableAlterColumnStatement: break;
             case AlterTableDropTableElementStatement ad:
                 {
                     var (db, t, _) = new Translator(sc).Table(ad.SchemaObjectName);
@@ -165,7 +166,7 @@ partial class Engine
             case AlterDatabaseStatement: break;
             case BackupDatabaseStatement bd:
                 {
-                    var db = Attach(bd.DatabaseName.Value); var file = Values.ToStr(sc.Eval(bd.Devices[0].PhysicalDevice));
+                    var db = Attach(bd.DatabaseName.Value); var file = DiskPath(sc.Eval(bd.Devices[0].PhysicalDevice));
                     if (File.Exists(file)) File.Delete(file);
                     Exec($"VACUUM {Q(db)} INTO {Lit(file)}");
                     sc.Out.Message(3014, 0, $"BACKUP DATABASE successfully processed.");
@@ -173,7 +174,17 @@ partial class Engine
                 }
             case RestoreStatement rs2:
                 {
-                    var db = rs2.DatabaseName.Value; var file = Values.ToStr(sc.Eval(rs2.Devices[0].PhysicalDevice));
+                    var dev = sc.Eval(rs2.Devices[0].PhysicalDevice); var file = DiskPath(dev);
+                    if (!File.Exists(file)) throw new SqlError(3201, $"Cannot open backup device '{dev}'. Operating system error 2(The system cannot find the file specified.).");
+                    if (rs2.Kind != RestoreStatementKind.Database)
+                    {
+                        // FILELISTONLY / HEADERONLY: the files that the backup holds
+                        string logical = Path.GetFileNameWithoutExtension(file);
+                        var list = new ResultSet { Names = { "LogicalName", "PhysicalName", "Type" }, Types = { "nvarchar(128)", "nvarchar(260)", "char(1)" } };
+                        list.Rows.Add(new object[] { logical, file, "D" }); list.Rows.Add(new object[] { logical + "_log", file, "L" });
+                        sc.Out.Result(list); break;
+                    }
+                    var db = rs2.DatabaseName.Value;
                     if (DatabaseExists(db)) DropDatabase(db);
                     File.Copy(file, FileOf(db)); Attach(db); SchemaChanged();
                     sc.Out.Message(3014, 0, $"RESTORE DATABASE successfully processed.");
@@ -320,7 +331,7 @@ partial class Engine
             case ExecuteInsertSource es:
                 {
                     var co = new CollectOut(sc.Out);
-                    Execute(new Scope(sc.Session, co) { }, es.Execute, sc);
+                    Execute(new Scope(sc.Session, co), es.Execute, sc);
                     long n = 0;
                     foreach (var rs in co.Sets)
                         foreach (var row in rs.Rows)
@@ -355,6 +366,7 @@ partial class Engine
             if (hit == null)
             {
                 // the target is not in the FROM list: SQLite's UPDATE .. FROM joins it the same way
+                alias = up.Target is NamedTableReference { Alias: null } ? t.Unique(db, table, alias) : alias;
                 scope.Insert(0, new ScopeTable(alias, db, table));
                 string where0 = up.WhereClause != null ? " WHERE " + t.Bool(up.WhereClause.SearchCondition) : "";
                 sql = $"UPDATE {Q(db)}.{Q(table)} AS {Q(alias)} SET {Sets()} FROM {from}{where0}";
@@ -516,6 +528,47 @@ partial class Engine
 
     /// <summary>Stores values as SQL Server would keep them in the column's type: dates in one sortable text form whatever literal
     /// form was given ('01-Apr-2024', '04/01/2024', ...), decimals rounded to their scale, integers and bits as integers.</summary>
+    /// <summary>ALTER TABLE .. ALTER COLUMN: SQLite has none, so the table is made again with the column's new type and its rows copied over (which converts them).</summary>
+    void AlterColumn(Scope sc, AlterTableAlterColumnStatement ac)
+    {
+        var (db, t, _) = new Translator(sc).Table(ac.SchemaObjectName);
+        string col = ac.ColumnIdentifier.Value, type = TypeName(ac.DataType).Replace("(max)", " max");
+        if (!Columns(db, t).ContainsKey(col)) throw new SqlError(4924, $"ALTER TABLE ALTER COLUMN failed because column '{col}' does not exist in table '{ac.SchemaObjectName.BaseIdentifier.Value}'.");
+        var ident = IdentityColumn(db, t);
+        if (col.Equals(ident, StringComparison.OrdinalIgnoreCase))
+        {
+            if (db == "temp") TempIdent[(t, col)] = type; else Exec($"UPDATE {Q(db)}.__ident SET type = {Lit(type)} WHERE tbl = {Lit(t)}");
+            SchemaChanged(); return;
+        }
+        var objs = Query($"SELECT type, sql FROM {Q(db)}.sqlite_master WHERE tbl_name = {Lit(t)} COLLATE NOCASE AND type IN ('table', 'index') AND sql IS NOT NULL", null).Rows;
+        string create = (string)objs.First(r => (string)r[0] == "table")[1];
+        // the column's definition as ColumnSql wrote it: `name` type [NOT NULL] [PRIMARY KEY|UNIQUE] [DEFAULT (..)] [COLLATE TSQL]
+        int at = Regex.Match(create, "[(,] *(`" + Regex.Escape(col) + "`) ", RegexOptions.IgnoreCase).Groups[1].Index, end = at, depth = 0;
+        for (; end < create.Length; end++)
+        {
+            char ch = create[end];
+            if (ch == '\'') end = create.IndexOf('\'', end + 1);
+            else if (ch == '(') depth++;
+            else if (ch == ')' && depth-- == 0 || ch == ',' && depth == 0) break;
+        }
+        string def = create[at..end], name = def[..(def.IndexOf('`', 1) + 1)];
+        string rest = Regex.Replace(def[name.Length..], "^ [a-z0-9_]+(\\([^)]*\\)| max)?", "", RegexOptions.IgnoreCase).Replace(" NOT NULL", "").Replace(" COLLATE TSQL", "");
+        def = name + " " + type + (ac.AlterTableAlterColumnOption == AlterTableAlterColumnOption.NotNull ? " NOT NULL" : "") + rest + (Values.IsStringType(type) ? " COLLATE TSQL" : "");
+        var seq = ident == null ? null : Scalar($"SELECT seq FROM {Q(db)}.sqlite_sequence WHERE name = {Lit(t)}", null);
+        Exec("SAVEPOINT `alter`");
+        try
+        {
+            Exec($"ALTER TABLE {Q(db)}.{Q(t)} RENAME TO `__alter`");
+            Exec($"CREATE TABLE {Q(db)}.{create["CREATE TABLE ".Length..at]}{def}{create[end..]}");
+            Exec($"INSERT INTO {Q(db)}.{Q(t)} SELECT * FROM {Q(db)}.`__alter`; DROP TABLE {Q(db)}.`__alter`");
+            foreach (var r in objs.Where(r => (string)r[0] == "index")) Exec(((string)r[1]).Replace("INDEX `", $"INDEX {Q(db)}.`"));
+            if (seq != null) Exec($"DELETE FROM {Q(db)}.sqlite_sequence WHERE name = {Lit(t)}; INSERT INTO {Q(db)}.sqlite_sequence VALUES ({Lit(t)}, max({seq}, (SELECT ifnull(max(rowid), 0) FROM {Q(db)}.{Q(t)})))");
+            Exec("RELEASE `alter`");
+        }
+        catch { Exec("ROLLBACK TO `alter`"); Exec("RELEASE `alter`"); throw; }
+        NormTriggers(db, t);
+    }
+
     void NormTriggers(string db, string table)
     {
         SchemaChanged();
@@ -574,11 +627,13 @@ partial class Engine
         NonQuery($"INSERT OR REPLACE INTO {Q(db)}.__modules VALUES ($n, $t, $d, $c)", new[] { new SqliteParameter("$n", name.BaseIdentifier.Value), new SqliteParameter("$t", type), new SqliteParameter("$d", text), new SqliteParameter("$c", Values.Canon(DateTime.Now)) });
     }
 
-    void Execute(Scope sc, ExecuteSpecification spec, Scope caller)
+    /// <summary>EXEC: results go to sc; variables are those of vars (the caller's, for INSERT .. EXEC) or of sc.</summary>
+    void Execute(Scope sc, ExecuteSpecification spec, Scope vars)
     {
+        vars ??= sc;
         if (spec.ExecutableEntity is ExecutableStringList sl)
         {
-            var sql = string.Concat(sl.Strings.Select(x => Values.ToStr(sc.Eval(x))));
+            var sql = string.Concat(sl.Strings.Select(x => Values.ToStr(vars.Eval(x))));
             var inner = new Scope(sc.Session, sc.Out);
             Run(inner, Parse(sql));
             return;
@@ -586,14 +641,14 @@ partial class Engine
         var pe = (ExecutableProcedureReference)spec.ExecutableEntity;
         string name = pe.ProcedureReference.ProcedureReference?.Name is SchemaObjectName on
             ? (on.DatabaseIdentifier != null ? on.DatabaseIdentifier.Value + ".." : "") + on.BaseIdentifier.Value
-            : Values.ToStr(sc.Get(pe.ProcedureReference.ProcedureVariable.Name));
-        var args = pe.Parameters.Select(p => (p.Variable?.Name, p.ParameterValue is ColumnReferenceExpression cr && cr.MultiPartIdentifier.Identifiers.Count == 1 ? cr.MultiPartIdentifier.Identifiers[0].Value : sc.Eval(p.ParameterValue), p.IsOutput)).ToList();
+            : Values.ToStr(vars.Get(pe.ProcedureReference.ProcedureVariable.Name));
+        var args = pe.Parameters.Select(p => (p.Variable?.Name, p.ParameterValue is ColumnReferenceExpression cr && cr.MultiPartIdentifier.Identifiers.Count == 1 ? cr.MultiPartIdentifier.Identifiers[0].Value : vars.Eval(p.ParameterValue), p.IsOutput)).ToList();
         var outs = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
         int rc = CallProcedure(sc, name, args, outs);
         for (int i = 0; i < pe.Parameters.Count; i++)
             if (pe.Parameters[i].IsOutput && pe.Parameters[i].ParameterValue is VariableReference vr)
-                sc.Set(vr.Name, outs.TryGetValue(pe.Parameters[i].Variable?.Name ?? "#" + i, out var v) ? v : null);
-        if (spec.Variable != null) sc.Set(spec.Variable.Name, rc);
+                vars.Set(vr.Name, outs.TryGetValue(pe.Parameters[i].Variable?.Name ?? "#" + i, out var v) ? v : null);
+        if (spec.Variable != null) vars.Set(spec.Variable.Name, rc);
     }
 
     public int CallProcedure(Scope caller, string name, List<(string name, object value, bool output)> args, Dictionary<string, object> outs)

@@ -40,13 +40,17 @@ class Translator
     string TableSql(SchemaObjectName o, string alias, List<ScopeTable> scope)
     {
         var (db, t, a) = Table(o);
-        alias ??= a;
+        alias ??= Unique(db, t, a, scope);
         var cat = Catalog.View(E, S, o, db);
         if (cat != null) { scope?.Add(new ScopeTable(alias, null, null)); return "(" + cat + ") AS " + Q(alias); }
-        if (!E.TableExists(db, t) && E.ViewSql(db, t) is string view) { scope?.Add(new ScopeTable(alias, null, null)); return "(" + view + ") AS " + Q(alias); }
+        if (!E.TableExists(db, t) && E.ViewSql(db, t) is (string view, var cols)) { scope?.Add(new ScopeTable(alias, null, null, cols)); return "(" + view + ") AS " + Q(alias); }
         scope?.Add(new ScopeTable(alias, db, t));
         return Q(db) + "." + Q(t) + " AS " + Q(alias);
     }
+
+    /// <summary>A table's default alias, made distinct when a table of that name from another database is already in scope (Inventory.dbo.X beside tempdb.dbo.X).</summary>
+    public string Unique(string db, string t, string alias, List<ScopeTable> scope = null) =>
+        scopes.Append(scope ?? new()).SelectMany(x => x).Any(x => x.Alias.Equals(alias, StringComparison.OrdinalIgnoreCase) && !(x.Db == db && x.Table == t)) ? db + "." + alias : alias;
 
     // ---------- queries ----------
     public List<string> Names; // column names of the outermost select (null for *)
@@ -141,10 +145,11 @@ class Translator
                     {
                         var q = star.Qualifier?.Identifiers.Last().Value;
                         var tabs = scope.Where(x => q == null || x.Alias.Equals(q, StringComparison.OrdinalIgnoreCase)).ToList();
-                        if (names == null || tabs.Count == 0 || tabs.Any(x => x.Table == null || E.Columns(x.Db, x.Table).Count == 0)) { items.Add(q != null ? Q(q) + ".*" : "*"); names = null; break; }
+                        Dictionary<string, string> Cols(ScopeTable x) => x.Table != null ? E.Columns(x.Db, x.Table) : x.Cols?.ContainsKey("") == false ? x.Cols : null;
+                        if (names == null || tabs.Count == 0 || tabs.Any(x => !(Cols(x)?.Count > 0))) { items.Add(q != null ? Q(q) + ".*" : "*"); names = null; break; }
                         foreach (var x in tabs)
-                            foreach (var (col, type) in E.Columns(x.Db, x.Table))
-                            { items.Add(Q(x.Alias) + "." + Q(col) + " AS " + Q(col)); names.Add(col); types.Add(type == "INTEGER" ? "int" : type); }
+                            foreach (var (col, type) in Cols(x))
+                            { items.Add(Q(x.Alias) + "." + Q(col) + " AS " + Q(col)); names.Add(col); types.Add(type); }
                         break;
                     }
                 case SelectSetVariable sv:
@@ -205,7 +210,7 @@ class Translator
                     scope.Add(new ScopeTable(qd.Alias.Value, null, null, shape));
                     string sql = Query(qd.QueryExpression);
                     if (qd.Columns.Count > 0)
-                        return "(SELECT * FROM (" + sql + ")) AS " + Q(qd.Alias.Value); // column renames are rare
+                        return "(WITH `__d`(" + string.Join(", ", qd.Columns.Select(c => Q(c.Value))) + ") AS (" + sql + ") SELECT * FROM `__d`) AS " + Q(qd.Alias.Value);
                     return "(" + sql + ") AS " + Q(qd.Alias.Value);
                 }
             case InlineDerivedTable id:
@@ -258,14 +263,13 @@ class Translator
                 }
             case BooleanTernaryExpression t:
                 {
-                    bool dt = IsDate(t.FirstExpression);
-                    string a = Expr(t.FirstExpression), lo = DateWrap(t.SecondExpression, dt), hi = DateWrap(t.ThirdExpression, dt);
+                    string ta = TypeOf(t.FirstExpression), a = Expr(t.FirstExpression), lo = As(t.SecondExpression, ta), hi = As(t.ThirdExpression, ta);
                     return a + (t.TernaryExpressionType == BooleanTernaryExpressionType.NotBetween ? " NOT" : "") + " BETWEEN " + lo + " AND " + hi;
                 }
             case InPredicate ip:
                 {
-                    bool dt = IsDate(ip.Expression);
-                    string list = ip.Subquery != null ? Query(ip.Subquery.QueryExpression) : string.Join(", ", ip.Values.Select(v => DateWrap(v, dt)));
+                    string ta = TypeOf(ip.Expression);
+                    string list = ip.Subquery != null ? Query(ip.Subquery.QueryExpression) : string.Join(", ", ip.Values.Select(v => As(v, ta)));
                     return Expr(ip.Expression) + (ip.NotDefined ? " NOT IN (" : " IN (") + list + ")";
                 }
             case LikePredicate lp:
@@ -273,22 +277,23 @@ class Translator
             case ExistsPredicate ep: return "EXISTS (" + Query(ep.Subquery.QueryExpression) + ")";
             case SubqueryComparisonPredicate sq:
                 {
+                    // x op ANY (q): some row of q holds; x op ALL (q): no row of q fails
                     string op = sq.ComparisonType switch { BooleanComparisonType.Equals => "=", BooleanComparisonType.GreaterThan => ">", BooleanComparisonType.LessThan => "<", BooleanComparisonType.GreaterThanOrEqualTo => ">=", BooleanComparisonType.LessThanOrEqualTo => "<=", _ => "<>" };
-                    string agg = (sq.SubqueryComparisonPredicateType == SubqueryComparisonPredicateType.All) == (op == ">" || op == ">=") ? "MAX" : "MIN";
-                    if (op == "=" ) return Expr(sq.Expression) + " IN (" + Query(sq.Subquery.QueryExpression) + ")";
-                    return Expr(sq.Expression) + " " + op + " (SELECT " + agg + "(x) FROM (" + Query(sq.Subquery.QueryExpression) + ") AS sq(x))";
+                    bool all = sq.SubqueryComparisonPredicateType == SubqueryComparisonPredicateType.All;
+                    return (all ? "NOT " : "") + "EXISTS (WITH `__q`(`__v`) AS (" + Query(sq.Subquery.QueryExpression) + ") SELECT 1 FROM `__q` WHERE " + (all ? "NOT " : "") + "(" + Expr(sq.Expression) + " " + op + " `__v`))";
                 }
             default: throw Unsupported(b);
         }
     }
 
-    (string, string) Pair(ScalarExpression a, ScalarExpression b)
+    (string, string) Pair(ScalarExpression a, ScalarExpression b) => (As(a, TypeOf(b)), As(b, TypeOf(a)));
+    /// <summary>e, converted where SQL Server's type precedence converts it to the other side's type (a string to a date or a number).</summary>
+    string As(ScalarExpression e, string other)
     {
-        bool da = IsDate(a), db = IsDate(b);
-        return (DateWrap(a, db && !da), DateWrap(b, da && !db));
+        string t = TypeOf(e);
+        if (Values.IsDateType(other) && !Values.IsDateType(t)) return "t_dt(" + Expr(e) + ")";
+        return Values.IsNumericType(other) && Values.IsStringType(t) ? "CAST(" + Expr(e) + " AS NUMERIC)" : Expr(e);
     }
-    string DateWrap(ScalarExpression e, bool wrap) => wrap ? "t_dt(" + Expr(e) + ")" : Expr(e);
-    bool IsDate(ScalarExpression e) { var t = TypeOf(e); return t != null && (t.StartsWith("date") || t.StartsWith("smalldate")); }
 
     // ---------- scalar ----------
     public string Expr(ScalarExpression e)
@@ -346,6 +351,12 @@ class Translator
             }
         if (ids.Count == 1) return Q(ids[0].Value);
         string tab = ids[ids.Count - 2].Value;
+        if (ids.Count == 3 || ids.Count == 4 && E.DatabaseExists(ids[0].Value))
+        {
+            // db.schema.table.column: the table in scope with that name in that database
+            var (db, t, _) = Table(new SchemaObjectName { Identifiers = { ids.Count > 3 ? ids[^4] : new Identifier { Value = S.Db }, ids[^3], ids[^2] } });
+            tab = scopes.SelectMany(x => x).FirstOrDefault(x => x.Db == db && t.Equals(x.Table, StringComparison.OrdinalIgnoreCase))?.Alias ?? tab;
+        }
         if (tab.StartsWith("@")) tab = S.TempAliasOf(tab);
         return Q(tab) + "." + Q(ids[^1].Value);
     }
@@ -404,7 +415,7 @@ class Translator
         string distinct = f.UniqueRowFilter == UniqueRowFilter.Distinct ? "DISTINCT " : "";
         switch (name)
         {
-            case "isnull": return "ifnull(" + A(0) + ", " + A(1) + ")";
+            case "isnull": return "ifnull(" + A(0) + ", " + As(a[1], TypeOf(a[0])) + ")";
             case "getdate": case "sysdatetime": case "current_timestamp": return "t_getdate()";
             case "getutcdate": case "sysutcdatetime": return "t_getutcdate()";
             case "datediff": case "datediff_big": return "t_datediff(" + Part(a[0]) + ", " + A(1) + ", " + A(2) + ")";
@@ -421,14 +432,15 @@ class Translator
             case "charindex": return "t_charindex(" + All() + ")";
             case "upper": case "lower": case "abs": case "coalesce": case "nullif": case "reverse": case "sign": case "sqrt": case "exp": case "pi":
                 return name + "(" + All() + ")";
-            case "replace": case "replicate": case "space": case "str": case "round": case "ceiling": case "floor": case "power": case "isnumeric": case "isdate": case "format": case "newid": case "object_id": case "ident_current":
+            case "replace": case "replicate": case "space": case "str": case "round": case "ceiling": case "floor": case "power": case "isnumeric": case "isdate": case "format": case "newid": case "object_id": case "db_id": case "ident_current": case "quotename":
                 return "t_" + name + "(" + All() + ")";
             case "serverproperty": case "databasepropertyex": return "t_property(" + A(a.Count - 1) + ")";
             case "concat": return "(" + string.Join(" || ", a.Select(x => "ifnull(" + Expr(x) + ", '')")) + ")";
             case "host_name": return Lit(S.Host);
-            case "db_name": return Lit(S.Db);
+            case "db_name": return a.Count == 0 ? Lit(S.Db) : "t_db_name(" + A(0) + ")";
             case "is_member": case "is_srvrolemember": return "1";
             case "object_schema_name": case "schema_name": return "'dbo'";
+            case "schema_id": return a.Count == 0 ? "1" : "CASE lower(" + A(0) + ") WHEN 'dbo' THEN 1 WHEN 'sys' THEN 4 END"; // other schemas: CREATE SCHEMA is taken as done
             case "object_name": return "(SELECT name FROM (" + Catalog.View(E, S, new SchemaObjectName { Identifiers = { new Identifier { Value = "sysobjects" } } }, E.Attach(S.Db)) + ") WHERE id = " + A(0) + ")";
             case "suser_sname": case "suser_name": case "user_name": case "current_user": case "system_user": return "'sa'";
             case "app_name": return Lit(S.AppName ?? "");
@@ -471,11 +483,11 @@ class Translator
                     try { if (qs.FromClause != null) new Translator(Sc).From(qs.FromClause, scope); return TypeOf(se.Expression); }
                     catch { return null; } finally { scopes.Remove(scope); }
                 }
-            case SearchedCaseExpression sc: return sc.WhenClauses.Select(w => TypeOf(w.ThenExpression)).FirstOrDefault(t => t != null) ?? TypeOf(sc.ElseExpression);
-            case SimpleCaseExpression sc: return sc.WhenClauses.Select(w => TypeOf(w.ThenExpression)).FirstOrDefault(t => t != null) ?? TypeOf(sc.ElseExpression);
-            case CoalesceExpression co: return co.Expressions.Select(TypeOf).FirstOrDefault(t => t != null);
+            case SearchedCaseExpression sc: return Highest(sc.WhenClauses.Select(w => w.ThenExpression).Append(sc.ElseExpression));
+            case SimpleCaseExpression sc: return Highest(sc.WhenClauses.Select(w => w.ThenExpression).Append(sc.ElseExpression));
+            case CoalesceExpression co: return Highest(co.Expressions);
             case NullIfExpression ni: return TypeOf(ni.FirstExpression);
-            case IIfCall ii: return TypeOf(ii.ThenExpression) ?? TypeOf(ii.ElseExpression);
+            case IIfCall ii: return Highest(new[] { ii.ThenExpression, ii.ElseExpression });
             case LeftFunctionCall or RightFunctionCall: return "varchar";
             case BinaryExpression b:
                 {
@@ -490,14 +502,14 @@ class Translator
                     string name = f.FunctionName.Value.ToLowerInvariant(); var a = f.Parameters;
                     switch (name)
                     {
-                        case "count": case "len": case "charindex": case "datediff": case "datepart": case "year": case "month": case "day": case "row_number": case "rank": case "dense_rank": case "object_id": case "isnumeric": case "isdate": case "sign" when a.Count > 0 && Values.IsIntType(TypeOf(a[0])): return "int";
+                        case "count": case "len": case "charindex": case "datediff": case "datepart": case "year": case "month": case "day": case "row_number": case "rank": case "dense_rank": case "object_id": case "db_id": case "schema_id": case "isnumeric": case "isdate": case "sign" when a.Count > 0 && Values.IsIntType(TypeOf(a[0])): return "int";
                         case "count_big": return "bigint";
                         case "getdate": case "sysdatetime": case "getutcdate": return "datetime";
                         case "dateadd": return Values.IsDateType(TypeOf(a[2])) ? TypeOf(a[2]) : "datetime";
                         case "isnull": case "max": case "min": case "abs": case "round": case "ceiling": case "floor": return a.Count > 0 ? TypeOf(a[0]) : null;
                         case "sum": { var t = a.Count > 0 ? TypeOf(a[0]) : null; return t == null ? null : Values.IsIntType(t) ? (t == "bigint" ? "bigint" : "int") : t.StartsWith("decimal") || t.StartsWith("numeric") ? "decimal(38," + TdsType.Of(t).Scale + ")" : t; }
                         case "avg": { var t = a.Count > 0 ? TypeOf(a[0]) : null; return t == null ? null : t.StartsWith("decimal") || t.StartsWith("numeric") ? "decimal(38,6)" : t; }
-                        case "str": case "ltrim": case "rtrim": case "trim": case "substring": case "upper": case "lower": case "replace": case "replicate": case "space": case "datename": case "host_name": case "db_name": case "format": case "concat": case "reverse": return "varchar";
+                        case "str": case "ltrim": case "rtrim": case "trim": case "substring": case "upper": case "lower": case "replace": case "replicate": case "space": case "datename": case "host_name": case "db_name": case "format": case "concat": case "reverse": case "quotename": return "varchar";
                         case "newid": return "uniqueidentifier";
                         case "scope_identity": case "ident_current": return "numeric(38,0)";
                         case "power": case "sqrt": case "exp": return "float";
@@ -508,6 +520,13 @@ class Translator
         return null;
     }
 
+    /// <summary>The type of CASE, COALESCE and IIF: the highest of the branches' types when they are all numbers, else the first known.</summary>
+    string Highest(IEnumerable<ScalarExpression> es)
+    {
+        var ts = es.Where(x => x != null && x is not NullLiteral).Select(TypeOf).ToList();
+        return ts.Count > 0 && ts.All(Values.IsNumericType) ? ts.Aggregate(Values.Wider) : ts.FirstOrDefault(t => t != null);
+    }
+
     string ColumnTypeOfRef(ColumnReferenceExpression c)
     {
         if (c.ColumnType != ColumnType.Regular) return null;
@@ -515,7 +534,7 @@ class Translator
         for (int i = scopes.Count - 1; i >= 0; i--)
             foreach (var t in scopes[i])
             {
-                if (ids.Count > 1 && !t.Alias.Equals(ids[^2].Value, StringComparison.OrdinalIgnoreCase)) continue;
+                if (ids.Count > 1 && !t.Alias.Equals(ids[^2].Value, StringComparison.OrdinalIgnoreCase) && !(ids.Count > 2 && ids[^2].Value.Equals(t.Table, StringComparison.OrdinalIgnoreCase))) continue;
                 if (t.Table == null) { if (t.Cols != null && t.Cols.TryGetValue(col, out var dtype)) return dtype; if (ids.Count > 1) return null; continue; }
                 var type = E.ColumnTypeOf(t.Db, t.Table, col);
                 if (type != null) return type;
@@ -540,7 +559,7 @@ class Translator
     /// <summary>UPDATE .. FROM: the target's row in the FROM list, to which unqualified columns of the target are tied.</summary>
     public string Qualify;
     /// <summary>Column names and types of a derived table's select list.</summary>
-    (List<string>, List<string>) Shape(QueryExpression q)
+    public (List<string>, List<string>) Shape(QueryExpression q)
     {
         while (q is BinaryQueryExpression b) q = b.FirstQueryExpression;
         if (q is QueryParenthesisExpression p) return Shape(p.QueryExpression);

@@ -1,3 +1,4 @@
+using ERP.DAL.Repositories;
 using ERP.DAL;
 using ERP.Entities;
 using Xunit;
@@ -58,6 +59,19 @@ namespace ERPDAL.Tests
                 Assert.Equal("Comercial Andina\r\nComercial Andina S.A.S.\r\n900123456 7", EmpresaRepositoryEF.NombreEmpresa(uow.DC));
                 Assert.Equal("800197268", uow.EmpresaRepo.NitDeLaDian());
             }
+        }
+        [Fact]
+        public void MissingPeriods_AreCreatedClosedForTheWholeYearOnce()
+        {
+            // pooled as in production: the TransactionScope keeps one connection (with Pooling=false each open would need DTC)
+            using var uow = new UnitOfWorkEF(DCUtil.CreateOC2(_host.ConnectionString.Replace("Pooling=false", "Pooling=true")));
+            uow.DC.CurrentTransactionEnterpriseID = 81;
+            Assert.True(PeriodoRepositoryEF.VerificarExistePeriodo(new DateTime(2051, 5, 10), uow.DC));
+            Assert.True(PeriodoRepositoryEF.VerificarExistePeriodo(2051, 8, uow.DC)); // the year is there now
+            var año = uow.PeriodosRepo.GetQuery().Where(p => p.ano == 2051 && p.empresaID == 81).ToList();
+            Assert.Equal(13, año.Count);                                               // twelve months and the year-end closing
+            Assert.True(año.All(p => p.cerrado) && año.Count(p => p.escierre) == 1);
+            Assert.Throws<ApplicationException>(() => PeriodoRepositoryEF.VerificarExistePeriodo(1979, 1, uow.DC));
         }
     }
 }

@@ -75,5 +75,22 @@ namespace ERPDAL.Tests
             using var filas = new SqlCommand("SELECT COUNT(*) FROM dbo.ctcambio", cn);
             Assert.Equal(1, (int)filas.ExecuteScalar());
         }
+        [Fact]
+        public void KitComponents_ShowTheirStockAndTheQuantityToAdjust()
+        {
+            using var uow = _host.NewUnitOfWork();
+            uow.ArticuloRepo.Add(new[] { new articulo { codigo = "KIT-1", nombre = "Ancheta" }, new articulo { codigo = "KIT-V", nombre = "Vino" }, new articulo { codigo = "KIT-Q", nombre = "Queso" } });
+            uow.artkitRepo.Add(new[] { new artkit { kitID = "KIT-1", articuloID = "KIT-V", cantidad = 1 }, new artkit { kitID = "KIT-1", articuloID = "KIT-Q", cantidad = 2 } });
+            uow.ItInventRepo.Add(new[]
+            {
+                new itinvent { articuloID = "KIT-V", bodegaID = "KB", empresaID = 1, fecha = new DateTime(2049, 1, 2), movimiento = true, cantidad = 5 },
+                new itinvent { articuloID = "KIT-Q", bodegaID = "KB", empresaID = 1, fecha = new DateTime(2049, 1, 3), movimiento = false, cantidad = 2 }
+            });
+            uow.Save();
+
+            var saldos = uow.ArticuloRepo.GetSaldosArtKitProd(new DateTime(2049, 1, 31), "KIT-1", "KB").OrderBy(s => s.nomarticulo).ToList();
+            Assert.Equal(new[] { ("Queso", -2m, 2), ("Vino", 5m, 5) }, saldos.Select(s => (s.nomarticulo, s.saldocant, s.cant)));
+            Assert.All(saldos, s => Assert.Equal("Ancheta", s.nomkit));
+        }
     }
 }

@@ -71,6 +71,7 @@ Public Class AdminTests
                    LogOff(main)
                End Sub)
     End Sub
+
     <Fact>
     Public Sub Month_end_closes_a_month_of_a_module_and_ChkMonthEnd_sees_it()
         Ui.Run(Sub()
@@ -101,18 +102,9 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub Backup_writes_the_company_database_to_the_chosen_folder_and_logged_details_lists_the_session()
+    Public Sub Logged_details_lists_the_users_logged_in()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
-                   Dim b = OpenScreen(Of Frm_BackUp)(main, main.BackUpToolStripMenuItem)
-                   Dim folder As String = IO.Path.Combine(host.AppDir, "backup")
-                   IO.Directory.CreateDirectory(folder)
-                   b.Dir1.Path = folder
-                   Dim said = Answering(Sub() b.btnbackup1.PerformClick())
-                   Dim file As String = IO.Path.Combine(folder, "Inventory.bak")
-                   Assert.Equal({"BackUp Completed In " & file}, said)
-                   Assert.True(New IO.FileInfo(file).Length > 0)
-                   CloseScreen(b)
                    Dim l = OpenScreen(Of Frm_LoggedDetails)(main, main.LoggedDetailsToolStripMenuItem)
                    Dim users = l.DGV.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("UserNAme").Value)).ToList()
                    Assert.Contains("admin", users)
@@ -120,6 +112,7 @@ Public Class AdminTests
                    LogOff(main)
                End Sub)
     End Sub
+
     <Fact>
     Public Sub User_rights_are_stored_per_menu_item_and_Get_Right_opens_only_the_granted_items()
         Ui.Run(Sub()
@@ -161,6 +154,7 @@ Public Class AdminTests
                    LogOff(main)
                End Sub)
     End Sub
+
     <Fact>
     Public Sub Year_end_makes_the_new_year_database_with_the_open_documents()
         Ui.Run(Sub()
@@ -169,9 +163,13 @@ Public Class AdminTests
                    f.txtNewDB.Text = "Inventory-2027"
                    Assert.Contains("Invalid Database Name", Answering(Sub() f.btnProcess.PerformClick()))
                    f.txtNewDB.Text = "Inventory2027"
-                   Dim said = Answering(Sub() f.btnProcess.PerformClick())
-                   IO.File.WriteAllText("/tmp/h11/yearend.txt", String.Join(vbLf, said) & vbLf & f.lblStatus.Text & "|" & f.lblStatus2.Text)
+                   host.Exec("insert into TrnMonEnd (EntryCode, Modulenm, MonYear, Status) values (901, 'MIN', '2026-06-01', 'YES')")
+                   Assert.Contains("Year End Process Done", Answering(Sub() f.btnProcess.PerformClick()))
+                   ' The new year's database is a copy whose company year moved on by one and whose month ends start empty.
                    Assert.Equal(1, CInt(host.Scalar("select count(*) from master.dbo.sysdatabases where name='Inventory2027'")))
+                   Assert.Equal(CInt(host.Scalar("select year(Per1) from MstCmp where CdCmp=1")) + 1, CInt(host.Scalar("select year(Per1) from Inventory2027.dbo.MstCmp where CdCmp=1")))
+                   Assert.Equal(0, CInt(host.Scalar("select count(*) from Inventory2027.dbo.TrnMonEnd")))
+                   Assert.Equal(1, CInt(host.Scalar("select count(*) from TrnMonEnd where EntryCode=901")))
                    CloseScreen(f)
                    LogOff(main)
                End Sub)

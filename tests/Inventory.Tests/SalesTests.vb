@@ -66,29 +66,147 @@ Public Class SalesTests
         Assert.Equal(37.0, CDbl(host.Scalar("select sum(CrAmt) from TrnLedger where EntNo=@p0 and CdAcc=9501", ent)))
         Assert.Equal(37.0, CDbl(host.Scalar("select SaleBal from MstLedger where CdLed=9501")))
     End Sub
+    ''' <summary>The cash book (the same one PaymentTests uses) and a party.</summary>
+    Sub CashBook()
+        host.Exec("IF NOT EXISTS (select 1 from MstGrp where GrpNmE='CASH BOOK') INSERT INTO MstGrp (CdGrp, GrpNmE, AccTyp) VALUES (9201, 'CASH BOOK', 'AS')")
+        host.Exec("IF NOT EXISTS (select 1 from MstLedger where LedNmE='CASH IN HAND') INSERT INTO MstLedger (LedNmE, CdLed, CdGrp, Approve, TableName, Deactive) SELECT 'CASH IN HAND', 9211, CdGrp, '1', 'Ledger', 'N' FROM MstGrp WHERE GrpNmE='CASH BOOK'")
+        host.Exec("IF NOT EXISTS (select 1 from MstLedger where CdLed=9712) INSERT INTO MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) VALUES ('PAY PARTY', 9712, 0, '1', 'SC', 'Ledger', 'N')")
+    End Sub
+
     <Fact>
     Public Sub Payment_posts_the_voucher_to_the_ledger_of_the_party_and_the_cash_book()
-        host.Exec("if not exists (select * from MstGrp where CdGrp=9701) insert into MstGrp (GrpNmE, CdGrp, AccTyp) values ('CASH BOOK', 9701, 'A')")
-        host.Exec("if not exists (select * from MstLedger where CdLed=9711) insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('MAIN CASH', 9711, 9701, '1', 'CB', 'Ledger', 'N'), ('PAY PARTY', 9712, 0, '1', 'SC', 'Ledger', 'N')")
+        CashBook()
         Dim said As New List(Of String)
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
                    Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
+                   For Each amount In {"", "100"}
+                       f.cmbpaycashbank.SelectedItem = "Cash"
+                       f.cmbpaydetail.SelectedItem = "CASH IN HAND"
+                       f.gridpaypartynm.TextBox1.Text = "PAY PARTY"
+                       said.AddRange(Answering(Sub() KeyPress(f.gridpaypartynm.TextBox1, ChrW(13)), "OK"))
+                       f.mktpaydate.Text = Date.Today.ToString("dd/MM/yyyy")
+                       f.txtpayvoucher.Text = "7"
+                       f.txtpayamt.Text = amount
+                       said.Add("--save " & amount)
+                       said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
+                   Next
+                   said.AddRange(Answering(Sub() f.Close(), "OK"))
+                   LogOff(main)
+               End Sub)
+        ' An empty amount is refused; the voucher then saves.
+        Assert.Equal({"--save ", "Enter The Amount", "--save 100", "Are You Sure Want To Insert The Data", "Data Is Inserted Sucessfully"}, said)
+        Assert.Equal(100.0, CDbl(host.Scalar("select sum(Amt) from TrnPayRec where CdPty=9712")))
+        ' The party is debited and the cash book credited.
+        Assert.Equal(100.0, CDbl(host.Scalar("select sum(DrAmt) from TrnLedger where CdAcc=9712")))
+        Assert.Equal(100.0, CDbl(host.Scalar("select sum(CrAmt) from TrnLedger where CdAcc=9211 and CdRef=9712")))
+    End Sub
+    <Fact>
+    Public Sub Receipt_against_a_sale_bill_posts_bill_to_bill_and_lowers_what_the_bill_has_pending()
+        CashBook()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, BilSta, DueDay, DuePer, TableName, Deactive) values ('BILL PARTY', 9713, 0, '1', 'SD', '1', 0, 0, 'Ledger', 'N')")
+        host.Exec("insert into TrnSale (EntNo, InvNo, PTyp, InvDT, PartyNm, CdLed, Ta15, RecPayemt, IsEditDel) values (1000901, 'R9', 'T', @p0, 'BILL PARTY', 9713, 80, 0, 'C')", Date.Today.AddDays(-3))
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
+                   f.TabControl1.SelectedIndex = 1
                    f.cmbpaycashbank.SelectedItem = "Cash"
-                   f.cmbpaydetail.SelectedItem = "MAIN CASH"
-                   f.gridpaypartynm.TextBox1.Text = "PAY PARTY"
+                   f.cmbpaydetail.SelectedItem = "CASH IN HAND"
+                   f.gridpaypartynm.TextBox1.Text = "BILL PARTY"
                    said.AddRange(Answering(Sub() KeyPress(f.gridpaypartynm.TextBox1, ChrW(13)), "OK"))
                    f.mktpaydate.Text = Date.Today.ToString("dd/MM/yyyy")
-                   f.txtpayvoucher.Text = "7"
-                   f.txtpayamt.Text = ""
-                   said.Add("--empty amount")
-                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "OK"))
-                   f.txtpayamt.Text = "100"
+                   f.txtpayvoucher.Text = "8"
+                   f.cmbAgainst.SelectedItem = "SALE"
+                   f.txtpayamt.Text = "50"
+                   said.AddRange(Answering(Sub() KeyPress(f.txtpayamt, ChrW(13)), "OK"))
+                   ' The party's pending sale bill is listed; 50 of it is received.
+                   Assert.Equal("T-R9", f.MSF1.get_TextMatrix(1, 2))
+                   f.txtset.Text = "50"
+                   said.AddRange(Answering(Sub() KeyPress(f.txtset, ChrW(13)), "OK"))
                    said.Add("--save")
                    said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
+                   said.AddRange(Answering(Sub() f.Close(), "OK"))
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"--save", "Are You Sure Want To Insert The Data", "Data Is Inserted Sucessfully"}, said)
+        Assert.Equal(50.0, CDbl(host.Scalar("select TotAmt from TrnBilToBil where PurSalEntNo=1000901")))
+        Assert.Equal(50.0, CDbl(host.Scalar("select RecPayemt from TrnSale where EntNo=1000901")))
+        Assert.Equal(50.0, CDbl(host.Scalar("select sum(CrAmt) from TrnLedger where CdAcc=9713")))
+    End Sub
+    <Fact>
+    Public Sub Journal_voucher_posts_equal_debit_and_credit_lines()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('JV DEBIT', 9721, 0, '1', 'EX', 'Ledger', 'N'), ('JV CREDIT', 9722, 0, '1', 'IN', 'Ledger', 'N')")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_J_voucher)(main, main.JournalVovcharToolStripMenuItem)
+                   f.gridpartynm.TextBox1.Text = "JV DEBIT"
+                   KeyPress(f.gridpartynm.TextBox1, ChrW(13))
+                   f.txtdebit.Text = "120"
+                   KeyPress(f.txtdebit, ChrW(13))
+                   f.txtdiscription.Text = "rent"
+                   KeyPress(f.txtdiscription, ChrW(13))
+                   ' The same account twice is refused.
+                   f.gridpartynm.TextBox1.Text = "JV DEBIT"
+                   said.AddRange(Answering(Sub() KeyPress(f.gridpartynm.TextBox1, ChrW(13)), "OK"))
+                   f.gridpartynm.TextBox1.Text = "JV CREDIT"
+                   KeyPress(f.gridpartynm.TextBox1, ChrW(13))   ' the credit that balances is proposed
+                   Assert.Equal("120", f.txtcredit.Text)
+                   KeyPress(f.txtcredit, ChrW(13))
+                   KeyPress(f.txtdiscription, ChrW(13))
+                   said.AddRange(Answering(Sub() f.btnsave.PerformClick(), "Yes", "OK"))
+                   said.AddRange(Answering(Sub() f.Close(), "OK"))
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Party already exist.", "Are You Sure Want To Insert The Data", "Data saved successfully..."}, said)
+        Assert.Equal(120.0, CDbl(host.Scalar("select sum(DrAmt) - sum(CrAmt) from TrnLedger where CdAcc=9721")))
+        Assert.Equal(-120.0, CDbl(host.Scalar("select sum(DrAmt) - sum(CrAmt) from TrnLedger where CdAcc=9722")))
+        Assert.Equal(Date.Today, CDate(host.Scalar("select max(LedDt) from TrnLedger where CdAcc=9722")))
+    End Sub
+    <Fact>
+    Public Sub Sale_report_for_a_party_lists_its_bills_lines_and_totals_each_bill_once()
+        SaleMasters()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, Approve, AccTy, TableName, Deactive) values ('REPORT CUSTOMER', 9503, '1', 'SD', 'Ledger', 'N')")
+        host.Exec("insert into TrnSale (EntNo, InvNo, InvDT, PTyp, CCtyp, cbSalTyp, SALHead, CdLed, PartyNm, RegCol, NtWt, Ta15, IsEditDel) values (1000951, 'SR1', @p0, 'T', 'R', 'RL', '9501', 9503, 'REPORT CUSTOMER', 10001, 35, 37, 'C')", Date.Today)
+        host.Exec("insert into TrnSaleL (EntNo, CdItem, ItQty, Rate, ItAmt) values (1000951, 9601, 2, 10, 20), (1000951, 9602, 3, 5, 15)")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Salereport)(main, main.SaleReportToolStripMenuItem)
+                   f.chkpartynm.Checked = True
+                   f.gridpartynm.TextBox1.Text = "REPORT CUSTOMER"
+                   Assert.Empty(Answering(Sub() f.btnshow.PerformClick(), "OK"))
+                   Assert.True(Global.My.MyProject.Forms.FrmBrowser.Visible)
+                   Global.My.MyProject.Forms.FrmBrowser.Close()
                    f.Close()
                    LogOff(main)
                End Sub)
-        Assert.Equal("", String.Join(" | ", said) & " / " & CStr(host.Scalar("select count(*) from TrnPayRec")) & " / " & CStr(host.Scalar("select count(*) from TrnLedger where CdAcc in (9711, 9712)")))
+        Dim html As String = IO.File.ReadAllText(IO.Path.Combine(host.AppDir, "C:\temp1\2.html"))
+        Assert.Contains("<td>REPORT CUSTOMER</td><td>SALE WIDGET</td><td class=""r"">2.000</td><td class=""r"">10.00</td><td class=""r"">20.00</td><td class=""r"">37.00</td></tr>", html)
+        Assert.Contains("<td>SALE GADGET</td><td class=""r"">3.000</td><td class=""r"">5.00</td><td class=""r"">15.00</td><td class=""r""></td></tr>", html)
+        ' The bill's net amount is printed once, and counted once in the grand total.
+        Assert.Contains("<td class=""r""><b>5.000</b></td><td class=""r""><b></b></td><td class=""r""><b>35.00</b></td><td class=""r""><b>37.00</b></td></tr>", html)
+    End Sub
+    <Fact>
+    Public Sub Send_SMS_queues_the_message_in_SMS001_and_SMS_detail_lists_it()
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_SendSMS)(main, main.SendSMSToolStripMenuItem)
+                   f.txtsmstext.Text = "stock arrived"
+                   said.AddRange(Answering(Sub() f.BtnSend.PerformClick(), "OK"))
+                   f.txtMobNo.Text = "9876543210"
+                   f.txtsmstext.Text = "stock arrived"
+                   said.AddRange(Answering(Sub() f.BtnSend.PerformClick(), "OK"))
+                   f.Close()
+                   Dim d = Open(Of Frm_SMSDetail)(main, main.SMSDetailToolStripMenuItem)
+                   d.txtentno.Text = "0"
+                   said.AddRange(Answering(Sub() d.brnsearch.PerformClick(), "OK"))
+                   Assert.Contains("9876543210", d.DGV1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(2).Value)))
+                   d.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Please Enter a Valid Mobile Number."}, said)
+        Assert.EndsWith("..stock arrived", CStr(host.Scalar("select SMSText from SMS001.dbo.SendSMS where MobileNo='9876543210'")))
     End Sub
 End Class

@@ -5,6 +5,12 @@ Friend Module Stores
         host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, ItGrCd, LocNm, Rate, MaxQty, CurrStock, UnitStock, PurUnitStock, Pcs) values " &
                   "(501, 'I501', 'BOLT M8', 'NOS', 10001, 10001, 10001, 'ITM', 0, '1', 10001, 10001, 10, 0, 0, 0, 0, 1), (502, 'I502', 'NUT M8', 'NOS', 10001, 10001, 10001, 'ITM', 0, '1', 10001, 10001, 4, 0, 0, 0, 0, 1)")
         host.Exec("insert into MstEmp (EmpNm, EmpId, Status, DepId) values ('RAM', 1, 'Y', 10001)")
+        ' The GENERAL commodity's taxes, as TaxSetMst stores them: VAT 5% on the assessable value (slot 7), and a cess of 1% of the VAT.
+        host.Exec("insert into MstComTax (EntNo, MstID, EffDt, comname) values (1, 10001, '2000-01-01', 'GENERAL')")
+        host.Exec("insert into MstTaxFeildM (EntNo, TaxName1, Taxper1) values (7, 'VAT', 'VAT'), (3, 'CESS', 'CESS')")
+        host.Exec("insert into MstTaxFeild (EntNo, taxname, addless, Per, TString, SOrder, Display, DOrder, ReVCal) values " &
+                  "(1, 'VAT', '+', 5, 'Ass*Tp7/100', 7, 1, 1, 0), (1, 'CESS', '+', 1, 'Ta7*Tp3/100', 3, 1, 2, 0)")
+        host.Exec("insert into MstGen (MstID, Name, MstName, Det2Eng) values (10002, 'MAINTENANCE', 'COST HEAD', 'Y')")
         host.Exec("insert into MstLedger (LedNmE, CdLed, Approve, TableName, Deactive, AccTy) values ('STEEL TRADERS', 8001, '1', 'Ledger', 'N', 'SC')")
     End Sub
 End Module
@@ -53,7 +59,7 @@ Friend Module Entries
         f.Close()
     End Sub
     ''' <summary>A purchase order from STEEL TRADERS for the first approved indent's lines (4 and 8), at 10 and 20 a piece.</summary>
-    Sub PurchaseOrder(main As MDIParent1)
+    Sub PurchaseOrder(main As MDIParent1, Optional beforeRates As Action(Of Frm_PurchaseOrder) = Nothing)
         Dim f = Open(Of Frm_PurchaseOrder)(main, main.PurchaseOrderToolStripMenuItem1)
         f.cmbpotype.SelectedItem = "Indent"
         MaskedKeyPress(f.mktextboxdt, ChrW(13))
@@ -63,6 +69,7 @@ Friend Module Entries
         KeyPress(f.txtrefno, ChrW(13))
         f.gridpartynm.TextBox1.Text = "STEEL TRADERS"
         KeyPress(f.gridpartynm.TextBox1, ChrW(13))
+        If beforeRates IsNot Nothing Then beforeRates(f)
         For r = 1 To 2
             ' Description, then the quantity as the indent gives it, the rate, the discount and the amount.
             f.txtpomsf.Text = ""
@@ -78,11 +85,12 @@ Friend Module Entries
         f.Close()
     End Sub
     ''' <summary>Approves the first pending purchase order as ordered, by RAM.</summary>
-    Sub ApprovePO(main As MDIParent1)
+    Sub ApprovePO(main As MDIParent1, Optional beforeQuantities As Action(Of Frm_ApprovePO) = Nothing)
         Answering(Sub() main.ApprovePOToolStripMenuItem9.PerformClick())
         Dim f = main.MdiChildren.OfType(Of Frm_ApprovePO)().First()
         f.DGV.CurrentCell = f.DGV.Rows(0).Cells(0)
         Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+        If beforeQuantities IsNot Nothing Then beforeQuantities(f)
         For r = 1 To 2
             f.txtpomsf.Text = f.MSF.TextMatrix(r, 14)
             For i = 1 To 3
@@ -94,6 +102,99 @@ Friend Module Entries
         Assert.Contains("PO Is Approve Sucessfully", Answering(Sub() f.btnsave1.PerformClick()))
         f.Close()
     End Sub
+    ''' <summary>A MIN from STEEL TRADERS of the first open approved PO as ordered, received by RAM on bill B-1; returns its number.</summary>
+    Function MIN(main As MDIParent1, Optional beforeReceiver As Action(Of Frm_MIN) = Nothing) As String
+        Dim f = Open(Of Frm_MIN)(main, main.MaterialInwardNoteToolStripMenuItem)
+        f.cmbtype.SelectedItem = "Purchase Order"
+        KeyPress(f.cmbtype, ChrW(13))
+        f.Gridtxtsupplier.TextBox1.Text = "STEEL TRADERS"
+        KeyPress(f.Gridtxtsupplier.TextBox1, ChrW(13))
+        MaskedKeyPress(f.mtbmindate, ChrW(13))
+        ' The PO is ticked with the mouse.
+        f.CheckedListBox1.SelectedIndex = 0
+        f.CheckedListBox1.SetItemChecked(0, True)
+        Raise(f.CheckedListBox1, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        For r = 1 To 2
+            ' Challan quantity, received quantity and rate as the PO gives them, then the amount.
+            f.MSF.Row = r : f.MSF.Col = 20
+            f.Txtset.Text = f.MSF.TextMatrix(r, 20)
+            For i = 1 To 4
+                KeyPress(f.Txtset, ChrW(13))
+            Next
+        Next
+        If beforeReceiver IsNot Nothing Then beforeReceiver(f)
+        f.gridtxtrecevby.TextBox1.Text = "RAM"
+        KeyPress(f.gridtxtrecevby.TextBox1, ChrW(13))
+        f.txtbillno.Text = "B-1"
+        f.mtbbilldate.Text = f.mtbmindate.Text
+        Dim no As String = f.gridtxtseries.TextBox1.Text & "-" & f.txtminno.Text
+        Assert.Contains("Record Is Successfully Inserted !!", Answering(Sub() f.btnsave1.PerformClick()))
+        f.Close()
+        Return no
+    End Function
+    ''' <summary>The intimation of a MIN, by RAM; returns its number.</summary>
+    Function Intimation(main As MDIParent1, minNo As String) As String
+        Dim f = Open(Of Frm_IR)(main, main.IntimationToolStripMenuItem1)
+        f.gridtxtminno.TextBox1.Text = minNo
+        KeyPress(f.gridtxtminno.TextBox1, ChrW(13))
+        f.gridtxtintimation.TextBox1.Text = "RAM"
+        KeyPress(f.gridtxtintimation.TextBox1, ChrW(13))
+        Dim no As String = f.gridtxtseries.TextBox1.Text & "-" & f.txtirno.Text
+        Assert.Contains("Data Is Inserted Sucessfully", Answering(Sub() f.btnsave1.PerformClick()))
+        f.Close()
+        Return no
+    End Function
+
+    ''' <summary>The inspection clearance of an intimation, passing all that was received, by RAM.</summary>
+    Sub Inspection(main As MDIParent1, irNo As String, Optional beforePassing As Action(Of Frm_Inspection_Clearance) = Nothing)
+        Dim f = Open(Of Frm_Inspection_Clearance)(main, main.InspectionClearanceToolStripMenuItem)
+        f.gridtxtirno.TextBox1.Text = irNo
+        KeyPress(f.gridtxtirno.TextBox1, ChrW(13))
+        If beforePassing IsNot Nothing Then beforePassing(f)
+        For r = 1 To 2
+            f.MSF.Row = r : f.MSF.Col = 16
+            f.txtmsf.Text = f.MSF.TextMatrix(r, 14)
+            Assert.Empty(Answering(Sub() KeyPress(f.txtmsf, ChrW(13))))
+        Next
+        f.Gridtxticby.TextBox1.Text = "RAM"
+        KeyPress(f.Gridtxticby.TextBox1, ChrW(13))
+        Assert.Contains("Data Is Inserted Sucessfully", Answering(Sub() f.btnsave1.PerformClick()))
+        f.Close()
+    End Sub
+
+    ''' <summary>Indent, approval, PO, its approval, MIN, intimation and inspection: 4 BOLT M8 at 10 and 8 NUT M8 at 20 received and passed.</summary>
+    Function Received(main As MDIParent1) As String
+        Indent(main)
+        ApproveIndent(main)
+        PurchaseOrder(main)
+        ApprovePO(main)
+        Dim minNo As String = MIN(main)
+        Inspection(main, Intimation(main, minNo))
+        Return minNo
+    End Function
+    ''' <summary>An issue of 3 BOLT M8 to the GENERAL department for MAINTENANCE, slip S1, by and to RAM; returns its number.</summary>
+    Function Issue(main As MDIParent1, Optional beforeSave As Action(Of Frm_Issue) = Nothing) As String
+        Dim f = Open(Of Frm_Issue)(main, main.IssueToolStripMenuItem1)
+        f.griddepart.TextBox1.Text = "GENERAL"
+        KeyPress(f.griddepart.TextBox1, ChrW(13))
+        f.MSF1.Row = 1 : f.MSF1.Col = 4
+        f.gridtxtitemname.TextBox1.Text = "BOLT M8"
+        KeyPress(f.gridtxtitemname.TextBox1, ChrW(13))
+        f.txtmsf1.Text = "3"
+        KeyPress(f.txtmsf1, ChrW(13))
+        f.gridtxtcosthead.TextBox1.Text = "MAINTENANCE"
+        KeyPress(f.gridtxtcosthead.TextBox1, ChrW(13))
+        f.txtslipno.Text = "S1"
+        f.gridtxtissueby.TextBox1.Text = "RAM"
+        KeyPress(f.gridtxtissueby.TextBox1, ChrW(13))
+        f.gridtxtissueto.TextBox1.Text = "RAM"
+        KeyPress(f.gridtxtissueto.TextBox1, ChrW(13))
+        If beforeSave IsNot Nothing Then beforeSave(f)
+        Dim no As String = f.txtissueno.Text
+        Assert.Contains("Data Is Inserted Sucessfully", Answering(Sub() f.btnsave1.PerformClick()))
+        f.Close()
+        Return no
+    End Function
 End Module
 
 Friend Module MaskedKeys

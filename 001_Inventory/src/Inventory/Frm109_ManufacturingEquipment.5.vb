@@ -289,32 +289,9 @@ Partial Public Class Frm109_ManufacturingEquipment
 
     Private Sub dgvitem_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvitem.SelectionChanged
 
-        If dgvitem.Rows.Count > 1 Then
-            If dgvitem.CurrentRow.ToString.Length = 27 Then
-                If dgvitem.CurrentRow.ToString.Substring(24, 1) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1) - 1
-                End If
-            ElseIf dgvitem.CurrentRow.ToString.Length = 28 Then
-                If dgvitem.CurrentRow.ToString.Substring(24, 1) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1) - 1
-                End If
-            ElseIf dgvitem.CurrentRow.ToString.Length = 29 Then
-                If dgvitem.CurrentRow.ToString.Substring(24, 1) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1) - 1
-                End If
-            ElseIf dgvitem.CurrentRow.ToString.Length = 30 Then
-                If dgvitem.CurrentRow.ToString.Substring(24, 1) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1) - 1
-                End If
-            End If
+        ' Mono also raises SelectionChanged while the grid is refilled and has no current row.
+        If dgvitem.Rows.Count > 1 AndAlso dgvitem.CurrentRow IsNot Nothing Then
+            rowind = If(dgvitem.CurrentRow.Index = 0, 0, dgvitem.CurrentRow.Index - 1)
         End If
     End Sub
 End Class

@@ -616,37 +616,12 @@ Public Class Frm114_FinishedGoodsItemMaster
     End Sub
 
     Private Sub dgvitem_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvitem.SelectionChanged
-        If dgvitem.Rows.Count > 1 Then
-            ' DataGridViewRow.ToString() gives "DataGridViewRow { Index=N }". The index digits
-            ' start at position 24, and the text is 26 characters plus the digit count, so lengths
-            ' 27 to 30 cover indexes of one to four digits. rowind is the index less one, except
-            ' at index 0. For example, "DataGridViewRow { Index=12 }" has length 28 and gives
-            ' rowind 11. An index of five or more digits leaves rowind unchanged.
-            If dgvitem.CurrentRow.ToString().Length = 27 Then
-                If dgvitem.CurrentRow.ToString().Substring(24, 1) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString().Substring(24, 1)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString().Substring(24, 1) - 1
-                End If
-            ElseIf dgvitem.CurrentRow.ToString().Length = 28 Then
-                If dgvitem.CurrentRow.ToString().Substring(24, 2) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString().Substring(24, 2)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString().Substring(24, 2) - 1
-                End If
-            ElseIf dgvitem.CurrentRow.ToString().Length = 29 Then
-                If dgvitem.CurrentRow.ToString().Substring(24, 3) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString().Substring(24, 3)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString().Substring(24, 3) - 1
-                End If
-            ElseIf dgvitem.CurrentRow.ToString().Length = 30 Then
-                If dgvitem.CurrentRow.ToString().Substring(24, 4) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString().Substring(24, 4)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString().Substring(24, 4) - 1
-                End If
-            End If
+        ' Mono also raises SelectionChanged while the grid is refilled and has no current row.
+        If dgvitem.Rows.Count > 1 AndAlso dgvitem.CurrentRow IsNot Nothing Then
+            ' rowind is the current row's index less one, except at index 0: index 12 gives 11.
+            ' It is read from CurrentRow.Index, since the row's ToString text differs between
+            ' frameworks.
+            rowind = If(dgvitem.CurrentRow.Index = 0, 0, dgvitem.CurrentRow.Index - 1)
         End If
     End Sub
 

@@ -259,38 +259,11 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
     End Sub
     Private Sub dgvitem_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvitem.SelectionChanged
         ' This runs only when the grid holds more than one row.
-        If dgvitem.Rows.Count > 1 Then
-            ' DataGridViewRow.ToString has the form "DataGridViewRow { Index=N }", so character 24
-            ' is the first digit of the index, and lengths 27 to 30 cover indexes of one to four
-            ' digits. Only that first digit is read. For example, Index=7 gives 6, and Index=12
-            ' reads "1" and gives 0.
-            If dgvitem.CurrentRow.ToString.Length = 27 Then
-                ' A leading digit of 0 stays 0, and any other digit has 1 taken off, so rowind is
-                ' never negative.
-                If dgvitem.CurrentRow.ToString.Substring(24, 1) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1) - 1
-                End If
-            ElseIf dgvitem.CurrentRow.ToString.Length = 28 Then
-                If dgvitem.CurrentRow.ToString.Substring(24, 1) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1) - 1
-                End If
-            ElseIf dgvitem.CurrentRow.ToString.Length = 29 Then
-                If dgvitem.CurrentRow.ToString.Substring(24, 1) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1) - 1
-                End If
-            ElseIf dgvitem.CurrentRow.ToString.Length = 30 Then
-                If dgvitem.CurrentRow.ToString.Substring(24, 1) = 0 Then
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1)
-                Else
-                    rowind = dgvitem.CurrentRow.ToString.Substring(24, 1) - 1
-                End If
-            End If
+        ' Mono also raises SelectionChanged while the grid is refilled and has no current row.
+        If dgvitem.Rows.Count > 1 AndAlso dgvitem.CurrentRow IsNot Nothing Then
+            ' rowind is the current row's index less one, except at index 0: Index=7 gives 6. It is
+            ' read from CurrentRow.Index, since the row's ToString text differs between frameworks.
+            rowind = If(dgvitem.CurrentRow.Index = 0, 0, dgvitem.CurrentRow.Index - 1)
         End If
     End Sub
 

@@ -58,7 +58,7 @@ Public Class Frm_BankReconciliation
         ' year-end date is used.
         If Now() >= fromdate And Now() <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -29,7 +29,7 @@ Public Class Frm_EQPScrapReport
         ' today rather than the end of the range.
         If CDate(ServerDateTime) >= fromdate And CDate(ServerDateTime) <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -36,7 +36,7 @@ Public Class Frm_EquipMfgStockReport
         ' otherwise it covers the whole period.
         If ServerDateTime >= fromdate And ServerDateTime <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = ServerDateTime
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate
@@ -199,7 +199,7 @@ Public Class Frm_EquipMfgStockReport
             cn1.Execute(" Update tempdb.dbo." & S5 & " set OpQty=0.00,OpAmt = 0.00,MfgQty=0.00,MfgAmt=0.00,SaleQty=0.00,SaleAmt=0.00 ")
             t5 = "Stock Wise Item Report ( Purchase Unit Wise )"
             Shd = "update tempdb.dbo." & S5 & " set OpQty = (SELECT ISNULL(SUM(Qty), 0) AS Qty " _
-                   & "FROM tempdb.dbo.MfgItmStock_10002 as M WHERE (EntNo / 1000000 * - 1 = " & branch & ") " _
+                   & "FROM tempdb.dbo." & S5 & " as M WHERE (EntNo / 1000000 * - 1 = " & branch & ") " _
                    & "AND (IsEditDel = 'C') and M.entno=tempdb.dbo." & S5 & ".entno)"
             cn1.Execute(Shd)
             ' Opening quantity is the quantity manufactured before From minus the quantity sold

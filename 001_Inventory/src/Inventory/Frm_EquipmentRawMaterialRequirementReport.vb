@@ -50,7 +50,7 @@ Public Class Frm_EquipmentRawMaterialRequirementReport
         ' the whole period is used.
         If (Now >= fromdate And Now <= todate) Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -19,7 +19,7 @@ Public Class Frm_EquipmentStockReport
         ' the whole period.
         If Now >= fromdate And Now <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = ServerDateTime
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

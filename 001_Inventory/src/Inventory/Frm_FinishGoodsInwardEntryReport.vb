@@ -17,7 +17,7 @@ Public Class Frm_FinishGoodsInwardEntryReport
         ' otherwise the whole fromdate to todate span is shown.
         If CDate(ServerDateTime) >= fromdate And CDate(ServerDateTime) <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -29,7 +29,7 @@ Public Class Frm_FinishedGoodsStockReport
         ' date. Otherwise it covers the whole fromdate to todate span.
         If Now >= fromdate And Now <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -24,7 +24,7 @@ Public Class Frm_GRNItemWiseSpecialReport
         ' The item picker stays disabled until the Item Name box is checked.
         gridtxtitemnm.Enabled = False
         dtpickerfrom.Text = fromdate
-        dtpickerto.Text = Convert.ToString(ServerDateTime)
+        dtpickerto.Value = CDate(ServerDateTime)
 
         ' An empty stored value falls back to WIN; any other value is shown as saved, even one not
         ' in the list.

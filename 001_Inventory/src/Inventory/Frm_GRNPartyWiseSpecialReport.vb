@@ -23,7 +23,7 @@ Public Class Frm_GRNPartyWiseSpecialReport
         ' The supplier picker stays off until the Supplier Name box is ticked.
         gridtxtpartynm.Enabled = False
         dtpickerfrom.Text = fromdate
-        dtpickerto.Text = Convert.ToString(ServerDateTime)
+        dtpickerto.Value = CDate(ServerDateTime)
         '=============================================================
         sValue = INIRead(sPath, "GRN_PARTY_RPT_Type", "GRN PARTY RPT Type", "")
         ' An empty or missing setting falls back to WIN; any other stored text is shown as is,

@@ -65,7 +65,7 @@ Partial Public Class Frm_GRNReport
         ' it, the whole period is shown.
         If Now >= fromdate And Now <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

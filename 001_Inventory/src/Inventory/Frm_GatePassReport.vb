@@ -23,7 +23,7 @@ Public Class Frm_GatePassReport
         ' otherwise the picker shows the whole fromdate..todate range.
         If ServerDateTime >= fromdate And ServerDateTime <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = ServerDateTime
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -18,7 +18,7 @@ Public Class Frm_ICReport
         ' date; otherwise the full range is shown.
         If ServerDateTime >= fromdate And ServerDateTime <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -38,7 +38,7 @@ Public Class Frm_InProcessEquipmentFinishGoodsReport
         ' both pickers take the period bounds.
         If Now >= fromdate And Now <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

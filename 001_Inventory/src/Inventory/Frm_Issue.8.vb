@@ -265,7 +265,7 @@ Partial Public Class Frm_Issue
             MSF3.TextMatrix(i + a, 14) = uom
 
             MSF3.TextMatrix(i + a, 16) = ATotal
-            MSF3.TextMatrix(i + a, 17) = RamountB
+            MSF3.TextMatrix(i + a, 17) = MSF2.TextMatrix(i, 20)
 
             MSF3.TextMatrix(i + a, 18) = RamountB
             MSF3.TextMatrix(i + a, 19) = Arate

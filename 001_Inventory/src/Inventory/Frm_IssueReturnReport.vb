@@ -19,7 +19,7 @@ Public Class Frm_IssueReturnReport
         ' When today falls inside fromdate..todate the To picker defaults to the server date,
         ' otherwise the range is fromdate..todate.
         If Now() >= fromdate And Now() <= todate Then
-            dtpickerfrom.Text = fromdate : dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerfrom.Text = fromdate : dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate : dtpickerto.Text = todate
         End If

@@ -42,7 +42,7 @@ Public Class Frm_ItemDetail
         ' while today lies inside fromdate..todate, otherwise todate itself.
         If Now >= fromdate And Now <= todate Then
             dtpickerfrom.Text = CStr(fromdate)
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = CStr(fromdate)
             dtpickerto.Text = CStr(todate)

@@ -30,7 +30,7 @@ Public Class Frm_PhysicalDispatchReport
         ' otherwise todate.
         If (Convert.ToDateTime(ServerDateTime).Date >= fromdate) And (Convert.ToDateTime(ServerDateTime).Date <= todate) Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate
@@ -63,7 +63,7 @@ Public Class Frm_PhysicalDispatchReport
         ' comparison against the local clock decides the range shown.
         If (Now >= fromdate) And (Now <= todate) Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate
@@ -623,7 +623,7 @@ OneStepAhead:
             chkEQPName.Checked = False
             Panel4.Visible = True
             rbtDate.Checked = True
-            gridtxtSelective.DataGridView1.DataSource = ""
+            gridtxtSelective.DataGridView1.DataSource = Nothing
             gridtxtSelective.Height = gridtxtSelective.TextBox1.Height
         Else
             Panel4.Visible = False
@@ -682,7 +682,7 @@ OneStepAhead:
     ''' checked.
     ''' </summary>
     Private Sub rbtDate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtItem.CheckedChanged, rbtEqp.CheckedChanged, rbtDate.CheckedChanged, rbtParty.CheckedChanged
-        gridtxtSelective.DataGridView1.DataSource = ""
+        gridtxtSelective.DataGridView1.DataSource = Nothing
         gridtxtSelective.Height = gridtxtSelective.TextBox1.Height
         gridQry()
     End Sub

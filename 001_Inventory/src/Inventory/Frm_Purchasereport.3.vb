@@ -59,7 +59,7 @@ Partial Public Class Frm_Purchasereport
         ' the whole range from Module1 is used.
         If Now >= Module1.fromdate And Now <= Module1.todate Then
             dtpickerfrom.Text = Module1.fromdate
-            dtpickerto.Text = Convert.ToString(Module1.ServerDateTime)
+            dtpickerto.Value = CDate(Module1.ServerDateTime)
         Else
             dtpickerfrom.Text = Module1.fromdate
             dtpickerto.Text = Module1.todate

@@ -31,7 +31,7 @@ Public Class Frm_ReferenceSearch
         ' covers the whole fromdate..todate period.
         If CDate(ServerDateTime) >= fromdate And CDate(ServerDateTime) <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

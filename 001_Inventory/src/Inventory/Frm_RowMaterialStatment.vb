@@ -46,7 +46,7 @@ Public Class Frm_RowMaterialStatment
         ' today; otherwise it defaults to the period end.
         If CDate(ServerDateTime) >= fromdate And CDate(ServerDateTime) <= todate Then
             dtpickerfrom.Text = CStr(fromdate)
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = CStr(fromdate)
             dtpickerto.Text = CStr(todate)

@@ -50,7 +50,7 @@ Public Class Frm_StockItemClass
         Call ServerDate()
         If (ServerDateTime >= fromdate And ServerDateTime <= todate) Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -29,7 +29,7 @@ Partial Public Class Frm_StockWiseItemReport
         '' SET DATE TO DATETIMEPICKER
         If ServerDateTime >= fromdate And ServerDateTime <= todate Then
             dtpickerfrom.Text = CStr(fromdate)
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = CStr(fromdate)
             dtpickerto.Text = CStr(todate)

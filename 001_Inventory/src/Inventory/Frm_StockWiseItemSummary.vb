@@ -36,7 +36,7 @@ Public Class Frm_StockWiseItemSummary
         ' otherwise the whole period is shown.
         If ServerDateTime >= fromdate And ServerDateTime <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -34,7 +34,7 @@ Public Class Frm_TrdMfgPNL
         ' whole fromdate–todate span is used.
         If Now >= fromdate And Now <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = CStr(fromdate)
             dtpickerto.Text = CStr(todate)

@@ -45,7 +45,7 @@ Partial Public Class Frm_Salereport
 
         If Now >= fromdate And Now <= todate Then
             dtpickerfrom.Text = fromdate
-            dtpickerto.Text = Convert.ToString(ServerDateTime)
+            dtpickerto.Value = CDate(ServerDateTime)
         Else
             dtpickerfrom.Text = fromdate
             dtpickerto.Text = todate

@@ -364,7 +364,7 @@ namespace ERP.Constants
         public static readonly Constante Nomina = new Constante("Nomina", "Nomina");
         public static readonly Constante Pos = new Constante("Pos", "Pos");
         public static readonly Constante Pedido = new Constante("Pedido", "Pedido");
-        public static readonly Constante FacturaDeVenta = new Constante("FacturaDeVenta", "FacturaDeVenta");
+        public static readonly Constante FacturaDeVenta = new Constante("FV", "FacturaDeVenta"); // clase "FV" como en el SQL de GetFacturasSinItems
         public static readonly Constante NotaDebitoVenta = new Constante("NotaDebitoVenta", "NotaDebitoVenta");
         public static readonly Constante ReciboDeCaja = new Constante("ReciboDeCaja", "ReciboDeCaja");
         public static readonly Constante TrasladoEntreBodegas = new Constante("TrasladoEntreBodegas", "TrasladoEntreBodegas");

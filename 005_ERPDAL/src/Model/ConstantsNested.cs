@@ -93,7 +93,7 @@ namespace ERP.Constants
     /// <summary>Clases de comprobante con su efecto en el inventario y las aplicaciones que las usan.</summary>
     public static class ClasesComprobante
     {
-        public static readonly ClaseComprobante FacturaDeVenta = new("FacturaDeVenta", "Factura de venta") { Afectainventario = -1, Aplicaciones = "ERP,POS,Movil" };
+        public static readonly ClaseComprobante FacturaDeVenta = new("FV", "Factura de venta") { Afectainventario = -1, Aplicaciones = "ERP,POS,Movil" };
         public static readonly ClaseComprobante NotaDebitoVenta = new("NotaDebitoVenta", "Nota débito en venta") { Aplicaciones = "ERP" };
         public static readonly ClaseComprobante DevolucionesEnVenta = new("DevolucionesEnVenta", "Devolución en venta") { Afectainventario = 1, Aplicaciones = "ERP,POS" };
         public static readonly ClaseComprobante FacturaServiciosMensuales = new("FacturaServiciosMensuales", "Factura de servicios mensuales") { Aplicaciones = "ERP" };

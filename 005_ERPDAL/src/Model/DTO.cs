@@ -55,7 +55,7 @@ namespace ERP.Entities.DTO
         public DateTime? fecha { get; set; }
         public string clasedoc { get; set; }
         public bool anulado { get; set; }
-        public int bodegaID { get; set; }
+        public int? bodegaID { get; set; }
         public int bodega2ID { get; set; }
         public decimal vrtotal { get; set; }
         public string vriva { get; set; }
@@ -198,7 +198,7 @@ namespace ERP.Entities.DTO.Payroll
         public bool estado { get; set; }
         public DateTime fechafin { get; set; }
         public DateTime fechaini { get; set; }
-        public int TerceroID { get; set; }
+        public string TerceroID { get; set; }
         public string NumContrato { get; set; }
         public int AreadatosID { get; set; }
         public int? periocidadnominaID { get; set; }
@@ -221,10 +221,10 @@ namespace ERP.Entities.DTO.Payroll
 
     public partial class FondoEmpleadoDTO
     {
-        public string fdesde { get; set; }
+        public DateTime fdesde { get; set; }
         public DateTime fhasta { get; set; }
-        public int fondoID { get; set; }
-        public int terceroID { get; set; }
+        public string fondoID { get; set; }
+        public string terceroID { get; set; }
         public string tipo { get; set; }
         public string nomempleado { get; set; }
         public string nomfondo { get; set; }

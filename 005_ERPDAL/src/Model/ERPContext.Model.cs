@@ -74,19 +74,34 @@ namespace ERP.DAL.Core
 
             foreach (var tipo in entidades)
                 ConfigurarRelaciones(modelBuilder, tipo, entidades);
+            // el tipo de documento se nombra por su código (documento.tipo), como en el SQL de los repositorios
+            modelBuilder.Entity<documento>().HasOne(d => d.tipodoc).WithMany().HasForeignKey(d => d.tipo).HasPrincipalKey(t => t.codigo).IsRequired(false);
+            modelBuilder.Entity<itcontab>().Property(i => i.@base).HasDefaultValue(0m); // el SQL de ProcessCompactAccounting inserta sin base
+            modelBuilder.Entity<articulo>().HasMany(a => a.artkits_kitID).WithOne().HasForeignKey(k => k.kitID); // componentes del kit
+            modelBuilder.Entity<fondoempleado>().HasOne(f => f.tercerofondo).WithMany().HasForeignKey(f => f.fondoID).IsRequired(false);
+            modelBuilder.Entity<gspedidoservicio>().HasMany(p => p.gsitpedidoservicios).WithOne(i => i.gspedidoservicio).HasForeignKey(i => i.pedidoservicioID);
+            modelBuilder.Entity<gsitpedidoservicio>().HasMany(i => i.gsitreparapedidoservicios).WithOne(r => r.gsitpedidoservicio).HasForeignKey(r => r.itpedidoservicioID);
 
             // tablas con triggers de seguimiento de cambios (POS/Scripts/DbCentral/EnableCTTriggers.sql)
             modelBuilder.Entity<articulo>().ToTable(t => t.HasTrigger("trCtArticulo"));
             modelBuilder.Entity<tercero>().ToTable(t => t.HasTrigger("trCtTercero"));
 
+            // tablas de nómina del esquema th (las nombra el SQL de HorasLabRepositoryEF)
+            foreach (var tipo in new[] { typeof(horaslab), typeof(conceptonov), typeof(dianolaboral) })
+                modelBuilder.Entity(tipo).ToTable(tipo.Name, "th");
+            modelBuilder.Entity<archivo>().ToTable("archivo", "gd"); // gestión documental (ArchivoRepositoryEF.Anular)
+
             foreach (var tipo in ResultadosSinLlave)
             {
                 var resultado = modelBuilder.Entity(tipo);
                 resultado.HasNoKey().ToView(null);
+                var columnas = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
                 foreach (var p in tipo.GetProperties(BindingFlags.Public | BindingFlags.Instance))
                 {
                     if (!EsColumna(p.PropertyType))
                         resultado.Ignore(p.Name);
+                    else if (!columnas.Add(p.Name))
+                        resultado.Property(p.Name).HasColumnName(p.Name + "_2");
                 }
             }
 

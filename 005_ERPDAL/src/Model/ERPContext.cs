@@ -81,9 +81,9 @@ namespace ERP.DAL.Core
         /// <summary>Fecha y hora del servidor de base de datos.</summary>
         public DateTime GetDateTime() => this.ExecuteDbCommandScalar<DateTime>("SELECT GETDATE()");
 
-        /// <summary>Resultado de dbo.spNomiAjustesFinales (tabla temporal #NomiResuLiquidaNomina de la conexión).</summary>
+        /// <summary>Resultado de dbo.spNomiAjustesFinales para la empresa de la transacción (tabla dbo.nomiresuliquidanomina).</summary>
         public List<NomiResuLiquidaNomina_Result> GetNomiResuLiquidaNomina()
-            => Set<NomiResuLiquidaNomina_Result>().FromSqlRaw("SELECT * FROM #NomiResuLiquidaNomina").ToList();
+            => Set<NomiResuLiquidaNomina_Result>().FromSqlRaw("SELECT contratoID FROM dbo.nomiresuliquidanomina WHERE empresaID = {0}", CurrentTransactionEnterpriseID).ToList();
 
         /// <summary>Tablas que referencian a la tabla dada (llaves foráneas).</summary>
         public List<InfoTableRelationsResult> GetTableRelationsResults(string tableName, string schemaName)

@@ -39,10 +39,14 @@ namespace ERP.Entities
 
     public partial class archivo
     {
+        public int id { get; set; }
+        public string nombre { get; set; }
+        public bool anulado { get; set; }
     }
 
     public partial class areacosto
     {
+        public string nombre { get; set; }
     }
 
     public partial class areadatos
@@ -129,19 +133,19 @@ namespace ERP.Entities
         public string detalle { get; set; }
         public int articulobaseID { get; set; }
         public string nombrepres { get; set; }
-        public ICollection<presentacion> presentaciones { get; set; }
+        public ICollection<presentacion> presentaciones { get; set; } = new HashSet<presentacion>();
         public articulobase articulobase { get; set; }
         public grupoctas grupoctas { get; set; }
         public int entidadderivada { get; set; }
         public string tipo { get; set; }
         public string productoID { get; set; }
-        public ICollection<precio> precios { get; set; }
+        public ICollection<precio> precios { get; set; } = new HashSet<precio>();
         public string marcaID { get; set; }
         public string grupoID { get; set; }
         public string lineaID { get; set; }
         public string anexo2 { get; set; }
         public string codigo2 { get; set; }
-        public ICollection<provart> provarts { get; set; }
+        public ICollection<provart> provarts { get; set; } = new HashSet<provart>();
         public grupo grupo { get; set; }
         public marca marca { get; set; }
         public linea linea { get; set; }
@@ -151,8 +155,8 @@ namespace ERP.Entities
         public string nombre { get; set; }
         public bool inactivo { get; set; }
         public producto producto { get; set; }
-        public ICollection<imagenarticulo> imagenarticulos { get; set; }
-        public ICollection<artkit> artkits_kitID { get; set; }
+        public ICollection<imagenarticulo> imagenarticulos { get; set; } = new HashSet<imagenarticulo>();
+        public ICollection<artkit> artkits_kitID { get; set; } = new HashSet<artkit>();
         public string ubica { get; set; }
         public decimal? peso { get; set; }
     }
@@ -188,7 +192,7 @@ namespace ERP.Entities
         public string codigo { get; set; }
         public string nombrebusqueda { get; set; }
         public articulobase articulobasepadre { get; set; }
-        public ICollection<articulobase> articulobases { get; set; }
+        public ICollection<articulobase> articulobases { get; set; } = new HashSet<articulobase>();
         public int empresaID { get; set; }
     }
 
@@ -202,6 +206,9 @@ namespace ERP.Entities
 
     public partial class artkit
     {
+        public string kitID { get; set; }
+        public string articuloID { get; set; }
+        public decimal cantidad { get; set; }
     }
 
     public partial class artopcionesvalortipoatributo

@@ -60,7 +60,7 @@ namespace ERP.Entities
         public tercero beneficiario { get; set; }
         public string estado { get; set; }
         public DateTime fechaestado { get; set; }
-        public ICollection<flujocheque> flujocheques { get; set; }
+        public ICollection<flujocheque> flujocheques { get; set; } = new HashSet<flujocheque>();
     }
 
     public partial class chequecausaldev
@@ -94,6 +94,8 @@ namespace ERP.Entities
 
     public partial class cliente
     {
+        public string zonaID { get; set; }
+        public string vendedorID { get; set; }
         public string id { get; set; }
         public zona zona { get; set; }
     }
@@ -158,7 +160,7 @@ namespace ERP.Entities
         public string codigo { get; set; }
         public formula formula { get; set; }
         public string conceptosdependientes { get; set; }
-        public ICollection<ctasconceptonomi> ctasconceptonomis { get; set; }
+        public ICollection<ctasconceptonomi> ctasconceptonomis { get; set; } = new HashSet<ctasconceptonomi>();
         public string nombre { get; set; }
         public string tipo { get; set; }
         public tercero tercero { get; set; }
@@ -236,6 +238,20 @@ namespace ERP.Entities
 
     public partial class contrato
     {
+        public int? areacostoID { get; set; }
+        public int? areadatosID { get; set; }
+        public string tipocotizante { get; set; }
+        public decimal porcen_empleador { get; set; }
+        public decimal? horasmeslaboral { get; set; }
+        public decimal? diasmeslaboral { get; set; }
+        public decimal? horasturnolaboral { get; set; }
+        public decimal? horasturnolaboralapagar { get; set; }
+        public decimal? diasvaca { get; set; }
+        public decimal? diasparavaca { get; set; }
+        public string tipoliquidacion { get; set; }
+        public string tipocontrato { get; set; }
+        public string tipovinculacion { get; set; }
+        public string ffinindemnizacion { get; set; }
         public int id { get; set; }
         public string estado { get; set; }
         public int empresaID { get; set; }
@@ -282,7 +298,7 @@ namespace ERP.Entities
 
     public partial class ctas
     {
-        public char cuentaID { get; set; }
+        public string cuentaID { get; set; }
         public string tipocuentaEnum { get; set; }
     }
 
@@ -293,7 +309,7 @@ namespace ERP.Entities
         public int areacostoID { get; set; }
         public int ctadebitoID { get; set; }
         public int ctacreditoID { get; set; }
-        public int conceptonominaID { get; set; }
+        public string conceptonominaID { get; set; }
     }
 
     public partial class ctasflu
@@ -306,6 +322,9 @@ namespace ERP.Entities
 
     public partial class cuenta
     {
+        public bool reqteracum { get; set; }
+        public bool reqccoacum { get; set; }
+        public bool reqdocacum { get; set; }
         public string codigo { get; set; }
         public string nombre { get; set; }
         public string codigopadre { get; set; }

@@ -72,12 +72,12 @@ namespace ERP.Entities
         public int empresaID { get; set; }
         public tipodoc tipodoc { get; set; }
         public bool imputado { get; set; }
-        public ICollection<itdocumento> itdocumentos { get; set; }
+        public ICollection<itdocumento> itdocumentos { get; set; } = new HashSet<itdocumento>();
         public int documentoID { get; set; }
         public string estado { get; set; }
         public bool eacredosem { get; set; }
         public DateTime fecha { get; set; }
-        public int bodegaID { get; set; }
+        public int? bodegaID { get; set; }
         public bodega bodega { get; set; }
         public decimal docpago { get; set; }
         public decimal vrdoc { get; set; }
@@ -85,13 +85,13 @@ namespace ERP.Entities
         public string vendedorID { get; set; }
         public string numexterno { get; set; }
         public int? areadatosID { get; set; }
-        public ICollection<ittran> ittrans { get; set; }
-        public ICollection<itart> itarts { get; set; }
-        public ICollection<itfpago> itfpagos { get; set; }
-        public ICollection<itcontab> itcontabs { get; set; }
-        public ICollection<flujodoc> flujodocs { get; set; }
-        public ICollection<itinvent> itinvents { get; set; }
-        public ICollection<itestadofe> itestadofes { get; set; }
+        public ICollection<ittran> ittrans { get; set; } = new HashSet<ittran>();
+        public ICollection<itart> itarts { get; set; } = new HashSet<itart>();
+        public ICollection<itfpago> itfpagos { get; set; } = new HashSet<itfpago>();
+        public ICollection<itcontab> itcontabs { get; set; } = new HashSet<itcontab>();
+        public ICollection<flujodoc> flujodocs { get; set; } = new HashSet<flujodoc>();
+        public ICollection<itinvent> itinvents { get; set; } = new HashSet<itinvent>();
+        public ICollection<itestadofe> itestadofes { get; set; } = new HashSet<itestadofe>();
         public areadatos areadatos { get; set; }
         public string terceroID1 { get; set; }
         public int bodega2ID { get; set; }
@@ -186,7 +186,7 @@ namespace ERP.Entities
         public int JustificacionRechazoID { get; set; }
         public string JustificacionRechazoName { get; set; }
         public string JustificacionRechazoDescription { get; set; }
-        public ICollection<itemscambio> itemscambios { get; set; }
+        public ICollection<itemscambio> itemscambios { get; set; } = new HashSet<itemscambio>();
         public tarete taretecree { get; set; }
         public tarica tarica { get; set; }
         public int periodoID { get; set; }
@@ -291,7 +291,7 @@ namespace ERP.Entities
         public bool fornacio { get; set; }
         public bool forciudad { get; set; }
         public bool? forclaseter { get; set; }
-        public ICollection<dpto> dptos { get; set; }
+        public ICollection<dpto> dptos { get; set; } = new HashSet<dpto>();
         public string actieconID { get; set; }
         public string ciudadID { get; set; }
         public string nit { get; set; }
@@ -407,10 +407,10 @@ namespace ERP.Entities
 
     public partial class fondoempleado
     {
-        public DateTime fhasta { get; set; }
-        public string fdesde { get; set; }
-        public int fondoID { get; set; }
-        public int terceroID { get; set; }
+        public DateTime? fhasta { get; set; }
+        public DateTime fdesde { get; set; }
+        public string fondoID { get; set; }
+        public string terceroID { get; set; }
         public string tipo { get; set; }
         public tercero tercero { get; set; }
         public tercero tercerofondo { get; set; }
@@ -426,9 +426,9 @@ namespace ERP.Entities
 
     public partial class formula
     {
-        public ICollection<itformula> itformulas { get; set; }
+        public ICollection<itformula> itformulas { get; set; } = new HashSet<itformula>();
         public int id { get; set; }
-        public ICollection<conceptonomina> conceptonominas { get; set; }
+        public ICollection<conceptonomina> conceptonominas { get; set; } = new HashSet<conceptonomina>();
         public string codigo { get; set; }
         public string nombre { get; set; }
     }
@@ -448,7 +448,7 @@ namespace ERP.Entities
         public string filtrocompegrtipodocsid { get; set; }
         public string filtronotadbcxctipodocsid { get; set; }
         public string filtronotacrcxptipodocsid { get; set; }
-        public ICollection<tipodoc> tipodocs_fpagoexcluID { get; set; }
+        public ICollection<tipodoc> tipodocs_fpagoexcluID { get; set; } = new HashSet<tipodoc>();
         public string codigo { get; set; }
         public int? tipopago { get; set; }
         public string cuentaID { get; set; }
@@ -468,10 +468,10 @@ namespace ERP.Entities
         public string codigo { get; set; }
         public List<string> JerarqIds { get; set; }
         public grupo grupo_grupopadre { get; set; }
-        public ICollection<grupo> grupos { get; set; }
+        public ICollection<grupo> grupos { get; set; } = new HashSet<grupo>();
         public string nombre { get; set; }
         public string grupopadre { get; set; }
-        public ICollection<tergrupo> tergrupos { get; set; }
+        public ICollection<tergrupo> tergrupos { get; set; } = new HashSet<tergrupo>();
     }
 
     public partial class grupoctas
@@ -513,7 +513,7 @@ namespace ERP.Entities
     public partial class grupoter
     {
         public int codigo { get; set; }
-        public ICollection<tergrupo> tergrupos { get; set; }
+        public ICollection<tergrupo> tergrupos { get; set; } = new HashSet<tergrupo>();
         public string nombre { get; set; }
     }
 
@@ -549,7 +549,7 @@ namespace ERP.Entities
         public string articuloID { get; set; }
         public decimal cantidad { get; set; }
         public int tipotransaccion { get; set; }
-        public ICollection<gsitreparapedidoservicio> gsitreparapedidoservicios { get; set; }
+        public ICollection<gsitreparapedidoservicio> gsitreparapedidoservicios { get; set; } = new HashSet<gsitreparapedidoservicio>();
     }
 
     public partial class gsitreparapedidoservicio
@@ -568,7 +568,7 @@ namespace ERP.Entities
         public DateTime fecha { get; set; }
         public string clienteID { get; set; }
         public string estadolocal { get; set; }
-        public ICollection<gsitpedidoservicio> gsitpedidoservicios { get; set; }
+        public ICollection<gsitpedidoservicio> gsitpedidoservicios { get; set; } = new HashSet<gsitpedidoservicio>();
     }
 
     public partial class gsrelacionobjetoservicio
@@ -602,6 +602,7 @@ namespace ERP.Entities
 
     public partial class horaslab
     {
+        public int empresaID { get; set; }
         public int contratoID { get; set; }
         public DateTime? horaentrada { get; set; }
         public DateTime? horasalida { get; set; }

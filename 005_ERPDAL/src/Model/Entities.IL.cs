@@ -23,6 +23,22 @@ namespace ERP.Entities
 
     public partial class incidencia
     {
+        public int id { get; set; }
+        public string titulo { get; set; }
+        public string descripcion { get; set; }
+        public string estado { get; set; }
+        public string resolucion { get; set; }
+        public string solucion { get; set; }
+        public string categoria { get; set; }
+        public string prioridad { get; set; }
+        public string urgencia { get; set; }
+        public int clienteID { get; set; }
+        public int? contactoID { get; set; }
+        public int? responsableID { get; set; }
+        public int logusucreoID { get; set; }
+        public int? logusumodificoID { get; set; }
+        public DateTime logfechacreo { get; set; }
+        public DateTime? logfechamodi { get; set; }
     }
 
     public partial class infocontacto
@@ -83,7 +99,7 @@ namespace ERP.Entities
         public string articuloID { get; set; }
         public documento documento { get; set; }
         public bool aprobado { get; set; }
-        public ICollection<docpendiente> docpendientes { get; set; }
+        public ICollection<docpendiente> docpendientes { get; set; } = new HashSet<docpendiente>();
         public int? documentID { get; set; }
         public bool otroscostos { get; set; }
         public articulo articulo { get; set; }
@@ -94,7 +110,7 @@ namespace ERP.Entities
         public ccosto ccosto { get; set; }
         public articulobase articulobase { get; set; }
         public bool recreacosto { get; set; }
-        public ICollection<itartfuturo> itartfuturos { get; set; }
+        public ICollection<itartfuturo> itartfuturos { get; set; } = new HashSet<itartfuturo>();
         public short estadolocal { get; set; }
         public int ordencompra { get; set; }
         public int pendentregar { get; set; }
@@ -175,6 +191,9 @@ namespace ERP.Entities
 
     public partial class itcontab
     {
+        public string ref1 { get; set; }
+        public string articuloID { get; set; }
+        public int empresaID { get; set; }
         public string cuentaID { get; set; }
         public int areadatosID { get; set; }
         public string terceroID { get; set; }

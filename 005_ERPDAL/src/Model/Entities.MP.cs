@@ -15,7 +15,7 @@ namespace ERP.Entities
     public partial class meta
     {
         public int id { get; set; }
-        public ICollection<metaitem> metaitems { get; set; }
+        public ICollection<metaitem> metaitems { get; set; } = new HashSet<metaitem>();
         public string nombre { get; set; }
         public DimensionMeta dimensionmeta { get; set; }
         public ClaseMeta clasemeta { get; set; }
@@ -119,6 +119,7 @@ namespace ERP.Entities
 
     public partial class nomina
     {
+        public int? periocidadnominaID { get; set; }
         public string nombre { get; set; }
         public string codigo { get; set; }
         public periocidadnomina periocidadnomina { get; set; }
@@ -147,7 +148,7 @@ namespace ERP.Entities
 
     public partial class objvenresultado
     {
-        public int vendedorID { get; set; }
+        public string vendedorID { get; set; }
         public DateTime fecha { get; set; }
         public string tipomedida { get; set; }
         public int id { get; set; }
@@ -381,7 +382,7 @@ namespace ERP.Entities
         public int proveedorID { get; set; }
         public DateTime fechadesde { get; set; }
         public DateTime fechahasta { get; set; }
-        public ICollection<provartdetalle> provartdetalles { get; set; }
+        public ICollection<provartdetalle> provartdetalles { get; set; } = new HashSet<provartdetalle>();
         public articulo articulo { get; set; }
     }
 

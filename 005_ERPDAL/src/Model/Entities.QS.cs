@@ -49,6 +49,7 @@ namespace ERP.Entities
 
     public partial class resulcomi
     {
+        public string terceroID { get; set; }
         public DateTime fechafin { get; set; }
         public DateTime fechaini { get; set; }
         public tercero tercero { get; set; }

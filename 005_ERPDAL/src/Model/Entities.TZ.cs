@@ -93,7 +93,7 @@ namespace ERP.Entities
         public condipago condipago_condipagoID { get; set; }
         public string idpadre { get; set; }
         public condipago proveecondipago { get; set; }
-        public ICollection<tergrupo> tergrupos { get; set; }
+        public ICollection<tergrupo> tergrupos { get; set; } = new HashSet<tergrupo>();
         public bool inactivo { get; set; }
         public string autoxcorreo { get; set; }
         public string enviofemail { get; set; }
@@ -162,6 +162,7 @@ namespace ERP.Entities
 
     public partial class tipodoc
     {
+        public string tipodocgrupoID { get; set; }
         public string codigo { get; set; }
         public bool inactivo { get; set; }
         public string clasedoc { get; set; }
@@ -189,7 +190,7 @@ namespace ERP.Entities
 
     public partial class tipodocgrupo
     {
-        public ICollection<tipodoc> tipodocs { get; set; }
+        public ICollection<tipodoc> tipodocs { get; set; } = new HashSet<tipodoc>();
         public string nombre { get; set; }
         public string codigo { get; set; }
     }
@@ -248,7 +249,8 @@ namespace ERP.Entities
 
     public partial class turnocaja
     {
-        public DateTime fechacierre { get; set; }
+        public Guid id { get; set; }
+        public DateTime? fechacierre { get; set; }
     }
 
     public partial class unidadorganizativa
@@ -301,6 +303,7 @@ namespace ERP.Entities
 
     public partial class zona
     {
+        public string ccostoID { get; set; }
         public string nombre { get; set; }
         public string codigo { get; set; }
     }

@@ -104,7 +104,7 @@ namespace ERP.Entities.Results
         public string tipocotizante { get; set; }
         public decimal porcen_empleador { get; set; }
         public bool estado { get; set; }
-        public int terceroID { get; set; }
+        public string terceroID { get; set; }
         public string numcontrato { get; set; }
         public int empresaID { get; set; }
         public int areadatosID { get; set; }
@@ -333,7 +333,7 @@ namespace ERP.Entities.Results
         public string observac2 { get; set; }
         public string msjreqaprobcomer { get; set; }
         public int impresiones { get; set; }
-        public int bodegaID { get; set; }
+        public int? bodegaID { get; set; }
         public short estadoproceso { get; set; }
         public string nomzona { get; set; }
         public List<ItPedidoVentaAprobaResult> Itarts { get; set; }
@@ -368,8 +368,8 @@ namespace ERP.Entities.Results
 
     public partial class SaldosArtKitProd_Result
     {
-        public int articuloID { get; set; }
-        public int kitid { get; set; }
+        public string articuloID { get; set; }
+        public string kitid { get; set; }
         public string nomarticulo { get; set; }
         public string nomkit { get; set; }
         public int? SaldoCant { get; set; }
@@ -1507,7 +1507,7 @@ namespace ERP.Entities.Results.Integration.Vision
 
     public partial class VisionPedidoResult
     {
-        public int bodegaID { get; set; }
+        public int? bodegaID { get; set; }
         public string articuloID { get; set; }
         public decimal cantidadpres { get; set; }
         public string clienteID { get; set; }
@@ -1587,8 +1587,8 @@ namespace ERP.Entities.Results.Inventory
 
     public partial class SaldosArtKitProdResult
     {
-        public int articuloID { get; set; }
-        public int kitID { get; set; }
+        public string articuloID { get; set; }
+        public string kitID { get; set; }
         public string nomarticulo { get; set; }
         public string nomkit { get; set; }
         public decimal saldocant { get; set; }
