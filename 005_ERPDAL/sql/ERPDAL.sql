@@ -1,4 +1,4 @@
--- Functions and procedures of the ERP database that the data layer's raw SQL and mapped functions call.
+-- Functions and procedures of the ERP database that the data layer's raw SQL and mapped functions call (and the work table of spNomiAjustesFinales).
 -- Run after the tables are created from the model (ERPContext.Database.EnsureCreated()).
 IF OBJECT_ID('dbo.fnSplitTable') IS NOT NULL DROP FUNCTION dbo.fnSplitTable
 GO
@@ -251,4 +251,19 @@ RETURN (
     INNER JOIN dbo.articulo a ON a.codigo = k.articuloID
     INNER JOIN dbo.articulo ak ON ak.codigo = k.kitID
     WHERE @articuloID IS NULL OR k.kitID = @articuloID)
+GO
+IF OBJECT_ID('dbo.spSaldosArt') IS NOT NULL DROP PROCEDURE dbo.spSaldosArt
+GO
+-- Stock of the articles of a warehouse up to a date (entries less issues), those with movements only.
+CREATE PROCEDURE dbo.spSaldosArt @empresaID nvarchar(20), @fechahasta datetime2, @bodegaID nvarchar(450)
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT i.articuloID, a.nombre AS nomarticulo, i.bodegaID, SUM(CASE WHEN i.movimiento = 1 THEN i.cantidad ELSE -i.cantidad END) AS SaldoCant
+    FROM dbo.itinvent i
+    LEFT JOIN dbo.articulo a ON a.codigo = i.articuloID
+    WHERE i.empresaID = CAST(@empresaID AS int) AND i.fecha <= @fechahasta AND i.bodegaID = @bodegaID
+    GROUP BY i.articuloID, a.nombre, i.bodegaID
+    ORDER BY i.articuloID
+END
 GO

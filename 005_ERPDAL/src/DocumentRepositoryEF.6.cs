@@ -624,7 +624,7 @@ namespace ERP.DAL
         public async Task<List<DocumentVerifierResult>> GetTransferWareHouseVerifierResults(DateTime fechaIni, DateTime fechaFin,
             VistaVerificacionDocumento vistaVerificacionDocumento, string vendedorID = null)
         {
-            var docs = await DC.documento
+            var docs = await DC.documento.Include(t => t.ccosto.parcostodoc).Include(t => t.vendedor).Include(t => t.sucursal).Include(t => t.tercero)
                 .Where(t => t.fecha >= fechaIni && t.fecha <= fechaFin
                     && t.empresaID == DC.CurrentTransactionEnterpriseID
                     && (vistaVerificacionDocumento == VistaVerificacionDocumento.SinAnularYSinVerificar ? (t.anulado == false && (t.docpago > t.vrdoc + 100 || t.tipodocpredetlegalizaRC == null) && t.estado != EstadoDocumento.Verificado) : t.anulado == true)

@@ -71,5 +71,31 @@ namespace ERPDAL.Tests
             Assert.NotNull(uow.RevelacionRepo.GetRevelacionPorDocumentoID(9101));
             Assert.Null(uow.RevelacionRepo.GetRevelacionPorDocumentoID(9102));
         }
+        [Fact]
+        public void NiifTaxonomy_ByComponentInOrder_AndDianMagneticMediaColumns()
+        {
+            using var uow = _host.NewUnitOfWork();
+            var activos = new niiftaxocomponente { codigox = "TX-ACT", nombre = "Activos" };
+            var pasivos = new niiftaxocomponente { codigox = "TX-PAS", nombre = "Pasivos" };
+            var xbrl = new niifxbrlc { codigo = "ifrs-full", referencia = "NIC 1" };
+            uow.NiifTaxoComponenteRepo.Add(new[] { activos, pasivos });
+            uow.NiifXBRLcRepo.Add(xbrl);
+            uow.Save();
+            uow.NiifTaxonomiaRepo.Add(new[]
+            {
+                new niiftaxonomia { taxocomponenteID = activos.id, xbrlcID = xbrl.id, idx = "2", nombre = "Inventarios" },
+                new niiftaxonomia { taxocomponenteID = activos.id, xbrlcID = xbrl.id, idx = "1", nombre = "Efectivo" },
+                new niiftaxonomia { taxocomponenteID = pasivos.id, xbrlcID = xbrl.id, idx = "1", nombre = "Proveedores" }
+            });
+            uow.ParamMediosRepo.Add(new[] { new parammedios { tipo = "columna", valor = 1, nombreamigable = "Pago o abono", formatoID = 1001 }, new parammedios { tipo = "naturaleza", valor = 2 } });
+            uow.Save();
+
+            var tx = uow.NiifTaxonomiaRepo.GetBusquedaRes("TX-ACT");
+            Assert.Equal(new[] { "Efectivo", "Inventarios" }, tx.Select(t => t.nomxbrlc));
+            Assert.All(tx, t => Assert.Equal(("Activos", "NIC 1"), (t.nomtaxocomponente, t.referencia)));
+            Assert.Equal("Proveedores", Assert.Single(uow.NiifTaxonomiaRepo.GetBusquedaRes(nicfID: pasivos.id)).nomxbrlc);
+            Assert.Contains(uow.ParamMediosRepo.GetColumnasColumna(), c => c.nombreamigable == "Pago o abono" && c.formatoID == 1001);
+            Assert.DoesNotContain(uow.ParamMediosRepo.GetColumnasNaturaleza(), c => c.valor == 1);
+        }
     }
 }

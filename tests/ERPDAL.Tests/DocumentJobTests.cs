@@ -170,5 +170,66 @@ namespace ERPDAL.Tests
             var c = Assert.Single(certificados);
             Assert.Equal(("Comercial SAS", "CDC-E-0", new DateTime(2048, 3, 1)), (c.razonsocial1, c.numero, c.fechaexpedicion));
         }
+        [Fact]
+        public async Task TransferVerification_ListsTheUnverifiedTransfersWithTheirCostCentreAndSeller()
+        {
+            const int empresa = 82;
+            using (var uow = _host.NewUnitOfWork())
+            {
+                var ccosto = new ccosto { codigo = "TRA-CC", nombre = "Bodega norte", path = "01.02", parcostodoc = new parcostodoc { path = "01", nombre = "Operaciones" } };
+                var vendedor = new tercero { id = "TRA-V", nombre1 = "Ana", apellido1 = "Ruiz" };
+                var sal = new tipodoc { codigo = "TRA-SAL", clasedoc = "SAL" };
+                documento T(string n) { var d = Doc(sal, n, empresa, new DateTime(2052, 1, 10)); d.ccosto = ccosto; d.vendedor = vendedor; d.sucursal = new sucursal { nombre = "Centro" }; d.tercero = vendedor; return d; }
+                var verificado = T("3"); verificado.estado = EstadoDocumento.Verificado;
+                uow.DocumentoRepo.Add(new[] { T("1"), T("2"), verificado });
+                uow.Save();
+            }
+
+            using (var uow = _host.NewUnitOfWork())
+            {
+                uow.DC.CurrentTransactionEnterpriseID = empresa;
+                var traslados = await uow.DocumentoRepo.GetTransferWareHouseVerifierResults(new DateTime(2052, 1, 1), new DateTime(2052, 1, 31), VistaVerificacionDocumento.SinAnularYSinVerificar);
+                Assert.Equal(new[] { "1", "2" }, traslados.Select(t => t.numero).OrderBy(n => n));
+                Assert.All(traslados, t => Assert.Equal(("01*Operaciones", "01.02*Bodega norte", "Centro"), (t.agrupador1, t.agrupador2, t.nomsucursal)));
+                Assert.StartsWith("Ana", traslados[0].nomvendedor);
+            }
+        }
+        [Fact]
+        public async Task ElectronicPayroll_DocumentOfAContractIsFoundWithItsSigner()
+        {
+            using var uow = _host.NewUnitOfWork();
+            var contrato = new nomicontrato { codigo = "NE-C1", cuno = "CUNE-1" };
+            var otro = new nomicontrato { codigo = "NE-C2" };
+            uow.DC.AddRange(contrato, otro); // no repository of its own
+            uow.Save();
+            var ne = new tipodoc { codigo = "NE-DOC", clasedoc = "NE", Subtipodoc = 5 };
+            var borrador = new tipodoc { codigo = "NE-BOR", clasedoc = "NE", Subtipodoc = 1 };
+            var d1 = Doc(ne, "1", 1, new DateTime(2053, 1, 31)); d1.docnomicontratoID = contrato.id;
+            var d2 = Doc(borrador, "2", 1, new DateTime(2053, 1, 31)); d2.docnomicontratoID = otro.id;
+            uow.DocumentoRepo.Add(new[] { d1, d2 });
+            uow.DC.Add(new nomitercofirma { docnomicontratoID = contrato.id, tercero = new tercero { id = "NE-FIRMA", nombrecompleto = "Firmante" } });
+            uow.Save();
+
+            var r = await uow.DocumentoRepo.GetDocumentForElectronicPayRollResult(contrato.id, "NE");
+            Assert.Equal(("1", "CUNE-1", contrato.id), (r.documento.numero, r.nomicontrato.cuno, r.nomitercofirma.docnomicontratoID));
+            Assert.Null(await uow.DocumentoRepo.GetDocumentForElectronicPayRollResult(otro.id, "NE")); // not an electronic payroll type
+        }
+        [Fact]
+        public async Task InventoryQueue_NonInventoriedByTypePriorityThenDate_AndProcessQueue()
+        {
+            using var uow = _host.NewUnitOfWork();
+            var urgente = new tipodoc { codigo = "INV-1", clasedoc = "FV", prioridadsort = 1 };
+            var normal = new tipodoc { codigo = "INV-0", clasedoc = "FV" };
+            var d1 = Doc(normal, "1", 1, new DateTime(2055, 1, 1)); var d2 = Doc(urgente, "2", 1, new DateTime(2055, 1, 9));
+            var d3 = Doc(normal, "3", 1, new DateTime(2054, 12, 1)); d3.inventariado = true; d3.estadoproceso = 1;
+            uow.DocumentoRepo.Add(new[] { d1, d2, d3 });
+            uow.Save();
+            var ids = new List<int> { d1.id, d2.id, d3.id };
+
+            Assert.Equal(new[] { "2", "1" }, (await uow.DocumentoRepo.GetDocumentsNonInventoriedResults(documentIds: ids)).Select(d => d.numero));
+            Assert.Equal(d3.id, Assert.Single(await uow.DocumentoRepo.GetDocumentsNonInventoriedResults(inventariado: true, documentIds: ids)).documentoID);
+            Assert.Equal(("3", "INV-0"), (await uow.DocumentoRepo.GetQueueDocuments(d3.id, new short[] { 1 })).Select(q => (q.numero, q.TipoDoc.codigo)).Single());
+            Assert.Empty(await uow.DocumentoRepo.GetQueueDocuments(d3.id)); // state 1 is not pending by default
+        }
     }
 }

@@ -76,7 +76,7 @@ namespace ERPDAL.Tests
             Assert.Equal(1, (int)filas.ExecuteScalar());
         }
         [Fact]
-        public void KitComponents_ShowTheirStockAndTheQuantityToAdjust()
+        public void WarehouseAndKitStock_ListTheBalancesOfTheArticlesAndKitComponents()
         {
             using var uow = _host.NewUnitOfWork();
             uow.ArticuloRepo.Add(new[] { new articulo { codigo = "KIT-1", nombre = "Ancheta" }, new articulo { codigo = "KIT-V", nombre = "Vino" }, new articulo { codigo = "KIT-Q", nombre = "Queso" } });
@@ -88,6 +88,8 @@ namespace ERPDAL.Tests
             });
             uow.Save();
 
+            Assert.Equal(new[] { ("KIT-Q", -2m), ("KIT-V", 5m) }, uow.ArticuloRepo.GetSaldosArt("KB", new DateTime(2049, 1, 31)).Select(s => (s.articuloID, s.SaldoCant))); // the warehouse's stock
+            Assert.Empty(uow.ArticuloRepo.GetSaldosArt("KB", new DateTime(2049, 1, 1)));
             var saldos = uow.ArticuloRepo.GetSaldosArtKitProd(new DateTime(2049, 1, 31), "KIT-1", "KB").OrderBy(s => s.nomarticulo).ToList();
             Assert.Equal(new[] { ("Queso", -2m, 2), ("Vino", 5m, 5) }, saldos.Select(s => (s.nomarticulo, s.saldocant, s.cant)));
             Assert.All(saldos, s => Assert.Equal("Ancheta", s.nomkit));

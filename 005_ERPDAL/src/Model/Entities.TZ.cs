@@ -117,7 +117,7 @@ namespace ERP.Entities
         public string nombre1 { get; set; }
         public string nombre2 { get; set; }
         public string apellido2 { get; set; }
-        public tercero razonSocial { get; set; }
+        public string razonSocial { get; set; }
     }
 
     public partial class tercerobase

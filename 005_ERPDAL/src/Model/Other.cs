@@ -245,10 +245,10 @@ namespace ERP.Entities
 
     public partial class ResultadoConsultaDocsPeriocidadDifContrato
     {
-        public string DocumentosTotales { get; set; }
-        public string DocumentosPeriocidad { get; set; }
-        public string DocumentosPeridocidadDiferente { get; set; }
-        public List<ERP.Entities.Results.BillingElectronic.DocumentosIncongruentesNomiResult> DocumentosConIncongruencias { get; set; }
+        public int DocumentosTotales { get; set; }
+        public int DocumentosPeriocidad { get; set; }
+        public int DocumentosPeridocidadDiferente { get; set; }
+        public List<ERP.Entities.Results.BillingElectronic.DocumentosIncongruentesNomiResult> DocumentosConIncongruencias { get; set; } = new();
     }
 
     public partial class StateRegion

@@ -859,7 +859,7 @@ namespace ERP.Entities.Results.BillingElectronic
         public int documentoID { get; set; }
         public string documento { get; set; }
         public DateTime fecha { get; set; }
-        public tercero tercero { get; set; }
+        public string tercero { get; set; }
         public decimal vrBase { get; set; }
         public decimal valorEmpresa { get; set; }
         public decimal SalarioPromedio1 { get; set; }
@@ -1598,6 +1598,10 @@ namespace ERP.Entities.Results.Inventory
 
     public partial class SaldosArt_V
     {
+        public string articuloID { get; set; }
+        public string nomarticulo { get; set; }
+        public string bodegaID { get; set; }
+        public decimal SaldoCant { get; set; }
     }
 }
 
