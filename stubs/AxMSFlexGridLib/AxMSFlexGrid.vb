@@ -146,6 +146,16 @@ Namespace AxMSFlexGridLib
             End Get
             Set(ByVal value As Integer)
                 If value < 0 Then Throw New ArgumentOutOfRangeException(NameOf(Rows))
+                ' Mono's DataGridView fails removing the row that holds its current cell: let go of it first.
+                If mGrid.CurrentCell IsNot Nothing AndAlso mGrid.CurrentCell.RowIndex >= value Then
+                    mSyncing = True
+                    Try
+                        mGrid.CurrentCell = Nothing
+                    Catch ex As InvalidOperationException
+                    Finally
+                        mSyncing = False
+                    End Try
+                End If
                 While mGrid.Rows.Count > value
                     mGrid.Rows.RemoveAt(mGrid.Rows.Count - 1)
                 End While

@@ -103,7 +103,7 @@ static class Values
         };
         var st = DateTimeStyles.AllowWhiteSpaces | DateTimeStyles.NoCurrentDateDefault;
         if (forms != null && DateTime.TryParseExact(s, forms, Inv, st, out var d0)) return d0;
-        if (DateTime.TryParseExact(s, DateForms, Inv, st, out var d)) return d.Year == 1 ? new DateTime(1900, 1, 1).Add(d.TimeOfDay) : d;
+        if (DateTime.TryParseExact(s, DateForms, Inv, st, out var d)) return d.Year == 1 && !s.StartsWith("0001") ? new DateTime(1900, 1, 1).Add(d.TimeOfDay) : d; // a time alone is on 1900-01-01
         if (DateTime.TryParse(s, Inv, st, out d)) return d;
         return null;
     }
@@ -176,7 +176,7 @@ static class Functions
     {
         var c = e.Conn;
         c.CreateCollation("TSQL", (a, b) => string.Compare(a.TrimEnd(' '), b.TrimEnd(' '), StringComparison.OrdinalIgnoreCase));
-        c.CreateFunction("t_dt", (object v) => { v = N(v); if (v == null) return null; if (v is string s) { var d = Values.ParseDate(s, null); return d == null ? s : Values.Canon(d.Value); } return (object)Values.Canon(Values.ToDateTime(v)); }, true);
+        c.CreateFunction("t_dt", (object v) => N(v) == null ? null : Values.Canon(Values.ToDateTime(v)), true); // a string that is no date: 241
         c.CreateFunction("t_num", (object v, long scale) =>
         {
             v = N(v); if (v == null) return null;
@@ -185,13 +185,14 @@ static class Functions
                 if (str.Trim() == "" && scale < 0) return 0L;
                 if (scale == -2 && bool.TryParse(str.Trim(), out var bit)) return bit ? 1L : 0L;
                 if (!double.TryParse(str.Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, out var parsed))
-                    throw scale < 0 ? new SqlError(245, $"Conversion failed when converting the varchar value '{str}' to data type int.") : new SqlError(8114, "Error converting data type varchar to numeric.");
+                    throw scale is -1 or -2 ? new SqlError(245, $"Conversion failed when converting the varchar value '{str}' to data type int.") : new SqlError(8114, $"Error converting data type varchar to {(scale == -3 ? "float" : "numeric")}.");
                 v = parsed == Math.Floor(parsed) && Math.Abs(parsed) < 9e15 ? (object)(long)parsed : parsed;
             }
             if (scale == -2) return Values.ToDouble(v) != 0 ? 1L : 0L;
             if (v is long) return v;
             if (v is byte[]) return v;
             double d = Values.ToDouble(v);
+            if (scale == -3) return d; // float: '' is 0, text a number
             if (scale == -1) return (object)(long)Math.Truncate(d);
             return (double)Math.Round((decimal)d, (int)Math.Min(scale, 15), MidpointRounding.AwayFromZero);
         }, true);

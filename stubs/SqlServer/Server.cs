@@ -127,6 +127,7 @@ class TokenWriter : IOut
             case 'F': w.Write((byte)0x6D); w.Write((byte)t.Size); break;
             case 'D': w.Write((byte)0x6A); w.Write((byte)17); w.Write((byte)t.Prec); w.Write((byte)t.Scale); break;
             case 'M': w.Write((byte)0x6E); w.Write((byte)t.Size); break;
+            case 'T' when t.Size == 7: w.Write((byte)0x2A); w.Write((byte)7); break; // datetime2
             case 'T': w.Write((byte)0x6F); w.Write((byte)t.Size); break;
             case 'd': w.Write((byte)0x28); break;
             case 'G': w.Write((byte)0x24); w.Write((byte)16); break;
@@ -138,7 +139,7 @@ class TokenWriter : IOut
     void Value(TdsType t, object v)
     {
         if (v != null && !(v is DBNull) && t.Kind != 'S' && t.Kind != 'X')
-            try { if (t.Kind == 'T' || t.Kind == 'd') Values.ToDateTime(v); else if (t.Kind == 'G') { if (v is not Guid) Guid.Parse(v.ToString()); } else Values.ToDecimal(v); }
+            try { if (t.Kind == 'T' || t.Kind == 'd') { if (Values.ToDateTime(v).Year < (t.Kind == 'T' && t.Size != 7 ? 1753 : 1)) throw new OverflowException(); } else if (t.Kind == 'G') { if (v is not Guid) Guid.Parse(v.ToString()); } else Values.ToDecimal(v); }
             catch (Exception) { v = null; } // a value that does not fit its column's type is sent as NULL
         if (v == null || v is DBNull)
         {
@@ -169,7 +170,8 @@ class TokenWriter : IOut
             case 'T':
                 {
                     var dt = Values.ToDateTime(v); var b = new DateTime(1900, 1, 1);
-                    if (t.Size == 4) { w.Write((byte)4); w.Write((ushort)(dt.Date - b).TotalDays); w.Write((ushort)Math.Round(dt.TimeOfDay.TotalMinutes)); }
+                    if (t.Size == 7) { w.Write((byte)8); long ticks = dt.TimeOfDay.Ticks, days = (dt.Date - DateTime.MinValue).Days; for (int i = 0; i < 5; i++) w.Write((byte)(ticks >> (8 * i))); for (int i = 0; i < 3; i++) w.Write((byte)(days >> (8 * i))); }
+                    else if (t.Size == 4) { w.Write((byte)4); w.Write((ushort)(dt.Date - b).TotalDays); w.Write((ushort)Math.Round(dt.TimeOfDay.TotalMinutes)); }
                     else { w.Write((byte)8); w.Write((int)(dt.Date - b).TotalDays); w.Write((uint)Math.Round(dt.TimeOfDay.TotalMilliseconds * 0.3)); }
                     break;
                 }
@@ -219,7 +221,8 @@ record TdsType(char Kind, int Size, int Prec, int Scale, bool Plp)
             "decimal" or "numeric" => new('D', 17, Math.Clamp(A(0, 18), 1, 38), A(1, 0), false),
             "money" => new('M', 8, 0, 0, false),
             "smallmoney" => new('M', 4, 0, 0, false),
-            "datetime" or "datetime2" or "datetimeoffset" => new('T', 8, 0, 0, false),
+            "datetime" or "datetimeoffset" => new('T', 8, 0, 0, false),
+            "datetime2" => new('T', 7, 0, 7, false),
             "smalldatetime" => new('T', 4, 0, 0, false),
             "date" => new('d', 3, 0, 0, false),
             "uniqueidentifier" => new('G', 16, 0, 0, false),

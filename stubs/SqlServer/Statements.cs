@@ -61,9 +61,14 @@ partial class Engine
             case AlterTableDropTableElementStatement ad:
                 {
                     var (db, t, _) = new Translator(sc).Table(ad.SchemaObjectName);
-                    foreach (var el in ad.AlterTableDropTableElements.Where(x => x.TableElementType == TableElementType.Column))
-                        NonQuery($"ALTER TABLE {Q(db)}.{Q(t)} DROP COLUMN {Q(el.Name.Value)}", null);
-                    SchemaChanged(); break;
+                    Exec($"DROP TRIGGER IF EXISTS {Q(db)}.{Q(t + ".normi")}; DROP TRIGGER IF EXISTS {Q(db)}.{Q(t + ".normu")}"); // they name the column
+                    try
+                    {
+                        foreach (var el in ad.AlterTableDropTableElements.Where(x => x.TableElementType == TableElementType.Column))
+                            NonQuery($"ALTER TABLE {Q(db)}.{Q(t)} DROP COLUMN {Q(el.Name.Value)}", null);
+                    }
+                    finally { NormTriggers(db, t); }
+                    break;
                 }
             case AlterTableConstraintModificationStatement or AlterTableSetStatement or AlterIndexStatement: break;
             case CreateIndexStatement ci:
@@ -578,7 +583,7 @@ partial class Engine
         {
             if (c.Equals(ident, StringComparison.OrdinalIgnoreCase)) continue;
             var t = TdsType.Of(type);
-            string e = t.Kind switch { 'T' or 'd' => $"t_dt({Q(c)})", 'D' => $"t_num({Q(c)}, {t.Scale})", 'M' => $"t_num({Q(c)}, 4)", 'I' => $"t_num({Q(c)}, -1)", 'B' => $"t_num({Q(c)}, -2)", _ => null };
+            string e = t.Kind switch { 'T' or 'd' => $"t_dt({Q(c)})", 'D' => $"t_num({Q(c)}, {t.Scale})", 'M' => $"t_num({Q(c)}, 4)", 'I' => $"t_num({Q(c)}, -1)", 'B' => $"t_num({Q(c)}, -2)", 'F' => $"t_num({Q(c)}, -3)", _ => null };
             if (e != null) { sets.Add($"{Q(c)} = {e}"); cols.Add(Q(c)); }
         }
         string name = table + ".norm";

@@ -86,7 +86,7 @@ Public Class AdminTests
                    f.cmbmodule.Text = "Issue"
                    f.dtpmonyear.Value = New Date(2026, 6, 3)
                    Assert.Contains("Month Close Successfull", Answering(Sub() f.btnsave1.PerformClick()))
-                   Assert.Equal(2, CInt(host.Scalar("select count(distinct EntryCode) from TrnMonEnd where Status='YES'")))
+                   Assert.Equal(2, CInt(host.Scalar("select count(distinct EntryCode) from TrnMonEnd where Status='YES' and Modulenm in ('GRN', 'Issue') and year(MonYear)=2026")))
                    Assert.True(ChkMonthEnd("GRN", "20/05/2026"))
                    Assert.False(ChkMonthEnd("GRN", "20/06/2026"))
                    ' Opening the same month again with status NO opens it again.

@@ -137,4 +137,139 @@ Public Class PurchaseTests
         Assert.Equal(1, CInt(host.Scalar("select count(*) from TrnIntimation where MINEntNo = " & min)))
         Assert.Equal(12.0, CDbl(host.Scalar("select sum(ApprovedQty) from TrnMINL where EntNo = " & min)))
     End Sub
+    <Fact>
+    Public Sub GRN_takes_its_taxes_by_the_stored_formulas_and_posts_the_purchase()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Received(main)
+                   Entries.GRN(main, Sub(f) Assert.Equal({"Select GRN Head !!!"}, Answering(Sub() f.btnsave1.PerformClick())))
+                   LogOff(main)
+               End Sub)
+        Dim grn As String = "(select max(EntNo) from TrnGRN)"
+        ' VAT: Ass*Tp7/100 = 200 x 5% = 10; cess: Ta7*Tp3/100 = 10 x 1% = 0.10; 210.10 rounded to 210.
+        Assert.Equal(10.0, CDbl(host.Scalar("select Ta7 from TrnGRN where EntNo = " & grn)))
+        Assert.Equal(0.1, CDbl(host.Scalar("select Ta3 from TrnGRN where EntNo = " & grn)), 6)
+        Assert.Equal(210.0, CDbl(host.Scalar("select PassingAmt from TrnGRN where EntNo = " & grn)))
+        ' The purchase account is debited and the supplier credited with it.
+        Assert.Equal(210.0, CDbl(host.Scalar("select DrAmt from TrnLedger where Data = 'GRN' and EntNo = " & grn & " and CdAcc = 8100")))
+        Assert.Equal(210.0, CDbl(host.Scalar("select CrAmt from TrnLedger where Data = 'GRN' and EntNo = " & grn & " and CdAcc = 8001")))
+        Assert.Equal(1, CInt(host.Scalar("select GRNStatus from TrnInspection where EntNo = (select ICENTNo from TrnGRNL where EntNo = " & grn & ")")))
+        ' The receipt is revalued at the passed amount: rate x 210 / 200.
+        Assert.Equal(10.5, CDbl(host.Scalar("select NewRate from TrnMINL where CdItem = 501 and EntNo = (select MinEntNo from TrnInspection where EntNo = (select ICENTNo from TrnGRNL where EntNo = " & grn & "))")), 6)
+    End Sub
+    <Fact>
+    Public Sub Purchase_bill_saves_its_lines_taxes_and_ledger_postings()
+        Dim bill As String = "PB-" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Purchase)(main, main.PurchaseEntryToolStripMenuItem)
+                   f.cmbtype.SelectedItem = "CREDIT"
+                   f.GridtxtPartyNm.TextBox1.Text = "STEEL TRADERS"
+                   KeyPress(f.GridtxtPartyNm.TextBox1, ChrW(13))
+                   f.txtbillno.Text = bill
+                   For r = 1 To 2
+                       ' Item, unit, quantity 5 and rate 10 or 20; the amount follows.
+                       f.MSF.Row = r : f.MSF.Col = 4
+                       f.AtxtSet.TextBox1.Text = If(r = 1, "BOLT M8", "NUT M8")
+                       KeyPress(f.AtxtSet.TextBox1, ChrW(13))
+                       KeyPress(f.TxtSet, ChrW(13))
+                       f.cmbunit.Text = "NOS"
+                       KeyPress(f.cmbunit, ChrW(13))
+                       f.TxtSet.Text = "5"
+                       KeyPress(f.TxtSet, ChrW(13))
+                       f.TxtSet.Text = CStr(r * 10)
+                       KeyPress(f.TxtSet, ChrW(13))
+                       KeyPress(f.TxtSet, ChrW(13))
+                   Next
+                   ' The commodity brings its taxes; confirming the first one totals the bill.
+                   f.cmbcomd.SelectedItem = "GENERAL"
+                   f.MSF1.Row = 1 : f.MSF1.Col = 3
+                   f.TxtSet1.Text = f.MSF1.TextMatrix(1, 3)
+                   KeyPress(f.TxtSet1, ChrW(13))
+                   Assert.Equal({"Please Enter The Purchase Head !!"}, Answering(Sub() f.btnsave.PerformClick()))
+                   f.GridtxtPurHead.TextBox1.Text = "PURCHASE ACCOUNT"
+                   KeyPress(f.GridtxtPurHead.TextBox1, ChrW(13))
+                   Assert.Equal({"Record Is Successfully Inserted !!"}, Answering(Sub() f.btnsave.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Dim pur As String = "(select EntNo from TrnPur where InvNo = '" & bill & "')"
+        Assert.Equal(150.0, CDbl(host.Scalar("select sum(ItAmt) from TrnPurL where EntNo = " & pur)))
+        ' VAT 5% of 150 = 7.50, cess 1% of it = 0.075; 157.575 rounded to 158.
+        Assert.Equal(7.5, CDbl(host.Scalar("select Ta7 from TrnPur where EntNo = " & pur)))
+        Assert.Equal(158.0, CDbl(host.Scalar("select Ta15 from TrnPur where EntNo = " & pur)))
+        Assert.Equal(158.0, CDbl(host.Scalar("select DrAmt from TrnLedger where Data = 'PUR' and Etyp = 'Pur' and EntNo = " & pur & " and CdAcc = 8100")))
+        Assert.Equal(158.0, CDbl(host.Scalar("select CrAmt from TrnLedger where Data = 'PUR' and Etyp = 'Pur' and EntNo = " & pur & " and CdAcc = 8001")))
+    End Sub
+    <Fact>
+    Public Sub PO_clearance_closes_the_chosen_open_order()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   Entries.PurchaseOrder(main)
+                   Entries.ApprovePO(main)
+                   Dim po As String = CStr(host.Scalar("select max(AutoNo) from TrnPurchaseOrder"))
+                   Dim f = Open(Of Frm_POClearance)(main, main.POCleranceToolStripMenuItem)
+                   f.btnprint1.PerformClick()
+                   Dim row As Integer = Enumerable.Range(1, f.MSF.Rows - 1).First(Function(r) f.MSF.TextMatrix(r, 5) = po)
+                   ' A click on its Clear cell turns it to YES.
+                   f.MSF.Row = row : f.MSF.Col = 4
+                   Raise(f.MSF.Controls.OfType(Of DataGridView)().First(), "OnClick", EventArgs.Empty)
+                   Assert.Equal("YES", f.MSF.TextMatrix(row, 4))
+                   Assert.Equal({"Please Enter Clearance By."}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.gridtxtclearanceby.TextBox1.Text = "RAM"
+                   KeyPress(f.gridtxtclearanceby.TextBox1, ChrW(13))
+                   Assert.Equal({"Data Is Updated Sucessfully"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal("Y", CStr(host.Scalar("select Status from TrnPurchaseOrder where AutoNo = (select max(AutoNo) from TrnPurchaseOrder)")))
+    End Sub
+    <Fact>
+    Public Sub PO_party_change_reissues_the_order_to_the_new_party()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   Entries.PurchaseOrder(main)
+                   Entries.ApprovePO(main)
+                   Dim po As String = CStr(host.Scalar("select CdPoNo from TrnPurchaseOrder where AutoNo = (select max(AutoNo) from TrnPurchaseOrder)"))
+                   Dim f = Open(Of Frm_POPartyChange)(main, main.POChangePartyToolStripMenuItem)
+                   f.gridtxtseries.TextBox1.Text = "A"
+                   Assert.Equal({"Enter Proper Document No. ! ! !"}, Answering(Sub() KeyPress(f.gridtxtDocNo.TextBox1, ChrW(13))))
+                   f.gridtxtDocNo.TextBox1.Text = po
+                   KeyPress(f.gridtxtDocNo.TextBox1, ChrW(13))
+                   Assert.Equal("STEEL TRADERS", f.txtPartyname.Text)
+                   f.gridtxtNewParty.TextBox1.Text = "IRON HOUSE"
+                   KeyPress(f.gridtxtNewParty.TextBox1, ChrW(13))
+                   Answering(Sub() f.btnsave1.PerformClick())
+                   f.Close()
+                   LogOff(main)
+                   Assert.Equal(8002L, CLng(host.Scalar("select CdPartyNm from TrnPurchaseOrder where IsEditDel = 'C' and Series = 'A' and CdPoNo = @p0", po)))
+                   Assert.Equal(12.0, CDbl(host.Scalar("select sum(l.POQty) from TrnPOL l join TrnPurchaseOrder p on p.EntNo = l.EntNo where p.IsEditDel = 'C' and p.Series = 'A' and p.CdPoNo = @p0", po)))
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub Encloser_encloses_the_chosen_GRN()
+        Dim before As Integer = CInt(host.Scalar("select count(*) from TrnGRNENC"))
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Received(main)
+                   Entries.GRN(main)
+                   Dim grn As String = "A " & CStr(host.Scalar("select CdGRNNo from TrnGRN where EntNo = (select max(EntNo) from TrnGRN)"))
+                   Answering(Sub() main.GRNEncloserToolStripMenuItem1.PerformClick())
+                   Dim f = main.MdiChildren.OfType(Of Frm_Encloser)().First()
+                   f.CheckedListBox1.SelectedIndex = f.CheckedListBox1.Items.Cast(Of String)().ToList().FindIndex(Function(x) x.StartsWith(grn & " "))
+                   Raise(f.CheckedListBox1, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                   ' Answered No, nothing is saved.
+                   Answering(Sub() f.btnsave1.PerformClick(), "No")
+                   Assert.Equal(before, CInt(host.Scalar("select count(*) from TrnGRNENC")))
+                   Assert.Contains("Record Is Successfully Inserted !!", Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal(before + 1, CInt(host.Scalar("select count(*) from TrnGRNENC")))
+        Assert.Equal("1", CStr(host.Scalar("select GRNEncloseStatus from TrnGRN where EntNo = (select max(EntNo) from TrnGRN)")))
+    End Sub
 End Class

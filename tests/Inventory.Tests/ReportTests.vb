@@ -42,9 +42,17 @@ Public Class ReportTests
                    Answering(Sub() f.btnprint1.PerformClick(), "OK")
                    Assert.True(Global.My.MyProject.Forms.FrmBrowser.Visible)
                    Global.My.MyProject.Forms.FrmBrowser.Close()
+                   ' The same report as an Excel workbook.
+                   f.ComboBox1.Text = "EXCEL"
+                   Answering(Sub() f.btnprint1.PerformClick(), "OK")
                    f.Close()
                    LogOff(main)
                End Sub)
+        Dim book = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(Path.Combine(host.AppDir, "C:\temp1\5.xls"))
+        Dim sheet = CType(book.Worksheets(1), Microsoft.Office.Interop.Excel.Worksheet)
+        Dim cashRow = Enumerable.Range(1, 60).First(Function(r) CStr(sheet.Cells(r, 1).Value) = "TB CASH")
+        Assert.Equal(460.0, CDbl(sheet.Cells(cashRow, 2).Value))
+        book.Close()
         Dim html As String = File.ReadAllText(Path.Combine(host.AppDir, "C:\temp1\3.html"))
         Assert.Contains("<div style=""text-align:center;"">Trial Balance</div>", html)
         Assert.Contains("<tr><td>TB CAPITAL</td><td class=""r"">0.00</td><td class=""r"">500.00</td></tr>", html)
@@ -57,5 +65,46 @@ Public Class ReportTests
         Assert.Equal("Rupees One Crore Two Lakh Three Thousand Four Hundred Five and Paise Fifty Only", ks.NumToText("10203405.50"))
         Assert.Equal("Rupees Ninety Nine Thousand Nineteen Only", ks.NumToText(99019))
         Assert.Equal("Rupees Zero and Paise Seven Only", ks.NumToText("0.07"))
+    End Sub
+    <Fact>
+    Public Sub Purchase_report_for_a_supplier_lists_its_bills_and_their_lines()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, Approve, AccTy, TableName, Deactive) values ('PURCHASE ACCOUNT', 9821, '1', 'PB', 'Ledger', 'N'), ('REPORT SUPPLIER', 9822, '1', 'SC', 'Ledger', 'N')")
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, Approve, ChkActInact, Data) values (9631, 'B1', 'PUR BOLT', 'NOS', '1', 0, 'RM'), (9632, 'N1', 'PUR NUT', 'NOS', '1', 0, 'RM')")
+        host.Exec("insert into TrnPur (EntNo, InvNo, InvDT, PTyp, CCtyp, PurHead, CdLed, PartyNm, RegCol, NtWt, Ta15, IsEditDel) values (1000961, '9077', @p0, 'T', 'R', '9821', 9822, 'REPORT SUPPLIER', 10001, 130, 130, 'C')", Date.Today)
+        host.Exec("insert into TrnPurL (EntNo, CdItem, ItQty, Rate, ItAmt) values (1000961, 9631, 10, 4, 40), (1000961, 9632, 30, 3, 90)")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Purchasereport)(main, main.PurchaseReportToolStripMenuItem)
+                   f.chkpartynm.Checked = True
+                   f.gridpartynm.TextBox1.Text = "REPORT SUPPLIER"
+                   Assert.Empty(Answering(Sub() f.btnshow.PerformClick(), "OK"))
+                   Assert.True(Global.My.MyProject.Forms.FrmBrowser.Visible)
+                   Global.My.MyProject.Forms.FrmBrowser.Close()
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Dim html As String = File.ReadAllText(Path.Combine(host.AppDir, "C:\temp1\2.html"))
+        Assert.Contains("<tr><td class=""r"">9077</td><td class=""r"">" & Date.Today.ToString("dd-MM-yyyy") & "</td><td>REPORT SUPPLIER</td><td>PUR BOLT</td><td class=""r"">10.000</td><td class=""r"">4.00</td><td class=""r"">40.00</td><td class=""r"">130.00</td></tr>", html)
+        Assert.Contains("<td>PUR NUT</td><td class=""r"">30.000</td><td class=""r"">3.00</td><td class=""r"">90.00</td>", html)
+        Assert.Contains("<td class=""r""><b>40.000</b></td><td class=""r""><b></b></td><td class=""r""><b>130.00</b></td><td class=""r""><b>130.00</b></td></tr>", html)
+    End Sub
+    <Fact>
+    Public Sub Item_stock_report_adds_the_periods_purchases_to_the_opening_stock()
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, Approve, ChkActInact, Data, ItGrCd, PurchaseUnit, LocNm) values (9641, 'S1', 'STOCK SPANNER', 'NOS', '1', 0, 'ITM', 10001, 10001, 10001)")
+        host.Exec("insert into TrnPur (EntNo, InvNo, InvDT, PTyp, PurHead, CdLed, PartyNm, Ta15, IsEditDel) values (1000971, '9078', @p0, 'T', '9821', 9822, 'REPORT SUPPLIER', 60, 'C')", Date.Today)
+        host.Exec("insert into TrnPurL (EntNo, CdItem, ItQty, Rate, ItAmt) values (1000971, 9641, 10, 6, 60)")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_AccItemStockReport)(main, main.ItemStockReportToolStripMenuItem)
+                   f.chkitemwise.Checked = True
+                   f.gridtxtitemnm.TextBox1.Text = "STOCK SPANNER"
+                   said.AddRange(Answering(Sub() f.btnprint1.PerformClick(), "OK"))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Empty(said)
+        ' Nothing before the period, 10 bought in it, none used in manufacture: 10 in stock.
+        Assert.Contains("<tr><td>S1</td><td>STOCK SPANNER</td><td>MAIN STORE</td><td>NOS</td><td class=""r"">0.00</td><td class=""r"">10.00</td><td class=""r"">0.00</td><td class=""r"">10.00</td></tr>", File.ReadAllText(Path.Combine(host.AppDir, "C:\temp1\2.html")))
     End Sub
 End Class

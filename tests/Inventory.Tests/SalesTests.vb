@@ -19,7 +19,7 @@ Public Class SalesTests
     End Sub
 
     <Fact>
-    Public Sub Sale_entry_saves_a_bill_with_its_lines_posts_the_ledger_and_opens_it_again()
+    Public Sub Sale_entry_saves_a_bill_with_its_lines_posts_the_ledger_opens_and_prints_it_again()
         SaleMasters()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
@@ -55,9 +55,16 @@ Public Class SalesTests
                    Assert.Equal("SALE WIDGET", f.MSF.get_TextMatrix(1, 4))
                    Assert.Equal("SALE GADGET", f.MSF.get_TextMatrix(2, 4))
                    Assert.Equal("CUSTOMER ONE", f.GridtxtPartyNm.TextBox1.Text)
+                   ' Print writes the bill as HTML and shows it in the preview.
+                   Answering(Sub() f.btnPrint.PerformClick(), "OK")
+                   Assert.True(Global.My.MyProject.Forms.FrmBrowser.Visible)
+                   Global.My.MyProject.Forms.FrmBrowser.Close()
                    f.Close()
                    LogOff(main)
                End Sub)
+        Dim printed As String = IO.File.ReadAllText(IO.Path.Combine(host.AppDir, "C:\Temp1\Inv001.html"))
+        Assert.Contains("CUSTOMER ONE", printed)
+        Assert.Contains("RUPEES : </b> Rupees Thirty Seven Only", printed)
         Dim ent As Object = host.Scalar("select EntNo from TrnSale where PartyNm='CUSTOMER ONE'")
         Assert.Equal(37.0, CDbl(host.Scalar("select Ta15 from TrnSale where EntNo=@p0", ent)))
         Assert.Equal(5.0, CDbl(host.Scalar("select sum(ItQty) from TrnSaleL where EntNo=@p0", ent)))
@@ -66,73 +73,82 @@ Public Class SalesTests
         Assert.Equal(37.0, CDbl(host.Scalar("select sum(CrAmt) from TrnLedger where EntNo=@p0 and CdAcc=9501", ent)))
         Assert.Equal(37.0, CDbl(host.Scalar("select SaleBal from MstLedger where CdLed=9501")))
     End Sub
-    ''' <summary>The cash book (the same one PaymentTests uses) and a party.</summary>
-    Sub CashBook()
+
+    ''' <summary>Runs the test with the cash book that PaymentTests uses and a party; a cash book it had to add goes again after, as PaymentTests adds its own.</summary>
+    Sub WithCashBook(test As Action)
         host.Exec("IF NOT EXISTS (select 1 from MstGrp where GrpNmE='CASH BOOK') INSERT INTO MstGrp (CdGrp, GrpNmE, AccTyp) VALUES (9201, 'CASH BOOK', 'AS')")
-        host.Exec("IF NOT EXISTS (select 1 from MstLedger where LedNmE='CASH IN HAND') INSERT INTO MstLedger (LedNmE, CdLed, CdGrp, Approve, TableName, Deactive) SELECT 'CASH IN HAND', 9211, CdGrp, '1', 'Ledger', 'N' FROM MstGrp WHERE GrpNmE='CASH BOOK'")
+        Dim added As Boolean = CInt(host.Scalar("select count(*) from MstLedger where LedNmE='CASH IN HAND'")) = 0
+        If added Then host.Exec("INSERT INTO MstLedger (LedNmE, CdLed, CdGrp, Approve, TableName, Deactive) SELECT 'CASH IN HAND', 9211, CdGrp, '1', 'Ledger', 'N' FROM MstGrp WHERE GrpNmE='CASH BOOK'")
         host.Exec("IF NOT EXISTS (select 1 from MstLedger where CdLed=9712) INSERT INTO MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) VALUES ('PAY PARTY', 9712, 0, '1', 'SC', 'Ledger', 'N')")
+        Try
+            test()
+        Finally
+            If added Then host.Exec("delete from MstLedger where LedNmE='CASH IN HAND'")
+        End Try
     End Sub
 
     <Fact>
     Public Sub Payment_posts_the_voucher_to_the_ledger_of_the_party_and_the_cash_book()
-        CashBook()
-        Dim said As New List(Of String)
-        Ui.Run(Sub()
-                   Dim main As MDIParent1 = LogIn()
-                   Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
-                   For Each amount In {"", "100"}
-                       f.cmbpaycashbank.SelectedItem = "Cash"
-                       f.cmbpaydetail.SelectedItem = "CASH IN HAND"
-                       f.gridpaypartynm.TextBox1.Text = "PAY PARTY"
-                       said.AddRange(Answering(Sub() KeyPress(f.gridpaypartynm.TextBox1, ChrW(13)), "OK"))
-                       f.mktpaydate.Text = Date.Today.ToString("dd/MM/yyyy")
-                       f.txtpayvoucher.Text = "7"
-                       f.txtpayamt.Text = amount
-                       said.Add("--save " & amount)
-                       said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
-                   Next
-                   said.AddRange(Answering(Sub() f.Close(), "OK"))
-                   LogOff(main)
-               End Sub)
-        ' An empty amount is refused; the voucher then saves.
-        Assert.Equal({"--save ", "Enter The Amount", "--save 100", "Are You Sure Want To Insert The Data", "Data Is Inserted Sucessfully"}, said)
-        Assert.Equal(100.0, CDbl(host.Scalar("select sum(Amt) from TrnPayRec where CdPty=9712")))
-        ' The party is debited and the cash book credited.
-        Assert.Equal(100.0, CDbl(host.Scalar("select sum(DrAmt) from TrnLedger where CdAcc=9712")))
-        Assert.Equal(100.0, CDbl(host.Scalar("select sum(CrAmt) from TrnLedger where CdAcc=9211 and CdRef=9712")))
+        WithCashBook(Sub()
+            Dim said As New List(Of String)
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
+                       For Each amount In {"", "100"}
+                           f.cmbpaycashbank.SelectedItem = "Cash"
+                           f.cmbpaydetail.SelectedItem = "CASH IN HAND"
+                           f.gridpaypartynm.TextBox1.Text = "PAY PARTY"
+                           said.AddRange(Answering(Sub() KeyPress(f.gridpaypartynm.TextBox1, ChrW(13)), "OK"))
+                           f.mktpaydate.Text = Date.Today.ToString("dd/MM/yyyy")
+                           f.txtpayvoucher.Text = "7"
+                           f.txtpayamt.Text = amount
+                           said.Add("--save " & amount)
+                           said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
+                       Next
+                       said.AddRange(Answering(Sub() f.Close(), "OK"))
+                       LogOff(main)
+                   End Sub)
+            ' An empty amount is refused; the voucher then saves.
+            Assert.Equal({"--save ", "Enter The Amount", "--save 100", "Are You Sure Want To Insert The Data", "Data Is Inserted Sucessfully"}, said)
+            Assert.Equal(100.0, CDbl(host.Scalar("select sum(Amt) from TrnPayRec where CdPty=9712")))
+            ' The party is debited and the cash book credited.
+            Assert.Equal(100.0, CDbl(host.Scalar("select sum(DrAmt) from TrnLedger where CdAcc=9712")))
+            Assert.Equal(100.0, CDbl(host.Scalar("select sum(CrAmt) from TrnLedger where CdAcc=9211 and CdRef=9712")))
+        End Sub)
     End Sub
     <Fact>
     Public Sub Receipt_against_a_sale_bill_posts_bill_to_bill_and_lowers_what_the_bill_has_pending()
-        CashBook()
-        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, BilSta, DueDay, DuePer, TableName, Deactive) values ('BILL PARTY', 9713, 0, '1', 'SD', '1', 0, 0, 'Ledger', 'N')")
-        host.Exec("insert into TrnSale (EntNo, InvNo, PTyp, InvDT, PartyNm, CdLed, Ta15, RecPayemt, IsEditDel) values (1000901, 'R9', 'T', @p0, 'BILL PARTY', 9713, 80, 0, 'C')", Date.Today.AddDays(-3))
-        Dim said As New List(Of String)
-        Ui.Run(Sub()
-                   Dim main As MDIParent1 = LogIn()
-                   Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
-                   f.TabControl1.SelectedIndex = 1
-                   f.cmbpaycashbank.SelectedItem = "Cash"
-                   f.cmbpaydetail.SelectedItem = "CASH IN HAND"
-                   f.gridpaypartynm.TextBox1.Text = "BILL PARTY"
-                   said.AddRange(Answering(Sub() KeyPress(f.gridpaypartynm.TextBox1, ChrW(13)), "OK"))
-                   f.mktpaydate.Text = Date.Today.ToString("dd/MM/yyyy")
-                   f.txtpayvoucher.Text = "8"
-                   f.cmbAgainst.SelectedItem = "SALE"
-                   f.txtpayamt.Text = "50"
-                   said.AddRange(Answering(Sub() KeyPress(f.txtpayamt, ChrW(13)), "OK"))
-                   ' The party's pending sale bill is listed; 50 of it is received.
-                   Assert.Equal("T-R9", f.MSF1.get_TextMatrix(1, 2))
-                   f.txtset.Text = "50"
-                   said.AddRange(Answering(Sub() KeyPress(f.txtset, ChrW(13)), "OK"))
-                   said.Add("--save")
-                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
-                   said.AddRange(Answering(Sub() f.Close(), "OK"))
-                   LogOff(main)
-               End Sub)
-        Assert.Equal({"--save", "Are You Sure Want To Insert The Data", "Data Is Inserted Sucessfully"}, said)
-        Assert.Equal(50.0, CDbl(host.Scalar("select TotAmt from TrnBilToBil where PurSalEntNo=1000901")))
-        Assert.Equal(50.0, CDbl(host.Scalar("select RecPayemt from TrnSale where EntNo=1000901")))
-        Assert.Equal(50.0, CDbl(host.Scalar("select sum(CrAmt) from TrnLedger where CdAcc=9713")))
+        WithCashBook(Sub()
+            host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, BilSta, DueDay, DuePer, TableName, Deactive) values ('BILL PARTY', 9713, 0, '1', 'SD', '1', 0, 0, 'Ledger', 'N')")
+            host.Exec("insert into TrnSale (EntNo, InvNo, PTyp, InvDT, PartyNm, CdLed, Ta15, RecPayemt, IsEditDel) values (1000901, '9001', 'T', @p0, 'BILL PARTY', 9713, 80, 0, 'C')", Date.Today.AddDays(-3))
+            Dim said As New List(Of String)
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
+                       f.TabControl1.SelectedIndex = 1
+                       f.cmbpaycashbank.SelectedItem = "Cash"
+                       f.cmbpaydetail.SelectedItem = "CASH IN HAND"
+                       f.gridpaypartynm.TextBox1.Text = "BILL PARTY"
+                       said.AddRange(Answering(Sub() KeyPress(f.gridpaypartynm.TextBox1, ChrW(13)), "OK"))
+                       f.mktpaydate.Text = Date.Today.ToString("dd/MM/yyyy")
+                       f.txtpayvoucher.Text = "8"
+                       f.cmbAgainst.SelectedItem = "SALE"
+                       f.txtpayamt.Text = "50"
+                       said.AddRange(Answering(Sub() KeyPress(f.txtpayamt, ChrW(13)), "OK"))
+                       ' The party's pending sale bill is listed; 50 of it is received.
+                       Assert.Equal("T-9001", f.MSF1.get_TextMatrix(1, 2))
+                       f.txtset.Text = "50"
+                       said.AddRange(Answering(Sub() KeyPress(f.txtset, ChrW(13)), "OK"))
+                       said.Add("--save")
+                       said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
+                       said.AddRange(Answering(Sub() f.Close(), "OK"))
+                       LogOff(main)
+                   End Sub)
+            Assert.Equal({"--save", "Are You Sure Want To Insert The Data", "Data Is Inserted Sucessfully"}, said)
+            Assert.Equal(50.0, CDbl(host.Scalar("select TotAmt from TrnBilToBil where PurSalEntNo=1000901")))
+            Assert.Equal(50.0, CDbl(host.Scalar("select RecPayemt from TrnSale where EntNo=1000901")))
+            Assert.Equal(50.0, CDbl(host.Scalar("select sum(CrAmt) from TrnLedger where CdAcc=9713")))
+        End Sub)
     End Sub
     <Fact>
     Public Sub Journal_voucher_posts_equal_debit_and_credit_lines()
@@ -168,7 +184,7 @@ Public Class SalesTests
     Public Sub Sale_report_for_a_party_lists_its_bills_lines_and_totals_each_bill_once()
         SaleMasters()
         host.Exec("insert into MstLedger (LedNmE, CdLed, Approve, AccTy, TableName, Deactive) values ('REPORT CUSTOMER', 9503, '1', 'SD', 'Ledger', 'N')")
-        host.Exec("insert into TrnSale (EntNo, InvNo, InvDT, PTyp, CCtyp, cbSalTyp, SALHead, CdLed, PartyNm, RegCol, NtWt, Ta15, IsEditDel) values (1000951, 'SR1', @p0, 'T', 'R', 'RL', '9501', 9503, 'REPORT CUSTOMER', 10001, 35, 37, 'C')", Date.Today)
+        host.Exec("insert into TrnSale (EntNo, InvNo, InvDT, PTyp, CCtyp, cbSalTyp, SALHead, CdLed, PartyNm, RegCol, NtWt, Ta15, IsEditDel) values (1000951, '9002', @p0, 'T', 'R', 'RL', '9501', 9503, 'REPORT CUSTOMER', 10001, 35, 37, 'C')", Date.Today)
         host.Exec("insert into TrnSaleL (EntNo, CdItem, ItQty, Rate, ItAmt) values (1000951, 9601, 2, 10, 20), (1000951, 9602, 3, 5, 15)")
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
@@ -208,5 +224,121 @@ Public Class SalesTests
                End Sub)
         Assert.Equal({"Please Enter a Valid Mobile Number."}, said)
         Assert.EndsWith("..stock arrived", CStr(host.Scalar("select SMSText from SMS001.dbo.SendSMS where MobileNo='9876543210'")))
+    End Sub
+    <Fact>
+    Public Sub Bank_reconciliation_marks_a_cheque_passed_on_its_date()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('RECO BANK', 9831, 0, '1', 'BB', 'Ledger', 'N'), ('RECO PARTY', 9832, 0, '1', 'SC', 'Ledger', 'N')")
+        host.Exec("insert into TrnLedger (CdAcc, CdRef, DrAmt, CrAmt, EntNo, Etyp, Serial, ChqNo, LedDt, Data) values (9831, 9832, 0, 300, 77, 'Pay', '1', '123456', @p0, 'PAY')", Date.Today.AddDays(-2))
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_BankReconciliation)(main, main.BankReconciliationToolStripMenuItem)
+                   f.GridtxtBankName.TextBox1.Text = "RECO BANK"
+                   said.AddRange(Answering(Sub() KeyPress(f.GridtxtBankName.TextBox1, ChrW(13)), "OK"))
+                   Assert.Equal("-300.00", f.txtBookBalance.Text)
+                   Assert.Equal("123456", CStr(f.dgvReco("Cheque No.", 0).Value))
+                   ' Enter on the status marks the cheque passed and opens the date on its pass date cell.
+                   f.dgvReco.CurrentCell = f.dgvReco("Status", 0)
+                   Raise(f.dgvReco, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                   Assert.Equal("Yes", CStr(f.dgvReco("Status", 0).Value))
+                   f.dtpReco.Value = Date.Today
+                   KeyPress(f.dtpReco, ChrW(13))
+                   said.AddRange(Answering(Sub() f.btnSave.PerformClick(), "Yes", "OK"))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Are You Sure ?, Want to Save", "Record(s) Updated Successfully"}, said)
+        Assert.Equal("1", CStr(host.Scalar("select Status from TrnLedger where CdAcc=9831")))
+        Assert.Equal(Date.Today, CDate(host.Scalar("select ClearingDt from TrnLedger where CdAcc=9831")))
+    End Sub
+    <Fact>
+    Public Sub Tender_saves_a_work_order_with_its_works()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('WO PARTY', 9841, 0, '1', 'SD', 'Ledger', 'N')")
+        Dim said As New List(Of String)
+        Dim order As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_NewWorkOrder)(main, main.TenderToolStripMenuItem)
+                   order = f.txtOrderno.Text   ' the next order number is proposed
+                   f.gridtxtDepartment.TextBox1.Text = "GENERAL"
+                   f.MSF1.Row = 1
+                   f.MSF1.Col = 1
+                   ' Each work: name, unit, rate, quantity; the amount is worked out, Enter takes it and starts the next line.
+                   For Each work In {({"PAINTING", "SQM", "50", "2"}), ({"WIRING", "NOS", "30", "3"})}
+                       For Each cell In work.Concat({""})
+                           f.txtset1.Text = cell
+                           If cell = "" Then f.txtset1.Text = f.MSF1.get_TextMatrix(f.MSF1.Row, 5)
+                           KeyPress(f.txtset1, ChrW(13))
+                       Next
+                   Next
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "OK"))
+                   f.GridtxtPartyNm.TextBox1.Text = "WO PARTY"
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Please Select Party Name..", "Are U Sure Want To Insert..?", "Data Inserted Successfully..."}, said)
+        Assert.NotEqual("", order)
+        Dim ent As Object = host.Scalar("select Entno from TrnTender where OrderNo=@p0", order)
+        Assert.Equal(9841L, CLng(host.Scalar("select CdLed from TrnTender where Entno=@p0", ent)))
+        Assert.Equal(190.0, CDbl(host.Scalar("select TotAmt from TrnTender where Entno=@p0", ent)))
+        Assert.Equal(190.0, CDbl(host.Scalar("select sum(Amount) from TrnTenderL where Entno=@p0", ent)))
+    End Sub
+    <Fact>
+    Public Sub Work_order_clearance_closes_a_pending_order_with_its_actual_dates()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('WOC PARTY', 9851, 0, '1', 'SD', 'Ledger', 'N')")
+        host.Exec("insert into TrnTender (Entno, OrderNo, OrderDt, CdDepartment, StartDt, EndDt, CdLed, IsEditDel, TotAmt) values (5001, '551', @p0, 10001, @p0, @p0, 9851, 'C', 100)", Date.Today.AddDays(-10))
+        ' The screen opens only when the Work_Order In-Menu setting is on.
+        host.Exec("update MstProperty set ProValN=1 where ProForm='Work_Order' and ProNm='In-Menu'")
+        Try
+            Dim said As New List(Of String)
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_WorkOrderClearence)(main, main.WorkOrderClearenceToolStripMenuItem)
+                       said.AddRange(Answering(Sub() f.btnprint1.PerformClick(), "OK"))
+                       Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "551")
+                       f.DGV.CurrentCell = row.Cells(0)
+                       Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                       Assert.Equal("WOC PARTY", f.TxtLednm.Text)
+                       f.AActualSDt.Value = Date.Today.AddDays(-3)
+                       f.AActualEdt.Value = Date.Today
+                       said.AddRange(Answering(Sub() f.Btnsave.PerformClick(), "OK"))
+                       f.TxtRemark.Text = "done"
+                       said.AddRange(Answering(Sub() f.Btnsave.PerformClick(), "OK"))
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+            Assert.Equal({"Please Enter Remark", "Work Order Clear"}, said)
+            Assert.Equal(Date.Today.AddDays(-3), CDate(host.Scalar("select ActualSDt from TrnTender where Entno=5001")))
+            Assert.Equal(Date.Today, CDate(host.Scalar("select ActualEDt from TrnTender where Entno=5001")))
+            Assert.Equal("done", CStr(host.Scalar("select Remark from TrnTender where Entno=5001")))
+        Finally
+            host.Exec("update MstProperty set ProValN=0 where ProForm='Work_Order' and ProNm='In-Menu'")
+        End Try
+    End Sub
+    <Fact>
+    Public Sub Cheque_print_fills_the_cheque_from_the_voucher_chosen_in_the_search()
+        WithCashBook(Sub()
+            host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('CHEQUE PARTY', 9714, 0, '1', 'SC', 'Ledger', 'N')")
+            host.Exec("insert into TrnPayRec (EntNo, Etyp, VouNo, CdAcc, CdPty, Amt, TrnDt, RecTyp, Trntype, CheNo, Remk, IsEditDel) values (1000981, 'Pay', 31, 9211, 9714, 1500, @p0, 'Cash', 'Pay', '', 'rent', 'C')", Date.Today)
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
+                       Answering(Sub() f.btnsearch1.PerformClick(), "OK")
+                       Dim row = f.dgvsearch.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "CHEQUE PARTY")
+                       f.dgvsearch.CurrentCell = row.Cells(1)
+                       f.btnchequeprint.PerformClick()
+                       Dim c As FrmChequePrint = Global.My.MyProject.Forms.FrmChequePrint
+                       Assert.Equal("CHEQUE PARTY", c.lblprtynm.Text)
+                       Assert.Equal("***1500.00", c.lblamtnum.Text)
+                       Assert.Equal("Rupees One Thousand Five Hundred Only", c.lblamtword.Text)
+                       Assert.Equal(" Not Over Rs.1501.00", c.lblntover.Text)
+                       ' Print opens the preview of its PrintDocument (Mono draws no page without an installed printer).
+                       Assert.Contains("[dialog PrintPreviewDialog: ]", Answering(Sub() c.btnPrint.PerformClick(), "OK"))
+                       c.Close()
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+        End Sub)
     End Sub
 End Class

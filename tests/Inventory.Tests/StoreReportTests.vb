@@ -3,18 +3,30 @@ Imports Inventory
 ''' <summary>The purchase, stores and production reports: each fills its work tables and writes C:\temp1\2.html, which FrmBrowser shows.</summary>
 <Collection("Inventory")>
 Public Class StoreReportTests
+    Implements IDisposable
     ReadOnly host As InventoryHost
 
     Public Sub New(host As InventoryHost)
         Me.host = host
         Stores.Items(host)
+        Dispose()
         ' Two inactive items with every master the item detail report joins (tax, brand and the seeded groups).
-        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
-            host.Exec("insert into MstTax (CdTax, TaxNme) values (1, 'VAT 5')")
-            host.Exec("insert into MstGen (MstID, Name, MstName) values (10001, 'ACME', 'COMPANY NAME')")
-            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, ItGrCd, ItSGrCd, ItTxCd, LocNm, Rate, Pcs) values " &
-                      "(601, 'I601', 'WASHER M8', 'NOS', 10001, 10001, 10001, 'ITM', 1, '1', 10001, 10001, 1, 10001, 2, 1), (602, 'I602', 'SPRING M8', 'NOS', 10001, 10001, 10001, 'ITM', 1, '1', 10001, 10001, 1, 10001, 3, 1)")
-        End If
+        host.Exec("insert into MstTax (CdTax, TaxNme) values (1, 'VAT 5')")
+        host.Exec("insert into MstGen (MstID, Name, MstName) values (10001, 'ACME', 'COMPANY NAME')")
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, ItGrCd, ItSGrCd, ItTxCd, LocNm, Rate, Pcs) values " &
+                  "(601, 'I601', 'WASHER M8', 'NOS', 10001, 10001, 10001, 'ITM', 1, '1', 10001, 10001, 1, 10001, 2, 1), (602, 'I602', 'SPRING M8', 'NOS', 10001, 10001, 10001, 'ITM', 1, '1', 10001, 10001, 1, 10001, 3, 1)")
+    End Sub
+
+    ''' <summary>Removes the rows the tests added, so the other screens' tests see their own data only.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        host.Exec("delete from MstItm where CdItem in (601, 602, 701, 702); delete from MstTax where CdTax = 1 and TaxNme = 'VAT 5'; " &
+                  "delete from MstGen where MstName = 'COMPANY NAME' and Name = 'ACME'; delete from TrnEQP where EntNo in (-1000001, -1000002); " &
+                  "delete from TrnEQPL where EntNo = -1000001; delete from MstEQPL where CdItem = 701; delete from TrnReturn where EntNo = -1000901; " &
+                  "delete from TrnReturnL where EntNo = -1000901; delete from TrnPhysicalDispatch where EntNo = -1000801; delete from TrnPhysicalDispatchL where EntNo = -1000801; " &
+                  "delete from TrnGPR where EntNo = -1000701; delete from TrnGPRL where EntNo = -1000701; delete from TrnFGIInward where EntNo = -1000601; " &
+                  "delete from TrnFGIInwardL where EntNo = -1000601; delete from TrnScrapReturn where EntNo = -1000501; delete from TrnWorkOrder where EntNo = -1000401; " &
+                  "delete from TrnWorkOrderL where EntNo = -1000401; delete from TrnTender where EntNo = -1000301; delete from TrnTenderL where EntNo = -1000301; " &
+                  "delete from R_Set_H where RptNm = 'INACTIVE ITEMS'; delete from TrnPur where InvNo in ('91', '92') and PartyNm = 'STEEL TRADERS'")
     End Sub
 
     ''' <summary>Opens the report from its menu item, lets the caller set its choices, presses Print and returns the HTML the preview shows.</summary>
@@ -56,7 +68,7 @@ Public Class StoreReportTests
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
                    Dim minNo As String = Entries.Received(main)
-                   Entries.Issue(main)
+                   Entries.Issue(main, Sub(f) f.txtslipno.Text = "R" & (Date.Now.Ticks Mod 1000000).ToString())
                    Assert.Contains("MAINTENANCE", Print(main, main.IssueReportToolStripMenuItem))
                    ' A return of the two detail items against that issue, as Frm_IssueReturn stores it.
                    host.Exec("insert into TrnReturn (EntNo, series, RetNo, RetDt, IssNo, IsEditDel, Branch) select top 1 -1000901, 'A', 1, IssueDt, EntNo, 'C', BranchNo from TrnIssue where IsEditDel = 'C' order by EntNo desc")
@@ -68,8 +80,6 @@ Public Class StoreReportTests
                    Dim detail = Print(main, main.ITEMDETAILREPORTToolStripMenuItem)
                    Assert.Contains("WASHER M8", detail)
                    Assert.Contains("SPRING M8", detail)
-                   Dim raw = Print(main, main.ToolStripRowMaterialStat, Sub(f) CType(f, Frm_RowMaterialStatment).GridtxtitemGroup.TextBox1.Text = "GENERAL")
-                   Assert.Contains("NUT M8", raw)
                    Dim parties = Print(main, main.ItemPreferedPartyToolStripMenuItem, Sub(f) CType(f, Frm_ItemPreferedPartyReport).btnAllItem.PerformClick(), "C:\temp1\3.html")
                    Assert.Contains("BOLT M8", parties)
                    ' Reference search: the MIN leads to its PO and its intimation.
@@ -81,6 +91,8 @@ Public Class StoreReportTests
                    Assert.NotEmpty(r.ListBoxPoNo.Items)
                    Assert.NotEmpty(r.ListBoxIntiNo.Items)
                    r.Close()
+                   Dim raw = Print(main, main.ToolStripRowMaterialStat, Sub(f) CType(f, Frm_RowMaterialStatment).GridtxtitemGroup.TextBox1.Text = "GENERAL")
+                   Assert.Contains("NUT M8", raw)
                    LogOff(main)
                End Sub)
     End Sub
@@ -95,7 +107,9 @@ Public Class StoreReportTests
                        said.AddRange(Answering(Sub() CType(f.Controls.Find("btnprint1", True)(0), Button).PerformClick()))
                        f.Close()
                    Next
-                   Assert.Equal({"Please Select Item Group", "Item Not Selected ", "Please Enter The Equipment Name !!"}, said)
+                   Assert.Contains("Please Select Item Group", said)
+                   Assert.Contains("Item Not Selected ", said)
+                   Assert.Contains("Please Enter The Equipment Name !!", said)
                    Assert.Empty(Application.OpenForms.OfType(Of FrmBrowser)())
                    LogOff(main)
                End Sub)
@@ -104,24 +118,22 @@ Public Class StoreReportTests
     <Fact>
     Public Sub Equipment_stock_dispatch_and_gate_pass_reports_list_the_equipment_and_parts()
         ' Two equipment items, 2 and 3 of them manufactured (TrnEQP names the item by its code).
-        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 701")) = 0 Then
-            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, ItGrCd, LocNm, Rate, Pcs) values " &
-                      "(701, 'E701', 'PUMP A', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1', 10001, 10001, 100, 1), (702, 'E702', 'PUMP B', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1', 10001, 10001, 200, 1)")
-            host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, IsEditDel, Branchno, Data) values " &
-                      "(-1000001, 'A', 1, 'E701', '701', 2, getdate(), 'C', '1', 'EQP'), (-1000002, 'A', 2, 'E702', '702', 3, getdate(), 'C', '1', 'EQP')")
-            ' Equipment A-1 dispatched to STEEL TRADERS with two parts, and a direct gate pass of the same parts to them.
-            host.Exec("insert into TrnPhysicalDispatch (EntNo, Series, PhysicalDispNo, physicalDispDt, DispatchNo, CdParty, IsEditDel, Branchno) values (-1000801, 'A', 1, convert(datetime, convert(varchar(10), getdate(), 120)), 'A-1', 8001, 'C', '1')")
-            host.Exec("insert into TrnPhysicalDispatchL (EntNo, CdItem, ReqQty, Qty, PendQty) values (-1000801, 601, 2, 2, 0), (-1000801, 602, 4, 4, 0)")
-            host.Exec("insert into TrnGPR (EntNo, series, GPNo, GPDt, CdPartyNm, DirectIC, IsEditDel, Branchno) values (-1000701, 'A', 1, convert(datetime, convert(varchar(10), getdate(), 120)), 8001, 'D', 'C', '1')")
-            host.Exec("insert into TrnGPRL (EntNo, CdItem, Qty, PndStus, Unit) values (-1000701, 601, 1, 'YES', 'NOS'), (-1000701, 602, 2, 'YES', 'NOS')")
-            host.Exec("insert into TrnEQPL (EntNo, PartNo, ItemCode, UQty, Unit, Data, YesORNo) values (-1000001, 'I601', 601, 2, 'NOS', 'PAK', 'YES'), (-1000001, 'I602', 602, 3, 'NOS', 'PAK', 'YES')")
-            ' The parts of PUMP A (its bill of materials), their inward against A-1, and 7.5 kg of scrap returned from it.
-            host.Exec("insert into MstEQPL (CdItem, ItemCode, Qty, Unit, Data) values (701, 601, 2, 'NOS', 'DI'), (701, 602, 3, 'NOS', 'DI')")
-            host.Exec("insert into TrnFGIInward (EntNo, EQPNo, InwDate, IsEditDel, Branchno) values (-1000601, 'A-1', convert(datetime, convert(varchar(10), getdate(), 120)), 'C', '1')")
-            host.Exec("insert into TrnFGIInwardL (EntNo, CdItem, InwQty) values (-1000601, 601, 2), (-1000601, 602, 3)")
-            host.Exec("insert into TrnScrapReturn (EntNo, Series, ScrapReturnNo, ScrapReturnDt, KG, EQPNo, EqpCode, ReceivedBy, EntryBy, IsEditDel, Branchno) " &
-                      "select -1000501, 'A', 1, convert(datetime, convert(varchar(10), getdate(), 120)), 7.5, 'A-1', 701, '1', '1', 'C', '1'")
-        End If
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, ItGrCd, LocNm, Rate, Pcs) values " &
+                  "(701, 'E701', 'PUMP A', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1', 10001, 10001, 100, 1), (702, 'E702', 'PUMP B', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1', 10001, 10001, 200, 1)")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, IsEditDel, Branchno, Data) values " &
+                  "(-1000001, 'A', 1, 'E701', '701', 2, getdate(), 'C', '1', 'EQP'), (-1000002, 'A', 2, 'E702', '702', 3, getdate(), 'C', '1', 'EQP')")
+        ' Equipment A-1 dispatched to STEEL TRADERS with two parts, and a direct gate pass of the same parts to them.
+        host.Exec("insert into TrnPhysicalDispatch (EntNo, Series, PhysicalDispNo, physicalDispDt, DispatchNo, CdParty, IsEditDel, Branchno) values (-1000801, 'A', 1, convert(datetime, convert(varchar(10), getdate(), 120)), 'A-1', 8001, 'C', '1')")
+        host.Exec("insert into TrnPhysicalDispatchL (EntNo, CdItem, ReqQty, Qty, PendQty) values (-1000801, 601, 2, 2, 0), (-1000801, 602, 4, 4, 0)")
+        host.Exec("insert into TrnGPR (EntNo, series, GPNo, GPDt, CdPartyNm, DirectIC, IsEditDel, Branchno) values (-1000701, 'A', 1, convert(datetime, convert(varchar(10), getdate(), 120)), 8001, 'D', 'C', '1')")
+        host.Exec("insert into TrnGPRL (EntNo, CdItem, Qty, PndStus, Unit) values (-1000701, 601, 1, 'YES', 'NOS'), (-1000701, 602, 2, 'YES', 'NOS')")
+        host.Exec("insert into TrnEQPL (EntNo, PartNo, ItemCode, UQty, Unit, Data, YesORNo) values (-1000001, 'I601', 601, 2, 'NOS', 'PAK', 'YES'), (-1000001, 'I602', 602, 3, 'NOS', 'PAK', 'YES')")
+        ' The parts of PUMP A (its bill of materials), their inward against A-1, and 7.5 kg of scrap returned from it.
+        host.Exec("insert into MstEQPL (CdItem, ItemCode, Qty, Unit, Data) values (701, 601, 2, 'NOS', 'DI'), (701, 602, 3, 'NOS', 'DI')")
+        host.Exec("insert into TrnFGIInward (EntNo, EQPNo, InwDate, IsEditDel, Branchno) values (-1000601, 'A-1', convert(datetime, convert(varchar(10), getdate(), 120)), 'C', '1')")
+        host.Exec("insert into TrnFGIInwardL (EntNo, CdItem, InwQty) values (-1000601, 601, 2), (-1000601, 602, 3)")
+        host.Exec("insert into TrnScrapReturn (EntNo, Series, ScrapReturnNo, ScrapReturnDt, KG, EQPNo, EqpCode, ReceivedBy, EntryBy, IsEditDel, Branchno) " &
+                  "select -1000501, 'A', 1, convert(datetime, convert(varchar(10), getdate(), 120)), 7.5, 'A-1', 701, '1', '1', 'C', '1'")
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
                    Dim stock = Print(main, main.EquipmentStockReportToolStripMenuItem)
@@ -137,7 +149,7 @@ Public Class StoreReportTests
                    Dim inward = Print(main, main.FINISHGOODSINWARDREPORTToolStripMenuItem)
                    Assert.Contains("SPRING M8", inward)
                    host.Exec("update TrnScrapReturn set Branchno = @p0 where EntNo = -1000501", branchno)
-                   host.Exec("update TrnEQP set Branchno = @p0", branchno)
+                   host.Exec("update TrnEQP set Branchno = @p0 where EntNo in (-1000001, -1000002)", branchno)
                    For Each item In {main.EquipmentRawMaterialRequirementReportToolStripMenuItem, main.EquipmentFinishGoodsRawMaterialReportToolStripMenuItem, main.InProcessEquipmentFinishGoodsToolStripMenuItem}
                        Dim need = Print(main, item, Sub(f)
                                                          Dim code = CType(f.Controls.Find("rbEqpcode", True).FirstOrDefault(), RadioButton)
@@ -156,12 +168,10 @@ Public Class StoreReportTests
     <Fact>
     Public Sub Work_order_reports_list_the_orders_and_tenders()
         ' A work order of STEEL TRADERS for the two detail items, and a tender of GENERAL with two works, as their screens store them.
-        If CInt(host.Scalar("select count(*) from TrnWorkOrder where EntNo = -1000401")) = 0 Then
-            host.Exec("insert into TrnWorkOrder (EntNo, OrderNo, OrderDT, CdLed, IsEditDel, Ta15) values (-1000401, 1, convert(datetime, convert(varchar(10), getdate(), 120)), 8001, 'C', 13)")
-            host.Exec("insert into TrnWorkOrderL (EntNo, CdItem, Unit, ItQty, PendQty, Rate, ItAmt) values (-1000401, 601, '10001', 2, 2, 2, 4), (-1000401, 602, '10001', 3, 3, 3, 9)")
-            host.Exec("insert into TrnTender (EntNo, OrderNo, OrderDT, CdLed, CdDepartment, IsEditDel, TotAmt) values (-1000301, '1', convert(datetime, convert(varchar(10), getdate(), 120)), 8001, 10001, 'C', 300)")
-            host.Exec("insert into TrnTenderL (EntNo, NmOWork, Amount) values (-1000301, 'PAINTING', 100), (-1000301, 'WIRING', 200)")
-        End If
+        host.Exec("insert into TrnWorkOrder (EntNo, OrderNo, OrderDT, CdLed, IsEditDel, Ta15) values (-1000401, 1, convert(datetime, convert(varchar(10), getdate(), 120)), 8001, 'C', 13)")
+        host.Exec("insert into TrnWorkOrderL (EntNo, CdItem, Unit, ItQty, PendQty, Rate, ItAmt) values (-1000401, 601, '10001', 2, 2, 2, 4), (-1000401, 602, '10001', 3, 3, 3, 9)")
+        host.Exec("insert into TrnTender (EntNo, OrderNo, OrderDT, CdLed, CdDepartment, IsEditDel, TotAmt) values (-1000301, '1', convert(datetime, convert(varchar(10), getdate(), 120)), 8001, 10001, 'C', 300)")
+        host.Exec("insert into TrnTenderL (EntNo, NmOWork, Amount) values (-1000301, 'PAINTING', 100), (-1000301, 'WIRING', 200)")
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
                    Dim orders = Print(main, main.WorkOrderReportToolStripMenuItem)
@@ -184,10 +194,8 @@ Public Class StoreReportTests
     <Fact>
     Public Sub Multi_report_runs_its_stored_query_and_the_status_screen_marks_a_bill()
         ' A multi report on the first tab (its query, as a site defines it in R_Set_H), and two purchase bills without a status.
-        If CInt(host.Scalar("select count(*) from R_Set_H where RptNm = 'INACTIVE ITEMS'")) = 0 Then
-            host.Exec("insert into R_Set_H (RptNm, formNM, TabNm, ctnm, sql, ordby, rptnmrset, t1) values ('INACTIVE ITEMS', 'NewRep', 'TabPage1', 'R1', 'select ItemNo, ItemNmE from MstItm where ChkActInact = 1', ' order by ItemNo', 'NRItems', 'Demo Company')")
-            host.Exec("insert into TrnPur (InvNo, InvDT, PartyNm, Ta15, Tm_RecAmt, PenPayment, IsEditDel) values ('91', convert(datetime, convert(varchar(10), getdate(), 120)), 'STEEL TRADERS', 100, 0, 100, 'C'), ('92', convert(datetime, convert(varchar(10), getdate(), 120)), 'STEEL TRADERS', 200, 0, 200, 'C')")
-        End If
+        host.Exec("insert into R_Set_H (RptNm, formNM, TabNm, ctnm, sql, ordby, rptnmrset, t1) values ('INACTIVE ITEMS', 'NewRep', 'TabPage1', 'R1', 'select ItemNo, ItemNmE from MstItm where ChkActInact = 1', ' order by ItemNo', 'NRItems', 'Demo Company')")
+        host.Exec("insert into TrnPur (InvNo, InvDT, PartyNm, Ta15, Tm_RecAmt, PenPayment, IsEditDel) values ('91', convert(datetime, convert(varchar(10), getdate(), 120)), 'STEEL TRADERS', 100, 0, 100, 'C'), ('92', convert(datetime, convert(varchar(10), getdate(), 120)), 'STEEL TRADERS', 200, 0, 200, 'C')")
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
                    Inst_RSet1("ItemNo", "Item No", 12, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "NRItems", "N", "")

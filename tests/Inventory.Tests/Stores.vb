@@ -7,11 +7,11 @@ Friend Module Stores
         host.Exec("insert into MstEmp (EmpNm, EmpId, Status, DepId) values ('RAM', 1, 'Y', 10001)")
         ' The GENERAL commodity's taxes, as TaxSetMst stores them: VAT 5% on the assessable value (slot 7), and a cess of 1% of the VAT.
         host.Exec("insert into MstComTax (EntNo, MstID, EffDt, comname) values (1, 10001, '2000-01-01', 'GENERAL')")
-        host.Exec("insert into MstTaxFeildM (EntNo, TaxName1, Taxper1) values (7, 'VAT', 'VAT'), (3, 'CESS', 'CESS')")
+        host.Exec("insert into MstTaxFeildM (EntNo, TaxName1, Taxper1, Gujarati) values (7, 'VAT', 'VAT', ''), (3, 'CESS', 'CESS', '')")
         host.Exec("insert into MstTaxFeild (EntNo, taxname, addless, Per, TString, SOrder, Display, DOrder, ReVCal) values " &
                   "(1, 'VAT', '+', 5, 'Ass*Tp7/100', 7, 1, 1, 0), (1, 'CESS', '+', 1, 'Ta7*Tp3/100', 3, 1, 2, 0)")
-        host.Exec("insert into MstGen (MstID, Name, MstName, Det2Eng) values (10002, 'MAINTENANCE', 'COST HEAD', 'Y')")
-        host.Exec("insert into MstLedger (LedNmE, CdLed, Approve, TableName, Deactive, AccTy) values ('STEEL TRADERS', 8001, '1', 'Ledger', 'N', 'SC')")
+        host.Exec("insert into MstGen (MstID, Name, MstName, Det2Eng) values (10002, 'MAINTENANCE', 'COST HEAD', 'Y'), (10001, 'LOCAL', 'SALE TYPE', NULL)")
+        host.Exec("insert into MstLedger (LedNmE, CdLed, Approve, TableName, Deactive, AccTy, Other5) values ('STEEL TRADERS', 8001, '1', 'Ledger', 'N', 'SC', ''), ('PURCHASE ACCOUNT', 8100, '1', 'Ledger', 'N', 'PB', ''), ('IRON HOUSE', 8002, '1', 'Ledger', 'N', 'SC', '')")
     End Sub
 End Module
 
@@ -172,7 +172,7 @@ Friend Module Entries
         Inspection(main, Intimation(main, minNo))
         Return minNo
     End Function
-    ''' <summary>An issue of 3 BOLT M8 to the GENERAL department for MAINTENANCE, slip S1, by and to RAM; returns its number.</summary>
+    ''' <summary>An issue of 3 BOLT M8 to the GENERAL department for MAINTENANCE, a new slip, by and to RAM; returns its number.</summary>
     Function Issue(main As MDIParent1, Optional beforeSave As Action(Of Frm_Issue) = Nothing) As String
         Dim f = Open(Of Frm_Issue)(main, main.IssueToolStripMenuItem1)
         f.griddepart.TextBox1.Text = "GENERAL"
@@ -184,7 +184,7 @@ Friend Module Entries
         KeyPress(f.txtmsf1, ChrW(13))
         f.gridtxtcosthead.TextBox1.Text = "MAINTENANCE"
         KeyPress(f.gridtxtcosthead.TextBox1, ChrW(13))
-        f.txtslipno.Text = "S1"
+        f.txtslipno.Text = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
         f.gridtxtissueby.TextBox1.Text = "RAM"
         KeyPress(f.gridtxtissueby.TextBox1, ChrW(13))
         f.gridtxtissueto.TextBox1.Text = "RAM"
@@ -195,6 +195,29 @@ Friend Module Entries
         f.Close()
         Return no
     End Function
+    ''' <summary>A GRN of STEEL TRADERS' first open inspection clearance, its rates confirmed, on bill B-1 to PURCHASE ACCOUNT, prepared by RAM.</summary>
+    Sub GRN(main As MDIParent1, Optional beforeSave As Action(Of Frm_GRN) = Nothing)
+        Dim f = Open(Of Frm_GRN)(main, main.GRNToolStripMenuItem1)
+        f.gridtxtpartynm.TextBox1.Text = "STEEL TRADERS"
+        KeyPress(f.gridtxtpartynm.TextBox1, ChrW(13))
+        f.CheckedListBox1.SelectedIndex = 0
+        Raise(f.CheckedListBox1, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        For r = 1 To 2
+            f.MSF.Row = r : f.MSF.Col = 14
+            f.Txtset.Text = f.MSF.TextMatrix(r, 14)
+            KeyPress(f.Txtset, ChrW(13))
+        Next
+        f.gridtxtpreparedby.TextBox1.Text = "RAM"
+        KeyPress(f.gridtxtpreparedby.TextBox1, ChrW(13))
+        f.cmbbilltype.SelectedItem = "LOCAL"
+        f.txtbillno.Text = "B-1"
+        f.mtbbilldate.Text = f.mtbgrndate.Text
+        f.TxtBillAmt.Text = f.txtpassingamount.Text
+        If beforeSave IsNot Nothing Then beforeSave(f)
+        f.CmbGrnHd.SelectedItem = "PURCHASE ACCOUNT"
+        Assert.Contains("Record Is Successfully Inserted !!", Answering(Sub() f.btnsave1.PerformClick()))
+        f.Close()
+    End Sub
 End Module
 
 Friend Module MaskedKeys

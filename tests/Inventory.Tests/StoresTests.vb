@@ -26,4 +26,119 @@ Public Class StoresTests
         ' The lot it drew from is the oldest MIN line of the item with stock left.
         Assert.Equal(CLng(host.Scalar("select min(EntNo) from TrnMINL where CdItem = 501 and ApprovedQty > 0")), CLng(host.Scalar("select min(MinNo) from TrnSubIssueL where EntNo = " & issue)))
     End Sub
+    <Fact>
+    Public Sub Issue_return_gives_back_to_the_lot_no_more_than_was_issued()
+        Dim returned As Double = CDbl(host.Scalar("select isnull(sum(IssRQty), 0) from TrnMINL"))
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Received(main)
+                   Dim issueNo As String = Entries.Issue(main)
+                   Dim f = Open(Of Frm_IssueReturn)(main, main.IssueReturnToolStripMenuItem1)
+                   f.gridtxtissueno.TextBox1.Text = "A-" & issueNo
+                   KeyPress(f.gridtxtissueno.TextBox1, ChrW(13))
+                   ' More than was issued is refused as it is typed.
+                   f.MSF1.Row = 1 : f.MSF1.Col = 12
+                   Assert.Equal({"You Can't Enter More Than Issue Qty"}, Answering(Sub() f.txtmsf1.Text = "4"))
+                   f.MSF1.Row = 1 : f.MSF1.Col = 12
+                   f.txtmsf1.Text = "2"
+                   KeyPress(f.txtmsf1, ChrW(13))
+                   f.txtslipno.Text = "R1"
+                   f.gridtxtissreturnby.TextBox1.Text = "RAM"
+                   KeyPress(f.gridtxtissreturnby.TextBox1, ChrW(13))
+                   f.gridtxtissreturnto.TextBox1.Text = "RAM"
+                   KeyPress(f.gridtxtissreturnto.TextBox1, ChrW(13))
+                   Assert.Contains("Data Is Inserted Sucessfully", Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal(2.0, CDbl(host.Scalar("select sum(RetQty) from TrnReturnL where EntNo = (select max(EntNo) from TrnReturn)")))
+        Assert.Equal(returned + 2, CDbl(host.Scalar("select sum(IssRQty) from TrnMINL")))
+    End Sub
+
+    <Fact>
+    Public Sub Stock_recalculation_rebuilds_item_stock_and_receipt_rates()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Received(main)
+                   Entries.Issue(main)
+                   host.Exec("update MstItm set UnitStock = 99 where CdItem = 501")
+                   Dim f = Open(Of Frm_StockProcedure)(main, main.StockCalculationToolStripMenuItem)
+                   f.RadioButton2.Checked = True
+                   Assert.Equal({"Stock Calculation Successfully Done !!"}, Answering(Sub() f.Button4.PerformClick()))
+                   Assert.Equal({"Data Is Successfully Updated !!"}, Answering(Sub() f.Button3.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        ' Passed receipts, less what was issued, plus what came back.
+        Dim expected As Double = CDbl(host.Scalar("select sum(ApprovedQty) from TrnMINL where CdItem = 501 and IsEditDel = 'C'")) -
+                                 CDbl(host.Scalar("select sum(Issue) from TrnSubIssueL where CdItem = 501")) +
+                                 CDbl(host.Scalar("select isnull(sum(RetQty), 0) from TrnReturnL where CdItem = 501"))
+        Assert.Equal(expected, CDbl(host.Scalar("select UnitStock from MstItm where CdItem = 501")))
+        ' A receipt without a GRN is valued at its own rate.
+        Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnMINL where NewRate <> Rate")))
+    End Sub
+    <Fact>
+    Public Sub Stockcalculate_adds_receipts_takes_issues_and_edits_by_the_difference()
+        Dim stock = Function() CDbl(host.Scalar("select UnitStock from MstItm where ItemNo = 'I502'"))
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   host.Exec("update MstItm set UnitStock = 10, PurUnitStock = 10 where ItemNo = 'I502'")
+                   If ConCommit.State = ConnectionState.Closed Then ConCommit.Open()
+                   CmdCommit.Transaction = Nothing
+                   Stockcalculate("INW", "I", "I502", 4, 4, 0, 0)
+                   Assert.Equal(14.0, stock())
+                   ' An edited receipt of 4 that now reads 6.
+                   Stockcalculate("INW", "E", "I502", 6, 6, 4, 4)
+                   Assert.Equal(16.0, stock())
+                   Stockcalculate("ISS", "I", "I502", 3, 3, 0, 0)
+                   Assert.Equal(13.0, stock())
+                   ' A deleted issue gives back, a deleted opening takes away.
+                   Stockcalculate("ISS", "D", "I502", 3, 3, 0, 0)
+                   Assert.Equal(16.0, stock())
+                   Stockcalculate("OPN", "D", "I502", 6, 6, 0, 0)
+                   Assert.Equal(10.0, stock())
+                   Assert.Equal(10.0, CDbl(host.Scalar("select PurUnitStock from MstItm where ItemNo = 'I502'")))
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub Gate_pass_goes_out_with_its_lines_and_is_cleared()
+        Dim gp As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_GetPassReturn)(main, main.GetPassReturnToolStripMenuItem1)
+                   f.cmbgatepass.SelectedItem = "Returnable"
+                   f.cmbdirectic.SelectedItem = "Direct"
+                   KeyPress(f.cmbdirectic, ChrW(13))
+                   f.gridtxtpartyname.TextBox1.Text = "STEEL TRADERS"
+                   KeyPress(f.gridtxtpartyname.TextBox1, ChrW(13))
+                   For r = 1 To 2
+                       f.MSF.Row = r : f.MSF.Col = 6
+                       f.gridtxtitemname.TextBox1.Text = If(r = 1, "BOLT M8", "NUT M8")
+                       KeyPress(f.gridtxtitemname.TextBox1, ChrW(13))
+                       f.MSFtextbox.Text = CStr(r)
+                       KeyPress(f.MSFtextbox, ChrW(13))
+                   Next
+                   gp = f.gridtxtseries.TextBox1.Text & "-" & f.txtgetpassno.Text
+                   Assert.Equal({"Are U Sure Want To Insert", "Data Is Inserted Sucessfully"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   ' Its clearance: the pass is listed (a row a line), its rows marked cleared, and saved by RAM.
+                   Dim c = Open(Of Frm_GPClearance)(main, main.ToolStripMenuItem9)
+                   Answering(Sub() c.btnprint1.PerformClick())
+                   For Each row In Enumerable.Range(1, c.MSF.Rows - 1).Where(Function(r) c.MSF.TextMatrix(r, 1) = gp).ToList()
+                       c.MSF.Row = row : c.MSF.Col = 4
+                       Raise(c.MSF.Controls.OfType(Of DataGridView)().First(), "OnClick", EventArgs.Empty)
+                       Assert.Equal("YES", c.MSF.TextMatrix(row, 4))
+                   Next
+                   Assert.Equal({"Please Enter Clearance By Name"}, Answering(Sub() c.btnsave1.PerformClick()))
+                   c.gridtxtclearanceby.TextBox1.Text = "RAM"
+                   KeyPress(c.gridtxtclearanceby.TextBox1, ChrW(13))
+                   Assert.Equal({"Data Is Updated Sucessfully"}, Answering(Sub() c.btnsave1.PerformClick()))
+                   c.Close()
+                   LogOff(main)
+               End Sub)
+        Dim entry As String = "(select EntNo from TrnGPR where Series + '-' + ltrim(str(GPNo)) = @p0)"
+        Assert.Equal(3.0, CDbl(host.Scalar("select sum(Qty) from TrnGPRL where EntNo = " & entry, gp)))
+        Assert.Equal("Y", CStr(host.Scalar("select ClrStus from TrnGPR where EntNo = " & entry, gp)))
+    End Sub
 End Class

@@ -205,12 +205,12 @@ Public Class Frm_AccItemStockReport
         Ap_Dt = "" : Op_Dt = "" : TempDB_MyTable = ""
         TempDB_MyTable = "AccItemStock_" & UserCode.ToString
         If rbstatement.Checked = True Then
-            Op_Dt = Format(dtpickerfrom.Text, "dd/mmm/yyyy")
-            Ap_Dt = Format(dtpickerto.Text, "dd/mmm/yyyy")
+            Op_Dt = Microsoft.VisualBasic.Compatibility.VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
+            Ap_Dt = Microsoft.VisualBasic.Compatibility.VB6.Format(dtpickerto.Text, "dd/mmm/yyyy")
             t2 = "DATE : " & Op_Dt & " TO " & Ap_Dt & "" + ""
         ElseIf RbDailyTrj.Checked = True Then
-            Ap_Dt = Format(dtpickerto.Text, "dd/mmm/yyyy")
-            Op_Dt = Format(dtpickerto.Text, "dd/mmm/yyyy")
+            Ap_Dt = Microsoft.VisualBasic.Compatibility.VB6.Format(dtpickerto.Text, "dd/mmm/yyyy")
+            Op_Dt = Microsoft.VisualBasic.Compatibility.VB6.Format(dtpickerto.Text, "dd/mmm/yyyy")
             t2 = "DATE : " & Ap_Dt & ""
         End If
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
@@ -546,8 +546,8 @@ Public Class Frm_AccItemStockReport
         Dim rs As New ADODB.Recordset
         Dim rs1 As New ADODB.Recordset
         Dim hfdt1, hfdt2 As String
-        hfdt1 = Format(dtpickerto.Text, "dd/mmm/yyyy")
-        hfdt2 = Format(dtpickerfrom.Text, "dd/mmm/yyyy")
+        hfdt1 = Microsoft.VisualBasic.Compatibility.VB6.Format(dtpickerto.Text, "dd/mmm/yyyy")
+        hfdt2 = Microsoft.VisualBasic.Compatibility.VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rsCompany.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         t1 = rsCompany.Fields("CmpNme").Value : t2 = "DATE : " & hfdt2 & " TO " & hfdt1 & "" + ""

@@ -502,12 +502,12 @@ Public Class Frm_BankReconciliation
             dtLeft = MdiParent.MainMenuStrip.Left + Me.Left + Panel1.Left
             dtTop = MdiParent.MainMenuStrip.Height + Me.Top + Panel1.Top + 22 + 22
 
-            ileft = celldt.AccessibilityObject.Bounds.Left
+            ileft = dgvReco.RectangleToScreen(dgvReco.GetCellDisplayRectangle(celldt.ColumnIndex, celldt.RowIndex, False)).Left
 
-            itop = celldt.AccessibilityObject.Bounds.Top
+            itop = dgvReco.RectangleToScreen(dgvReco.GetCellDisplayRectangle(celldt.ColumnIndex, celldt.RowIndex, False)).Top
 
-            iWidth = celldt.AccessibilityObject.Bounds.Width
-            iHeight = celldt.AccessibilityObject.Bounds.Height
+            iWidth = dgvReco.RectangleToScreen(dgvReco.GetCellDisplayRectangle(celldt.ColumnIndex, celldt.RowIndex, False)).Width
+            iHeight = dgvReco.RectangleToScreen(dgvReco.GetCellDisplayRectangle(celldt.ColumnIndex, celldt.RowIndex, False)).Height
             If dgvReco.Columns(c).HeaderText = "Status" Then
                 If dgvReco(c, r).Value = "Yes" Then
                     dgvReco(c, r).Value = "No"
@@ -587,10 +587,10 @@ p:
         dtTop = MdiParent.MainMenuStrip.Height + Me.Top + Panel1.Top + 22 + 22
 
 
-        ileft = celldt.AccessibilityObject.Bounds.Left
-        itop = celldt.AccessibilityObject.Bounds.Top
-        iWidth = celldt.AccessibilityObject.Bounds.Width
-        iHeight = celldt.AccessibilityObject.Bounds.Height
+        ileft = dgvReco.RectangleToScreen(dgvReco.GetCellDisplayRectangle(celldt.ColumnIndex, celldt.RowIndex, False)).Left
+        itop = dgvReco.RectangleToScreen(dgvReco.GetCellDisplayRectangle(celldt.ColumnIndex, celldt.RowIndex, False)).Top
+        iWidth = dgvReco.RectangleToScreen(dgvReco.GetCellDisplayRectangle(celldt.ColumnIndex, celldt.RowIndex, False)).Width
+        iHeight = dgvReco.RectangleToScreen(dgvReco.GetCellDisplayRectangle(celldt.ColumnIndex, celldt.RowIndex, False)).Height
 
         dtpReco.Left = ileft - dtLeft - 7
         dtpReco.Top = itop - dtTop
@@ -645,7 +645,7 @@ p:
             If rbtEdit.Checked = True Then
                 'Don't Change
             ElseIf rbtReport.Checked = True Then
-                dgvReco.DataSource = ""
+                dgvReco.DataSource = Nothing
                 btnprint1.Focus()
                 Exit Sub
 
@@ -686,7 +686,7 @@ p:
             cmd.CommandText = sql
             cmd.Parameters.AddWithValue("@LedNme", GridtxtBankName.TextBox1.Text)
 
-            dgvReco.DataSource = ""
+            dgvReco.DataSource = Nothing
 
             Dts.Tables.Clear()
             Adp.SelectCommand = cmd
@@ -709,7 +709,7 @@ p:
             ' Etyp, EntNo and Serial stay hidden but must remain in the query. btnSave_Click uses
             ' them to locate each TrnLedger line.
             dgvReco.Columns("Etyp").Visible = False
-            dgvReco.Columns("EntNo").Visible = False
+            dgvReco.Columns("Entno").Visible = False
             dgvReco.Columns("Serial").Visible = False
 
             dgvReco.Columns("Date").Width = 83
@@ -774,7 +774,7 @@ p:
             ' and anything else as "0".
             For i As Integer = 0 To dgvReco.RowCount - 1
                 E_Etyp = NullStr(dgvReco.Item("Etyp", i).Value)
-                E_EntNo = NullStr(dgvReco.Item("EntNo", i).Value)
+                E_EntNo = NullStr(dgvReco.Item("Entno", i).Value)
                 EntSerial = NullNum(dgvReco.Item("Serial", i).Value)
                 ReconStatus = NullStr(dgvReco.Item("Status", i).Value)
                 ' A row with no pass date takes the previous row's date, or 1/1/1990 for the first
@@ -1115,7 +1115,7 @@ p:
             Panel9.Enabled = True
             ' Leaving Edit mode clears the grid, so nothing loaded in Edit mode can be saved from
             ' Report mode.
-            dgvReco.DataSource = ""
+            dgvReco.DataSource = Nothing
         Else
             Panel6.Enabled = True
             Panel5.Enabled = False

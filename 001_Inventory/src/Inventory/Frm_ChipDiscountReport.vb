@@ -53,8 +53,8 @@ Public Class Frm_ChipDiscountReport
         Dim rsTmp11 As New ADODB.Recordset
         Dim fdate, tdate, selStr As String
 
-        fdate = Format(dtpickerfrom.Text, "dd/mmm/yyyy")
-        tdate = Format(dtpickerto.Text, "dd/mmm/yyyy")
+        fdate = Microsoft.VisualBasic.Compatibility.VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
+        tdate = Microsoft.VisualBasic.Compatibility.VB6.Format(dtpickerto.Text, "dd/mmm/yyyy")
 
         Dim cwhere As String = ""
         Dim SelfieldNm As String = ""

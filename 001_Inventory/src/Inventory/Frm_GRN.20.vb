@@ -76,6 +76,8 @@ Partial Public Class Frm_GRN
                 datestate = 2
             End If
         End If
+        ' The property reader is still open when the check is off; the save reads on cn next.
+        cn.Close()
     End Sub
 
     Private Sub lblmode_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblmode.DoubleClick

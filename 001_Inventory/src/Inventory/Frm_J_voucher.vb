@@ -221,8 +221,8 @@ Public Class Frm_J_voucher
         Dim j, tdt As String
         Dim amtop As String = ""
         Dim amt As Double = 0
-        Dim fdt As String = Format(Me.dtprickerfrom.Text, "dd/mmm/yyyy")
-        tdt = Format(Me.dtpickerto.Text, "dd/mmm/yyyy")
+        Dim fdt As String = Microsoft.VisualBasic.Compatibility.VB6.Format(Me.dtprickerfrom.Text, "dd/mmm/yyyy")
+        tdt = Microsoft.VisualBasic.Compatibility.VB6.Format(Me.dtpickerto.Text, "dd/mmm/yyyy")
 
 
         If chkvono.Checked = True Then
@@ -497,7 +497,7 @@ again:
 
             RETSERIES = "JV" & Format(maxjv, "0000")
             For i = 1 To MSFGrid1.Rows - 2
-                Dim j1 As String = Format(jvdtp.Text, "yyyy/mmm/dd")
+                Dim j1 As String = Microsoft.VisualBasic.Compatibility.VB6.Format(jvdtp.Text, "yyyy/mmm/dd")
                 parti = MSFGrid1.TextMatrix(i, 1)
                 debit = Val(MSFGrid1.TextMatrix(i, 2))
                 credit = Val(MSFGrid1.TextMatrix(i, 3))
@@ -604,7 +604,7 @@ again:
         If txttotalcredit.Text = txttotaldebit.Text Then
             RETSERIES = "JV" & Format(txtjvno.Text, "0000")
             For i = 1 To MSFGrid1.Rows - 2
-                Dim j1 As String = Format(jvdtp.Text, "yyyy/mmm/dd")
+                Dim j1 As String = Microsoft.VisualBasic.Compatibility.VB6.Format(jvdtp.Text, "yyyy/mmm/dd")
                 parti = MSFGrid1.TextMatrix(i, 1)
                 debit = Val(MSFGrid1.TextMatrix(i, 2))
                 credit = Val(MSFGrid1.TextMatrix(i, 3))

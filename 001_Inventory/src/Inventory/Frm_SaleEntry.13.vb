@@ -81,7 +81,7 @@ Partial Public Class Frm_SaleEntry
                             ' orders dated up to dat, line status not 'Y', and pending quantity
                             ' above zero.
                             If cmbEntryType.SelectedItem = "Work Order" Then
-                                dgvPendingOrder.DataSource = ""
+                                dgvPendingOrder.DataSource = Nothing
                                 Dim da As SqlDataAdapter
                                 Dim ds As DataSet
                                 sql = "SELECT  TrnWorkOrder.Entno,TrnWorkOrder.OrderDT [Order Date],TrnWorkOrder.OrderNo [Order No.], MstItm.ItemNmE [Item Name], TrnWorkOrderL.PendQty [Pending Qty.] " & _
