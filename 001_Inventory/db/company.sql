@@ -2246,6 +2246,20 @@ fetch next from iseditdel into @is;
 GO
 
 -- ==== helper-16 (report forms) ====
+-- MstItm has no ItGrp, OpQtyMonth, OpAmtMonth, InwUpdate, IssUpdate or CloQty column in the code that runs (only the uncalled
+-- Module1.checktab names them); Frm_RowMaterialStatment copies MstItm.* with columns of those names into tempdb.
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [ItGrp];
+GO
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [OpQtyMonth];
+GO
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [OpAmtMonth];
+GO
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [InwUpdate];
+GO
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [IssUpdate];
+GO
+ALTER TABLE [dbo].[MstItm] DROP COLUMN [CloQty];
+GO
 -- NEWRep reads each multi-report's query from R_Set_H.sql (select sql,sp from R_Set_H).
 ALTER TABLE [dbo].[R_Set_H] ADD [sql] varchar(4000) NULL;
 GO

@@ -146,11 +146,17 @@ Namespace AxMSFlexGridLib
             End Get
             Set(ByVal value As Integer)
                 If value < 0 Then Throw New ArgumentOutOfRangeException(NameOf(Rows))
-                ' Mono's DataGridView fails removing the row that holds its current cell: let go of it first.
-                If mGrid.CurrentCell IsNot Nothing AndAlso mGrid.CurrentCell.RowIndex >= value Then
+                ' Mono's DataGridView fails removing the row that holds its current cell address: let go of it first
+                ' (an address with no column, which Mono leaves after columns change, is cleared in its field).
+                If mGrid.CurrentCellAddress.Y >= value Then
                     mSyncing = True
                     Try
-                        mGrid.CurrentCell = Nothing
+                        Dim address = GetType(DataGridView).GetField("currentCellAddress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                        If mGrid.CurrentCellAddress.X < 0 AndAlso address IsNot Nothing Then
+                            address.SetValue(mGrid, New Point(-1, -1))
+                        Else
+                            mGrid.CurrentCell = Nothing
+                        End If
                     Catch ex As InvalidOperationException
                     Finally
                         mSyncing = False

@@ -1,4 +1,4 @@
-''' <summary>The items, department head and party that the purchase and stores tests use (added once).</summary>
+''' <summary>The items, employee, commodity taxes, cost head, bill type and parties that the purchase and stores tests use (added once).</summary>
 Friend Module Stores
     Sub Items(host As InventoryHost)
         If CInt(host.Scalar("select count(*) from MstItm where CdItem = 501")) > 0 Then Return

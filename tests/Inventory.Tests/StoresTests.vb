@@ -63,6 +63,9 @@ Public Class StoresTests
                    Entries.Issue(main)
                    host.Exec("update MstItm set UnitStock = 99 where CdItem = 501")
                    Dim f = Open(Of Frm_StockProcedure)(main, main.StockCalculationToolStripMenuItem)
+                   ' The issues of one item are laid out on its receipts again, first in first out.
+                   f.Gridtxtitemno.TextBox1.Text = "NUT M8"
+                   Assert.Equal({"Process done Sucessfully."}, Answering(Sub() f.btnProceed.PerformClick()))
                    f.RadioButton2.Checked = True
                    Assert.Equal({"Stock Calculation Successfully Done !!"}, Answering(Sub() f.Button4.PerformClick()))
                    Assert.Equal({"Data Is Successfully Updated !!"}, Answering(Sub() f.Button3.PerformClick()))
@@ -140,5 +143,33 @@ Public Class StoresTests
         Dim entry As String = "(select EntNo from TrnGPR where Series + '-' + ltrim(str(GPNo)) = @p0)"
         Assert.Equal(3.0, CDbl(host.Scalar("select sum(Qty) from TrnGPRL where EntNo = " & entry, gp)))
         Assert.Equal("Y", CStr(host.Scalar("select ClrStus from TrnGPR where EntNo = " & entry, gp)))
+    End Sub
+    <Fact>
+    Public Sub Purchase_stores_and_production_screens_open_from_their_menu_items()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim failed As New List(Of String)
+                   Dim onError As Threading.ThreadExceptionEventHandler = Sub(s2, e2) failed.Add(e2.Exception.ToString())
+                   AddHandler Application.ThreadException, onError
+                   For Each name In ("IndentToolStripMenuItem1 ApproveIndentToolStripMenuItem1 InquiryToolStripMenuItem1 PurchaseOrderToolStripMenuItem1 ApprovePOToolStripMenuItem9 " &
+                                     "POCleranceToolStripMenuItem POChangePartyToolStripMenuItem MaterialInwardNoteToolStripMenuItem IntimationToolStripMenuItem1 " &
+                                     "InspectionClearanceToolStripMenuItem GRNToolStripMenuItem1 GRNEncloserToolStripMenuItem1 PurchaseEntryToolStripMenuItem BillToBillOpening " &
+                                     "IssueToolStripMenuItem1 IssueReturnToolStripMenuItem1 GetPassReturnToolStripMenuItem1 ToolStripMenuItem9 ScrapMaterialReturnToolStripMenuItem " &
+                                     "ToolStripMenuItem4 MachineEntryToolStripMenuItem PartsEntryToolStripMenuItem FinishGoodsManufactureToolStripMenuItem9 " &
+                                     "FinishGoodsInwardEntryToolStripMenuItem DispatchMachineToolStripMenuItem PhysicalDispatchMachineToolStripMenuItem " &
+                                     "MEINPROCESSREPORTToolStripMenuItem InProcessEquipmentReportToolStripMenuItem StockCalculationToolStripMenuItem").Split(" "c)
+                       Dim item = CType(main.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(main), ToolStripMenuItem)
+                       Dim before = main.MdiChildren.ToList()
+                       Answering(Sub() item.PerformClick(), "OK", "No")
+                       Dim opened = main.MdiChildren.Except(before).ToList()
+                       If opened.Count = 0 OrElse Not opened(0).Visible Then failed.Add(name & " opened no screen")
+                       For Each f In opened
+                           Answering(Sub() f.Close(), "OK", "Yes")
+                       Next
+                   Next
+                   RemoveHandler Application.ThreadException, onError
+                   LogOff(main)
+                   Assert.True(failed.Count = 0, String.Join(vbLf, failed))
+               End Sub)
     End Sub
 End Class

@@ -58,7 +58,7 @@ Public Class Frm_Login
         Dim code As Integer = -1
         Dim name As String = ""
         Try
-            cmd = New SqlCommand("select CdUser,UserNm,Pwd from MstAddUser where UserNm=@UserNm", cn)
+            cmd = New SqlCommand("select CdUser,UserNm,Pwd,UserTy from MstAddUser where UserNm=@UserNm", cn)
             cmd.Parameters.AddWithValue("@UserNm", txtuserid.Text.Trim)
             cn.Close()
             cn.Open()
@@ -67,6 +67,7 @@ Public Class Frm_Login
                 If rrr.DecryptText(Convert.ToString(dr.GetValue(2)), "ENCRYPTION_KEY_PLACEHOLDER") = txtpassword.Text Then
                     code = Convert.ToInt32(dr.GetValue(0))
                     name = dr.GetString(1)
+                    ADminlog = (Convert.ToString(dr.GetValue(3)) = "Admin")
                 End If
             End If
             cn.Close()

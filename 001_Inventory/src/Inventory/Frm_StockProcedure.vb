@@ -158,6 +158,7 @@ Public Class Frm_StockProcedure
         If dr.Read Then
             x = dr.Item(0)
         End If
+        dr.Close()
 
         ' Items with a confirmed issue return are not reallocated.
         If x > 0 Then

@@ -87,6 +87,7 @@ Partial Public Class MDIParent1
         cn.Close()
         cn.Open()
         cmd.ExecuteNonQuery()
+        cn.Close()
         ' A 10 000 ms refresh keeps a live session's CurTime well inside the one-minute purge
         ' window.
         Timer2.Interval = 10000

@@ -17,7 +17,6 @@ Partial Public Class MDIParent1
         LogInTime = IniTime
         MdiTit = AppName & " - " & compannm & " [" & accountye & "] - " & UserNm
         Me.Text = MdiTit
-        cmd = New SqlCommand
         mdiscreensetting()
         OnlineUser()
         Timer2.Enabled = True

@@ -74,7 +74,7 @@ Partial Public Class MDIParent1
     ''' it. dr must therefore be closed before another command runs on the same connection.
     ''' </summary>
     Dim dr As SqlDataReader
-    Dim cmd As SqlCommand
+    Dim cmd As New SqlCommand
     Dim da As SqlDataAdapter
     Dim ds As DataSet
     Dim dt As DataTable

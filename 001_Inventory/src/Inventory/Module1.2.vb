@@ -547,13 +547,13 @@ Partial Module Module1
         If l > 4 And l < 6 Then
             a = numw(str1.Substring(0, 2))
             a = a + " " + numw1(10) + " "
-            If (CInt(str1.Substring(1, 1)) <> 0) Then a = a + numw(str1.Substring(1, 1))
-            If str1.Substring(1, 1) <> "0" Then
+            If (CInt(str1.Substring(2, 1)) <> 0) Then a = a + numw(str1.Substring(2, 1))
+            If str1.Substring(2, 1) <> "0" Then
                 a = a + " " + numw1(1) + " "
             Else
                 a = a + ""
             End If
-            If (CInt(str1.Substring(2, 2)) <> 0) Then a = a + numw(str1.Substring(2, 2))
+            If (CInt(str1.Substring(3, 2)) <> 0) Then a = a + numw(str1.Substring(3, 2))
         End If
 
         If l > 5 And l < 7 Then
