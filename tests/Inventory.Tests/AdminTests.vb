@@ -36,7 +36,7 @@ Public Class AdminTests
                    For Each u In {"clerk", "storeman"}
                        f.btnnew1.PerformClick()
                        f.txtusernm.Text = u
-                       f.cmbusertype.Text = "User"
+                       f.cmbusertype.Text = If(u = "clerk", "Admin", "User")
                        f.txtdesig.Text = "Staff"
                        f.txtpassword.Text = "pw1"
                        f.txtconfirm.Text = "pw2"
