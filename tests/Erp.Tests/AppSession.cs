@@ -100,8 +100,12 @@ namespace Erp.Tests
         });
 
         /// <summary>The row of a list showing the given item.</summary>
-        public static View RowOf(Syncfusion.ListView.XForms.SfListView list, object item) =>
-            All(list).OfType<View>().First(v => v.BindingContext == item && v.GestureRecognizers.Count > 0);
+        public static View RowOf(Syncfusion.ListView.XForms.SfListView list, object item)
+        {
+            View row = null;
+            StandInPlatform.RunUntil(() => (row = All(list).OfType<View>().FirstOrDefault(v => v.BindingContext == item && v.GestureRecognizers.Count > 0)) != null);
+            return row;
+        }
 
         /// <summary>What the local database holds.</summary>
         public SQLite.SQLiteAsyncConnection Db => DependencyService.Get<Erp.Persistance.ISQLiteDb>().GetConnection();
