@@ -172,4 +172,26 @@ Public Class StoresTests
                    Assert.True(failed.Count = 0, String.Join(vbLf, failed))
                End Sub)
     End Sub
+    <Fact>
+    Public Sub Manufacturing_equipment_entry_opens_a_job_for_the_equipment()
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        Dim no As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
+                   Assert.Equal({"Please Enter The Equipment No !!"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.GridtxtEQPNo.TextBox1.Text = "E601"
+                   KeyPress(f.GridtxtEQPNo.TextBox1, ChrW(13))
+                   Assert.Equal("PUMP SET", f.Gridtxtequipmentname.TextBox1.Text)
+                   KeyPress(f.Gridtxtequipmentname.TextBox1, ChrW(13))
+                   f.txtqty.Text = "1"
+                   no = f.txtdocno.Text
+                   Assert.Equal({"Are U Sure Want To Insert", "Record Is Successfully Inserted !!"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal(601L, CLng(host.Scalar("select EQPNm from TrnEQP where Series = 'A' and DocNo = @p0 and IsEditDel = 'C'", no)))
+    End Sub
 End Class
