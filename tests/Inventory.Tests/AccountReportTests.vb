@@ -1,0 +1,148 @@
+Imports System.IO
+Imports Inventory
+
+''' <summary>The account and stock reports not tried elsewhere: each opened from its menu item, printed to the file its code names.</summary>
+<Collection("Inventory")>
+Public Class AccountReportTests
+    ReadOnly host As InventoryHost
+
+    Public Sub New(host As InventoryHost)
+        Me.host = host
+        Stores.Items(host)
+    End Sub
+
+    Function Report(main As MDIParent1, item As ToolStripMenuItem, file As String, Optional choose As Action(Of Form) = Nothing) As String
+        Dim f As Form = Open(Of Form)(main, item)
+        If choose IsNot Nothing Then choose(f)
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        Dim b = f.Controls.Find("btnprint1", True)
+        If b.Length = 0 Then b = f.Controls.Find("btnprint", True)
+        Dim said = Answering(Sub() CType(b(0), Button).PerformClick(), "OK")
+        For Each br In Application.OpenForms.OfType(Of FrmBrowser)().ToList() : br.Close() : Next
+        f.Close()
+        Assert.True(IO.File.Exists(file), f.Name & " wrote no " & file & ": " & String.Join(" | ", said))
+        Return IO.File.ReadAllText(file)
+    End Function
+
+    <Fact>
+    Public Sub Account_reports_list_the_bills_ledgers_balances_and_chips_discounts()
+        ' A purchase bill with VAT in the VAT tax column (slot 7 of the shared data, or 1 of the sales tests), and an issue of BOLT M8 from a MIN line with a chips discount.
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive, GstNo) values ('VAT SUPPLIER', 9851, 0, '1', 'SC', 'Ledger', 'N', '24AAA')")
+        host.Exec("insert into TrnPur (EntNo, InvNo, InvDT, PTyp, PurHead, CdLed, PartyNm, AssVal, Ta1, Ta7, NtWt, Ta15, Status, IsEditDel) values (1000981, '9101', @p0, 'T', '8100', 9851, 'VAT SUPPLIER', 200, 10, 10, 210, 210, 'N', 'C')", Date.Today)
+        host.Exec("insert into TrnIssue (EntNo, IssueDt, IsEditDel) values (1000982, @p0, 'C')", Date.Today)
+        host.Exec("insert into TrnMINL (EntNo, CdItem, CdPONo, Rate, IsEditDel, Chips_Disc) values (1000983, 501, 'P1', 10, 'C', 2)")
+        host.Exec("insert into TrnSubIssueL (EntNo, CdItem, Issue, Rate, Prate, MinNo, PONOSEREIS, IssReturn) values (1000982, 501, 3, 10, 10, 1000983, 'P1', 0)")
+        ' The period's purchase posted to the purchase book and a sale to a sales book.
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('PNL SALES', 9852, 0, '1', 'SB', 'Ledger', 'N')")
+        host.Exec("insert into TrnLedger (CdAcc, DrAmt, CrAmt, EntNo, Etyp, LedDt, Data) values (8100, 200, 0, 1000981, 'Pur', @p0, 'PUR'), (9852, 0, 330, 1000984, 'Sal', @p0, 'SAL')", Date.Today)
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim pnl = Report(main, main.TrdMfgPLAccountToolStripMenuItem, "C:\temp1\3.html")
+                   Assert.Contains("<tr><td>PNL SALES</td><td class=""r"">0.00</td><td class=""r"">330.00</td></tr>", pnl)
+                   Dim bills = Report(main, main.BillToBillReportToolStripMenuItem, "C:\temp1\5.html", Sub(f)
+                                                                                                          Dim b = CType(f, Frm_BilToBilReport)
+                                                                                                          b.ComboBox1.SelectedItem = "PURCHASE"
+                                                                                                          b.RbOutDetail.Checked = True
+                                                                                                      End Sub)
+                   Assert.Contains("<tr><td class=""r"">9101</td><td>" & Date.Today.ToString("dd-MM-yy") & "</td><td></td><td></td><td class=""r"">210.00</td><td class=""r"">0.00</td><td class=""r"">210.00</td></tr>", bills)
+                   Dim vat = Report(main, main.VatReportToolStripMenuItem, "C:\temp1\5.html")
+                   Assert.Contains("<tr><td>VAT SUPPLIER</td><td>" & Date.Today.ToString("dd-MM-yy") & "</td><td class=""r"">24AAA</td><td class=""r"">200.00</td><td class=""r"">10.00</td><td class=""r"">210.00</td></tr>", vat)
+                   Dim ledgers = Report(main, main.LedgerListReportToolStripMenuItem, "C:\temp1\3.html")
+                   Assert.Contains("<tr><td>8001</td><td>STEEL TRADERS</td>", ledgers)
+                   ' No item named: refused; all items: the issue at 10 + 2 discount.
+                   Dim c = Open(Of Frm_ChipDiscountReport)(main, main.ChipsDiscountReportToolStripMenuItem)
+                   said.AddRange(Answering(Sub() c.btnprint.PerformClick(), "OK"))
+                   c.Close()
+                   Dim chips = Report(main, main.ChipsDiscountReportToolStripMenuItem, "C:\temp1\2.html", Sub(f) CType(f, Frm_ChipDiscountReport).chkitmnm.Checked = True)
+                   Assert.Contains("<tr><td>I501</td><td>BOLT M8</td><td class=""r"">3.00</td><td class=""r"">10.00</td><td class=""r"">2.00</td><td class=""r"">36.00</td><td>" & Date.Today.ToString("dd/MM/yyyy") & "</td></tr>", chips)
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Please Enter The Item Name !"}, said)
+    End Sub
+
+    <Fact>
+    Public Sub Stock_reports_list_items_short_of_their_minimum_class_the_issued_ones_and_count_finished_goods()
+        ' Two items under their minimum stock; issues of 3 WASHER M10 at 10 and 1 RING M10 at 4 today.
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, ItCate, ItGrCd, MinQty, UnitStock, OpQty, InwQty, IssQty, ChkActInact, Approve, Data, LocNm, DeptCd, PurchaseUnit) values " &
+                  "(951, 'I951', 'WASHER M10', 'NOS', 'GENERAL', 10001, 5, 2, 0, 0, 0, 0, '1', 'ITM', 10001, 10001, 10001), (952, 'I952', 'RING M10', 'NOS', 'GENERAL', 10001, 4, 1, 0, 0, 0, 0, '1', 'ITM', 10001, 10001, 10001)")
+        host.Exec("insert into TrnIssue (EntNo, IssueDt, IsEditDel) values (1000992, @p0, 'C')", Date.Today)
+        ' A finished-goods item with 4 taken into the finished store.
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, ItCate, ItGrCd, ChkActInact, Approve, Data, LocNm, DeptCd) values (953, 'F953', 'FG PUMP', 'NOS', 'FINISH GOODS', 10001, 0, '1', 'ITM', 10001, 10001)")
+        host.Exec("insert into TrnFGIInward (EntNo, EQPNo, IsEditDel, InwDate, Branchno) values (1000993, 'A-1', 'C', @p0, '1'); insert into TrnFGIInwardL (EntNo, CdItem, InwQty) values (1000993, 953, 4)", Date.Today)
+        host.Exec("insert into TrnSubIssueL (EntNo, CdItem, Issue, Rate, Prate, IssReturn) values (1000992, 951, 3, 10, 10, 0), (1000992, 952, 1, 4, 4, 0)")
+        Dim said As New List(Of String)
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim minimum = Report(main, main.MinimumItemStockReportToolStripMenuItem, "C:\temp1\2.html")
+                       ' Stock worked out from the movements: 3 and 1 issued, short of the minimum by 8 and 5.
+                       Assert.Contains("<tr><td>I951</td><td>WASHER M10</td><td class=""r"">5.00</td><td class=""r"">-3.00</td><td class=""r"">-8.00</td></tr>", minimum)
+                       Assert.Contains("<tr><td>I952</td><td>RING M10</td><td class=""r"">4.00</td><td class=""r"">-1.00</td><td class=""r"">-5.00</td></tr>", minimum)
+                       ' A category that is not in the masters is refused.
+                       Dim m = Open(Of Frm_MinimumItemStockReport)(main, main.MinimumItemStockReportToolStripMenuItem)
+                       m.chkItemCategory.Checked = True
+                       m.GridtxtItemCategory.TextBox1.Text = "NO SUCH"
+                       said.AddRange(Answering(Sub() m.btnprint1.PerformClick(), "OK"))
+                       m.Close()
+                       Dim abc = Report(main, main.ABCAnalysisReportToolStripMenuItem, "C:\temp1\5.html", Sub(f) CType(f, Frm_StockItemClass).rbissue.Checked = True)
+                       ' Issue value 3 x 10 and 1 x 4; the smallest, last in the running total, is class C.
+                       Assert.Matches("<tr><td>RING M10</td><td>NOS</td><td class=""r"">1.00</td><td class=""r"">4.00</td><td class=""r"">4.00</td><td class=""r"">[0-9.]+</td><td>C</td></tr>", abc)
+                       Dim fsn = Report(main, main.ABCAnalysisReportToolStripMenuItem, "C:\temp1\5.html", Sub(f) CType(f, Frm_StockItemClass).RbFSN.Checked = True)
+                       ' Issued once, under the 15 issues of fast moving.
+                       Assert.Contains("<tr><td>RING M10</td><td class=""r"">1.00</td>", fsn)
+                       Assert.Contains("Slow Moving", fsn)
+                       Dim stock = Report(main, main.StockWiseItemReportToolStripMenuItem, "C:\temp1\2.html")
+                       Assert.Contains("<tr><td>I951</td><td>WASHER M10</td><td>MAIN STORE</td><td>GENERAL</td><td>NOS</td>", stock)
+                       Dim fg = Report(main, main.FinishGoodsItemStockToolStripMenuItem, "C:\temp1\2.html")
+                       Assert.Contains("<tr><td>F953</td><td>FG PUMP</td><td>NOS</td><td class=""r"">4.00</td><td class=""r"">0.00</td><td class=""r"">0.00</td><td class=""r"">4.00</td></tr>", fg)
+                       LogOff(main)
+                   End Sub)
+        Finally
+            host.Exec("delete from MstItm where CdItem in (951, 952, 953); delete from TrnFGIInward where EntNo = 1000993; delete from TrnFGIInwardL where EntNo = 1000993; delete from TrnSubIssueL where EntNo = 1000992; delete from TrnIssue where EntNo = 1000992")
+        End Try
+        Assert.Equal({"Select Proper Item Category"}, said)
+    End Sub
+
+    <Fact>
+    Public Sub Trial_balance_Excel_button_fills_the_shipped_Balance1_template_with_each_ledgers_balances()
+        host.Exec("insert into MstGrp (AccTyp, GrpNmE, CdGrp, Order1) values ('A', 'XL ASSETS', 9860, 1)")
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive, OpeBal, CrDr) values ('XL CASH', 9861, 9860, '1', 'CB', 'Ledger', 'N', 100, 'D')")
+        host.Exec("insert into TrnLedger (CdAcc, DrAmt, CrAmt, EntNo, Etyp, LedDt, Data) values (9861, 250, 0, 7, 'JV', '2012-06-01', 'JV')")
+        Dim said As New List(Of String)
+        Dim template As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Balance1.xls")
+        ' The program's own name for the desktop copy (on Mono a literal "Desktop\Balance1.xls" in the home folder).
+        Dim desktop As String = Get_Desktop_Path() & "\Balance1.xls"
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_TrialBalance)(main, main.TrialBalanceToolStripMenuItem)
+                   ' The test host's exe folder has no template: the button says so and stops.
+                   said.AddRange(Answering(Sub() f.btnExcel.PerformClick(), "OK"))
+                   ' The shipped template on the desktop, as the button copies it, with the user's ledger code in column R.
+                   File.Copy(template, desktop, True)
+                   Dim xl As New Microsoft.Office.Interop.Excel.Application()
+                   Dim book = xl.Workbooks.Open(desktop)
+                   For Each n In {1, 2, 3}
+                       CType(book.Worksheets(n), Microsoft.Office.Interop.Excel.Worksheet).Cells(9, 18).Value = 9861
+                   Next
+                   book.Close(True)
+                   said.AddRange(Answering(Sub()
+                                               f.Proc_Treding("TRIAL")
+                                               f.balance_Process()
+                                               f.NewPl_Process()
+                                               f.newTr_Process()
+                                           End Sub, "OK"))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Dim filled = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(desktop)
+        Dim trial = CType(filled.Worksheets(3), Microsoft.Office.Interop.Excel.Worksheet)
+        ' Opening 100 Dr from the ledger master; closing 250 Dr from the 2012 entries the code reads.
+        Assert.Equal({"250", "Dr", "100", "Dr"}, {CStr(trial.Cells(9, 5).Value), CStr(trial.Cells(9, 6).Value), CStr(trial.Cells(9, 9).Value), CStr(trial.Cells(9, 10).Value)})
+        Dim balance = CType(filled.Worksheets(1), Microsoft.Office.Interop.Excel.Worksheet)
+        Assert.Equal({"250", "Dr", "100", "Dr"}, {CStr(balance.Cells(9, 4).Value), CStr(balance.Cells(9, 5).Value), CStr(balance.Cells(9, 10).Value), CStr(balance.Cells(9, 11).Value)})
+        filled.Close()
+        File.Delete(desktop)
+        Assert.Equal({"File Note Found", "data updated", "data updated", "data updated"}, said)
+    End Sub
+End Class
