@@ -348,7 +348,7 @@ Partial Public Class Frm106_Itemmaster
             Get_Right(UserCode, MenuItm.Tag, branch, 1, URights)
             If cmbAPA.Text = "Approved" Then
                 sql = "select ItemNo,ItemNme ,cditem from MstItm where Approve=1 and Data='ITM'order by ItemNme "
-                btnsave1.Enabled = IIf(URights.Del = "1", True, False)
+                btndelete1.Enabled = IIf(URights.Del = "1", True, False)
                 btnsave1.Enabled = True
             ElseIf cmbAPA.Text = "Pending" Then
                 ' A NULL Approve counts as pending, not approved.

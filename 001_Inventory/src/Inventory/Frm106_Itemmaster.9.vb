@@ -132,5 +132,11 @@ Partial Public Class Frm106_Itemmaster
     Private Sub dgvitem_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvitem.GotFocus
     End Sub
 
+    ''' <summary>Mono finds a grid column by its name case-sensitively: the item list's columns take the names the code reads them by.</summary>
+    Private Sub dgvitem_ColumnAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewColumnEventArgs) Handles dgvitem.ColumnAdded
+        If String.Equals(e.Column.Name, "CdItem", StringComparison.OrdinalIgnoreCase) Then e.Column.Name = "CdItem"
+        If String.Equals(e.Column.Name, "ItemNme", StringComparison.OrdinalIgnoreCase) Then e.Column.Name = "ItemNme"
+    End Sub
+
 End Class
 End Namespace
