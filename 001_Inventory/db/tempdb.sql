@@ -34,12 +34,13 @@ CREATE TABLE [dbo].[DispatchItem] (
 );
 GO
 
+-- FgNm is the third column: Frm_FinishGoodsInwardEntry reads it as column 2 of SELECT *.
 CREATE TABLE [dbo].[FGInward] (
+    [FgCode] bigint NULL,
     [PartNo] varchar(255) NULL,
     [FgNm] varchar(255) NULL,
     [ReqQty] float NULL,
     [Data] varchar(5) NULL,
-    [FgCode] bigint NULL,
     [YesORNo] varchar(255) NULL,
     [InwQty] float NULL,
     [DispQty] float NULL,
