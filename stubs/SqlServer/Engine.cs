@@ -52,14 +52,14 @@ class Cursor { public QueryExpression Query; public List<object[]> Rows; public 
 
 class Var { public string Type; public object Value; }
 
-enum Flow { Next, Break, Continue, Return }
+enum Flow { Next, Break, Continue, Return, Goto }
 
 /// <summary>Variables and output of one batch or procedure call.</summary>
 class Scope
 {
     public readonly Session Session; public readonly IOut Out;
     public readonly Dictionary<string, Var> Vars = new(StringComparer.OrdinalIgnoreCase);
-    public int ReturnValue; public bool IsFunction; public object Result;
+    public int ReturnValue; public bool IsFunction; public object Result; public string Goto;
     public Scope(Session s, IOut o) { Session = s; Out = o; }
     Engine E => Session.Engine;
 

@@ -9,10 +9,13 @@ partial class Engine
 {
     public Flow Run(Scope sc, IEnumerable<TSqlStatement> list)
     {
-        foreach (var st in list)
+        var sts = list.ToList();
+        for (int i = 0; i < sts.Count; i++)
         {
-            var f = Exec(sc, st);
-            if (f != Flow.Next) return f;
+            var f = Exec(sc, sts[i]);
+            // GOTO: on after its label when the label is in this list, else out to the enclosing one
+            if (f == Flow.Goto && sts.FindIndex(x => x is LabelStatement l && l.Value.TrimEnd(':').Equals(sc.Goto, StringComparison.OrdinalIgnoreCase)) is int at and >= 0) i = at;
+            else if (f != Flow.Next) return f;
         }
         return Flow.Next;
     }
@@ -112,11 +115,12 @@ partial class Engine
                 {
                     var f = Exec(sc, ws.Statement);
                     if (f == Flow.Break) break;
-                    if (f == Flow.Return) return f;
+                    if (f is Flow.Return or Flow.Goto) return f;
                 }
                 break;
             case BeginEndBlockStatement be: return Run(sc, be.StatementList.Statements);
             case BreakStatement: return Flow.Break;
+            case GoToStatement g: sc.Goto = g.LabelName.Value; return Flow.Goto;
             case ContinueStatement: return Flow.Continue;
             case ReturnStatement rs: if (sc.IsFunction) sc.Result = sc.Eval(rs.Expression); else if (rs.Expression != null) sc.ReturnValue = (int)Values.ToLong(sc.Eval(rs.Expression)); return Flow.Return;
             case PrintStatement ps: sc.Out.Message(0, 0, Values.ToStr(sc.Eval(ps.Expression)) ?? ""); break;
@@ -195,7 +199,7 @@ partial class Engine
                     sc.Out.Message(3014, 0, $"RESTORE DATABASE successfully processed.");
                     break;
                 }
-            case GoToStatement or LabelStatement or WaitForStatement or CheckpointStatement or DbccStatement or GrantStatement or DenyStatement or RevokeStatement or CreateStatisticsStatement or UpdateStatisticsStatement: break;
+            case LabelStatement or WaitForStatement or CheckpointStatement or DbccStatement or GrantStatement or DenyStatement or RevokeStatement or CreateStatisticsStatement or UpdateStatisticsStatement: break;
             case CreateTriggerStatement or AlterTriggerStatement or EnableDisableTriggerStatement or DropTriggerStatement or CreateSchemaStatement or CreateLoginStatement or CreateUserStatement: break;
             default: throw Unsupported(st);
         }
