@@ -96,6 +96,9 @@ Public Class AccountReportTests
                        Assert.Contains("<tr><td>I951</td><td>WASHER M10</td><td>MAIN STORE</td><td>GENERAL</td><td>NOS</td>", stock)
                        Dim fg = Report(main, main.FinishGoodsItemStockToolStripMenuItem, "C:\temp1\2.html")
                        Assert.Contains("<tr><td>F953</td><td>FG PUMP</td><td>NOS</td><td class=""r"">4.00</td><td class=""r"">0.00</td><td class=""r"">0.00</td><td class=""r"">4.00</td></tr>", fg)
+                       Dim summary = Report(main, main.ToolStripItemStSumm, "C:\temp1\2.html")
+                       Assert.Contains("Group and Category wise Stok Summary", summary)
+                       Assert.Contains("<tr><td>GENERAL</td><td>GENERAL</td><td class=""r"">0.00</td>", summary)
                        LogOff(main)
                    End Sub)
         Finally

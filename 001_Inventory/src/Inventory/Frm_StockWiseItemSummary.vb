@@ -970,6 +970,8 @@ Public Class Frm_StockWiseItemSummary
     ''' order is checked only when both boxes hold text.
     ''' </summary>
     Private Sub TxtItmAgeFrom_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TxtItmAgeFrom.Validating
+        ' Mono validates hidden boxes too when the form closes: an unused age range is not checked.
+        If Not TxtItmAgeFrom.Visible Then Exit Sub
         Dim intnumber As Integer
         Try
             intnumber = TxtItmAgeFrom.Text
@@ -1004,6 +1006,8 @@ Public Class Frm_StockWiseItemSummary
     ''' This mirrors the From check, with the same rule applied from the To side.
     ''' </summary>
     Private Sub TxtItmAgeTo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TxtItmAgeTo.Validating
+        ' Mono validates hidden boxes too when the form closes: an unused age range is not checked.
+        If Not TxtItmAgeTo.Visible Then Exit Sub
         Dim intnumber As Integer
         Try
             intnumber = TxtItmAgeTo.Text
