@@ -2263,3 +2263,103 @@ GO
 -- NEWRep reads each multi-report's query from R_Set_H.sql (select sql,sp from R_Set_H).
 ALTER TABLE [dbo].[R_Set_H] ADD [sql] varchar(4000) NULL;
 GO
+-- Stock_amt, as MDIParent1.Stock_Amt writes it (nothing calls that routine): Frm_MisMatchReport runs it for each item.
+CREATE procedure [dbo].[Stock_amt]  @cditem int as
+ declare @minqty money
+ declare @minqty1 money
+ declare @issqty money
+ declare @SubissQty money
+ declare @minamt money
+ DECLARE @RET money
+ DECLARE @RETAMT money
+ DECLARE @SUBRET money
+ declare @stock money
+ declare @stock1 money
+ declare @issdif money
+ declare @minentno int
+ declare @stockamt money
+ declare @newrate money
+ declare @IssAmt money
+ declare @fifoamt money
+ DECLARE @ITEMNAME VARCHAR(80)
+declare @issqty01 money
+ SET @ITEMNAME=(SELECT ITEMNME FROM MSTITM WHERE CDITEM=@cditem)
+ 
+ set @minqty1 =(select sum(isnull(approvedQty,0)+isnull(preyearreturn,0)-isnull(preyearissue,0))  
+ from trnminl where cditem=@cditem and iseditdel='c')
+ 
+ set @minamt=(select sum((isnull(approvedQty,0)+isnull(preyearreturn,0)-isnull(preyearissue,0))*newrate) 
+ from trnminl where cditem=@cditem and iseditdel='c')
+ set @issqty=(SELECT SUM(trnminl.Issueunitqty) AS iss 
+ FROM         trnminl INNER JOIN 
+ trnmin ON trnminl.EntNo = trnmin.EntNo 
+ WHERE   trnminl.DATA not  IN('OPN','JV') and  trnminl.IsEditDel = 'c' and trnminl.CdItem =@cditem )
+ 
+ set @issqty01= (SELECT SUM(trnminl.Issueunitqty) AS iss 
+ FROM trnminl
+ WHERE    trnminl.IsEditDel = 'c' and trnminl.CdItem =@cditem AND DATA IN('OPN','JV') )
+ set @issqty=isnull(@issqty01,0)+isnull(@issqty,0)
+ 
+ set @subissqty=(SELECT SUM(TrnsubIssueL.Issue) AS iss 
+ FROM         TrnsubIssueL INNER JOIN 
+ TrnIssue ON TrnsubIssueL.EntNo = TrnIssue.EntNo 
+ WHERE     TrnIssue.IsEditDel = 'c' and TrnsubIssueL.CdItem =@cditem
+ GROUP BY TrnsubIssueL.CdItem )
+ 
+ set @IssAmt=(SELECT SUM(TrnsubIssueL.Issue*Trnsubissuel.prate) AS iss 
+ FROM         TrnsubIssueL INNER JOIN 
+ TrnIssue ON TrnsubIssueL.EntNo = TrnIssue.EntNo 
+ WHERE     TrnIssue.IsEditDel = 'c' and TrnsubIssueL.CdItem =@cditem
+ GROUP BY TrnsubIssueL.CdItem )
+ 
+ set @RET=(SELECT isnull(SUM(ISNULL(TrnReturnL.RetQty,0)) ,0)
+ FROM         TrnReturn INNER JOIN 
+ TrnReturnL ON TrnReturn.EntNo = TrnReturnL.EntNo 
+ WHERE  TrnReturn.IsEditDel = 'c' AND TRNRETURNL.CDITEM=@CDITEM)
+ 
+ set @RETAMT=(SELECT SUM(ISNULL(TrnReturnL.RetQty,0)*TRNRETURNL.RATE) 
+ FROM         TrnReturn INNER JOIN 
+ TrnReturnL ON TrnReturn.EntNo = TrnReturnL.EntNo 
+ WHERE  TrnReturn.IsEditDel = 'c' AND TRNRETURNL.CDITEM=@CDITEM)
+ SET @SUBRET=( SELECT SUM(TrnSubIssueL.IssReturn) AS issret 
+ FROM         TrnSubIssueL INNER JOIN 
+ TrnIssue ON TrnSubIssueL.EntNo = TrnIssue.EntNo 
+ WHERE     TrnIssue.IsEditDel = 'c' AND CDITEM=@CDITEM)
+ 
+ set @issdif =isnull(@subissqty,0)-isnull(@issqty,0)
+ set @stock1=isnull(@minqty1,0)+isnull(@ret,0)-isnull(@subissqty ,0)
+ SET @STOCKAMT=(@minamt-@issamt+@RETAMT)
+ ---------------------------------------------------------
+ DECLARE Entno_Min CURSOR FOR
+ 
+ SELECT     EntNo, Approvedqty-preyearissue+preyearreturn ,newrate FROM TrnMINL WHERE  iseditdel='C' and  (CdItem = @cditem) ORDER BY autono DESC
+ 
+ set @fifoamt =0
+ SET @STOCK =@STOCK1
+ OPEN Entno_Min;
+ FETCH NEXT FROM Entno_Min into @Minentno,@minqty,@newrate
+ 
+ WHILE @@FETCH_STATUS = 0
+ BEGIN---c2
+ if  @stock <= @minqty
+ begin
+ 
+ set @fifoamt=@fifoamt+(@stock*@newrate)
+ GoTo c1
+ End
+ if @stock > @minqty
+ begin
+ set @fifoamt=@fifoamt+(@minqty*@newrate)
+ 
+ set @stock = @stock - @minqty
+ End
+ FETCH NEXT FROM Entno_Min into @Minentno,@minqty,@newrate
+ End ---c2
+ c1:
+ CLOSE Entno_Min;
+ DEALLOCATE Entno_Min;
+ 
+ 
+ select @CDITEM AS CDITEM, @ITEMNAME as ITEMNAME,isnull(@MINQTY1,0) AS MINQTY,isnull(@ISSQTY,0) AS MINISSQTY,isnull(@SUBISSQTY,0) AS SUBISSQTY, isnull(@ISSQTY-@SUBISSQTY,0) AS DIFISSQTY, isnull(@stock1,0) as STOCK,isnull(@stockamt,0) as STOCKAMT,isnull(@fifoamt,0) as FIFOAMT, isnull(@stockamt-@fifoamt,0) as DIFAMT
+ 
+GO

@@ -148,4 +148,33 @@ Public Class AccountReportTests
         File.Delete(desktop)
         Assert.Equal({"File Note Found", "data updated", "data updated", "data updated"}, said)
     End Sub
+
+    <Fact>
+    Public Sub Mismatch_report_lists_an_item_whose_MIN_issues_and_issue_slips_differ()
+        ' A MIN line of BOLT M8 shows 3 issued while the issue slips hold 2: the stock_amt procedure finds the difference.
+        host.Exec("insert into TrnMIN (EntNo, IsEditDel) values (1000991, 'C')")
+        host.Exec("insert into TrnMINL (EntNo, CdItem, Data, IsEditDel, ApprovedQty, Issueunitqty, NewRate) values (1000991, 501, 'MIN', 'C', 5, 30, 10)")
+        host.Exec("insert into TrnIssue (EntNo, IssueDt, IsEditDel) values (1000992, @p0, 'C')", Date.Today)
+        host.Exec("insert into TrnSubIssueL (EntNo, CdItem, Issue, Prate, MinNo) values (1000992, 501, 2, 10, 1000991)")
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_MisMatchReport)(main, main.MisMatchReportToolStripMenuItem)
+                       f.RbDifQty.Checked = True
+                       If IO.File.Exists("C:\temp1\2.html") Then IO.File.Delete("C:\temp1\2.html")
+                       Answering(Sub() f.Button2.PerformClick(), "OK")
+                       For Each br In Application.OpenForms.OfType(Of FrmBrowser)().ToList() : br.Close() : Next
+                       f.Close()
+                       Dim html = IO.File.ReadAllText("C:\temp1\2.html")
+                       Assert.Contains("Quantity MisMatch Report", html)
+                       Assert.Contains("BOLT M8", html)
+                       LogOff(main)
+                   End Sub)
+        Finally
+            host.Exec("delete from TrnMINL where EntNo = 1000991")
+            host.Exec("delete from TrnMIN where EntNo = 1000991")
+            host.Exec("delete from TrnSubIssueL where EntNo = 1000992")
+            host.Exec("delete from TrnIssue where EntNo = 1000992")
+        End Try
+    End Sub
 End Class
