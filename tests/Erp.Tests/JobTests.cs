@@ -68,7 +68,7 @@ namespace Erp.Tests
             var page = (UserTasksPage)s.Page;
             var vm = (UserTasksViewModel)page.BindingContext;
             var list = Find<SfListView>(page);
-            s.Until(() => vm.UserTasks.Count == 4 && vm.IsNotBusy);
+            s.Until(() => vm.UserTasks.Count == 4 && vm.IsNotBusy && list.Groups.Count == 3);
             Assert.Equal(new[] { "Pendent Realitzar", "Pendent Material", "Per Albaranar" }, list.Groups.Select(g => (string)g.Key).ToArray());
 
             var added = (System.Text.Json.Nodes.JsonObject)s.Server.Table("Tarea")[0].DeepClone();
@@ -76,7 +76,7 @@ namespace Erp.Tests
             added["EstadoNombre"] = "Cliente ausente";
             s.Server.Table("Tarea").Add(added);
             StandInPlatform.Invoke(() => Find<Syncfusion.SfPullToRefresh.XForms.SfPullToRefresh>(page).Refresh());
-            s.Until(() => vm.UserTasks.Count == 5 && vm.IsNotBusy);
+            s.Until(() => vm.UserTasks.Count == 5 && vm.IsNotBusy && list.Groups.Count == 4);
             Assert.Contains("Cliente ausente", list.Groups.Select(g => (string)g.Key));
 
             var task = vm.UserTasks.First(t => t.Id == 500);

@@ -175,8 +175,8 @@ namespace Erp.Tests
             StandInPlatform.Invoke(() => main.NavigateTo(MenuItemType.Incidencias));
             var page = (IncidencesPage)s.Page;
             var vm = (IncidencesViewModel)page.BindingContext;
-            s.Until(() => vm.Incidences.Count == 2 && vm.IsNotBusy);
             var list = Find<SfListView>(page);
+            s.Until(() => vm.Incidences.Count == 2 && vm.IsNotBusy && list.Groups.Count == 2);
             Assert.Equal(new[] { "Colegio Sol", "Hotel Mar" }, list.Groups.Select(g => (string)g.Key).OrderBy(k => k).ToArray());
 
             s.Tap(RowOf(list, vm.Incidences.First(i => i.Id == 900)));
