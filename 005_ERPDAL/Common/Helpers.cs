@@ -157,6 +157,16 @@ namespace Binapps.Common.Serialization
             => source?.Select(s => Clone(s, clonarPK: clonarPK)).ToList();
     }
 
+    /// <summary>Maps each item (of any type, anonymous too) to a new T by AutoMapper's conventions: same names, or flattened names.</summary>
+    public static class MappingHelper<T>
+    {
+        public static List<T> TransformMappingList<TSource>(IEnumerable<TSource> items)
+        {
+            var mapper = new AutoMapper.MapperConfiguration(cfg => cfg.CreateMap(typeof(TSource), typeof(T))).CreateMapper();
+            return items.Select(i => (T)mapper.Map(i, typeof(TSource), typeof(T))).ToList();
+        }
+    }
+
     public static class CloneExtensions
     {
         public static T Clone<T>(this T source, bool clonarPK = true) where T : class => CloneHelper.Clone(source, clonarPK: clonarPK);

@@ -267,3 +267,33 @@ BEGIN
     ORDER BY i.articuloID
 END
 GO
+IF OBJECT_ID('dbo.fnSaldosParaDepreciar') IS NOT NULL DROP FUNCTION dbo.fnSaldosParaDepreciar
+GO
+-- Balances to depreciate up to a cut-off date: for each fixed-asset account set up in dbo.deprecia, the balance of the account (vrSaldo) and of its
+-- accumulated depreciation account (vrSaldoDep) per article, cost centre and data area, with the account's depreciation data.
+CREATE FUNCTION dbo.fnSaldosParaDepreciar(@fechaCorte datetime2, @cuentaID nvarchar(450), @articuloID nvarchar(450), @bodegaID nvarchar(450), @lineaID nvarchar(450),
+    @terceroID nvarchar(450), @ccostoID nvarchar(450), @areadatosID nvarchar(max), @empresaID nvarchar(20))
+RETURNS TABLE
+AS
+RETURN (
+    SELECT i.areadatosID, i.articuloID, i.ccostoID, p.ctadepID, p.ctagasto2ID, p.ctagastoID, p.cuentaID, p.empresaID, CAST(p.meses AS nvarchar(10)) AS meses,
+           CAST(SUM(CASE WHEN i.cuentaID = p.cuentaID THEN i.debito - i.credito ELSE 0 END) AS decimal(18, 2)) AS vrSaldo,
+           CAST(SUM(CASE WHEN i.cuentaID = p.ctadepID THEN i.debito - i.credito ELSE 0 END) AS decimal(18, 2)) AS vrSaldoDep,
+           p.psalva, p.vrsalva, p.metododeprecia, p.librodepreciaID, p.factorconsumoID, p.consumoestimado, l.nombre AS nomlibrodeprecia,
+           c.nombre AS nomcuentaactivofijo, p.areadatosdepreciaID
+    FROM dbo.deprecia p
+    INNER JOIN dbo.itcontab i ON i.cuentaID = p.cuentaID OR i.cuentaID = p.ctadepID
+    INNER JOIN dbo.documento d ON d.id = i.documentID
+    LEFT JOIN dbo.cuenta c ON c.codigo = p.cuentaID
+    LEFT JOIN dbo.atflibrodeprecia l ON l.id = p.librodepreciaID
+    WHERE d.anulado = 0 AND d.fecha <= @fechaCorte AND d.empresaID = CAST(@empresaID AS int) AND p.empresaID = d.empresaID
+      AND (@cuentaID IS NULL OR p.cuentaID = @cuentaID)
+      AND (@articuloID IS NULL OR i.articuloID = @articuloID)
+      AND (@bodegaID IS NULL OR i.bodegaID = @bodegaID)
+      AND (@lineaID IS NULL OR i.articuloID IN (SELECT a.codigo FROM dbo.articulo a WHERE a.lineaID = @lineaID))
+      AND (@terceroID IS NULL OR i.terceroID = @terceroID)
+      AND (@ccostoID IS NULL OR i.ccostoID = @ccostoID)
+      AND (@areadatosID IS NULL OR i.areadatosID IN (SELECT pvalor FROM dbo.fnSplitTable(@areadatosID, ',')))
+    GROUP BY i.areadatosID, i.articuloID, i.ccostoID, p.ctadepID, p.ctagasto2ID, p.ctagastoID, p.cuentaID, p.empresaID, p.meses, p.psalva, p.vrsalva,
+             p.metododeprecia, p.librodepreciaID, p.factorconsumoID, p.consumoestimado, l.nombre, c.nombre, p.areadatosdepreciaID)
+GO

@@ -16,7 +16,7 @@ namespace ERP.DAL
         public async Task<int> getCountDocInicial(bool inventariado)
         {
             //Se filtran las clases de documento que se inventarían (ej. Recibo, Egreso)
-            var claseDocsInventored = ClasesComprobante.Coleccion.Where(cc => cc.incrinv).Select(cc => cc.codigo).ToArray();
+            var claseDocsInventored = ClasesComprobante.Coleccion.Where(cc => cc.incrinv).Select(cc => cc.Codigo).ToArray();
 
             /// inventariado: si es recibo/egreso true es compra/venta false
             /// enterpriseid: empresa logueada
@@ -49,20 +49,24 @@ namespace ERP.DAL
         }
         public async Task<List<PedidoVentaAprobaResult>> GetCountPedidos(int? documentoID, string clasedoc, DateTime fechaini, DateTime fechafin, EstadoDocumento[] estados, bool filtraEstadoANivelItart, bool validarItartsConOrdenCompra)
         {
-            List<string> autoaprobarOrdenCiudades = App.SettingsGlobal.autoaprobarOrdenCiudades.Split(',').ToList();
+            // los ajustes de la aplicación se leen de paramconfig (id = nombre del ajuste, valor serializado en XML)
+            var SettingsGlobal = UOW.paramconfigRepo.GetParamconfigResult(new string[0]);
+            string Ajuste(string id) => SettingsGlobal.TryGetValue(id, out var valor) ? XmlSerialization.Deserialize<string>(valor) ?? "" : "";
+            bool AjusteSi(string id) => SettingsGlobal.TryGetValue(id, out var valor) && XmlSerialization.Deserialize<bool>(valor);
+            List<string> autoaprobarOrdenCiudades = Ajuste("autoaprobarOrdenCiudades").Split(',').ToList();
             bool filtrarCiudad = false;
-            if (!string.IsNullOrEmpty(App.SettingsGlobal.ciudadpredetorddeFactura))
+            if (!string.IsNullOrEmpty(Ajuste("ciudadpredetorddeFactura")))
             {
                 filtrarCiudad = true;
             }
             var items = await (from i in DC.itart
-                         join d in this.DC.documento on i.documentoID equals d.id
+                         join d in this.DC.documento on i.documentID equals (int?)d.id
                          join td in DC.tipodoc on d.tipo equals td.codigo
                          join ter in DC.tercero on d.terceroID equals ter.id
                          join t in DC.tercero on d.terceroSucID equals t.id
-                         join a in DC.articulo on i.codigo equals a.codigo
+                         join a in DC.articulo on i.articuloID equals a.codigo
                          join ab in DC.articulobase on a.codigobase equals ab.codigo
-                         join c in DC.ciudad on d.ciudadID equals c.id
+                         join c in DC.ciudad on d.ciudadID equals c.codigo
                          select new { c, i, d, td, ter, t, a, ab }).ToListAsync();
 
             if (documentoID != null)
@@ -70,29 +74,29 @@ namespace ERP.DAL
                 items = items.Where(de => de.d.id == (int)documentoID).ToList();
             }
 
-            if (DocumentoApp.nomFormaAprobacion == App.formaAprobacion.PorCiudad)
+            if (Ajuste("nomFormaAprobacion") == "PorCiudad")
             {
                 items = items.Where(d => autoaprobarOrdenCiudades.Contains(d.d.ciudadID)).ToList();
             }
-            else if (DocumentoApp.nomFormaAprobacion == App.formaAprobacion.PorFechaYCiudad)
+            else if (Ajuste("nomFormaAprobacion") == "PorFechaYCiudad")
             {
                 items = items.Where(d => d.d.fecha >= fechaini && d.d.fecha < fechafin).ToList();
                 items = items.Where(d => (d.i.porrecibir + d.i.pendiente) > 0).ToList();
 
                 items = items.OrderBy(d => d.d.fecha).ToList();
-                if (App.SettingsGlobal.ordenaYmuestraPorItart)
+                if (AjusteSi("ordenaYmuestraPorItart"))
                 {
                     items = items.OrderBy(d => d.i.orden).ToList();
                     items = items.OrderBy(d => d.d.fecha).ToList();
                 }
 
                 if (filtrarCiudad)
-                    items = items.Where(d => App.SettingsGlobal.ciudadpredetorddeFactura.Contains(d.d.ciudadID)).ToList();
+                    items = items.Where(d => Ajuste("ciudadpredetorddeFactura").Contains(d.d.ciudadID)).ToList();
                 else
-                    items = items.Where(d => App.SettingsGlobal.autoaprobarOrdenCiudades.Contains(d.d.ciudadID)).ToList();
+                    items = items.Where(d => Ajuste("autoaprobarOrdenCiudades").Contains(d.d.ciudadID)).ToList();
             }
 
-            if (!ConfiguracionAppWindows.considerarCantidad20 && App.SettingsGlobal.documentoautaproveval && (App.SettingsGlobal.documentoaproveval || (App.SettingsGlobal.documentoprecentapro && !DControl.checkPermiso(DControl.getPermisoByStr("aprobar pedidos"), App.Global.USU.id)) || (!App.SettingsGlobal.documentoprecentapro && !App.SettingsGlobal.documentoaproveval)))
+            if (!AjusteSi("considerarCantidad20") && AjusteSi("documentoautaproveval") && (AjusteSi("documentoaproveval") || (AjusteSi("documentoprecentapro") && !UOW.PermisoRepo.TienePermisoVer("aprobar pedidos")) || (!AjusteSi("documentoprecentapro") && !AjusteSi("documentoaproveval"))))
             {
                 if (filtraEstadoANivelItart)
                 {
@@ -101,7 +105,7 @@ namespace ERP.DAL
 
                 if (validarItartsConOrdenCompra)
                 {
-                    items = items.Where(i => App.SettingsGlobal.ordenarPassNormalValidateOrdenCompra ? false : (!App.SettingsGlobal.ordenarPassNormalValidateOrdenCompra && i.d.forma.ToUpper().Contains("ORDEN DE COMPRA"))).ToList();
+                    items = items.Where(i => AjusteSi("ordenarPassNormalValidateOrdenCompra") ? false : (!AjusteSi("ordenarPassNormalValidateOrdenCompra") && i.d.forma.ToUpper().Contains("ORDEN DE COMPRA"))).ToList();
                 }
             }
             return MappingHelper<PedidoVentaAprobaResult>.TransformMappingList(items);

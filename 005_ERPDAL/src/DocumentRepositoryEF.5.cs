@@ -576,7 +576,7 @@ namespace ERP.DAL
         {
             var docsProgramacion = (from dct in DC.documento.Where(d => d.anulado == false && string.Compare(d.numero, "0") > 0)
                                     join td in DC.tipodoc.Where(d => d.nivel == 0) on dct.tipo equals td.codigo
-                                    join dnf in DC.nomitercofirma on dct.id equals dnf.docnomicontratoID
+                                    join dnf in DC.nomitercofirma on dct.docnomicontratoID equals dnf.docnomicontratoID
                                     join it in DC.ittran.Where(t => t.tipomovcontable == true && t.valorempresa != 0) on dct.id equals it.documentoid
                                     group new { dct, td, dnf, it } by new { tc = dnf.nomicontrato.tipoContrato.codigo, tzc = dnf.nomicontrato.tipoZona.codigo } into g
                                     where ((g.Key.tc == "A" && g.Key.tzc == "ET1") ||
@@ -597,7 +597,7 @@ namespace ERP.DAL
                                  g.tzc,
                                  docsQuincenales = from dct in DC.documento.Where(d => d.anulado == false && string.Compare(d.numero, "0") > 0)
                                                    join td in DC.tipodoc.Where(d => d.nivel == 0) on dct.tipo equals td.codigo
-                                                   join dnf in DC.nomitercofirma on dct.id equals dnf.docnomicontratoID
+                                                   join dnf in DC.nomitercofirma on dct.docnomicontratoID equals dnf.docnomicontratoID
                                                    join it in DC.ittran.Where(t => t.tipomovcontable == true && t.valorempresa != 0) on dct.id equals it.documentoid
                                                    where (dnf.nomicontrato.tipoContrato.codigo == g.tc && dnf.nomicontrato.tipoZona.codigo == g.tzc)
                                                    select new { dct, td, dnf, it, tc = g.tc },

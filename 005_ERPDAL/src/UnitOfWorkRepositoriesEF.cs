@@ -79,7 +79,8 @@ namespace ERP.DAL
                     fechahasta = h.fechahasta,
                     salfacprest = h.salfacprest,
                     auxtrans = h.auxtrans,
-                    horas = h.horas
+                    horas = h.horas,
+                    histosalario = h
                 })
                 .ToList();
         }

@@ -52,5 +52,8 @@ namespace ERP.Constants
         public int Afectainventario { get; init; }
 
         public bool Inventariable => Afectainventario != 0;
+
+        /// <summary>La clase incrementa el inventario (entradas).</summary>
+        public bool incrinv => Afectainventario > 0;
     }
 }

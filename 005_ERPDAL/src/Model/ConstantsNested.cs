@@ -32,15 +32,16 @@ namespace ERP.Constants
     }
 
     /// <summary>
-    /// Estado de un documento o de sus ítems: se guarda como código (texto) en el documento y como número en los ítems.
+    /// Estado de un documento o de sus ítems: se guarda como código (el número en texto) en el documento y como número en los ítems;
+    /// el SQL de los repositorios compara documento.estado con números (p. ej. estado NOT IN(69)).
     /// </summary>
     public sealed class EstadoDocumento
     {
         private static readonly List<EstadoDocumento> Todos = new();
 
-        public static readonly EstadoDocumento COM = new("COM", 1);
-        public static readonly EstadoDocumento Verificado = new("VER", 2);
-        public static readonly EstadoDocumento Cerrado = new("CER", 3);
+        public static readonly EstadoDocumento COM = new("1", 1);
+        public static readonly EstadoDocumento Verificado = new("2", 2);
+        public static readonly EstadoDocumento Cerrado = new("3", 3);
 
         private EstadoDocumento(string codigo, short valor)
         {

@@ -78,6 +78,7 @@ namespace ERP.DAL.Core
             modelBuilder.Entity<documento>().HasOne(d => d.tipodoc).WithMany().HasForeignKey(d => d.tipo).HasPrincipalKey(t => t.codigo).IsRequired(false);
             modelBuilder.Entity<itcontab>().Property(i => i.@base).HasDefaultValue(0m); // el SQL de ProcessCompactAccounting inserta sin base
             modelBuilder.Entity<articulo>().HasMany(a => a.artkits_kitID).WithOne().HasForeignKey(k => k.kitID); // componentes del kit
+            modelBuilder.Entity<nomitercofirma>().HasOne(n => n.nomicontrato).WithMany().HasForeignKey(n => n.docnomicontratoID); // el contrato que firma (docnomicontratoID, como lo leen los repositorios)
             modelBuilder.Entity<fondoempleado>().HasOne(f => f.tercerofondo).WithMany().HasForeignKey(f => f.fondoID).IsRequired(false);
             modelBuilder.Entity<gspedidoservicio>().HasMany(p => p.gsitpedidoservicios).WithOne(i => i.gspedidoservicio).HasForeignKey(i => i.pedidoservicioID);
             modelBuilder.Entity<gsitpedidoservicio>().HasMany(i => i.gsitreparapedidoservicios).WithOne(r => r.gsitpedidoservicio).HasForeignKey(r => r.itpedidoservicioID);

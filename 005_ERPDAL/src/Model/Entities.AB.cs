@@ -132,6 +132,7 @@ namespace ERP.Entities
         public string codigo { get; set; }
         public string detalle { get; set; }
         public int articulobaseID { get; set; }
+        public string codigobase { get; set; }
         public string nombrepres { get; set; }
         public ICollection<presentacion> presentaciones { get; set; } = new HashSet<presentacion>();
         public articulobase articulobase { get; set; }

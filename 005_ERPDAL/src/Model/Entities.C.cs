@@ -325,6 +325,7 @@ namespace ERP.Entities
         public bool reqteracum { get; set; }
         public bool reqccoacum { get; set; }
         public bool reqdocacum { get; set; }
+        public bool reqartacum { get; set; }
         public string codigo { get; set; }
         public string nombre { get; set; }
         public string codigopadre { get; set; }

@@ -9,8 +9,23 @@ namespace ERP.Entities
         public tercero tercerodeptofe { get; set; }
     }
 
+    /// <summary>Cuenta de activos fijos que se deprecia, con su cuenta de depreciación acumulada, las de gasto y los datos de la depreciación (dbo.fnSaldosParaDepreciar).</summary>
     public partial class deprecia
     {
+        public int id { get; set; }
+        public int empresaID { get; set; }
+        public string cuentaID { get; set; }
+        public string ctadepID { get; set; }
+        public string ctagastoID { get; set; }
+        public string ctagasto2ID { get; set; }
+        public int meses { get; set; }
+        public decimal psalva { get; set; }
+        public decimal vrsalva { get; set; }
+        public int metododeprecia { get; set; }
+        public int librodepreciaID { get; set; }
+        public int factorconsumoID { get; set; }
+        public string consumoestimado { get; set; }
+        public int areadatosdepreciaID { get; set; }
     }
 
     public partial class devolcausal
@@ -107,6 +122,10 @@ namespace ERP.Entities
         public bool aprobado { get; set; }
         public short estadolocal { get; set; }
         public bool inventariado { get; set; }
+        public bool revisado { get; set; }
+        public string ciudadID { get; set; }
+        public string terceroSucID { get; set; }
+        public string forma { get; set; }
         public bool sincronizado { get; set; }
         public string estadofludoc { get; set; }
         public empresa empresa { get; set; }

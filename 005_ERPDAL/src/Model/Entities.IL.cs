@@ -154,6 +154,8 @@ namespace ERP.Entities
         public bool especial { get; set; }
         public string orden { get; set; }
         public decimal cantidadsugerida { get; set; }
+        public decimal porrecibir { get; set; }
+        public decimal pendiente { get; set; }
         public int? cajas { get; set; }
         public string undsueltas { get; set; }
     }
@@ -213,6 +215,8 @@ namespace ERP.Entities
         public ccosto ccosto { get; set; }
         public documento documentorela { get; set; }
         public areadatos areadatos { get; set; }
+        public string bodegaID { get; set; }
+        public decimal? cantidad { get; set; }
     }
 
     public partial class itcontabrela
@@ -308,6 +312,8 @@ namespace ERP.Entities
         public documento documento { get; set; }
         public decimal cantidad { get; set; }
         public string bodegaID { get; set; }
+        public int areadatosID { get; set; }
+        public decimal vrcostototal { get; set; }
     }
 
     public partial class itnomi

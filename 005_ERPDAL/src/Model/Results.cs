@@ -382,12 +382,12 @@ namespace ERP.Entities.Results
     public partial class SaldosParaDepreciar_Result
     {
         public int areadatosID { get; set; }
-        public int articuloID { get; set; }
-        public int ccostoID { get; set; }
-        public int ctadepID { get; set; }
-        public int ctagasto2ID { get; set; }
-        public int ctagastoID { get; set; }
-        public int cuentaID { get; set; }
+        public string articuloID { get; set; }
+        public string ccostoID { get; set; }
+        public string ctadepID { get; set; }
+        public string ctagasto2ID { get; set; }
+        public string ctagastoID { get; set; }
+        public string cuentaID { get; set; }
         public int empresaID { get; set; }
         public string meses { get; set; }
         public decimal vrSaldo { get; set; }
@@ -396,7 +396,7 @@ namespace ERP.Entities.Results
         public decimal vrsalva { get; set; }
         public int metododeprecia { get; set; }
         public int librodepreciaID { get; set; }
-        public decimal factorconsumoID { get; set; }
+        public int factorconsumoID { get; set; }
         public string consumoestimado { get; set; }
         public string nomlibrodeprecia { get; set; }
         public string nomcuentaactivofijo { get; set; }
@@ -1348,12 +1348,12 @@ namespace ERP.Entities.Results.FixedAssets
     public partial class SaldosParaDepreciarResult
     {
         public int areadatosID { get; set; }
-        public int articuloID { get; set; }
-        public int ccostoID { get; set; }
-        public int ctadepID { get; set; }
-        public int ctagasto2ID { get; set; }
-        public int ctagastoID { get; set; }
-        public int cuentaID { get; set; }
+        public string articuloID { get; set; }
+        public string ccostoID { get; set; }
+        public string ctadepID { get; set; }
+        public string ctagasto2ID { get; set; }
+        public string ctagastoID { get; set; }
+        public string cuentaID { get; set; }
         public int empresaID { get; set; }
         public string meses { get; set; }
         public string nomareadatos { get; set; }
@@ -1364,7 +1364,7 @@ namespace ERP.Entities.Results.FixedAssets
         public decimal SaldoRestDepreciar { get; set; }
         public int metododeprecia { get; set; }
         public int librodepreciaID { get; set; }
-        public decimal factorconsumoID { get; set; }
+        public int factorconsumoID { get; set; }
         public string consumoestimado { get; set; }
         public string nomlibrodeprecia { get; set; }
         public string nomcuentaactivofijo { get; set; }
