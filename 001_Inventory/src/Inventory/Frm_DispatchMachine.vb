@@ -198,11 +198,11 @@ Public Class Frm_DispatchMachine
             If GridtxtMachineNo.TextBox1.Text = "" Then
                 GridtxtMachineName.TextBox1.Focus()
             Else
-                sql = "SELECT MachineNo FROM TrnDispatch WHERE MachineNo = @MachineNo"
+                sql = "SELECT MachineNo FROM TrnDispatch WHERE MachineNo = @MachineNo AND IsEditDel = 'C' AND EntNo <> @EntNo"
                 cn.Close()
                 cn.Open()
                 cmd = New SqlCommand(sql, cn)
-                cmd.Parameters.AddWithValue("@MachineNo", GridtxtMachineNo.TextBox1.Text)
+                cmd.Parameters.AddWithValue("@MachineNo", GridtxtMachineNo.TextBox1.Text) : cmd.Parameters.AddWithValue("@EntNo", If(lblmode.Text = "EDIT MODE", oldcode, "0"))
                 dr = cmd.ExecuteReader
 
                 If dr.Read Then
@@ -291,11 +291,11 @@ Public Class Frm_DispatchMachine
         End If
         If btnsave1.Enabled = False Then Exit Sub
         If GridtxtMachineNo.TextBox1.Text <> "" Then
-            sql = "SELECT MachineNo FROM TrnDispatch WHERE MachineNo = @MachineNo"
+            sql = "SELECT MachineNo FROM TrnDispatch WHERE MachineNo = @MachineNo AND IsEditDel = 'C' AND EntNo <> @EntNo"
             cn.Close()
             cn.Open()
             cmd = New SqlCommand(sql, cn)
-            cmd.Parameters.AddWithValue("@MachineNo", GridtxtMachineNo.TextBox1.Text)
+            cmd.Parameters.AddWithValue("@MachineNo", GridtxtMachineNo.TextBox1.Text) : cmd.Parameters.AddWithValue("@EntNo", If(lblmode.Text = "EDIT MODE", oldcode, "0"))
             dr = cmd.ExecuteReader
             If dr.Read Then
                 MsgBox(GridtxtMachineNo.TextBox1.Text & " is Already Dispatch, So You Can't Dispatch Again", MsgBoxStyle.Information, MsgTitle)

@@ -109,13 +109,13 @@ Partial Public Class Frm_PhysicalDispatchMachine
 
                     For Stx = 1 To MSF.Rows - 2
                         If Val(MSF.TextMatrix(Stx, 13)) > 0 Then
-                            ' This matches on CdItem alone, so every line row with that item code
-                            ' is reset.
-                            sql = "Update TrnPhysicalDispatchL set DispStatus='NO' Where CdItem=@CdItem "
+                            ' The item's lines of this dispatch number are reset; Update_Status sets them again.
+                            sql = "Update TrnPhysicalDispatchL set DispStatus='NO' Where CdItem=@CdItem And EntNo In (Select EntNo From TrnPhysicalDispatch Where DispatchNo=@DispatchNo)"
                             CmdCommit.CommandText = sql
                             CmdCommit.Connection = ConCommit
                             CmdCommit.Parameters.Clear()
                             CmdCommit.Parameters.AddWithValue("@CdItem", If(MSF.TextMatrix(Stx, 1), ""))
+                            CmdCommit.Parameters.AddWithValue("@DispatchNo", Gridtxtdispatchno.TextBox1.Text)
                             CmdCommit.ExecuteNonQuery()
                             CmdCommit.Parameters.Clear()
                         End If
