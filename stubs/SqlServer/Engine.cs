@@ -9,6 +9,7 @@ namespace SqlServerStandIn;
 public class SqlError : Exception
 {
     public int Number, Class;
+    public bool Abort; // ends the batch even where the error alone would end only its statement
     [ThreadStatic] public static SqlError Last; // an error raised inside a SQLite function reaches the caller as a message only
     public SqlError(int number, string message, int cls = 16) : base(message) { Number = number; Class = cls; Last = this; }
 }
@@ -39,8 +40,9 @@ class CollectOut : IOut
 class Session
 {
     public readonly Engine Engine; public string Db, Host, AppName, LoginDb; public int Spid = 50;
-    public object Identity; public long RowCount; public int FetchStatus = -1, TranCount, Error;
-    public bool NoCount, FmtOnly; public string BulkTarget;
+    public object Identity, ScopeIdentity; public long RowCount; public int FetchStatus = -1, TranCount, Error, TriggerDepth;
+    public bool NoCount, FmtOnly, XactAbort; public string BulkTarget;
+    public readonly HashSet<string> ActiveTriggers = new(StringComparer.OrdinalIgnoreCase);
     public readonly Dictionary<string, Cursor> Cursors = new(StringComparer.OrdinalIgnoreCase);
     public readonly Dictionary<string, string> TableVars = new(StringComparer.OrdinalIgnoreCase);
     public Session(Engine e, string db, string host) { Engine = e; Db = db; Host = host; }
@@ -60,6 +62,7 @@ class Scope
     public readonly Session Session; public readonly IOut Out;
     public readonly Dictionary<string, Var> Vars = new(StringComparer.OrdinalIgnoreCase);
     public int ReturnValue; public bool IsFunction; public object Result; public string Goto;
+    public Dictionary<string, string> Pseudo; // a trigger's inserted and deleted: their temp tables
     public Scope(Session s, IOut o) { Session = s; Out = o; }
     Engine E => Session.Engine;
 
@@ -130,6 +133,7 @@ partial class Engine
         Conn = new SqliteConnection("Data Source=:memory:");
         Conn.Open();
         Functions.Register(this);
+        Exec("CREATE TEMP TABLE __trlog(seq INTEGER PRIMARY KEY AUTOINCREMENT, tbl TEXT, op TEXT, rid INTEGER)"); // rows changed in tables with triggers
         foreach (var db in new[] { "master", "tempdb" }) { CreateDatabaseFile(db); Attach(db); }
     }
 
@@ -168,10 +172,12 @@ partial class Engine
             // SQLite attaches at most 10 files: let go of one that this statement does not use
             var spare = attached.FirstOrDefault(x => x != "master" && x != "tempdb" && !Sessions.Any(s => s.Db.Equals(x, StringComparison.OrdinalIgnoreCase)));
             if (spare == null) throw;
+            DropLogTriggers(spare);
             Exec($"DETACH DATABASE {Q(spare)}"); attached.Remove(spare);
             Exec($"ATTACH DATABASE {Lit(FileOf(db))} AS {Q(db)}");
         }
         attached.Add(db);
+        InstallLogTriggers(db);
         return db;
     }
 
@@ -184,7 +190,7 @@ partial class Engine
     public void DropDatabase(string db)
     {
         db = db.ToLowerInvariant();
-        if (attached.Remove(db)) Exec($"DETACH DATABASE {Q(db)}");
+        if (attached.Remove(db)) { DropLogTriggers(db); Exec($"DETACH DATABASE {Q(db)}"); }
         SqliteConnection.ClearAllPools();
         foreach (var f in Directory.GetFiles(DataDir, db + ".sqlite*")) File.Delete(f);
     }
@@ -301,7 +307,7 @@ partial class Engine
     }
     public readonly Dictionary<(string t, string c), string> TempIdent = new();
     public string ColumnTypeOf(string db, string t, string col) => Columns(db, t).TryGetValue(col, out var ty) ? ty : null;
-    public void SchemaChanged() => columnCache.Clear();
+    public void SchemaChanged() { columnCache.Clear(); triggerCache.Clear(); }
 
     public string IdentityColumn(string db, string t)
     {
@@ -360,7 +366,7 @@ partial class Engine
         lock (Gate)
         {
             if (s.TranCount > 0 && rollback) try { Rollback(s); } catch (SqlError) { }
-            s.Db = s.LoginDb ?? s.Db; s.NoCount = false; s.FmtOnly = false; s.Cursors.Clear(); s.TableVars.Clear();
+            s.Db = s.LoginDb ?? s.Db; s.NoCount = false; s.FmtOnly = false; s.XactAbort = false; s.Error = 0; s.Cursors.Clear(); s.TableVars.Clear();
             var suffix = "~" + s.Spid;
             foreach (var row in Query("SELECT name FROM temp.sqlite_master WHERE type='table'", null).Rows)
                 if (((string)row[0]).EndsWith(suffix)) try { Exec($"DROP TABLE temp.{Q((string)row[0])}"); } catch (SqliteException) { }

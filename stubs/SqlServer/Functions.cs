@@ -260,6 +260,7 @@ static class Functions
         c.CreateFunction("t_quotename", (object s) => N(s) == null ? null : "[" + Values.ToStr(s).Replace("]", "]]") + "]", true);
         c.CreateFunction("t_splitjson", (object s, object sep) => N(s) == null ? "[]" : System.Text.Json.JsonSerializer.Serialize(Values.ToStr(s).Split(Values.ToStr(sep))), true);
         c.CreateFunction("t_objid", (string db, string name) => (long)(Hash(db + "." + name) & 0x3FFFFFFF) + 1000, true);
+        c.CreateFunction("t_trigtable", (string def) => Engine.TriggerTable(def), true);
         c.CreateFunction("t_typepart", (string type, long part) => TypePart(type, (int)part), true);
         c.CreateFunction("t_udf", (object[] a) => e.CallFunction((string)a[0], a.Skip(1).Select(N).ToArray()), false);
         c.CreateFunction("t_object_id", (object[] a) => ObjectId(e, Values.ToStr(N(a[0]))), false);
@@ -402,10 +403,10 @@ static class Catalog
         string schema = o.SchemaIdentifier?.Value is { Length: > 0 } sv ? sv.ToLowerInvariant() : null, name = o.BaseIdentifier.Value.ToLowerInvariant();
         if (schema != null && schema != "dbo" && schema != "sys" && schema != "information_schema") return null;
         if (schema == null || schema == "dbo") { if (!name.StartsWith("sys")) return null; if (e.TableExists(db, name)) return null; }
-        string D = Q(db), L = Lit(db);
+        string D = Q(db), L = Lit(db), Parent = $"CASE type WHEN 'TR' THEN t_objid({L}, t_trigtable(definition)) ELSE 0 END";
         string tables = $"SELECT name, 'U' AS xtype, 'USER_TABLE' AS type_desc, NULL AS created FROM {D}.sqlite_master WHERE type='table' AND name NOT LIKE 'sqlite%' AND name NOT IN ('__modules', '__ident')";
         if (db == "tempdb") tables += $" UNION ALL SELECT substr(name, 1, instr(name, '~') - 1) || '____' || substr(name, instr(name, '~') + 1), 'U', 'USER_TABLE', NULL FROM temp.sqlite_master WHERE type='table' AND name LIKE '#%'";
-        string objects = $"SELECT name COLLATE NOCASE AS name, t_objid({L}, name) AS id, t_objid({L}, name) AS object_id, xtype COLLATE NOCASE AS xtype, xtype COLLATE NOCASE AS type, type_desc, 1 AS uid, 1 AS schema_id, 0 AS parent_obj, 0 AS parent_object_id, created AS crdate, created AS create_date, created AS modify_date, 0 AS is_ms_shipped, 0 AS category, 0 AS status FROM ({tables} UNION ALL SELECT name, type, CASE type WHEN 'P' THEN 'SQL_STORED_PROCEDURE' WHEN 'V' THEN 'VIEW' WHEN 'FN' THEN 'SQL_SCALAR_FUNCTION' WHEN 'IF' THEN 'SQL_INLINE_TABLE_VALUED_FUNCTION' ELSE 'SQL_TABLE_VALUED_FUNCTION' END, created FROM {D}.__modules)";
+        string objects = $"SELECT name COLLATE NOCASE AS name, t_objid({L}, name) AS id, t_objid({L}, name) AS object_id, xtype COLLATE NOCASE AS xtype, xtype COLLATE NOCASE AS type, type_desc, 1 AS uid, 1 AS schema_id, parent AS parent_obj, parent AS parent_object_id, created AS crdate, created AS create_date, created AS modify_date, 0 AS is_ms_shipped, 0 AS category, 0 AS status FROM (SELECT *, 0 AS parent FROM ({tables}) UNION ALL SELECT name, type, CASE type WHEN 'P' THEN 'SQL_STORED_PROCEDURE' WHEN 'V' THEN 'VIEW' WHEN 'FN' THEN 'SQL_SCALAR_FUNCTION' WHEN 'IF' THEN 'SQL_INLINE_TABLE_VALUED_FUNCTION' WHEN 'TR' THEN 'SQL_TRIGGER' ELSE 'SQL_TABLE_VALUED_FUNCTION' END, created, {Parent} FROM {D}.__modules)";
         string columns = $"SELECT p.name COLLATE NOCASE AS name, t_objid({L}, m.name) AS id, t_objid({L}, m.name) AS object_id, p.cid + 1 AS colid, p.cid + 1 AS column_id, 1 - p.`notnull` AS isnullable, 1 - p.`notnull` AS is_nullable, t_typepart(p.type, 0) AS type_name, ifnull(t_typepart(p.type, 1), 8) AS length, ifnull(t_typepart(p.type, 1), 8) AS max_length, ifnull(t_typepart(p.type, 2), 0) AS prec, ifnull(t_typepart(p.type, 2), 0) AS precision, ifnull(t_typepart(p.type, 3), 0) AS scale, p.pk AS is_identity, m.name COLLATE NOCASE AS table_name FROM {D}.sqlite_master m JOIN pragma_table_info(m.name, {L}) p WHERE m.type = 'table' AND m.name NOT IN ('__modules', '__ident')";
         string dbs = string.Join(" UNION ALL ", e.Databases().Select((d, i) => $"SELECT {Lit(d)} COLLATE NOCASE AS name, {i + 1} AS dbid, {i + 1} AS database_id, {Lit(Path.Combine(e.DataDir, d + ".sqlite"))} AS filename, {Lit(Path.Combine(e.DataDir, d + ".sqlite"))} AS physical_name, NULL AS crdate, NULL AS create_date, 0 AS state, 'ONLINE' AS state_desc, 0 AS status, 0 AS mode"));
         switch ((schema == "information_schema" ? "is." : "") + name)
@@ -414,6 +415,8 @@ static class Catalog
             case "tables": return "SELECT * FROM (" + objects + ") WHERE xtype = 'U'";
             case "views": return "SELECT * FROM (" + objects + ") WHERE xtype = 'V'";
             case "procedures": return "SELECT * FROM (" + objects + ") WHERE xtype = 'P'";
+            case "triggers":
+                return $"SELECT name COLLATE NOCASE AS name, t_objid({L}, name) AS object_id, 1 AS parent_class, {Parent} AS parent_id, 'TR' AS type, 'SQL_TRIGGER' AS type_desc, created AS create_date, created AS modify_date, 0 AS is_ms_shipped, definition LIKE '-- disabled%' AS is_disabled, 0 AS is_not_for_replication, 0 AS is_instead_of_trigger FROM {D}.__modules WHERE type = 'TR'";
             case "syscolumns": case "columns": case "all_columns": return columns;
             case "sysdatabases": case "databases": return dbs;
             case "schemas": return "SELECT 'dbo' AS name, 1 AS schema_id UNION ALL SELECT 'sys', 4";

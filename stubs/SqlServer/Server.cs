@@ -88,6 +88,7 @@ class TokenWriter : IOut
         bw.Write((ushort)text.Length); bw.Write(Encoding.Unicode.GetBytes(text));
         bw.Write((byte)0); bw.Write((byte)0); bw.Write(1);
         w.Write((byte)(cls > 10 ? 0xAA : 0xAB)); w.Write((ushort)body.Length); w.Write(body.ToArray());
+        if (cls > 10) Failed = true;
     }
 
     public void Done(long count, bool hasCount, byte cmd) => DoneToken(InProc ? (byte)0xFF : (byte)0xFD, (ushort)(0x01 | (hasCount ? 0x10 : 0)), cmd, count);

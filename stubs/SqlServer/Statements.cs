@@ -22,12 +22,27 @@ partial class Engine
 
     void Done(Scope sc, long count, byte cmd = 0xC3) { sc.Session.RowCount = count; sc.Out.Done(count, !sc.Session.NoCount, cmd); }
 
+    /// <summary>Errors that end only their statement (XACT_ABORT OFF): the client gets the error and the batch goes on.</summary>
+    static readonly HashSet<int> StatementErrors = new() { 2627, 2601, 515, 547, 8152, 2628, 8134, 3902, 3903 };
+
     Flow Exec(Scope sc, TSqlStatement st)
     {
         var s = sc.Session;
-        s.Error = 0;
-        try { return ExecInner(sc, st); }
-        catch (SqlError e) { s.Error = e.Number; throw; }
+        try
+        {
+            var f = ExecInner(sc, st);
+            if (st is not (IfStatement or WhileStatement or BeginEndBlockStatement)) s.Error = 0; // a block leaves @@ERROR of its last statement
+            return f;
+        }
+        catch (SqlError e)
+        {
+            s.Error = e.Number;
+            if (s.XactAbort && !sc.IsFunction) { e.Abort = true; if (s.TranCount > 0) Rollback(s); }
+            if (e.Abort || !StatementErrors.Contains(e.Number) || sc.IsFunction || sc.Out is NullOut) throw;
+            s.RowCount = 0;
+            sc.Out.Message(e.Number, e.Class, e.Message);
+            return Flow.Next;
+        }
     }
 
     Flow ExecInner(Scope sc, TSqlStatement st)
@@ -48,7 +63,7 @@ partial class Engine
                     var (db, t, _) = new Translator(sc).Table(o);
                     if (!TableExists(db, t)) { if (dt.IsIfExists) continue; throw new SqlError(3701, $"Cannot drop the table '{o.BaseIdentifier.Value}', because it does not exist or you do not have permission.", 11); }
                     Exec($"DROP TABLE {Q(db)}.{Q(t)}");
-                    if (db != "temp") Exec($"DELETE FROM {Q(db)}.__ident WHERE tbl={Lit(t)}");
+                    if (db != "temp") Exec($"DELETE FROM {Q(db)}.__ident WHERE tbl={Lit(t)}; DELETE FROM {Q(db)}.__modules WHERE type = 'TR' AND t_trigtable(definition) = {Lit(t)} COLLATE NOCASE");
                     SchemaChanged();
                 }
                 break;
@@ -65,6 +80,7 @@ partial class Engine
                 {
                     var (db, t, _) = new Translator(sc).Table(ad.SchemaObjectName);
                     Exec($"DROP TRIGGER IF EXISTS {Q(db)}.{Q(t + ".normi")}; DROP TRIGGER IF EXISTS {Q(db)}.{Q(t + ".normu")}"); // they name the column
+                    DropLogTriggers(db, t);
                     try
                     {
                         foreach (var el in ad.AlterTableDropTableElements.Where(x => x.TableElementType == TableElementType.Column))
@@ -139,6 +155,7 @@ partial class Engine
             case PredicateSetStatement ps:
                 if ((ps.Options & SetOptions.NoCount) != 0) s.NoCount = ps.IsOn;
                 if ((ps.Options & SetOptions.FmtOnly) != 0) s.FmtOnly = ps.IsOn;
+                if ((ps.Options & SetOptions.XactAbort) != 0) s.XactAbort = ps.IsOn;
                 break;
             case SetTransactionIsolationLevelStatement or SetIdentityInsertStatement or SetCommandStatement or SetRowCountStatement or SetStatisticsStatement or SetOnOffStatement or SetTextSizeStatement or SetErrorLevelStatement: break;
             case DeclareCursorStatement dc: s.Cursors[dc.Name.Value] = new Cursor { Query = dc.CursorDefinition.Select.QueryExpression }; break;
@@ -161,13 +178,17 @@ partial class Engine
                 }
             case CloseCursorStatement cc: CursorOf(s, cc.Cursor).Rows = null; break;
             case DeallocateCursorStatement dc: s.Cursors.Remove(dc.Cursor.Name.Value); break;
-            case ProcedureStatementBodyBase or ViewStatementBody or FunctionStatementBody or CreateOrAlterProcedureStatement: CreateModule(sc, st); break;
-            case DropProcedureStatement or DropViewStatement or DropFunctionStatement:
+            case TriggerStatementBody { TriggerObject.TriggerScope: not TriggerScope.Normal }: break; // DDL triggers: taken as made
+            case ProcedureStatementBodyBase or ViewStatementBody or FunctionStatementBody or CreateOrAlterProcedureStatement or TriggerStatementBody: CreateModule(sc, st); break;
+            case DropTriggerStatement { TriggerScope: not TriggerScope.Normal }: break;
+            case EnableDisableTriggerStatement ed when ed.TriggerObject.TriggerScope == TriggerScope.Normal: EnableTriggers(sc, ed); break;
+            case DropProcedureStatement or DropViewStatement or DropFunctionStatement or DropTriggerStatement:
                 foreach (var o in ((DropObjectsStatement)st).Objects)
                 {
                     var db = Attach(o.DatabaseIdentifier?.Value ?? s.Db);
                     if (NonQuery($"DELETE FROM {Q(db)}.__modules WHERE name={Lit(o.BaseIdentifier.Value)}", null) == 0 && !((DropObjectsStatement)st).IsIfExists)
                         throw new SqlError(3701, $"Cannot drop the object '{o.BaseIdentifier.Value}', because it does not exist or you do not have permission.", 11);
+                    if (st is DropTriggerStatement) InstallLogTriggers(db);
                 }
                 break;
             case CreateDatabaseStatement cd: CreateDatabase(cd.DatabaseName.Value); break;
@@ -200,7 +221,7 @@ partial class Engine
                     break;
                 }
             case LabelStatement or WaitForStatement or CheckpointStatement or DbccStatement or GrantStatement or DenyStatement or RevokeStatement or CreateStatisticsStatement or UpdateStatisticsStatement: break;
-            case CreateTriggerStatement or AlterTriggerStatement or EnableDisableTriggerStatement or DropTriggerStatement or CreateSchemaStatement or CreateLoginStatement or CreateUserStatement: break;
+            case EnableDisableTriggerStatement or CreateSchemaStatement or CreateLoginStatement or CreateUserStatement: break;
             default: throw Unsupported(st);
         }
         return Flow.Next;
@@ -294,7 +315,11 @@ partial class Engine
         }));
     }
 
-    void RunDml(Scope sc, Translator t, string sql, OutputClause oc, OutputIntoClause into, string db, string table, bool insert)
+    /// <summary>Runs a DML statement on db.table (ev: I, U or D), then the table's triggers; the client gets the statement's own count.</summary>
+    void RunDml(Scope sc, Translator t, string sql, OutputClause oc, OutputIntoClause into, string db, string table, char ev) =>
+        Done(sc, Fired(sc, db, table, ev, () => DmlCount(sc, t, sql, oc, into, db, table, ev)));
+
+    long DmlCount(Scope sc, Translator t, string sql, OutputClause oc, OutputIntoClause into, string db, string table, char ev)
     {
         long count;
         if (oc != null || into != null)
@@ -311,8 +336,13 @@ partial class Engine
             else { sc.Out.Result(rs); }
         }
         else count = NonQuery(sql, t.Pars);
-        if (insert && count > 0 && IdentityColumn(db, table) != null) sc.Session.Identity = Values.ToLong(Scalar("SELECT last_insert_rowid()", null));
-        Done(sc, count);
+        if (ev == 'I' && count > 0) SetIdentity(sc.Session, db, table);
+        return count;
+    }
+
+    void SetIdentity(Session s, string db, string table)
+    {
+        if (IdentityColumn(db, table) != null) s.Identity = s.ScopeIdentity = Values.ToLong(Scalar("SELECT last_insert_rowid()", null));
     }
 
     void Insert(Scope sc, InsertSpecification ins)
@@ -341,17 +371,14 @@ partial class Engine
                 {
                     var co = new CollectOut(sc.Out);
                     Execute(new Scope(sc.Session, co), es.Execute, sc);
-                    long n = 0;
-                    foreach (var rs in co.Sets)
-                        foreach (var row in rs.Rows)
-                            n += NonQuery($"INSERT INTO {Q(db)}.{Q(table)} {colList} VALUES ({string.Join(",", row.Select((_, i) => "$r" + i))})", row.Select((v, i) => new SqliteParameter("$r" + i, Values.ToSqlite(v) ?? DBNull.Value)));
+                    long n = Fired(sc, db, table, 'I', () => co.Sets.SelectMany(rs => rs.Rows).Sum(row => (long)NonQuery($"INSERT INTO {Q(db)}.{Q(table)} {colList} VALUES ({string.Join(",", row.Select((_, i) => "$r" + i))})", row.Select((v, i) => new SqliteParameter("$r" + i, Values.ToSqlite(v) ?? DBNull.Value)))));
                     Done(sc, n); return;
                 }
             default: throw Unsupported(ins.InsertSource);
         }
         if (source.StartsWith("WITH")) source = "SELECT * FROM (" + source + ")";
         var sql = $"INSERT INTO {Q(db)}.{Q(table)} AS {Q(alias)} {colList} {source}{Output(t, ins.OutputClause ?? ins.OutputIntoClause?.ToOutput())}";
-        RunDml(sc, t, sql, ins.OutputClause, ins.OutputIntoClause, db, table, true);
+        RunDml(sc, t, sql, ins.OutputClause, ins.OutputIntoClause, db, table, 'I');
     }
 
     void Update(Scope sc, UpdateSpecification up)
@@ -387,7 +414,7 @@ partial class Engine
                 sql = $"UPDATE {Q(db)}.{Q(table)} AS `__u` SET {Sets()} FROM {from} WHERE `__u`.rowid = {Q(hit.Alias)}.rowid{where}";
             }
             t.PopScope();
-            RunDml(sc, t, sql + Output(t, up.OutputClause), up.OutputClause, up.OutputIntoClause, db, table, false);
+            RunDml(sc, t, sql + Output(t, up.OutputClause), up.OutputClause, up.OutputIntoClause, db, table, 'U');
         }
         else
         {
@@ -396,7 +423,7 @@ partial class Engine
             string top = up.TopRowFilter != null ? $" WHERE rowid IN (SELECT rowid FROM {Q(db)}.{Q(table)} LIMIT {t.Expr(up.TopRowFilter.Expression)})" : "";
             sql = $"UPDATE {Q(db)}.{Q(table)} AS {Q(alias)} SET {Sets()}" + (up.WhereClause != null ? " WHERE " + t.Bool(up.WhereClause.SearchCondition) + top.Replace(" WHERE ", " AND ") : top);
             t.PopScope();
-            RunDml(sc, t, sql + Output(t, up.OutputClause), up.OutputClause, up.OutputIntoClause, db, table, false);
+            RunDml(sc, t, sql + Output(t, up.OutputClause), up.OutputClause, up.OutputIntoClause, db, table, 'U');
         }
     }
 
@@ -438,7 +465,7 @@ partial class Engine
             if (del.TopRowFilter != null) sql = $"DELETE FROM {Q(db)}.{Q(table)} WHERE rowid IN (SELECT rowid FROM {Q(db)}.{Q(table)} AS {Q(alias)}{(del.WhereClause != null ? " WHERE " + t.Bool(del.WhereClause.SearchCondition) : "")} LIMIT {t.Expr(del.TopRowFilter.Expression)})";
         }
         t.PopScope();
-        RunDml(sc, t, sql + Output(t, del.OutputClause), del.OutputClause, del.OutputIntoClause, db, table, false);
+        RunDml(sc, t, sql + Output(t, del.OutputClause), del.OutputClause, del.OutputIntoClause, db, table, 'D');
     }
 
     /// <summary>MERGE as EF Core sends it for batched inserts: a source of rows, ON 1=0, WHEN NOT MATCHED THEN INSERT, OUTPUT.</summary>
@@ -450,38 +477,43 @@ partial class Engine
         string src = t.TableRef(m.TableReference, scope);
         var srcAlias = scope[^1].Alias;
         var srcRows = Query("SELECT * FROM " + src, t.Pars);
-        var outRs = new ResultSet(); long count = 0;
-        foreach (var row in srcRows.Rows)
+        var outRs = new ResultSet();
+        long count = Fired(sc, db, table, 'I', () =>
         {
-            var rowScope = new Scope(sc.Session, sc.Out);
-            foreach (var kv in sc.Vars) rowScope.Vars[kv.Key] = kv.Value;
-            var pars = new List<SqliteParameter>();
-            string Src(string col) { int i = srcRows.Names.FindIndex(x => x.Equals(col, StringComparison.OrdinalIgnoreCase)); var nm = "$m" + pars.Count; pars.Add(new SqliteParameter(nm, row[i] ?? DBNull.Value)); return nm; }
-            foreach (var action in m.ActionClauses)
+            long n = 0;
+            foreach (var row in srcRows.Rows)
             {
-                if (action.Condition != MergeCondition.NotMatched && action.Condition != MergeCondition.NotMatchedByTarget) continue;
-                var ia = (InsertMergeAction)action.Action;
-                var cols = ia.Columns.Select(c => Q(c.MultiPartIdentifier.Identifiers[^1].Value));
-                var vals = ia.Source.RowValues[0].ColumnValues.Select(v => v is ColumnReferenceExpression cr && cr.MultiPartIdentifier.Identifiers.Count == 2 && cr.MultiPartIdentifier.Identifiers[0].Value.Equals(srcAlias, StringComparison.OrdinalIgnoreCase) ? Src(cr.MultiPartIdentifier.Identifiers[1].Value) : t.Expr(v)).ToList();
-                string outCols = "";
-                if (m.OutputClause != null)
-                    outCols = " RETURNING " + string.Join(", ", m.OutputClause.SelectColumns.Select(c => c is SelectScalarExpression se && se.Expression is ColumnReferenceExpression cr
-                        ? (cr.MultiPartIdentifier.Identifiers[0].Value.Equals("inserted", StringComparison.OrdinalIgnoreCase) ? Q(cr.MultiPartIdentifier.Identifiers[^1].Value) : Src(cr.MultiPartIdentifier.Identifiers[^1].Value)) + " AS " + Q(se.ColumnName?.Value ?? cr.MultiPartIdentifier.Identifiers[^1].Value)
-                        : throw Unsupported(c)));
-                var allPars = t.Pars.Concat(pars).ToList();
-                var sql = $"INSERT INTO {Q(db)}.{Q(table)} ({string.Join(", ", cols)}) VALUES ({string.Join(", ", vals)}){outCols}";
-                if (m.OutputClause != null)
+                var rowScope = new Scope(sc.Session, sc.Out);
+                foreach (var kv in sc.Vars) rowScope.Vars[kv.Key] = kv.Value;
+                var pars = new List<SqliteParameter>();
+                string Src(string col) { int i = srcRows.Names.FindIndex(x => x.Equals(col, StringComparison.OrdinalIgnoreCase)); var nm = "$m" + pars.Count; pars.Add(new SqliteParameter(nm, row[i] ?? DBNull.Value)); return nm; }
+                foreach (var action in m.ActionClauses)
                 {
-                    var rs = Query(sql, allPars);
-                    if (outRs.Names.Count == 0) { outRs.Names = rs.Names; outRs.Types = rs.Types; }
-                    outRs.Rows.AddRange(rs.Rows);
+                    if (action.Condition != MergeCondition.NotMatched && action.Condition != MergeCondition.NotMatchedByTarget) continue;
+                    var ia = (InsertMergeAction)action.Action;
+                    var cols = ia.Columns.Select(c => Q(c.MultiPartIdentifier.Identifiers[^1].Value));
+                    var vals = ia.Source.RowValues[0].ColumnValues.Select(v => v is ColumnReferenceExpression cr && cr.MultiPartIdentifier.Identifiers.Count == 2 && cr.MultiPartIdentifier.Identifiers[0].Value.Equals(srcAlias, StringComparison.OrdinalIgnoreCase) ? Src(cr.MultiPartIdentifier.Identifiers[1].Value) : t.Expr(v)).ToList();
+                    string outCols = "";
+                    if (m.OutputClause != null)
+                        outCols = " RETURNING " + string.Join(", ", m.OutputClause.SelectColumns.Select(c => c is SelectScalarExpression se && se.Expression is ColumnReferenceExpression cr
+                            ? (cr.MultiPartIdentifier.Identifiers[0].Value.Equals("inserted", StringComparison.OrdinalIgnoreCase) ? Q(cr.MultiPartIdentifier.Identifiers[^1].Value) : Src(cr.MultiPartIdentifier.Identifiers[^1].Value)) + " AS " + Q(se.ColumnName?.Value ?? cr.MultiPartIdentifier.Identifiers[^1].Value)
+                            : throw Unsupported(c)));
+                    var allPars = t.Pars.Concat(pars).ToList();
+                    var sql = $"INSERT INTO {Q(db)}.{Q(table)} ({string.Join(", ", cols)}) VALUES ({string.Join(", ", vals)}){outCols}";
+                    if (m.OutputClause != null)
+                    {
+                        var rs = Query(sql, allPars);
+                        if (outRs.Names.Count == 0) { outRs.Names = rs.Names; outRs.Types = rs.Types; }
+                        outRs.Rows.AddRange(rs.Rows);
+                    }
+                    else NonQuery(sql, allPars);
+                    n++;
                 }
-                else NonQuery(sql, allPars);
-                count++;
             }
-        }
+            if (n > 0) SetIdentity(sc.Session, db, table);
+            return n;
+        });
         t.PopScope();
-        if (count > 0 && IdentityColumn(db, table) != null) sc.Session.Identity = Values.ToLong(Scalar("SELECT last_insert_rowid()", null));
         if (m.OutputClause != null)
         {
             if (outRs.Names.Count == 0) outRs = Query("SELECT * FROM (SELECT 1) WHERE 0", null);
@@ -592,6 +624,7 @@ partial class Engine
         }
         string name = table + ".norm";
         Exec($"DROP TRIGGER IF EXISTS {Q(db)}.{Q(name + "i")}; DROP TRIGGER IF EXISTS {Q(db)}.{Q(name + "u")}");
+        LogTriggers(db, table);
         if (sets.Count == 0) return;
         Exec($"CREATE TRIGGER {Q(db)}.{Q(name + "i")} AFTER INSERT ON {Q(table)} BEGIN UPDATE {Q(table)} SET {string.Join(", ", sets)} WHERE rowid = NEW.rowid; END");
         Exec($"CREATE TRIGGER {Q(db)}.{Q(name + "u")} AFTER UPDATE OF {string.Join(", ", cols)} ON {Q(table)} BEGIN UPDATE {Q(table)} SET {string.Join(", ", sets)} WHERE rowid = NEW.rowid; END");
@@ -626,14 +659,161 @@ partial class Engine
             case FunctionStatementBody f:
                 name = f.Name; alter = st is AlterFunctionStatement; orAlter = st is CreateOrAlterFunctionStatement;
                 type = f.ReturnType is ScalarFunctionReturnType ? "FN" : f.ReturnType is SelectFunctionReturnType ? "IF" : "TF"; break;
+            case TriggerStatementBody tr:
+                name = tr.Name; type = "TR"; alter = st is AlterTriggerStatement; orAlter = st is CreateOrAlterTriggerStatement; break;
             default: throw Unsupported(st);
         }
         var db = Attach(name.DatabaseIdentifier?.Value ?? sc.Session.Db);
+        if (st is TriggerStatementBody trig)
+        {
+            // a trigger lives in its table's database
+            string table; (db, table, _) = new Translator(sc).Table(trig.TriggerObject.Name);
+            if (!TableExists(db, table)) throw new SqlError(8197, $"The object '{NameOf(trig.TriggerObject.Name)}' does not exist or is invalid for this operation.");
+            if (trig.TriggerType == TriggerType.InsteadOf) throw new SqlError(50000, "INSTEAD OF triggers are not run by this SQL Server stand-in.");
+        }
         var text = string.Concat(st.ScriptTokenStream.Skip(st.FirstTokenIndex).Take(st.LastTokenIndex - st.FirstTokenIndex + 1).Select(x => x.Text));
         bool exists = Module(db, name.BaseIdentifier.Value).type != null;
         if (exists && !alter && !orAlter) throw new SqlError(2714, $"There is already an object named '{name.BaseIdentifier.Value}' in the database.");
         if (!exists && alter) throw new SqlError(208, $"Invalid object name '{name.BaseIdentifier.Value}'.");
         NonQuery($"INSERT OR REPLACE INTO {Q(db)}.__modules VALUES ($n, $t, $d, $c)", new[] { new SqliteParameter("$n", name.BaseIdentifier.Value), new SqliteParameter("$t", type), new SqliteParameter("$d", text), new SqliteParameter("$c", Values.Canon(DateTime.Now)) });
+        if (type == "TR") InstallLogTriggers(db);
+    }
+
+    static string NameOf(SchemaObjectName o) => string.Join(".", o.Identifiers.Select(i => i.Value));
+
+    // ---------- DML triggers ----------
+    /// <summary>A stored trigger: its table, its events (I, U, D) and whether it is enabled.</summary>
+    record Trigger(string Name, string Table, string Events, bool Enabled, string Definition, TriggerStatementBody Body);
+    readonly Dictionary<string, List<Trigger>> triggerCache = new(StringComparer.OrdinalIgnoreCase);
+    const string DisabledMark = "-- disabled\n"; // the definition of a disabled trigger starts with it
+
+    public static string TriggerTable(string definition) => TriggerTable(Parse(definition).OfType<TriggerStatementBody>().First());
+    static string TriggerTable(TriggerStatementBody body)
+    {
+        var o = body.TriggerObject.Name;
+        return o.SchemaIdentifier == null || o.SchemaIdentifier.Value.Equals("dbo", StringComparison.OrdinalIgnoreCase) ? o.BaseIdentifier.Value : o.SchemaIdentifier.Value + "." + o.BaseIdentifier.Value;
+    }
+
+    /// <summary>The DML triggers stored in a database (modules of type TR), in the order they were made.</summary>
+    List<Trigger> Triggers(string db)
+    {
+        if (db == "temp") return new();
+        if (triggerCache.TryGetValue(db, out var list)) return list;
+        list = Query($"SELECT name, definition FROM {Q(db)}.__modules WHERE type = 'TR' ORDER BY rowid", null).Rows.Select(r =>
+        {
+            string def = (string)r[1]; var body = Parse(def).OfType<TriggerStatementBody>().First();
+            return new Trigger((string)r[0], TriggerTable(body), string.Concat(body.TriggerActions.Select(a => a.TriggerActionType.ToString()[0])), !def.StartsWith(DisabledMark), def, body);
+        }).ToList();
+        return triggerCache[db] = list;
+    }
+
+    bool Logged(string db, string table) => Triggers(db).Any(x => x.Enabled && x.Table.Equals(table, StringComparison.OrdinalIgnoreCase));
+
+    /// <summary>TEMP SQLite triggers (kept per connection, so made again whenever a database is attached or its triggers or the table's
+    /// columns change) that log what each statement does to a table with enabled triggers: the rowid of each inserted row, and the
+    /// old values of each updated or deleted row. The first old values logged for a row are the row before the statement (BEFORE
+    /// triggers, so the normalising update that NormTriggers runs after an insert or update logs later).</summary>
+    void LogTriggers(string db, string table)
+    {
+        DropLogTriggers(db, table);
+        if (!Logged(db, table) || !TableExists(db, table)) return;
+        string key = db + "." + table, old = Q("__old~" + key), n = "__tr~" + key;
+        var cols = Columns(db, table).Keys.Select(Q).ToList();
+        Exec($"CREATE TABLE temp.{old} (`__seq` INTEGER, {string.Join(", ", cols)})");
+        string Log(string op, string row) => $"INSERT INTO __trlog(tbl, op, rid) VALUES ({Lit(key)}, '{op}', {row}.rowid);";
+        string keep = $"INSERT INTO {old} VALUES (last_insert_rowid(), {string.Join(", ", cols.Select(c => "OLD." + c))});";
+        Exec($"CREATE TEMP TRIGGER {Q(n + "~i")} AFTER INSERT ON {Q(db)}.{Q(table)} BEGIN {Log("I", "NEW")} END");
+        Exec($"CREATE TEMP TRIGGER {Q(n + "~u")} BEFORE UPDATE ON {Q(db)}.{Q(table)} BEGIN {Log("U", "OLD")} {keep} END");
+        Exec($"CREATE TEMP TRIGGER {Q(n + "~d")} BEFORE DELETE ON {Q(db)}.{Q(table)} BEGIN {Log("D", "OLD")} {keep} END");
+    }
+
+    void InstallLogTriggers(string db)
+    {
+        triggerCache.Remove(db);
+        DropLogTriggers(db);
+        foreach (var table in Triggers(db).Where(x => x.Enabled).Select(x => x.Table).Distinct(StringComparer.OrdinalIgnoreCase)) LogTriggers(db, table);
+    }
+
+    void DropLogTriggers(string db, string table = null)
+    {
+        foreach (var r in Query("SELECT type, name FROM temp.sqlite_master WHERE name LIKE '\\_\\_tr~%' ESCAPE '\\' OR name LIKE '\\_\\_old~%' ESCAPE '\\'", null).Rows)
+        {
+            var key = ((string)r[1]).Split('~')[1];
+            if (table == null ? key.StartsWith(db + ".", StringComparison.OrdinalIgnoreCase) : key.Equals(db + "." + table, StringComparison.OrdinalIgnoreCase))
+                Exec($"DROP {r[0]} IF EXISTS temp.{Q((string)r[1])}");
+        }
+    }
+
+    /// <summary>Runs a DML statement (it gives its row count) and then its table's triggers, once for the statement; the two stand or fall together.</summary>
+    long Fired(Scope sc, string db, string table, char ev, Func<long> run)
+    {
+        if (!Logged(db, table)) return run();
+        long start = Values.ToLong(Scalar("SELECT ifnull(max(seq), 0) FROM temp.__trlog", null));
+        Exec("SAVEPOINT `trigger`");
+        try
+        {
+            long n = run();
+            FireTriggers(sc, db, table, ev, start);
+            try { Exec("RELEASE `trigger`"); } catch (SqliteException) { } // gone when the trigger rolled the transaction back
+            return n;
+        }
+        catch
+        {
+            try { Exec("ROLLBACK TO `trigger`"); Exec("RELEASE `trigger`"); } catch (SqliteException) { }
+            throw;
+        }
+    }
+
+    /// <summary>The enabled AFTER triggers on db.table for the event, with inserted (the changed rows as stored now) and deleted (the rows before the statement).</summary>
+    void FireTriggers(Scope sc, string db, string table, char ev, long start)
+    {
+        var s = sc.Session; string key = db + "." + table, old = "temp." + Q("__old~" + key);
+        var fire = Triggers(db).Where(x => x.Enabled && x.Events.Contains(ev) && x.Table.Equals(table, StringComparison.OrdinalIgnoreCase) && !s.ActiveTriggers.Contains(db + "." + x.Name)).ToList();
+        string ti = s.TempName("inserted" + (s.TriggerDepth + 1)), td = s.TempName("deleted" + (s.TriggerDepth + 1));
+        if (fire.Count > 0)
+        {
+            var cols = Columns(db, table);
+            string defs = string.Join(", ", cols.Select(c => Q(c.Key) + " " + c.Value.Replace("(max)", " max") + (Values.IsStringType(c.Value) ? " COLLATE TSQL" : ""))), list = string.Join(", ", cols.Keys.Select(Q));
+            string logged = $"SELECT rid FROM temp.__trlog WHERE seq > {start} AND tbl = {Lit(key)} AND op";
+            Exec($"DROP TABLE IF EXISTS temp.{Q(ti)}; DROP TABLE IF EXISTS temp.{Q(td)}; CREATE TABLE temp.{Q(ti)} ({defs}); CREATE TABLE temp.{Q(td)} ({defs})");
+            Exec($"INSERT INTO temp.{Q(ti)} SELECT {list} FROM {Q(db)}.{Q(table)} WHERE rowid IN ({logged} IN ('I', 'U')) ORDER BY rowid");
+            Exec($"INSERT INTO temp.{Q(td)} SELECT {list} FROM {old} WHERE `__seq` IN (SELECT min(seq) FROM temp.__trlog WHERE seq > {start} AND tbl = {Lit(key)} AND op IN ('U', 'D') AND rid NOT IN ({logged} = 'I') GROUP BY rid) ORDER BY `__seq`");
+        }
+        // outside any trigger the whole log goes (with what bulk loads and TRUNCATE left), inside only this statement's part
+        Exec(s.TriggerDepth == 0 ? $"DELETE FROM temp.__trlog; DELETE FROM {old}" : $"DELETE FROM temp.__trlog WHERE seq > {start}; DELETE FROM {old} WHERE `__seq` > {start}");
+        if (fire.Count == 0) return;
+        bool noCount = s.NoCount, xactAbort = s.XactAbort; object scopeIdentity = s.ScopeIdentity; string oldDb = s.Db;
+        s.TriggerDepth++;
+        try
+        {
+            foreach (var tr in fire)
+            {
+                // SET options last as long as the trigger; an error in it ends the batch and rolls the transaction back (XACT_ABORT ON)
+                var tsc = new Scope(s, sc.Out) { Pseudo = new(StringComparer.OrdinalIgnoreCase) { ["inserted"] = ti, ["deleted"] = td } };
+                s.Db = db; s.XactAbort = true; s.ActiveTriggers.Add(db + "." + tr.Name);
+                try { Run(tsc, tr.Body.StatementList?.Statements ?? new List<TSqlStatement>()); }
+                finally { s.ActiveTriggers.Remove(db + "." + tr.Name); s.NoCount = noCount; }
+            }
+        }
+        finally
+        {
+            s.TriggerDepth--; s.XactAbort = xactAbort; s.ScopeIdentity = scopeIdentity; s.Db = oldDb;
+            try { Exec($"DROP TABLE IF EXISTS temp.{Q(ti)}; DROP TABLE IF EXISTS temp.{Q(td)}"); } catch (SqliteException) { }
+        }
+    }
+
+    void EnableTriggers(Scope sc, EnableDisableTriggerStatement ed)
+    {
+        var (db, table, _) = new Translator(sc).Table(ed.TriggerObject.Name);
+        var on = Triggers(db).Where(x => x.Table.Equals(table, StringComparison.OrdinalIgnoreCase)).ToList();
+        foreach (var n in ed.TriggerNames.Where(n => !on.Any(x => x.Name.Equals(n.BaseIdentifier.Value, StringComparison.OrdinalIgnoreCase))))
+            throw new SqlError(1088, $"Cannot find the object \"{n.BaseIdentifier.Value}\" because it does not exist or you do not have permissions.");
+        foreach (var x in on.Where(x => ed.All || ed.TriggerNames.Any(n => x.Name.Equals(n.BaseIdentifier.Value, StringComparison.OrdinalIgnoreCase))))
+        {
+            var def = x.Enabled ? x.Definition : x.Definition[DisabledMark.Length..];
+            NonQuery($"UPDATE {Q(db)}.__modules SET definition = $d WHERE name = $n", new[] { new SqliteParameter("$d", ed.TriggerEnforcement == TriggerEnforcement.Enable ? def : DisabledMark + def), new SqliteParameter("$n", x.Name) });
+        }
+        InstallLogTriggers(db);
     }
 
     /// <summary>EXEC: results go to sc; variables are those of vars (the caller's, for INSERT .. EXEC) or of sc.</summary>

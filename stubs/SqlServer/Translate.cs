@@ -32,6 +32,7 @@ class Translator
     {
         string baseName = o.BaseIdentifier.Value, schema = o.SchemaIdentifier?.Value, db = o.DatabaseIdentifier?.Value;
         if (baseName.StartsWith("#")) return ("temp", S.TempName(baseName), baseName);
+        if (schema == null && db == null && Sc.Pseudo != null && Sc.Pseudo.TryGetValue(baseName, out var pseudo)) return ("temp", pseudo, baseName);
         db = E.Attach(db ?? S.Db);
         string t = string.IsNullOrEmpty(schema) || schema.Equals("dbo", StringComparison.OrdinalIgnoreCase) ? baseName : schema + "." + baseName;
         return (db, t, baseName);
@@ -227,9 +228,10 @@ class Translator
                 }
             case SchemaObjectFunctionTableReference sf:
                 {
-                    string alias = sf.Alias?.Value ?? sf.SchemaObject.BaseIdentifier.Value; scope.Add(new ScopeTable(alias, null, null));
+                    string alias = sf.Alias?.Value ?? sf.SchemaObject.BaseIdentifier.Value;
                     var args = sf.Parameters.Select(p => Sc.Eval(p)).ToArray();
                     string tmp = E.TableFunction(Sc, sf.SchemaObject, args);
+                    scope.Add(new ScopeTable(alias, "temp", tmp["temp.`".Length..^1])); // its columns keep the function's types
                     return tmp + " AS " + Q(alias);
                 }
             case VariableTableReference vt:
@@ -444,7 +446,8 @@ class Translator
             case "object_name": return "(SELECT name FROM (" + Catalog.View(E, S, new SchemaObjectName { Identifiers = { new Identifier { Value = "sysobjects" } } }, E.Attach(S.Db)) + ") WHERE id = " + A(0) + ")";
             case "suser_sname": case "suser_name": case "user_name": case "current_user": case "system_user": return "'sa'";
             case "app_name": return Lit(S.AppName ?? "");
-            case "scope_identity": case "@@identity": return Param(S.Identity);
+            case "scope_identity": return Param(S.ScopeIdentity);
+            case "@@identity": return Param(S.Identity);
             case "count": return "count(" + distinct + (a.Count == 0 || a[0] is ColumnReferenceExpression { ColumnType: ColumnType.Wildcard } ? "*" : A(0)) + ")" + over;
             case "count_big": return "count(" + distinct + (a[0] is ColumnReferenceExpression { ColumnType: ColumnType.Wildcard } ? "*" : A(0)) + ")" + over;
             case "sum": case "max": case "min": case "avg": return name + "(" + distinct + A(0) + ")" + over;

@@ -8,9 +8,6 @@ namespace ERPDAL.Tests
     [Collection("dal")]
     public class AuditAndNoveltyTests
     {
-        // stubs/SqlServer gives the columns of a table-valued function no type, so AVG and arithmetic over them come back as float instead of decimal
-        private const string SinTiposDeFuncion = "SQL Server stand-in: untyped table-valued function columns";
-
         private readonly DalHost _host;
 
         public AuditAndNoveltyTests(DalHost host) => _host = host;
@@ -44,7 +41,7 @@ namespace ERPDAL.Tests
             Assert.Equal(new[] { descuadrado.id }, await uow.DocumentoRepo.GetDocumentsWithDiferencesBetweenInventoredAndAccountingResults(new DateTime(2056, 1, 1), new DateTime(2056, 1, 31)));
         }
 
-        [Fact(Skip = SinTiposDeFuncion)]
+        [Fact]
         public void FixedAssets_BalancesToDepreciateNetTheAccumulatedDepreciationAndTheSalvage()
         {
             const int empresa = 84;
@@ -82,7 +79,7 @@ namespace ERPDAL.Tests
             Assert.Equal("DEP-A2", Assert.Single(uow.DepreciaAccountRepo.GetSaldosParaDepreciar(new DateTime(2059, 1, 31), "DEP-1528", null, null, null, null, null, null)).articuloID);
         }
 
-        [Fact(Skip = SinTiposDeFuncion)]
+        [Fact]
         public async Task PayrollPeriodicity_DocumentsOutsideTheirZoneRangeAreReportedWithTheAverageSalary()
         {
             using var uow = _host.NewUnitOfWork();

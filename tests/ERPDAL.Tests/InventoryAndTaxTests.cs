@@ -67,13 +67,34 @@ namespace ERPDAL.Tests
             using var cn = new SqlConnection(_host.ConnectionString);
             cn.Open();
             new EnableCTTriggersDB(3, cn).Update();
-            using (var cambios = new SqlCommand("INSERT INTO dbo.ctcambio (tabla, llave, operacion) VALUES ('articulo', 'CT-1', 'I')", cn))
-                cambios.ExecuteNonQuery();
-            new EnableCTTriggersDB(3, cn).Update(); // already at version 3: the script does not run again
+            using (var uow = _host.NewUnitOfWork())
+            {
+                uow.ArticuloRepo.Add(new articulo { codigo = "CT-1", nombre = "Nuevo" });
+                uow.TerceroRepo.Add(new tercero { id = "CT-T", nombrecompleto = "Tercero CT" });
+                uow.Save();
+                var articulo = uow.ArticuloRepo.GetById("CT-1");
+                articulo.nombre = "Cambiado";
+                uow.ArticuloRepo.Update(articulo);
+                uow.Save();
+                uow.ArticuloRepo.Remove(articulo);
+                uow.Save();
+            }
+            // the triggers logged each change once
+            using (var filas = new SqlCommand("SELECT tabla, llave, operacion FROM dbo.ctcambio WHERE llave LIKE 'CT-%' ORDER BY tabla, id", cn))
+            using (var r = filas.ExecuteReader())
+            {
+                var cambios = new List<string>();
+                while (r.Read()) cambios.Add($"{r[0]} {r[1]} {r[2]}");
+                Assert.Equal(new[] { "articulo CT-1 I", "articulo CT-1 U", "articulo CT-1 D", "tercero CT-T I" }, cambios);
+            }
+
+            using (var apagar = new SqlCommand("DISABLE TRIGGER dbo.trCtArticulo ON dbo.articulo", cn))
+                apagar.ExecuteNonQuery();
+            new EnableCTTriggersDB(3, cn).Update(); // already at version 3: the script does not run again, so the trigger is not made anew
             using var version = new SqlCommand("SELECT dbo.fnParamconfigLeerInt('VersionCTTriggers')", cn);
             Assert.Equal(3, (int)version.ExecuteScalar());
-            using var filas = new SqlCommand("SELECT COUNT(*) FROM dbo.ctcambio", cn);
-            Assert.Equal(1, (int)filas.ExecuteScalar());
+            using var apagado = new SqlCommand("SELECT COUNT(*) FROM sys.triggers WHERE name = 'trCtArticulo' AND is_disabled = 1", cn);
+            Assert.Equal(1, (int)apagado.ExecuteScalar());
         }
         [Fact]
         public void WarehouseAndKitStock_ListTheBalancesOfTheArticlesAndKitComponents()
