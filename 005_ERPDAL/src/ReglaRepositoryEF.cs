@@ -259,17 +259,17 @@ namespace ERP.DAL
             if (!referenceEntrySource.IsLoaded)
             {
                 referenceEntrySource.Load();
-                DC.Entry(regla.grupovendedor).Reload();
+                if (regla.grupovendedor != null) DC.Entry(regla.grupovendedor).Reload();
             }
             if (!referenceEntryDest.IsLoaded)
             {
                 referenceEntryDest.Load();
-                DC.Entry(regla.grupoter).Reload();
+                if (regla.grupoter != null) DC.Entry(regla.grupoter).Reload();
             }
             if (!referenceEntryCon.IsLoaded)
             {
                 referenceEntryCon.Load();
-                DC.Entry(regla.tipodoc).Reload();
+                if (regla.tipodoc != null) DC.Entry(regla.tipodoc).Reload();
             }
 
             if (dat is VentasComi_Result)

@@ -42,6 +42,39 @@ namespace ERPDAL.Tests
         }
 
         [Fact]
+        public async Task AccountingVsInventorySummary_ListsPerDocumentTheTotalsThatDiffer_AndWhetherToRepost()
+        {
+            const int empresa = 85;
+            using var uow = _host.NewUnitOfWork();
+            var periodo = new periodos { ano = 2057, mes = 1, empresaID = empresa };
+            uow.PeriodosRepo.Add(periodo);
+            uow.CuentaRepo.Add(new cuenta { codigo = "RES-1435", reqartacum = true });
+            uow.TipoDocRepo.Add(new tipodoc { codigo = "RES-FV", clasedoc = "FV", subtipodoc = "FV" });
+            uow.Save();
+            documento Venta(string n, decimal costoContable, decimal costoInventario)
+            {
+                var d = new documento { tipo = "RES-FV", numero = n, fecha = new DateTime(2057, 1, 10), empresaID = empresa, inventariado = true, periodoID = periodo.id, estado = EstadoDocumento.Verificado };
+                d.itcontabs.Add(new itcontab { cuentaID = "RES-1435", credito = costoContable, empresaID = empresa });
+                d.itinvents.Add(new itinvent { articuloID = "RES-A", vrcostototal = -costoInventario, empresaID = empresa, fecha = d.fecha });
+                d.itarts.Add(new itart { articuloID = "RES-A", vrcostototal = costoInventario });
+                return d;
+            }
+            var cuadrada = Venta("1", 50m, 50m);
+            var descuadrada = Venta("2", 50m, 40m);
+            uow.DocumentoRepo.Add(new[] { cuadrada, descuadrada });
+            uow.Save();
+            foreach (var d in new[] { cuadrada, descuadrada })
+                d.itinvents.Single().documentID = d.id;
+            uow.Save();
+            uow.DC.CurrentTransactionEnterpriseID = empresa;
+
+            var r = Assert.Single(await uow.DocumentoRepo.GetDocumentsWithDiferencesBetweenInventoredAndAccountingSummarizedResults(new DateTime(2057, 1, 1), new DateTime(2057, 1, 31), 10, new DateTime(2057, 1, 1)));
+            Assert.Equal((descuadrada.id, -50m, -40m, 40m), (r.DocumentoID, r.ValorContable, r.ValorInventario, r.ValorItart));
+            Assert.True(r.ReContabilizar);
+            Assert.False(r.Inventariado);
+        }
+
+        [Fact]
         public void FixedAssets_BalancesToDepreciateNetTheAccumulatedDepreciationAndTheSalvage()
         {
             const int empresa = 84;

@@ -130,6 +130,10 @@ namespace ERP.Constants
 
     public enum ClaseRetecodigo
     {
+        PagosBrutos = 1,
+        IngresosNoGravables = 2,
+        DeduccionesMensuales = 3,
+        RentasExentas = 4,
     }
 
     public static partial class CostErrorEnum

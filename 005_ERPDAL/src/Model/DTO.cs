@@ -102,8 +102,8 @@ namespace ERP.Entities.DTO.Article
     public partial class ProvArtDTO
     {
         public int id { get; set; }
-        public int articuloID { get; set; }
-        public int proveedorID { get; set; }
+        public string articuloID { get; set; }
+        public string proveedorID { get; set; }
         public DateTime fechadesde { get; set; }
         public DateTime fechahasta { get; set; }
     }

@@ -82,6 +82,14 @@ namespace ERP.DAL.Core
             modelBuilder.Entity<fondoempleado>().HasOne(f => f.tercerofondo).WithMany().HasForeignKey(f => f.fondoID).IsRequired(false);
             modelBuilder.Entity<gspedidoservicio>().HasMany(p => p.gsitpedidoservicios).WithOne(i => i.gspedidoservicio).HasForeignKey(i => i.pedidoservicioID);
             modelBuilder.Entity<gsitpedidoservicio>().HasMany(i => i.gsitreparapedidoservicios).WithOne(r => r.gsitpedidoservicio).HasForeignKey(r => r.itpedidoservicioID);
+            // llaves foráneas que no siguen el nombre de la navegación (GrupoRepositoryEF, atributos y combinaciones de variantes, ReglaRepositoryEF)
+            modelBuilder.Entity<grupo>().HasMany(g => g.grupos).WithOne(g => g.grupo_grupopadre).HasForeignKey(g => g.grupopadre).IsRequired(false);
+            modelBuilder.Entity<artvalor>().HasOne(v => v.artvalortexto).WithOne().HasForeignKey<artvalortexto>(t => t.valorID);
+            modelBuilder.Entity<artvaloratributoarticulomaestro>().HasOne(v => v.artatributo).WithMany().HasForeignKey(v => v.atributoID);
+            modelBuilder.Entity<artvaloratributoarticulomaestro>().HasOne(v => v.artvalor).WithMany().HasForeignKey(v => v.valorID);
+            modelBuilder.Entity<artvariantecombinacion>().HasOne(c => c.articulobase).WithMany().HasForeignKey(c => c.articulobasevarianteID);
+            modelBuilder.Entity<regla>().HasOne(r => r.grupovendedor).WithMany().HasForeignKey(r => r.grupovendID).IsRequired(false);
+            modelBuilder.Entity<regla>().HasOne(r => r.tipodoc).WithMany().HasForeignKey(r => r.tipodocID).HasPrincipalKey(t => t.codigo).IsRequired(false);
 
             // tablas con triggers de seguimiento de cambios (POS/Scripts/DbCentral/EnableCTTriggers.sql)
             modelBuilder.Entity<articulo>().ToTable(t => t.HasTrigger("trCtArticulo"));

@@ -42,6 +42,8 @@ namespace ERP.Entities
         public int id { get; set; }
         public string nombre { get; set; }
         public bool anulado { get; set; }
+        public string codigo { get; set; }
+        public int clasifidocID { get; set; }
     }
 
     public partial class areacosto
@@ -77,6 +79,13 @@ namespace ERP.Entities
 
     public partial class artcostoarticulo
     {
+    }
+
+    public partial class arthistocompra
+    {
+        public string articuloID { get; set; }
+        public string ProveedorID { get; set; }
+        public int empresaID { get; set; }
     }
 
     public partial class artdimvariantearticulo
@@ -131,7 +140,7 @@ namespace ERP.Entities
     {
         public string codigo { get; set; }
         public string detalle { get; set; }
-        public int articulobaseID { get; set; }
+        public long articulobaseID { get; set; }
         public string codigobase { get; set; }
         public string nombrepres { get; set; }
         public ICollection<presentacion> presentaciones { get; set; } = new HashSet<presentacion>();
@@ -186,10 +195,10 @@ namespace ERP.Entities
 
     public partial class articulobase
     {
-        public int id { get; set; }
+        public long id { get; set; }
         public int tipoproducto { get; set; }
         public int relacioninstanciatipo { get; set; }
-        public int? articulobasepadreID { get; set; }
+        public long? articulobasepadreID { get; set; }
         public string codigo { get; set; }
         public string nombrebusqueda { get; set; }
         public articulobase articulobasepadre { get; set; }
@@ -267,7 +276,7 @@ namespace ERP.Entities
 
     public partial class artvaloratributoarticulomaestro
     {
-        public int articulobasemaestroID { get; set; }
+        public long articulobasemaestroID { get; set; }
         public artvalor artvalor { get; set; }
         public int atributoID { get; set; }
         public int valorID { get; set; }
@@ -278,7 +287,7 @@ namespace ERP.Entities
 
     public partial class artvalortexto
     {
-        public decimal valorID { get; set; }
+        public int valorID { get; set; }
         public int id { get; set; }
         public string valortexto { get; set; }
     }
@@ -289,7 +298,7 @@ namespace ERP.Entities
         public int atributoID { get; set; }
         public int empresaID { get; set; }
         public decimal valorID { get; set; }
-        public int articulobasevarianteID { get; set; }
+        public long articulobasevarianteID { get; set; }
         public int id { get; set; }
     }
 

@@ -491,6 +491,7 @@ namespace ERP.Entities
         public string nombre { get; set; }
         public string grupopadre { get; set; }
         public ICollection<tergrupo> tergrupos { get; set; } = new HashSet<tergrupo>();
+        public override string ToString() => nombre;
     }
 
     public partial class grupoctas

@@ -143,7 +143,7 @@ namespace ERP.Entities
         public string lote { get; set; }
         public adicionalescol adicionalescol { get; set; }
         public string cantpendconfirmada { get; set; }
-        public int articulobasevarianteID { get; set; }
+        public long articulobasevarianteID { get; set; }
         public short tipoit { get; set; }
         public presentacion presentacion { get; set; }
         public string pdto { get; set; }
@@ -158,6 +158,7 @@ namespace ERP.Entities
         public decimal pendiente { get; set; }
         public int? cajas { get; set; }
         public string undsueltas { get; set; }
+        public decimal vrcostototal { get; set; }
     }
 
     public partial class itartfuturo

@@ -8,7 +8,7 @@ namespace ERP.Entities
     {
         public string codigo { get; set; }
         public string nombre { get; set; }
-        public int marcapadreID { get; set; }
+        public string marcapadreID { get; set; }
         public marca marcapadre { get; set; }
     }
 
@@ -378,10 +378,14 @@ namespace ERP.Entities
     {
         public bool activo { get; set; }
         public int id { get; set; }
-        public int articuloID { get; set; }
-        public int proveedorID { get; set; }
+        public string articuloID { get; set; }
+        public string proveedorID { get; set; }
         public DateTime fechadesde { get; set; }
         public DateTime fechahasta { get; set; }
+        public decimal? vrcosto { get; set; }
+        public string refprovee { get; set; }
+        public int empresaID { get; set; }
+        public bool despachodirecto { get; set; }
         public ICollection<provartdetalle> provartdetalles { get; set; } = new HashSet<provartdetalle>();
         public articulo articulo { get; set; }
     }

@@ -220,6 +220,22 @@ namespace ERP.Entities
 
     public partial class DocumentFKAndFields
     {
+        public int DocumentoID { get; set; }
+        public string Clasedoc { get; set; }
+        public string Tipo { get; set; }
+        public string Numero { get; set; }
+        public DateTime Fecha { get; set; }
+        public decimal ValorContable { get; set; }
+        public decimal ValorInventario { get; set; }
+        public decimal ValorItart { get; set; }
+        public bool Inventariado { get; set; }
+        public bool Anulado { get; set; }
+        public bool Imputado { get; set; }
+        public int EstadoProceso { get; set; }
+        public bool ReContabilizar { get; set; }
+        public bool ReInventariar { get; set; }
+        public bool PeriodoCerrado { get; set; }
+        public bool Seleccionado { get; set; }
     }
 
     public partial class DocumentFKField

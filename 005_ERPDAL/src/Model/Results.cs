@@ -9,7 +9,7 @@ namespace ERP.Entities.Api.Results
         public int id { get; set; }
         public short tipoit { get; set; }
         public string articuloID { get; set; }
-        public int articulobasevarianteID { get; set; }
+        public long articulobasevarianteID { get; set; }
         public string nomarticulobasevariante { get; set; }
         public int? documentID { get; set; }
         public decimal cantidadpres { get; set; }
@@ -427,7 +427,7 @@ namespace ERP.Entities.Results
     {
         public string articuloID { get; set; }
         public string nombre { get; set; }
-        public int articulobaseID { get; set; }
+        public long articulobaseID { get; set; }
     }
 
     public partial class gsItpedidoservicio_Result
@@ -568,7 +568,7 @@ namespace ERP.Entities.Results.Article
     public partial class ArtValorAtributoArticuloMaestroResult
     {
         public int id { get; set; }
-        public int articulobasemaestroID { get; set; }
+        public long articulobasemaestroID { get; set; }
         public int atributoID { get; set; }
         public int valorID { get; set; }
         public string valortexto { get; set; }
@@ -612,22 +612,22 @@ namespace ERP.Entities.Results.Article
 
     public partial class ArticulobaseBusquedaResult
     {
-        public int id { get; set; }
+        public long id { get; set; }
         public string codigo { get; set; }
         public int relacioninstanciatipo { get; set; }
         public int tipoproducto { get; set; }
         public string nombrebusqueda { get; set; }
-        public int? articulobasepadreID { get; set; }
+        public long? articulobasepadreID { get; set; }
     }
 
     public partial class Articulobase_Result
     {
-        public int id { get; set; }
+        public long id { get; set; }
         public string codigo { get; set; }
         public int relacioninstanciatipo { get; set; }
         public int tipoproducto { get; set; }
         public string nombrebusqueda { get; set; }
-        public int? articulobasepadreID { get; set; }
+        public long? articulobasepadreID { get; set; }
         public int empresaID { get; set; }
     }
 
@@ -652,12 +652,27 @@ namespace ERP.Entities.Results.Article
     {
         public string codigo { get; set; }
         public string nombre { get; set; }
-        public int marcapadreID { get; set; }
+        public string marcapadreID { get; set; }
         public string nommarcapadre { get; set; }
     }
 
     public partial class ProvArtResult
     {
+        public int id { get; set; }
+        public bool activo { get; set; }
+        public string articuloID { get; set; }
+        public string proveedorID { get; set; }
+        public DateTime fechadesde { get; set; }
+        public DateTime fechahasta { get; set; }
+        public decimal vrcosto { get; set; }
+        public string nomproveedor { get; set; }
+        public decimal vricouni { get; set; }
+        public string refprovee { get; set; }
+        public int empresaID { get; set; }
+        public bool despachodirecto { get; set; }
+        public decimal vrcostoflete { get; set; }
+        public string tarivafleteID { get; set; }
+        public string ciudadID { get; set; }
     }
 
     public partial class SearchGrupoResult
