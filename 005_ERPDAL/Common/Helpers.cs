@@ -129,9 +129,10 @@ namespace Binapps.Common.Serialization
     {
         /// <summary>
         /// Copies the scalar properties (value types and strings) of an entity into a new instance; navigations are not copied.
-        /// The key ("id") is copied only when <paramref name="clonarPK"/> is true; <paramref name="excluir"/> names properties left at their default.
+        /// The key ("id") is copied unless <paramref name="ignorarPK"/> is true (RutaVenDet adds such a copy as a new row);
+        /// <paramref name="excluir"/> names properties left at their default.
         /// </summary>
-        public static T Clone<T>(T source, IEnumerable<string> excluir = null, IEnumerable<string> incluir = null, bool clonarPK = false) where T : class
+        public static T Clone<T>(T source, IEnumerable<string> excluir = null, IEnumerable<string> incluir = null, bool ignorarPK = false) where T : class
         {
             if (source == null)
                 return null;
@@ -141,7 +142,7 @@ namespace Binapps.Common.Serialization
             {
                 if (!p.CanRead || !p.CanWrite || p.GetIndexParameters().Length > 0)
                     continue;
-                if (!clonarPK && string.Equals(p.Name, "id", StringComparison.OrdinalIgnoreCase))
+                if (ignorarPK && string.Equals(p.Name, "id", StringComparison.OrdinalIgnoreCase))
                     continue;
                 if (excluir != null && excluir.Contains(p.Name))
                     continue;
@@ -154,7 +155,7 @@ namespace Binapps.Common.Serialization
         }
 
         public static IEnumerable<T> Clone<T>(IEnumerable<T> source, bool clonarPK = true) where T : class
-            => source?.Select(s => Clone(s, clonarPK: clonarPK)).ToList();
+            => source?.Select(s => Clone(s, ignorarPK: !clonarPK)).ToList();
     }
 
     /// <summary>Maps each item (of any type, anonymous too) to a new T by AutoMapper's conventions: same names, or flattened names.</summary>
@@ -169,9 +170,9 @@ namespace Binapps.Common.Serialization
 
     public static class CloneExtensions
     {
-        public static T Clone<T>(this T source, bool clonarPK = true) where T : class => CloneHelper.Clone(source, clonarPK: clonarPK);
+        public static T Clone<T>(this T source, bool clonarPK = false) where T : class => CloneHelper.Clone(source, ignorarPK: !clonarPK);
 
-        public static IEnumerable<T> Clone<T>(this ICollection<T> source, bool clonarPK = true) where T : class => CloneHelper.Clone((IEnumerable<T>)source, clonarPK);
+        public static IEnumerable<T> Clone<T>(this ICollection<T> source, bool clonarPK = false) where T : class => CloneHelper.Clone((IEnumerable<T>)source, clonarPK);
     }
 
     public static class XmlSerialization

@@ -297,3 +297,18 @@ RETURN (
     GROUP BY i.areadatosID, i.articuloID, i.ccostoID, p.ctadepID, p.ctagasto2ID, p.ctagastoID, p.cuentaID, p.empresaID, p.meses, p.psalva, p.vrsalva,
              p.metododeprecia, p.librodepreciaID, p.factorconsumoID, p.consumoestimado, l.nombre, c.nombre, p.areadatosdepreciaID)
 GO
+IF OBJECT_ID('dbo.cuentatipocuenta') IS NULL
+    CREATE TABLE dbo.cuentatipocuenta (idenum int NOT NULL, cuentaID nvarchar(450) NOT NULL)
+GO
+IF OBJECT_ID('dbo.vwCtas0') IS NOT NULL DROP VIEW dbo.vwCtas0
+GO
+-- Account type of each account (dbo.ctas); CuentaRepositoryEF.ActualizarCuentatipocuenta copies it into dbo.cuentatipocuenta with the type's enumeration id.
+CREATE VIEW dbo.vwCtas0
+AS
+SELECT cuentaID, tipocuentaEnum FROM dbo.ctas
+GO
+-- Document classes of the document types (DocumentRepositoryEF.SearchDocumentResults joins them by clasedocID)
+CREATE VIEW dbo.vwDimClaseDocumento
+AS
+SELECT DISTINCT clasedoc AS clasedocID FROM dbo.tipodoc
+GO

@@ -330,7 +330,7 @@ namespace ERP.DAL
                 if (stateOrderApprovalView == StateOrderApprovalView.Pending)
                 {
                     var rd = DC.ExecSqlCmd("SELECT max(fecha_ingmasivo) fmax FROM dbo.documento_aux (nolock) where tipo='ZI'");
-                    if (rd.Read())
+                    if (rd.Read() && !rd.IsDBNull(0)) // sin documentos ZI el máximo es NULL
                         FmaxInventariado = rd.GetDateTime(0);
                     rd.Close();
                 }

@@ -317,7 +317,7 @@ namespace ERP.DAL
 	                            [empresaID])
                             GO
 
-                                        ", "GO\r\n", RegexOptions.IgnoreCase);
+                                        ", "GO\r?\n", RegexOptions.IgnoreCase);
 
                 foreach (var stmt in stmts)
                 {
@@ -413,7 +413,7 @@ namespace ERP.DAL
                             INCLUDE ([cuentaID],[terceroID],[ccostoID],[id],[docrelaID],[cuotadocr],[debito],[credito],[debitoex],[creditoex],[areadatosID],[empresaID])
                             GO
 
-                                        ", "GO\r\n", RegexOptions.IgnoreCase);
+                                        ", "GO\r?\n", RegexOptions.IgnoreCase);
 
                 foreach (var stmt in stmts)
                 {
@@ -467,7 +467,7 @@ namespace ERP.DAL
                             ON [dbo].[vwIVAResu]([anulado] ASC, [cuentaID] ASC, [fecha] ASC, [terceroID] ASC, [tipo] ASC, [areadatosID] ASC, [empresaID] ASC);
 
 
-                                        ", "GO\r\n", RegexOptions.IgnoreCase);
+                                        ", "GO\r?\n", RegexOptions.IgnoreCase);
 
                 foreach (var stmt in stmts)
                 {

@@ -151,7 +151,7 @@ namespace ERP.DAL
                     eq = $"{eq}\r\n{item}";
                 }
 
-                var commands = System.Text.RegularExpressions.Regex.Split(eq, "GO\r\n", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
+                var commands = System.Text.RegularExpressions.Regex.Split(eq, "GO\r?\n", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
                 foreach (var command in commands)
                 {
                     var cc = command.Replace("\r\n", string.Empty).Trim();
@@ -189,7 +189,7 @@ namespace ERP.DAL
                                     ";
                 }
 
-                var commands = System.Text.RegularExpressions.Regex.Split(eq, "GO\r\n", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
+                var commands = System.Text.RegularExpressions.Regex.Split(eq, "GO\r?\n", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
                 foreach (var command in commands)
                 {
                     var cc = command.Replace("\r\n", string.Empty).Trim();

@@ -157,7 +157,7 @@ namespace ERP.DAL
                                              && atd.documentoID == d.id
                                              && atd.formaarchivoID == (int)FormaArchivo.Zip && atd.filestatuscode == 200
                                              select att).ToList(),
-                                 itDependencyFE = from ittran in DC.ittran
+                                 itDependencyFE = (from ittran in DC.ittran
                                                   join ittr in DC.ittran on new { ittran.documentoid, ittran.itemid } equals new { ittr.documentoid, itemid = ittr.hijoitemid }
                                                   join ad in DC.attachdependencia on new { ID_t1 = ittr.id, tipacreedor_t1 = ittr.tabla } equals new { ID_t1 = ad.ITTRANID, tipacreedor_t1 = ad.tipoitran } into ad_join
                                                   from ad in ad_join.DefaultIfEmpty()
@@ -168,7 +168,7 @@ namespace ERP.DAL
                                                       ItemID = ittran.itemid,
                                                       TercDocDependenID = ittran.terceroid,
                                                       ValorVerificador = (decimal?)ad.VALORVERIFICADOR
-                                                  },
+                                                  }).ToList(),
                                  Provider = ""
                              };
 

@@ -25,7 +25,7 @@ namespace ERP.DAL
 
         public itcontab CrearItcontab(int areadatosID, string CuentaID, decimal debito, decimal credito, string detalle, tercero tercero, ccosto ccosto, int? docrelaID, string cuotadocr, decimal @base, decimal? valorex = null)
         {
-            itcontab itcontab = CrearItcontab(areadatosID, CuentaID, debito, credito, detalle, tercero, null, valorex);
+            itcontab itcontab = CrearItcontab(areadatosID, CuentaID, debito, credito, detalle, tercero, ccosto, valorex);
             if (itcontab == null) return null;
             itcontab.docrelaID = docrelaID;
             itcontab.cuotadocr = cuotadocr;

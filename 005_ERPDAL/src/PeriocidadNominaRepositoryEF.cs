@@ -37,7 +37,7 @@ namespace ERP.DAL
         public List<PeriocidadNominaResult> SearchPeriocidadnominaResults2( int? periocidadID = null )
         {
 
-            IQueryable<nx<periocidadnomina>> q = DC.periocidadnomina.OrderBy(t => t.nombre).Select(t => new nx<periocidadnomina>(t));
+            IQueryable<nx<periocidadnomina>> q = DC.periocidadnomina.OrderBy(t => t.nombre).Select(t => new nx<periocidadnomina> { t = t });
 
             if ( periocidadID  != null )
             {

@@ -227,11 +227,12 @@ partial class Engine
             for (int i = 0; i < n; i++) { try { decl[i] = r.GetDataTypeName(i); } catch { } }
             if (decl.Any(d => d is "decimal" or "numeric" or "INTEGER"))
             {
-                // SQLite hands on the declared type without its precision and scale: take it from the table
-                var schema = r.GetSchemaTable();
+                // SQLite hands on the declared type without its precision and scale: take it from the table, in the database the column
+                // comes from (GetSchemaTable looks the table up by its name alone, which finds the first attached database that has one)
+                var bases = BaseColumns(sql, n);
                 for (int i = 0; i < n; i++)
-                    if (decl[i] is "decimal" or "numeric" or "INTEGER" && schema.Rows[i]["BaseTableName"] is string bt && schema.Rows[i]["BaseCatalogName"] is string bs)
-                        decl[i] = ColumnTypeOf(bs, bt, (string)schema.Rows[i]["BaseColumnName"]) ?? decl[i];
+                    if (decl[i] is "decimal" or "numeric" or "INTEGER" && bases[i].t != null && bases[i].db != null)
+                        decl[i] = ColumnTypeOf(bases[i].db, bases[i].t, bases[i].c) ?? decl[i];
             }
             while (r.Read())
             {
@@ -252,6 +253,17 @@ partial class Engine
         }
         catch (SqliteException e) { throw Map(e); }
         return rs;
+    }
+
+    /// <summary>Database, table and column that each result column of the (first) statement comes from.</summary>
+    (string db, string t, string c)[] BaseColumns(string sql, int n)
+    {
+        var res = new (string db, string t, string c)[n];
+        if (SQLitePCL.raw.sqlite3_prepare_v2(Conn.Handle, sql, out SQLitePCL.sqlite3_stmt st) != SQLitePCL.raw.SQLITE_OK) { st?.Dispose(); return res; }
+        using (st)
+            for (int i = 0; i < n && i < SQLitePCL.raw.sqlite3_column_count(st); i++)
+                res[i] = (SQLitePCL.raw.sqlite3_column_database_name(st, i).utf8_to_string(), SQLitePCL.raw.sqlite3_column_table_name(st, i).utf8_to_string(), SQLitePCL.raw.sqlite3_column_origin_name(st, i).utf8_to_string());
+        return res;
     }
 
     public int NonQuery(string sql, IEnumerable<SqliteParameter> pars)

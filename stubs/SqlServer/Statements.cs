@@ -908,6 +908,13 @@ partial class Engine
         return Values.ToSqlite(Values.Coerce(sc.Result, rt));
     }
 
+    /// <summary>An inline table-valued function (RETURNS TABLE AS RETURN SELECT ...), null if the name is another kind of object.</summary>
+    public FunctionStatementBody InlineFunction(Session s, SchemaObjectName name)
+    {
+        var (type, def) = Module(Attach(name.DatabaseIdentifier?.Value ?? s.Db), name.BaseIdentifier.Value);
+        return type == "IF" ? Parse(def).OfType<FunctionStatementBody>().FirstOrDefault(f => f.ReturnType is SelectFunctionReturnType) : null;
+    }
+
     /// <summary>Materialises a table-valued function call into a temp table and gives its SQL name.</summary>
     public string TableFunction(Scope caller, SchemaObjectName name, object[] args)
     {

@@ -226,6 +226,23 @@ class Translator
                     string alias = g.Alias?.Value ?? "string_split"; scope.Add(new ScopeTable(alias, null, null));
                     return "(SELECT value FROM json_each(t_splitjson(" + Expr(g.Parameters[0]) + ", " + Expr(g.Parameters[1]) + "))) AS " + Q(alias);
                 }
+            case SchemaObjectFunctionTableReference sf when sf.Parameters.Any(Correlated) && E.InlineFunction(S, sf.SchemaObject) is FunctionStatementBody f:
+                {
+                    // arguments that name columns of the query (dbo.fnSplitTable(td.usucrea, ',')): the inline function's query takes the
+                    // place of the call, its parameters standing for the arguments
+                    string alias = sf.Alias?.Value ?? sf.SchemaObject.BaseIdentifier.Value;
+                    var args = sf.Parameters.Select(p => "(" + Expr(p) + ")").ToList();
+                    var saved = new Dictionary<string, (string sql, string type)>(inlined, StringComparer.OrdinalIgnoreCase);
+                    for (int i = 0; i < f.Parameters.Count; i++) inlined[f.Parameters[i].VariableName.Value] = (i < args.Count ? args[i] : "NULL", TypeName(f.Parameters[i].DataType));
+                    var body = ((SelectFunctionReturnType)f.ReturnType).SelectStatement.QueryExpression;
+                    var (fc, ft) = Shape(body);
+                    string sql = Query(body);
+                    inlined.Clear(); foreach (var kv in saved) inlined[kv.Key] = kv.Value;
+                    var shape = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
+                    for (int i = 0; i < fc.Count; i++) shape.TryAdd(fc[i], ft[i]);
+                    scope.Add(new ScopeTable(alias, null, null, shape));
+                    return "(" + sql + ") AS " + Q(alias);
+                }
             case SchemaObjectFunctionTableReference sf:
                 {
                     string alias = sf.Alias?.Value ?? sf.SchemaObject.BaseIdentifier.Value;
@@ -311,9 +328,10 @@ class Translator
             case NullLiteral: return "NULL";
             case BinaryLiteral bl: return "X'" + bl.Value[2..] + (bl.Value.Length % 2 == 1 ? "0" : "") + "'";
             case DefaultLiteral: return "DEFAULT";
-            case VariableReference v: return Param(Sc.Get(v.Name));
+            case VariableReference v: return inlined.TryGetValue(v.Name, out var iv) ? iv.sql : Param(Sc.Get(v.Name));
             case GlobalVariableExpression g: return Param(Sc.Global(g.Name));
             case ParenthesisExpression p: return "(" + Expr(p.Expression) + ")";
+            case UnaryExpression u when u.UnaryExpressionType == UnaryExpressionType.BitwiseNot && TypeOf(u.Expression) == "bit": return "(NOT (" + Expr(u.Expression) + "))"; // ~ of a bit flips it (EF: ~CAST(x ^ 1 AS bit))
             case UnaryExpression u: return (u.UnaryExpressionType == UnaryExpressionType.Negative ? "-" : u.UnaryExpressionType == UnaryExpressionType.BitwiseNot ? "~" : "") + Expr(u.Expression);
             case ColumnReferenceExpression c: return Column(c);
             case BinaryExpression b: return Binary(b);
@@ -472,7 +490,7 @@ class Translator
             case StringLiteral s: return s.IsNational ? "nvarchar" : "varchar";
             case ParenthesisExpression p: return TypeOf(p.Expression);
             case UnaryExpression u: return TypeOf(u.Expression);
-            case VariableReference v: return Sc.TypeOf(v.Name);
+            case VariableReference v: return inlined.TryGetValue(v.Name, out var iv) ? iv.type : Sc.TypeOf(v.Name);
             case GlobalVariableExpression g: return g.Name.ToLowerInvariant() is "@@identity" or "@@version" or "@@servername" ? (g.Name.Length > 10 ? "nvarchar" : "numeric(38,0)") : "int";
             case CastCall c: return TypeName(c.DataType);
             case ConvertCall c: return TypeName(c.DataType);
@@ -548,6 +566,9 @@ class Translator
     public string TempName(string n) => S.TempName(n);
     /// <summary>CROSS/OUTER APPLY derived tables: their column names and types, read from json_each's value.</summary>
     readonly Dictionary<string, (List<string> cols, List<string> types)> Applied = new(StringComparer.OrdinalIgnoreCase);
+    readonly Dictionary<string, (string sql, string type)> inlined = new(StringComparer.OrdinalIgnoreCase); // parameters of an inline function put in place
+    static bool Correlated(ScalarExpression e) { var v = new ColumnFinder(); e.Accept(v); return v.Found; }
+    class ColumnFinder : TSqlFragmentVisitor { public bool Found; public override void Visit(ColumnReferenceExpression node) => Found = true; }
     (string alias, int i) AppliedColumn(IList<Identifier> ids)
     {
         if (ids == null) return (null, -1);

@@ -162,7 +162,7 @@ namespace ERP.Constants
 
     public static partial class EstadoContrato
     {
-        public static readonly Constante Retirado = new Constante("Retirado", "Retirado");
+        public static readonly Constante Retirado = new Constante("R", "Retirado"); // el código que lee HorasLabRepositoryEF
     }
 
     public enum EstadoDocumentoFE
@@ -367,10 +367,10 @@ namespace ERP.Constants
         public static readonly Constante Venta = new Constante("Venta", "Venta");
         public static readonly Constante Nomina = new Constante("Nomina", "Nomina");
         public static readonly Constante Pos = new Constante("Pos", "Pos");
-        public static readonly Constante Pedido = new Constante("Pedido", "Pedido");
+        public static readonly Constante Pedido = new Constante("PV", "Pedido"); // clase "PV" como en GetDocumentsWithReservedInventoryResults
         public static readonly Constante FacturaDeVenta = new Constante("FV", "FacturaDeVenta"); // clase "FV" como en el SQL de GetFacturasSinItems
         public static readonly Constante NotaDebitoVenta = new Constante("NotaDebitoVenta", "NotaDebitoVenta");
-        public static readonly Constante ReciboDeCaja = new Constante("ReciboDeCaja", "ReciboDeCaja");
+        public static readonly Constante ReciboDeCaja = new Constante("RC", "ReciboDeCaja"); // clase "RC" como en el SQL de auditoría
         public static readonly Constante TrasladoEntreBodegas = new Constante("TrasladoEntreBodegas", "TrasladoEntreBodegas");
     }
 

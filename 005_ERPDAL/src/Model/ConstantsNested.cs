@@ -99,8 +99,8 @@ namespace ERP.Constants
         public static readonly ClaseComprobante DevolucionesEnVenta = new("DevolucionesEnVenta", "Devolución en venta") { Afectainventario = 1, Aplicaciones = "ERP,POS" };
         public static readonly ClaseComprobante FacturaServiciosMensuales = new("FacturaServiciosMensuales", "Factura de servicios mensuales") { Aplicaciones = "ERP" };
         public static readonly ClaseComprobante FacturaPOS = new("FacturaPOS", "Factura POS") { Afectainventario = -1, Aplicaciones = "POS" };
-        public static readonly ClaseComprobante ReciboDeCaja = new("ReciboDeCaja", "Recibo de caja") { Aplicaciones = "ERP,POS,Movil" };
-        public static readonly ClaseComprobante Pedido = new("Pedido", "Pedido de venta") { Aplicaciones = "ERP,Movil" };
+        public static readonly ClaseComprobante ReciboDeCaja = new("RC", "Recibo de caja") { Aplicaciones = "ERP,POS,Movil" };
+        public static readonly ClaseComprobante Pedido = new("PV", "Pedido de venta") { Aplicaciones = "ERP,Movil" };
 
         public static readonly ConstantesColeccion<ClaseComprobante> Coleccion = new() { FacturaDeVenta, NotaDebitoVenta, DevolucionesEnVenta, FacturaServiciosMensuales, FacturaPOS, ReciboDeCaja, Pedido };
 

@@ -32,13 +32,13 @@ namespace ERP.Entities.DTO
         public string vriva { get; set; }
         public decimal porcdesc2 { get; set; }
         public decimal tasaiva { get; set; }
-        public int bodegaID { get; set; }
+        public string bodegaID { get; set; }
         public string nombodega { get; set; }
         public string tipo { get; set; }
         public string numero { get; set; }
         public bool aprobado { get; set; }
         public string lote { get; set; }
-        public DateTime fechapedpos { get; set; }
+        public DateTime? fechapedpos { get; set; }
         public string OCcliente { get; set; }
         public string cantpendconfirmada { get; set; }
         public List<DocumentoPendienteDTO> docpendientes { get; set; }
@@ -55,10 +55,10 @@ namespace ERP.Entities.DTO
         public DateTime? fecha { get; set; }
         public string clasedoc { get; set; }
         public bool anulado { get; set; }
-        public int? bodegaID { get; set; }
-        public int bodega2ID { get; set; }
+        public string bodegaID { get; set; }
+        public string bodega2ID { get; set; }
         public decimal vrtotal { get; set; }
-        public string vriva { get; set; }
+        public decimal vriva { get; set; }
         public DateTime? logfecreo { get; set; }
         public DateTime? logfecreopkt { get; set; }
         public string observac { get; set; }

@@ -90,6 +90,27 @@ namespace ERP.DAL.Core
             modelBuilder.Entity<artvariantecombinacion>().HasOne(c => c.articulobase).WithMany().HasForeignKey(c => c.articulobasevarianteID);
             modelBuilder.Entity<regla>().HasOne(r => r.grupovendedor).WithMany().HasForeignKey(r => r.grupovendID).IsRequired(false);
             modelBuilder.Entity<regla>().HasOne(r => r.tipodoc).WithMany().HasForeignKey(r => r.tipodocID).HasPrincipalKey(t => t.codigo).IsRequired(false);
+            // bodega padre, vendedor de la ruta, cliente de la visita y ciudad por su código, como los nombra el SQL (BodegaRepositoryEF, Rutaven*, EmpresaRepositoryEF)
+            modelBuilder.Entity<bodega>().HasOne(b => b.bodega2).WithMany().HasForeignKey(b => b.bodegapadre).IsRequired(false);
+            modelBuilder.Entity<rutaven>().HasOne(r => r.tercero).WithMany().HasForeignKey(r => r.vendedorID).IsRequired(false);
+            modelBuilder.Entity<rutavendet>().HasOne(r => r.tercero).WithMany().HasForeignKey(r => r.clienteID).IsRequired(false);
+            modelBuilder.Entity<tercero>().HasOne(t => t.ciudad).WithMany().HasForeignKey(t => t.ciudadID).HasPrincipalKey(c => c.codigo).IsRequired(false);
+            modelBuilder.Entity<empresa>().HasOne(e => e.ciudad).WithMany().HasForeignKey(e => e.ciudadID).HasPrincipalKey(c => c.codigo).IsRequired(false);
+            modelBuilder.Entity<documento>().HasMany(d => d.itinvents).WithOne(i => i.documento).HasForeignKey(i => i.documentID); // como lo leen GetWithDetails y el SQL de auditoría
+            modelBuilder.Entity<documento>().HasOne(d => d.ciudad).WithMany().HasForeignKey(d => d.ciudadID).HasPrincipalKey(c => c.codigo).IsRequired(false);
+            // el documento relacionado que nombra el SQL (docrela1ID) es el opcional; docrela1id toma la otra columna
+            modelBuilder.Entity<documento>().Property(d => d.docrela1ID).HasColumnName("docrela1ID");
+            modelBuilder.Entity<documento>().Property(d => d.docrela1id).HasColumnName("docrela1id_2");
+            foreach (var tipo in new[] { typeof(itpedreladoccedi), typeof(itpedrelafactuprog) }) // se buscan por la línea de pedido (GetById(itpedID))
+            {
+                modelBuilder.Entity(tipo).HasKey("itpedID");
+                modelBuilder.Entity(tipo).Ignore("id");
+                modelBuilder.Entity(tipo).Property("itpedID").ValueGeneratedNever();
+            }
+            // llaves foráneas con otro nombre: el documento del movimiento contable, el empleado del contrato, el tercero del empleado (su misma llave)
+            modelBuilder.Entity<itcontab>().HasOne(i => i.documento).WithMany(d => d.itcontabs).HasForeignKey(i => i.documentID);
+            modelBuilder.Entity<contrato>().HasOne(c => c.tercero1).WithMany().HasForeignKey(c => c.terceroID).IsRequired(false);
+            modelBuilder.Entity<empleado>().HasOne(e => e.tercero).WithOne().HasForeignKey<empleado>(e => e.id);
 
             // tablas con triggers de seguimiento de cambios (POS/Scripts/DbCentral/EnableCTTriggers.sql)
             modelBuilder.Entity<articulo>().ToTable(t => t.HasTrigger("trCtArticulo"));

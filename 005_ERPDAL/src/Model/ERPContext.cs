@@ -25,6 +25,13 @@ namespace ERP.DAL.Core
             IniciarSesion();
         }
 
+        /// <summary>Sin opciones (new ERPContext(), p. ej. ValidadorTercero): la conexión que guardó CambiarCS.CambiarConexion.</summary>
+        protected override void OnConfiguring(DbContextOptionsBuilder optionsBuilder)
+        {
+            if (!optionsBuilder.IsConfigured)
+                optionsBuilder.UseSqlServer(ERP.DAL.Properties.Settings.Default.gestionConnectionStringUser);
+        }
+
         /// <summary>Empresa de la transacción en curso, como texto (parámetro de las funciones y procedimientos).</summary>
         public string CurrentTransactionStrEnterpriseID => CurrentTransactionEnterpriseID.ToString();
 
@@ -88,7 +95,7 @@ namespace ERP.DAL.Core
         /// <summary>Tablas que referencian a la tabla dada (llaves foráneas).</summary>
         public List<InfoTableRelationsResult> GetTableRelationsResults(string tableName, string schemaName)
             => Set<InfoTableRelationsResult>().FromSqlRaw(
-                @"SELECT OBJECT_SCHEMA_NAME(fk.parent_object_id) AS esquema, OBJECT_NAME(fk.parent_object_id) AS tabla, c.name AS columna
+                @"SELECT OBJECT_SCHEMA_NAME(fk.parent_object_id) AS FKTABLE_OWNER, OBJECT_NAME(fk.parent_object_id) AS FKTABLE_NAME, c.name AS FKCOLUMN_NAME
                   FROM sys.foreign_keys fk
                   JOIN sys.foreign_key_columns fkc ON fkc.constraint_object_id = fk.object_id
                   JOIN sys.columns c ON c.object_id = fkc.parent_object_id AND c.column_id = fkc.parent_column_id

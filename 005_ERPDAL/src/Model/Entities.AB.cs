@@ -15,7 +15,7 @@ namespace ERP.Entities
 
     public partial class adicionalescol
     {
-        public DateTime fechapedpos { get; set; }
+        public DateTime? fechapedpos { get; set; }
         public string OCcliente { get; set; }
     }
 
@@ -169,11 +169,18 @@ namespace ERP.Entities
         public ICollection<artkit> artkits_kitID { get; set; } = new HashSet<artkit>();
         public string ubica { get; set; }
         public decimal? peso { get; set; }
+        public string tarivaID { get; set; }
+        public string grupoctasID { get; set; }
+        public string ccostoID { get; set; }
+        public string codigo3 { get; set; }
+        public string refprovee { get; set; }
+        public string tiposerv { get; set; }
+        public decimal? impoconsumo { get; set; }
     }
 
     public partial class articuloGruposRow
     {
-        public int grupoID { get; set; }
+        public string grupoID { get; set; }
         public string descripcion { get; set; }
     }
 
@@ -304,10 +311,18 @@ namespace ERP.Entities
 
     public enum atfEstadoLibroDepreciaActivo
     {
+        Inactivo = 0,
+        Activo = 1,
+        Depreciado = 2,
+        DadoDeBaja = 3
     }
 
     public enum atfMetodoDeprecia
     {
+        LineaRecta = 1,
+        SaldosDecrecientes = 2,
+        SumaDigitos = 3,
+        FactorConsumo = 4
     }
 
     public partial class atfactivo
@@ -416,6 +431,10 @@ namespace ERP.Entities
 
     public partial class barrio
     {
+        public string codigo { get; set; }
+        public string nombre { get; set; }
+        public string ciudadID { get; set; }
+        public bool inactivo { get; set; }
     }
 
     public partial class bodega
@@ -427,7 +446,7 @@ namespace ERP.Entities
         public bool pideadjunto { get; set; }
         public string nombre { get; set; }
         public string codigo { get; set; }
-        public int bodegapadre { get; set; }
+        public string bodegapadre { get; set; }
         public bodega bodega2 { get; set; }
     }
 }

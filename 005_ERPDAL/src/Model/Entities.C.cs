@@ -72,9 +72,10 @@ namespace ERP.Entities
         public string codigo { get; set; }
         public dpto dpto { get; set; }
         public string nombre { get; set; }
-        public int dptoID { get; set; }
+        public string dptoID { get; set; }
         public int id { get; set; }
         public bool inactiva { get; set; }
+        public string ciudadID { get; set; }
     }
 
     public partial class clasedoc
@@ -112,6 +113,7 @@ namespace ERP.Entities
         public int? presentacionID { get; set; }
         public int id { get; set; }
         public presentacion presentacion { get; set; }
+        public decimal cantidad { get; set; }
     }
 
     public partial class coddian
@@ -148,7 +150,7 @@ namespace ERP.Entities
         public nomina nomina { get; set; }
         public int valorfijo { get; set; }
         public int cada { get; set; }
-        public int nominaID { get; set; }
+        public string nominaID { get; set; }
         public string conceptonominaID { get; set; }
         public decimal valorcredito { get; set; }
         public string nota { get; set; }
@@ -167,7 +169,7 @@ namespace ERP.Entities
         public bool aplicaporausentismo { get; set; }
         public string subclase { get; set; }
         public int formulaID { get; set; }
-        public int? terceroID { get; set; }
+        public string terceroID { get; set; }
         public string tipofondo { get; set; }
         public bool aplicarredondeoparticular { get; set; }
         public string formulaparticularredondeo { get; set; }

@@ -41,10 +41,15 @@ namespace ERP.Entities
 
     public partial class dircontactbase
     {
+        public int id { get; set; }
+        public string descripcion { get; set; }
     }
 
     public partial class direccionpostal
     {
+        public int id { get; set; }
+        public string ciudadID { get; set; }
+        public int? dircontactbaseID { get; set; }
     }
 
     public partial class distriactividad
@@ -92,7 +97,7 @@ namespace ERP.Entities
         public string estado { get; set; }
         public bool eacredosem { get; set; }
         public DateTime fecha { get; set; }
-        public int? bodegaID { get; set; }
+        public string bodegaID { get; set; }
         public bodega bodega { get; set; }
         public decimal docpago { get; set; }
         public decimal vrdoc { get; set; }
@@ -109,9 +114,9 @@ namespace ERP.Entities
         public ICollection<itestadofe> itestadofes { get; set; } = new HashSet<itestadofe>();
         public areadatos areadatos { get; set; }
         public string terceroID1 { get; set; }
-        public int bodega2ID { get; set; }
+        public string bodega2ID { get; set; }
         public decimal vrtotal { get; set; }
-        public string vriva { get; set; }
+        public decimal vriva { get; set; }
         public DateTime? logfecreopkt { get; set; }
         public string observac { get; set; }
         public string observac2 { get; set; }
@@ -267,8 +272,33 @@ namespace ERP.Entities
         public string LicConceptoNomiEmpresaCodigo { get; set; }
         public string apropedcomer { get; set; }
         public DateTime fechaestado { get; set; }
-        public string vrsubtotal { get; set; }
+        public decimal vrsubtotal { get; set; }
         public int numimpre { get; set; }
+        public string logusucreo { get; set; }
+        public decimal vrretef { get; set; }
+        public decimal vrretei { get; set; }
+        public decimal vrreteic { get; set; }
+        public decimal vrfletes { get; set; }
+        public decimal vripocon { get; set; }
+        public decimal vrexcento { get; set; }
+        public decimal vrgravado { get; set; }
+        public decimal vrdto { get; set; }
+        public decimal vrretecree { get; set; }
+        public int? tasacambioID { get; set; }
+        public decimal? tasacambiof { get; set; }
+        public decimal? vrtotalextranjero { get; set; }
+        public string monedaext { get; set; }
+        public int? direccionpostalcobroID { get; set; }
+        public string ccostoID { get; set; }
+    }
+
+    /// <summary>Documentos auxiliares (ingresos masivos) que se consultan junto a documento por tipo y número.</summary>
+    public partial class documento_aux
+    {
+        public int id { get; set; }
+        public string tipo { get; set; }
+        public string numero { get; set; }
+        public DateTime? fecha_ingmasivo { get; set; }
     }
 
     public partial class documentoInventario
@@ -286,7 +316,7 @@ namespace ERP.Entities
     {
         public string codigo { get; set; }
         public string nombre { get; set; }
-        public int paisID { get; set; }
+        public string paisID { get; set; }
     }
 
     public partial class empleado
@@ -349,6 +379,7 @@ namespace ERP.Entities
     public partial class enumeracion
     {
         public string tipoenum { get; set; }
+        public string idtexto { get; set; }
         public int idenum { get; set; }
         public string descripcion { get; set; }
     }
@@ -490,7 +521,6 @@ namespace ERP.Entities
         public ICollection<grupo> grupos { get; set; } = new HashSet<grupo>();
         public string nombre { get; set; }
         public string grupopadre { get; set; }
-        public ICollection<tergrupo> tergrupos { get; set; } = new HashSet<tergrupo>();
         public override string ToString() => nombre;
     }
 
@@ -532,7 +562,7 @@ namespace ERP.Entities
 
     public partial class grupoter
     {
-        public int codigo { get; set; }
+        public string codigo { get; set; }
         public ICollection<tergrupo> tergrupos { get; set; } = new HashSet<tergrupo>();
         public string nombre { get; set; }
     }

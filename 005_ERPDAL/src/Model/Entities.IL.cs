@@ -110,6 +110,7 @@ namespace ERP.Entities
         public ccosto ccosto { get; set; }
         public articulobase articulobase { get; set; }
         public bool recreacosto { get; set; }
+        public string costerror { get; set; }
         public ICollection<itartfuturo> itartfuturos { get; set; } = new HashSet<itartfuturo>();
         public short estadolocal { get; set; }
         public int ordencompra { get; set; }
@@ -128,7 +129,7 @@ namespace ERP.Entities
         public string vrivaind { get; set; }
         public decimal porcdesc2 { get; set; }
         public decimal tasaiva { get; set; }
-        public int bodegaID { get; set; }
+        public string bodegaID { get; set; }
         public string tipo { get; set; }
         public string numero { get; set; }
         public int estado { get; set; }
@@ -218,6 +219,12 @@ namespace ERP.Entities
         public areadatos areadatos { get; set; }
         public string bodegaID { get; set; }
         public decimal? cantidad { get; set; }
+        public string ref2 { get; set; }
+        public string ref3 { get; set; }
+        public decimal? base2 { get; set; }
+        public string presentacion { get; set; }
+        public decimal? factorpres { get; set; }
+        public string costerror { get; set; }
     }
 
     public partial class itcontabrela
@@ -271,6 +278,16 @@ namespace ERP.Entities
         public ccosto ccosto { get; set; }
         public tercero tercero { get; set; }
         public areadatos areadatos { get; set; }
+        public string fpagoID { get; set; }
+        public string ccostoID { get; set; }
+        public int? areadatosID { get; set; }
+        public int empresaID { get; set; }
+        public decimal vrfpago { get; set; }
+        public string num { get; set; }
+        public string voucher { get; set; }
+        public bool transacbancariacliente { get; set; }
+        public DateTime? fechatransacbancaria { get; set; }
+        public string bancotransacbancariaID { get; set; }
     }
 
     public partial class itimptoresu
@@ -396,7 +413,7 @@ namespace ERP.Entities
     {
         public tercero tercero { get; set; }
         public int id { get; set; }
-        public int terceroID { get; set; }
+        public string terceroID { get; set; }
     }
 
     public partial class licencia

@@ -27,7 +27,7 @@ namespace ERP.Entities
         public DateTime fdesde { get; set; }
         public DateTime fhasta { get; set; }
         public string vendedorID { get; set; }
-        public int grupoID { get; set; }
+        public string grupoID { get; set; }
         public string marcaID { get; set; }
         public string articuloID { get; set; }
         public int id { get; set; }

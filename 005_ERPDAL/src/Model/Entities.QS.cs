@@ -26,7 +26,7 @@ namespace ERP.Entities
         public string tipodocID { get; set; }
         public string tipodocgrupoID { get; set; }
         public tipodocgrupo tipodocgrupo { get; set; }
-        public grupo grupovendedor { get; set; }
+        public grupoter grupovendedor { get; set; }
         public tipodoc tipodoc { get; set; }
         public int niveldetalle { get; set; }
     }

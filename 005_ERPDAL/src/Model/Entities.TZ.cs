@@ -134,7 +134,7 @@ namespace ERP.Entities
 
     public partial class tergrupo
     {
-        public int grupoterID { get; set; }
+        public string grupoterID { get; set; }
         public string terceroID { get; set; }
         public bool predet { get; set; }
         public int id { get; set; }

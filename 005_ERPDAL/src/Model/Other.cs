@@ -196,7 +196,7 @@ namespace ERP.Entities
     public partial class City
     {
         public string Codigo { get; set; }
-        public int DptoID { get; set; }
+        public string DptoID { get; set; }
         public StateRegion Dpto { get; set; }
         public int Id { get; set; }
         public bool Inactiva { get; set; }
@@ -271,6 +271,6 @@ namespace ERP.Entities
     {
         public string Codigo { get; set; }
         public string Nombre { get; set; }
-        public int PaisID { get; set; }
+        public string PaisID { get; set; }
     }
 }

@@ -225,6 +225,17 @@ namespace ERP.Entities.Results
 
     public partial class FindArticulo_Result
     {
+        public string codigo { get; set; }
+        public string codigo2 { get; set; }
+        public string detalle { get; set; }
+        public string listprecioID { get; set; }
+        public string nomlistprecio { get; set; }
+        public decimal precio { get; set; }
+        public decimal precioPOS { get; set; }
+        public string marcaID { get; set; }
+        public string nommarca { get; set; }
+        public decimal existencia { get; set; }
+        public string nomtag { get; set; }
     }
 
     public partial class ImptoimpuestoSearchResult
@@ -252,7 +263,7 @@ namespace ERP.Entities.Results
         public int Id { get; set; }
         public string VendedorID { get; set; }
         public string ArticuloID { get; set; }
-        public int GrupoID { get; set; }
+        public string GrupoID { get; set; }
         public string MarcaID { get; set; }
         public DateTime Fdesde { get; set; }
         public DateTime Fhasta { get; set; }
@@ -324,8 +335,8 @@ namespace ERP.Entities.Results
         public string nombrecompleto { get; set; }
         public string terceroID { get; set; }
         public bool terceroinactivo { get; set; }
-        public string vriva { get; set; }
-        public string vrsubtotal { get; set; }
+        public decimal vriva { get; set; }
+        public decimal vrsubtotal { get; set; }
         public decimal vrtotal { get; set; }
         public string nomciu { get; set; }
         public string ciudadID { get; set; }
@@ -333,7 +344,7 @@ namespace ERP.Entities.Results
         public string observac2 { get; set; }
         public string msjreqaprobcomer { get; set; }
         public int impresiones { get; set; }
-        public int? bodegaID { get; set; }
+        public string bodegaID { get; set; }
         public short estadoproceso { get; set; }
         public string nomzona { get; set; }
         public List<ItPedidoVentaAprobaResult> Itarts { get; set; }
@@ -420,7 +431,7 @@ namespace ERP.Entities.Results
         public int Id { get; set; }
         public string NombreLicenciatario { get; set; }
         public string NombreComercialLicenciatario { get; set; }
-        public int TerceroID { get; set; }
+        public string TerceroID { get; set; }
     }
 
     public partial class VariantsArticle_Result
@@ -482,7 +493,7 @@ namespace ERP.Entities.Results.Accounting
     {
         public string FKTABLE_NAME { get; set; }
         public string FKTABLE_OWNER { get; set; }
-        public object? FKCOLUMN_NAME { get; set; }
+        public string FKCOLUMN_NAME { get; set; }
     }
 
     public partial class ParamMediosColResult
@@ -633,6 +644,13 @@ namespace ERP.Entities.Results.Article
 
     public partial class CodBarResult
     {
+        public int id { get; set; }
+        public int? presentacionID { get; set; }
+        public string codbarra { get; set; }
+        public string articuloID { get; set; }
+        public decimal cantidad { get; set; }
+        public string nomarticulo { get; set; }
+        public string nombrepres { get; set; }
     }
 
     public partial class GrupoResult
@@ -1029,7 +1047,7 @@ namespace ERP.Entities.Results.Document
     public partial class DocumentEntityWithResult
     {
         public documento Documento { get; set; }
-        public DocumentEntityWithResult Result { get; set; }
+        public DocumentEntityWithResult Result => this;
     }
 
     public partial class DocumentInfoResult
@@ -1059,7 +1077,7 @@ namespace ERP.Entities.Results.Document
         public string placa { get; set; }
         public string solicita { get; set; }
         public string aprueba { get; set; }
-        public decimal tasaCambio { get; set; }
+        public decimal? tasaCambio { get; set; }
         public ciudad ciudad { get; set; }
         public string vendedorNombre { get; set; }
         public decimal saldo { get; set; }
@@ -1080,7 +1098,7 @@ namespace ERP.Entities.Results.Document
         public string documentonroInterno { get; set; }
         public string documentoTietosterceroid { get; set; }
         public string documentoVendedor { get; set; }
-        public decimal tasaCambioRelativa { get; set; }
+        public decimal? tasaCambioRelativa { get; set; }
         public string documentoBase { get; set; }
         public string documentoIvaml { get; set; }
         public string documentousuarioAprueba { get; set; }
@@ -1204,6 +1222,31 @@ namespace ERP.Entities.Results.Document
 
     public partial class ItRecaudoVerifica_Result
     {
+        public string cuentaID { get; set; }
+        public string detalle { get; set; }
+        public decimal debito { get; set; }
+        public decimal credito { get; set; }
+        public string nomtercero { get; set; }
+        public string nomccosto { get; set; }
+        public string cuotadocr { get; set; }
+        public int? docrelaID { get; set; }
+        public string tipnumdocrela { get; set; }
+        public decimal @base { get; set; }
+        public decimal? base2 { get; set; }
+        public bool auto { get; set; }
+        public string ref1 { get; set; }
+        public string ref2 { get; set; }
+        public string ref3 { get; set; }
+        public int areadatosID { get; set; }
+        public string nomareadatos { get; set; }
+        public string nomcuenta { get; set; }
+        public decimal debitoex { get; set; }
+        public decimal creditoex { get; set; }
+        public string refpagoexterna { get; set; }
+        public bool transacbancariacliente { get; set; }
+        public DateTime? fechatransacbancaria { get; set; }
+        public string bancotransacbancariaID { get; set; }
+        public string nombancotransacbancaria { get; set; }
     }
 
     public partial class ItartGeneralResult
@@ -1518,11 +1561,58 @@ namespace ERP.Entities.Results.Integration.Vision
 {
     public partial class ExamDoc_Result
     {
+        public DateTime fecha { get; set; }
+        public DateTime? logfecreo { get; set; }
+        public string logusucreo { get; set; }
+        public bool anulado { get; set; }
+        public string tipo { get; set; }
+        public string numero { get; set; }
+        public string clasedoc { get; set; }
+        public string nomtipodoc { get; set; }
+        public string terceroID { get; set; }
+        public string nombrecompleto { get; set; }
+        public string vendedorID { get; set; }
+        public string nomvendedor { get; set; }
+        public string cobradorID { get; set; }
+        public string nomcobrador { get; set; }
+        public decimal vrtotal { get; set; }
+        public string DetalleDelDocumento { get; set; }
+        public string logpcname { get; set; }
+        public string tipoafecta { get; set; }
+        public string numafecta { get; set; }
+        public bool revisado { get; set; }
+        public int numimpre { get; set; }
+        public string numexterno { get; set; }
+        public string bodegaID { get; set; }
+        public string bodega2ID { get; set; }
+        public decimal? vriva { get; set; }
+        public decimal? vrretef { get; set; }
+        public decimal? vrretei { get; set; }
+        public decimal? vrreteic { get; set; }
+        public decimal? vrfletes { get; set; }
+        public decimal? vripocon { get; set; }
+        public decimal? vrsubtotal { get; set; }
+        public decimal? vrexcento { get; set; }
+        public decimal? vrgravado { get; set; }
+        public decimal? vrdto { get; set; }
+        public bool costeado { get; set; }
+        public decimal? vrretecree { get; set; }
+        public int? areadatosID { get; set; }
+        public int empresaID { get; set; }
+        public int? tasacambioID { get; set; }
+        public decimal? tasacambiof { get; set; }
+        public decimal? vrtotalextranjero { get; set; }
+        public string monedaext { get; set; }
+        public int id { get; set; }
+        public string nomciudadtercero { get; set; }
+        public string ccostoID { get; set; }
+        public string NombreCcosto { get; set; }
+        public string NomEstado { get; set; }
     }
 
     public partial class VisionPedidoResult
     {
-        public int? bodegaID { get; set; }
+        public string bodegaID { get; set; }
         public string articuloID { get; set; }
         public decimal cantidadpres { get; set; }
         public string clienteID { get; set; }
@@ -1549,6 +1639,11 @@ namespace ERP.Entities.Results.Inventory
 {
     public partial class ArticuloBusquedaResult
     {
+        public string codigo { get; set; }
+        public string detalle { get; set; }
+        public bool inactivo { get; set; }
+        public string nombrepres { get; set; }
+        public string tipo { get; set; }
     }
 
     public partial class ArticuloRecosteoResult
@@ -1566,6 +1661,30 @@ namespace ERP.Entities.Results.Inventory
 
     public partial class ArticuloResult
     {
+        public string codigo { get; set; }
+        public string detalle { get; set; }
+        public string grupoctasID { get; set; }
+        public string grupoID { get; set; }
+        public string ccostoID { get; set; }
+        public bool inactivo { get; set; }
+        public string lineaID { get; set; }
+        public string marcaID { get; set; }
+        public string nombrepres { get; set; }
+        public string tarivaID { get; set; }
+        public string piva { get; set; }
+        public string tipo { get; set; }
+        public string nomtariva { get; set; }
+        public string codigo2 { get; set; }
+        public string codigo3 { get; set; }
+        public string refprovee { get; set; }
+        public long articulobaseID { get; set; }
+        public long? articulobasepadreID { get; set; }
+        public int entidadderivada { get; set; }
+        public decimal? impoconsumo { get; set; }
+        public string nomgrupo { get; set; }
+        public string nomlinea { get; set; }
+        public string nommarca { get; set; }
+        public string nomgrupoctas { get; set; }
     }
 
     public partial class ArticuloSugeridoParaCosteoItinventResult
@@ -1579,7 +1698,7 @@ namespace ERP.Entities.Results.Inventory
         public string codigo { get; set; }
         public string nombre { get; set; }
         public int areadatosID { get; set; }
-        public int bodegapadreID { get; set; }
+        public string bodegapadreID { get; set; }
         public int empresabodegaID { get; set; }
         public string nomaredatos { get; set; }
         public string nombodegapadre { get; set; }
@@ -1624,18 +1743,36 @@ namespace ERP.Entities.Results.Locale
 {
     public partial class BarrioResult
     {
+        public string codigo { get; set; }
+        public string nombre { get; set; }
+        public string ciudadID { get; set; }
+        public string nomCiudad { get; set; }
+        public bool inactivo { get; set; }
     }
 
     public partial class CiudadResult
     {
+        public bool seleccionada { get; set; }
+        public string codigo { get; set; }
+        public string nombre { get; set; }
+        public string dptoID { get; set; }
+        public string nomDpto { get; set; }
     }
 
     public partial class CorregimientoResult
     {
+        public string codigo { get; set; }
+        public string nombre { get; set; }
+        public string ciudadID { get; set; }
+        public string nomCiudad { get; set; }
     }
 
     public partial class DptoResult
     {
+        public string codigo { get; set; }
+        public string nombre { get; set; }
+        public string paisID { get; set; }
+        public string nomPais { get; set; }
     }
 
     public partial class PaisResult
@@ -1663,7 +1800,7 @@ namespace ERP.Entities.Results.Payroll
         public string nomina { get; set; }
         public decimal valorfijo { get; set; }
         public int cada { get; set; }
-        public int? nominaID { get; set; }
+        public string nominaID { get; set; }
         public string conceptonominaID { get; set; }
         public int? contratoID { get; set; }
         public string numcontrato { get; set; }
@@ -1683,7 +1820,7 @@ namespace ERP.Entities.Results.Payroll
         public int formulaID { get; set; }
         public string codigoformula { get; set; }
         public string nomformula { get; set; }
-        public int? terceroID { get; set; }
+        public string terceroID { get; set; }
         public string nomtercero { get; set; }
         public string tipofondo { get; set; }
         public conceptonomina conceptonomina { get; set; }
@@ -2091,7 +2228,7 @@ namespace ERP.Entities.Results.ThirdParty
 {
     public partial class TerGrupoResult
     {
-        public int grupoterID { get; set; }
+        public string grupoterID { get; set; }
         public int id { get; set; }
         public string nomgrupoter { get; set; }
         public bool predet { get; set; }
