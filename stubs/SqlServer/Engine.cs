@@ -130,7 +130,7 @@ partial class Engine
         DataDir = dir; Directory.CreateDirectory(dir);
         foreach (var f in Directory.GetFiles(dir, "tempdb.sqlite*")) File.Delete(f);
         SQLitePCL.Batteries_V2.Init();
-        Conn = new SqliteConnection("Data Source=:memory:");
+        Conn = new SqliteConnection("Data Source=:memory:;Foreign Keys=False"); // foreign keys are listed in the catalogs, not enforced
         Conn.Open();
         Functions.Register(this);
         Exec("CREATE TEMP TABLE __trlog(seq INTEGER PRIMARY KEY AUTOINCREMENT, tbl TEXT, op TEXT, rid INTEGER)"); // rows changed in tables with triggers

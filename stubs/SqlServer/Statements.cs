@@ -554,6 +554,9 @@ partial class Engine
         var parts = def.ColumnDefinitions.Select(c => ColumnSql(t, c, idCol == null, out _)).ToList();
         foreach (var k in def.TableConstraints.OfType<UniqueConstraintDefinition>())
             parts.Add((k.IsPrimaryKey && idCol == null ? "PRIMARY KEY (" : "UNIQUE (") + string.Join(", ", k.Columns.Select(c => Q(c.Column.MultiPartIdentifier.Identifiers[^1].Value))) + ")");
+        // foreign keys are kept (not enforced: PRAGMA foreign_keys stays off) so that sys.foreign_keys lists them
+        foreach (var k in def.TableConstraints.OfType<ForeignKeyConstraintDefinition>())
+            parts.Add($"FOREIGN KEY ({string.Join(", ", k.Columns.Select(c => Q(c.Value)))}) REFERENCES {Q(t.Table(k.ReferenceTableName).table)} ({string.Join(", ", k.ReferencedTableColumns.Select(c => Q(c.Value)))})");
         if (t.Pars.Count > 0) throw new SqlError(102, "Variables are not allowed in the CREATE TABLE statement.", 15);
         NonQuery($"CREATE TABLE {Q(db)}.{Q(table)} ({string.Join(", ", parts)})", null);
         if (idCol != null)
@@ -599,7 +602,7 @@ partial class Engine
         Exec("SAVEPOINT `alter`");
         try
         {
-            Exec($"ALTER TABLE {Q(db)}.{Q(t)} RENAME TO `__alter`");
+            Exec($"PRAGMA legacy_alter_table = ON; ALTER TABLE {Q(db)}.{Q(t)} RENAME TO `__alter`; PRAGMA legacy_alter_table = OFF"); // other tables' foreign keys keep naming this table
             Exec($"CREATE TABLE {Q(db)}.{create["CREATE TABLE ".Length..at]}{def}{create[end..]}");
             Exec($"INSERT INTO {Q(db)}.{Q(t)} SELECT * FROM {Q(db)}.`__alter`; DROP TABLE {Q(db)}.`__alter`");
             foreach (var r in objs.Where(r => (string)r[0] == "index")) Exec(((string)r[1]).Replace("INDEX `", $"INDEX {Q(db)}.`"));

@@ -43,7 +43,7 @@ class Translator
         var (db, t, a) = Table(o);
         alias ??= Unique(db, t, a, scope);
         var cat = Catalog.View(E, S, o, db);
-        if (cat != null) { scope?.Add(new ScopeTable(alias, null, null)); return "(" + cat + ") AS " + Q(alias); }
+        if (cat != null) { scope?.Add(new ScopeTable(alias, null, null)); return "(" + cat + " LIMIT -1) AS " + Q(alias); } // LIMIT: built once, not per row of a join
         if (!E.TableExists(db, t) && E.ViewSql(db, t) is (string view, var cols)) { scope?.Add(new ScopeTable(alias, null, null, cols)); return "(" + view + ") AS " + Q(alias); }
         scope?.Add(new ScopeTable(alias, db, t));
         return Q(db) + "." + Q(t) + " AS " + Q(alias);

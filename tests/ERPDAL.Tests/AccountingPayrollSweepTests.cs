@@ -22,9 +22,9 @@ namespace ERPDAL.Tests
             uow.CuentaRepo.Add(new[] { new cuenta { codigo = "RCL-A", nombre = "Origen" }, new cuenta { codigo = "RCL-B", nombre = "Destino" } });
             uow.CtasRepo.Add(new ctas { cuentaID = "RCL-B", tipocuentaEnum = "RCLTipo" });
             uow.GetRepository<enumeracion>().Add(new enumeracion { tipoenum = "TipoCuentaEnum", idenum = 961, idtexto = "RCLTipo" });
-            var marzo = new documento { tipo = "RCL-T", fecha = new DateTime(2061, 3, 10), empresaID = 1, terceroID1 = "RCL-X" };
+            var marzo = new documento { tipo = "RCL-T", fecha = new DateTime(2061, 3, 10), empresaID = 1, terceroID1 = "RCL-X", ccostoID = "RCL-C1" };
             marzo.itcontabs.Add(new itcontab { cuentaID = "RCL-A", ccostoID = "RCL-C1", terceroID = "RCL-X", debito = 100, empresaID = 1, areadatosID = 1 });
-            var abril = new documento { tipo = "RCL-T", fecha = new DateTime(2061, 4, 10), empresaID = 1 };
+            var abril = new documento { tipo = "RCL-T", fecha = new DateTime(2061, 4, 10), empresaID = 1, ccostoID = "RCL-C1" };
             abril.itcontabs.Add(new itcontab { cuentaID = "RCL-A", ccostoID = "RCL-C1", debito = 40, empresaID = 1, areadatosID = 1 });
             uow.DocumentoRepo.Add(new[] { marzo, abril });
             uow.Save();
@@ -42,6 +42,11 @@ namespace ERPDAL.Tests
             Assert.True(await uow.CuentaRepo.ActualizarCuentatipocuenta() > 0);
             Assert.Equal(1, uow.DC.ExecuteDbCommandScalar<int>("SELECT COUNT(*) FROM dbo.cuentatipocuenta WHERE idenum = 961 AND cuentaID = 'RCL-B'"));
             await Assert.ThrowsAsync<ArgumentNullException>(() => uow.CuentaRepo.ReclasificarCuentaTablasRelacionadas(null, "RCL-B"));
+
+            // a cost centre is moved in every table whose foreign key names it, the accounting lines aside
+            Assert.Equal(2, await uow.CuentaRepo.ReclasificarCcostosTablasRelacionadas("RCL-C1", "RCL-C3"));
+            Assert.Equal(2, uow.DC.documento.AsNoTracking().Count(d => d.tipo == "RCL-T" && d.ccostoID == "RCL-C3"));
+            Assert.Equal(1, uow.DC.itcontab.AsNoTracking().Count(i => i.ccostoID == "RCL-C1"));
         }
 
         [Fact]
