@@ -536,6 +536,7 @@ partial class Engine
         string type = c.DataType == null ? "sql_variant" : TypeName(c.DataType).Replace("(max)", " max");
         identity = c.IdentityOptions != null;
         if (identity) return Q(c.ColumnIdentifier.Value) + " INTEGER PRIMARY KEY AUTOINCREMENT";
+        if (c.ComputedColumnExpression != null) return Q(c.ColumnIdentifier.Value) + " AS (" + t.Expr(c.ComputedColumnExpression) + ")"; // computed column: worked out when read
         var sb = new System.Text.StringBuilder(Q(c.ColumnIdentifier.Value) + " " + type);
         foreach (var k in c.Constraints)
         {
@@ -604,7 +605,8 @@ partial class Engine
         {
             Exec($"PRAGMA legacy_alter_table = ON; ALTER TABLE {Q(db)}.{Q(t)} RENAME TO `__alter`; PRAGMA legacy_alter_table = OFF"); // other tables' foreign keys keep naming this table
             Exec($"CREATE TABLE {Q(db)}.{create["CREATE TABLE ".Length..at]}{def}{create[end..]}");
-            Exec($"INSERT INTO {Q(db)}.{Q(t)} SELECT * FROM {Q(db)}.`__alter`; DROP TABLE {Q(db)}.`__alter`");
+            string stored = string.Join(", ", Query($"SELECT name FROM pragma_table_info('__alter', {Lit(db)})", null).Rows.Select(r => Q((string)r[0]))); // computed columns aside
+            Exec($"INSERT INTO {Q(db)}.{Q(t)} ({stored}) SELECT {stored} FROM {Q(db)}.`__alter`; DROP TABLE {Q(db)}.`__alter`");
             foreach (var r in objs.Where(r => (string)r[0] == "index")) Exec(((string)r[1]).Replace("INDEX `", $"INDEX {Q(db)}.`"));
             if (seq != null) Exec($"DELETE FROM {Q(db)}.sqlite_sequence WHERE name = {Lit(t)}; INSERT INTO {Q(db)}.sqlite_sequence VALUES ({Lit(t)}, max({seq}, (SELECT ifnull(max(rowid), 0) FROM {Q(db)}.{Q(t)})))");
             Exec("RELEASE `alter`");

@@ -135,10 +135,7 @@ namespace ERPDAL.Tests
             }
             var nominas = new[] { Nomina("1", 150m), Nomina("2", 300m), Nomina("3", 300m, anulado: true) };
             uow.DocumentoRepo.Add(nominas);
-            uow.Save();
-            foreach (var d in nominas)
-                d.ittrans.Single().documentoid = d.id; // the query reads the line's document as ittran.documentoid
-            uow.Save();
+            uow.Save(); // the query reads the line's document as ittran.documentoid, the same column as documentoID
 
             var r = await uow.DocumentoRepo.GetDocsPeriocidadDiferenteAPeriocidadContrato(soloConteo: false, soloDocumentos: false);
             Assert.Equal((2, 1, 1), (r.DocumentosTotales, r.DocumentosPeriocidad, r.DocumentosPeridocidadDiferente));

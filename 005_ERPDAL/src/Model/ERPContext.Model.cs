@@ -49,13 +49,17 @@ namespace ERP.DAL.Core
             {
                 var entidad = modelBuilder.Entity(tipo);
                 entidad.ToTable(tipo.Name, "dbo");
-                var columnas = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
+                var columnas = new Dictionary<string, PropertyInfo>(StringComparer.OrdinalIgnoreCase);
                 foreach (var p in tipo.GetProperties(BindingFlags.Public | BindingFlags.Instance))
                 {
                     if (!EsColumna(p.PropertyType) && !EsNavegacion(p.PropertyType, entidades))
                         entidad.Ignore(p.Name);
-                    else if (EsColumna(p.PropertyType) && !columnas.Add(p.Name))
-                        entidad.Property(p.Name).HasColumnName(p.Name + "_2"); // SQL Server no distingue mayúsculas en los nombres de columna
+                    else if (EsColumna(p.PropertyType) && !columnas.TryAdd(p.Name, p))
+                    {
+                        // SQL Server no distingue mayúsculas en los nombres de columna: un segundo nombre del mismo tipo lee la misma columna
+                        var columna = entidad.Property(p.Name).HasColumnName(p.Name + "_2");
+                        if (columnas[p.Name].PropertyType == p.PropertyType) columna.HasComputedColumnSql("[" + columnas[p.Name].Name + "]");
+                    }
                 }
 
                 var llave = tipo.GetProperty("id") ?? tipo.GetProperty("ID") ?? tipo.GetProperty("Id") ?? tipo.GetProperty("codigo");
