@@ -53,9 +53,12 @@ namespace ERP.DAL
             var SettingsGlobal = UOW.paramconfigRepo.GetParamconfigResult(new string[0]);
             string Ajuste(string id) => SettingsGlobal.TryGetValue(id, out var valor) ? XmlSerialization.Deserialize<string>(valor) ?? "" : "";
             bool AjusteSi(string id) => SettingsGlobal.TryGetValue(id, out var valor) && XmlSerialization.Deserialize<bool>(valor);
-            List<string> autoaprobarOrdenCiudades = Ajuste("autoaprobarOrdenCiudades").Split(',').ToList();
+            // leídos una vez, no por cada ítem de los filtros
+            string ciudadesAutoaprobar = Ajuste("autoaprobarOrdenCiudades"), ciudadpredetorddeFactura = Ajuste("ciudadpredetorddeFactura");
+            bool ordenarPassNormalValidateOrdenCompra = AjusteSi("ordenarPassNormalValidateOrdenCompra");
+            List<string> autoaprobarOrdenCiudades = ciudadesAutoaprobar.Split(',').ToList();
             bool filtrarCiudad = false;
-            if (!string.IsNullOrEmpty(Ajuste("ciudadpredetorddeFactura")))
+            if (!string.IsNullOrEmpty(ciudadpredetorddeFactura))
             {
                 filtrarCiudad = true;
             }
@@ -91,9 +94,9 @@ namespace ERP.DAL
                 }
 
                 if (filtrarCiudad)
-                    items = items.Where(d => Ajuste("ciudadpredetorddeFactura").Contains(d.d.ciudadID)).ToList();
+                    items = items.Where(d => ciudadpredetorddeFactura.Contains(d.d.ciudadID)).ToList();
                 else
-                    items = items.Where(d => Ajuste("autoaprobarOrdenCiudades").Contains(d.d.ciudadID)).ToList();
+                    items = items.Where(d => ciudadesAutoaprobar.Contains(d.d.ciudadID)).ToList();
             }
 
             if (!AjusteSi("considerarCantidad20") && AjusteSi("documentoautaproveval") && (AjusteSi("documentoaproveval") || (AjusteSi("documentoprecentapro") && !UOW.PermisoRepo.TienePermisoVer("aprobar pedidos")) || (!AjusteSi("documentoprecentapro") && !AjusteSi("documentoaproveval"))))
@@ -105,7 +108,7 @@ namespace ERP.DAL
 
                 if (validarItartsConOrdenCompra)
                 {
-                    items = items.Where(i => AjusteSi("ordenarPassNormalValidateOrdenCompra") ? false : (!AjusteSi("ordenarPassNormalValidateOrdenCompra") && i.d.forma.ToUpper().Contains("ORDEN DE COMPRA"))).ToList();
+                    items = items.Where(i => ordenarPassNormalValidateOrdenCompra ? false : (!ordenarPassNormalValidateOrdenCompra && i.d.forma.ToUpper().Contains("ORDEN DE COMPRA"))).ToList();
                 }
             }
             return MappingHelper<PedidoVentaAprobaResult>.TransformMappingList(items);
