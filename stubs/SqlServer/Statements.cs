@@ -266,7 +266,7 @@ partial class Engine
             var rs = Query(sql, t.Pars, t.Names, t.Types);
             var (db, table, _) = t.Table(sel.Into);
             if (TableExists(db, table)) throw new SqlError(2714, $"There is already an object named '{sel.Into.BaseIdentifier.Value}' in the database.");
-            var cols = rs.Names.Select((nm, i) => Q(nm == "" ? "Column" + (i + 1) : nm) + " " + rs.Types[i].Replace("(max)", " max") + (Values.IsStringType(rs.Types[i]) ? " COLLATE TSQL" : "")).ToList();
+            var cols = rs.Names.Select((nm, i) => ColumnDef(nm == "" ? "Column" + (i + 1) : nm, rs.Types[i])).ToList();
             Exec($"CREATE TABLE {Q(db)}.{Q(table)} ({string.Join(", ", cols)})");
             NormTriggers(db, table);
             if (rs.Rows.Count > 0)
@@ -339,6 +339,9 @@ partial class Engine
         if (ev == 'I' && count > 0) SetIdentity(sc.Session, db, table);
         return count;
     }
+
+    /// <summary>A column of a table made from a result or another table's columns: its type as SQLite is told it, strings compared as SQL Server does.</summary>
+    static string ColumnDef(string name, string type) => Q(name) + " " + type.Replace("(max)", " max") + (Values.IsStringType(type) ? " COLLATE TSQL" : "");
 
     void SetIdentity(Session s, string db, string table)
     {
@@ -778,7 +781,7 @@ partial class Engine
         if (fire.Count > 0)
         {
             var cols = Columns(db, table);
-            string defs = string.Join(", ", cols.Select(c => Q(c.Key) + " " + c.Value.Replace("(max)", " max") + (Values.IsStringType(c.Value) ? " COLLATE TSQL" : ""))), list = string.Join(", ", cols.Keys.Select(Q));
+            string defs = string.Join(", ", cols.Select(c => ColumnDef(c.Key, c.Value))), list = string.Join(", ", cols.Keys.Select(Q));
             string logged = $"SELECT rid FROM temp.__trlog WHERE seq > {start} AND tbl = {Lit(key)} AND op";
             Exec($"DROP TABLE IF EXISTS temp.{Q(ti)}; DROP TABLE IF EXISTS temp.{Q(td)}; CREATE TABLE temp.{Q(ti)} ({defs}); CREATE TABLE temp.{Q(td)} ({defs})");
             Exec($"INSERT INTO temp.{Q(ti)} SELECT {list} FROM {Q(db)}.{Q(table)} WHERE rowid IN ({logged} IN ('I', 'U')) ORDER BY rowid");
