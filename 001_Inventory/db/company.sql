@@ -2203,7 +2203,7 @@ EXEC (@qry)
 END
 GO
 
--- [helper-13, issue 9] Update_PendingMIN2: Frm_MIN calls it for each open PO of the supplier before listing them. Its text is
+-- Update_PendingMIN2: Frm_MIN calls it for each open PO of the supplier before listing them. Its text is
 -- MDIParent1.Create_Update_PendingMin2's, which nothing calls.
 CREATE PROCEDURE [dbo].[Update_PendingMIN2]  @PoEntno int 
 as
@@ -2245,7 +2245,6 @@ fetch next from iseditdel into @is;
  DEALLOCATE Entno_C;
 GO
 
--- ==== helper-16 (report forms) ====
 -- MstItm has no ItGrp, OpQtyMonth, OpAmtMonth, InwUpdate, IssUpdate or CloQty column in the code that runs (only the uncalled
 -- Module1.checktab names them); Frm_RowMaterialStatment copies MstItm.* with columns of those names into tempdb.
 ALTER TABLE [dbo].[MstItm] DROP COLUMN [ItGrp];

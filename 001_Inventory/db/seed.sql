@@ -310,7 +310,7 @@ INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'GENERAL', 'ITEM CATEGO
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'GENERAL', 'COMMODITY');
 GO
 
--- [helper-13, issue 9] settings the purchase screens read with changecheck (ProForm MIN / PURCHASE, ProDsp LN): without a row it returns "" and their grids fail to load.
+-- Settings the purchase screens read with changecheck (ProForm MIN / PURCHASE, ProDsp LN): without a row it returns "" and their grids fail to load.
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('MIN', 'Check_Rate', 'LN', 0, NULL, '2000-01-01');
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'REGU_ADD_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('PURCHASE', 'REGU_DISC_AMT', 'LN', 0, NULL, '2000-01-01');
@@ -345,7 +345,7 @@ UPDATE MstGen SET Det2Eng = 'MIN' WHERE MstName = 'COMMODITY' AND Name = 'GENERA
 UPDATE MstCmp SET StxNo = '' WHERE StxNo IS NULL;
 GO
 
--- [helper-14, issue 10] settings the sale screen reads with changecheck (ProForm Sale, ProDsp LN; a missing row stops its Load) and its 'Sale' commodity.
+-- Settings the sale screen reads with changecheck (ProForm Sale, ProDsp LN; a missing row stops its Load) and its 'Sale' commodity.
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'REGU_ADD_VAT_AMT', 'LN', 0, NULL, '2000-01-01');
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'REGU_DISC_AMT', 'LN', 0, NULL, '2000-01-01');
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('Sale', 'REGU_DISC_PER', 'LN', 0, NULL, '2000-01-01');
@@ -376,7 +376,7 @@ INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'REGULAR', 'REGCOLOUM');
 GO
 
--- Masters (helper of issue 8): frm103_LedgerMaster's Load reads changecheck("Bill_To_Bill") as a number.
+-- Masters: frm103_LedgerMaster's Load reads changecheck("Bill_To_Bill") as a number.
 INSERT INTO MstProperty (ProForm, ProNm, ProDsp, ProValN, ProValT, EffDt) VALUES ('LEDGER', 'Bill_To_Bill', 'LN', 0, NULL, '2000-01-01');
 -- Frm108_EmpMaster checks the employee's category and designation against these general-master lists.
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'PERMANENT', 'CATEGORY');

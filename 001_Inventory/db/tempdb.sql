@@ -358,7 +358,7 @@ CREATE TABLE [dbo].[TmpLedger] (
 );
 GO
 
--- [helper-13, issue 9] NEw_entno: the entry-number claim that the entry screens' saves run (`use tempdb exec NEw_entno ...`).
+-- NEw_entno: the entry-number claim that the entry screens' saves run (`use tempdb exec NEw_entno ...`).
 -- Its text is MDIParent1.new_entno's; nothing in the program calls that routine, and tempdb starts empty.
 CREATE PROCEDURE NEw_entno @Typ varchar(15) , @Entno int , @dbName varchar(50)
 as

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Inventory
 
-''' <summary>Frm_BackUp's backup button and frm103_LedgerMaster's transfer-account and approve events (joined in issue 7).</summary>
+''' <summary>Frm_BackUp's backup button and frm103_LedgerMaster's transfer-account and approve events.</summary>
 <Collection("Inventory")>
 Public Class BackupAndLedgerTests
     ReadOnly host As InventoryHost

@@ -1,6 +1,6 @@
 Imports Inventory
 
-''' <summary>Issue 9's machine jobs: finish-goods manufacture and inward, dispatch and physical dispatch of a machine, scrap return.</summary>
+''' <summary>The machine jobs: finish-goods manufacture and inward, dispatch and physical dispatch of a machine, scrap return.</summary>
 <Collection("Inventory")>
 Public Class DispatchTests
     ReadOnly host As InventoryHost

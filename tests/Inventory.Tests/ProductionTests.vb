@@ -1,7 +1,7 @@
 Imports Inventory
 Imports Excel = Microsoft.Office.Interop.Excel
 
-''' <summary>Issue 9's production and opening work: bill-to-bill opening from a sheet, chips discount.</summary>
+''' <summary>The production and opening work: bill-to-bill opening from a sheet, chips discount.</summary>
 <Collection("Inventory")>
 Public Class ProductionTests
     ReadOnly host As InventoryHost

@@ -1,6 +1,6 @@
 Imports Inventory
 
-''' <summary>Issue 9's purchase chain: Indent (and its approval), Purchase Order, MIN, GRN, Purchase.</summary>
+''' <summary>The purchase chain: Indent (and its approval), Purchase Order, MIN, GRN, Purchase.</summary>
 <Collection("Inventory")>
 Public Class PurchaseTests
     ReadOnly host As InventoryHost

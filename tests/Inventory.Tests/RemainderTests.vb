@@ -1,6 +1,6 @@
 Imports Inventory
 
-''' <summary>Issue 9 and 10's remainder: the dispatch screens' search, edit and delete; the in-process equipment detail report; the stock-wise item report's issues.</summary>
+''' <summary>The remaining jobs: the dispatch screens' search, edit and delete; the in-process equipment detail report; the stock-wise item report's issues.</summary>
 <Collection("Inventory")>
 Public Class RemainderTests
     ReadOnly host As InventoryHost

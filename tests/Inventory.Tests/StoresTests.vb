@@ -1,6 +1,6 @@
 Imports Inventory
 
-''' <summary>Issue 9's stores work: issue, issue return and the stock recalculation.</summary>
+''' <summary>The stores work: issue, issue return and the stock recalculation.</summary>
 <Collection("Inventory")>
 Public Class StoresTests
     ReadOnly host As InventoryHost
