@@ -2,34 +2,22 @@ using Xamarin.Forms;
 
 namespace Erp.Views
 {
-    /// <summary>Builds a suggestion row of the brand auto-complete: the brand's name.</summary>
-    public class BrandItemTemplateLoader
+    public partial class UTEquipmentReplaceDetailsPage
     {
-        public Page Root { get; set; }
-
-        public object LoadDataTemplate() => NameRow.Create();
-    }
-
-    /// <summary>Builds a suggestion row of the model auto-complete: the model's name.</summary>
-    public class ModelItemTemplateLoader
-    {
-        public Page Root { get; set; }
-
-        public object LoadDataTemplate() => NameRow.Create();
-    }
-
-    static class NameRow
-    {
-        public static View Create()
+        /// <summary>Builds a suggestion row of the brand auto-complete: the brand's name.</summary>
+        public class BrandItemTemplateLoader
         {
-            var nameLabel = new Label { VerticalOptions = LayoutOptions.Center, WidthRequest = 500 };
-            nameLabel.SetBinding(Label.TextProperty, "Nombre");
-            return new StackLayout
-            {
-                Orientation = StackOrientation.Horizontal,
-                Padding = new Thickness(2, 0, 0, 0),
-                Children = { nameLabel }
-            };
+            public Page Root { get; set; }
+
+            public object LoadDataTemplate() => CreateNombreItemTemplate().CreateContent();
+        }
+
+        /// <summary>Builds a suggestion row of the model auto-complete: the model's name.</summary>
+        public class ModelItemTemplateLoader
+        {
+            public Page Root { get; set; }
+
+            public object LoadDataTemplate() => CreateNombreItemTemplate().CreateContent();
         }
     }
 }

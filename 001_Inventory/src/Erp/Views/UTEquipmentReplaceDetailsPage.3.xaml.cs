@@ -1,16 +1,10 @@
-using SkiaSharp;
 using Syncfusion.XForms.Core;
 using Xamarin.Forms;
 using Xamarin.Forms.Xaml;
 
 namespace Erp.Views
 {
-    using Erp.ControlesUsuario;
-    using Erp.Estructuras;
-    using Erp.Infos;
-    using Erp.Modelo;
     using Erp.ViewModels;
-    using SkiaSharp;
     using Syncfusion.SfAutoComplete.XForms;
     public partial class UTEquipmentReplaceDetailsPage : ContentPage
     {
