@@ -28,11 +28,13 @@ namespace Erp.Tests
             return (UTDetailsTabbedPage)((NavigationPage)main.Detail).CurrentPage;
         }
 
-        static void Pick(AppSession s, SfAutoComplete box, string text, Func<object, bool> which = null)
+        static View Pick(AppSession s, SfAutoComplete box, string text, Func<object, bool> which = null)
         {
             StandInPlatform.Invoke(() => box.Text = text);
             var item = box.FilteredItems.First(i => which == null || which(i));
-            s.Tap(All(box).OfType<View>().First(v => v.BindingContext == item && v.GestureRecognizers.Count > 0));
+            var row = All(box).OfType<View>().First(v => v.BindingContext == item && v.GestureRecognizers.Count > 0);
+            s.Tap(row);
+            return row;
         }
 
         [Fact]
@@ -143,7 +145,10 @@ namespace Erp.Tests
 
             var step21 = (UTEquipmentReplaceDetailsPage)s.Page;
             var replace = (UTEquipmentReplaceDetailsViewModel)step21.BindingContext;
-            Pick(s, All(step21).OfType<SfAutoComplete>().First(), "aqua");
+            var boxes21 = All(step21).OfType<SfAutoComplete>().ToList();
+            // The brand and model suggestion rows show the name.
+            Assert.Equal("Aquaflam", All(Pick(s, boxes21[0], "aqua")).OfType<Label>().Single().Text);
+            Assert.Equal("AQ-25", All(Pick(s, boxes21[1], "AQ")).OfType<Label>().Single().Text);
             s.Click(ButtonOf(step21, "Guardar y continuar"));
             s.Until(() => s.Page is UTEquipmentSurveyPage);
 
@@ -151,6 +156,7 @@ namespace Erp.Tests
             Assert.Equal(6, Int(saved, "IdAccion"));
             Assert.Equal("SN-REPUESTO-1", (string)saved["EquipoNombre"]);
             Assert.Equal(2, Int(saved, "IdMarca"));
+            Assert.Equal(3, Int(saved, "IdModelo"));
             Assert.Contains(s.Rows("Equipo"), e => (string)e["Nombre"] == "SN-REPUESTO-1" && Int(e, "Id") == Int(saved, "IdEquipo"));
         }
 
