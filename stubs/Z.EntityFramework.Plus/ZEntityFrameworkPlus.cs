@@ -79,16 +79,6 @@ namespace Z.EntityFramework.Plus
                 return _value;
             }
         }
-
-        public async Task<T> ValueAsync(CancellationToken cancellationToken = default)
-        {
-            if (!_loaded)
-            {
-                _value = _query is IAsyncEnumerable<T> ? await _query.FirstOrDefaultAsync(cancellationToken) : _query.FirstOrDefault();
-                _loaded = true;
-            }
-            return _value;
-        }
     }
 
     public static class QueryExtensions
