@@ -595,7 +595,7 @@ namespace ERP.DAL
                              {
                                  g.tc,
                                  g.tzc,
-                                 docsQuincenales = from dct in DC.documento.Where(d => d.anulado == false && string.Compare(d.numero, "0") > 0)
+                                 docsQuincenales = from dct in DC.documento.Include(d => d.documento2).Where(d => d.anulado == false && string.Compare(d.numero, "0") > 0)
                                                    join td in DC.tipodoc.Where(d => d.nivel == 0) on dct.tipo equals td.codigo
                                                    join dnf in DC.nomitercofirma on dct.docnomicontratoID equals dnf.docnomicontratoID
                                                    join it in DC.ittran.Where(t => t.tipomovcontable == true && t.valorempresa != 0) on dct.id equals it.documentoid

@@ -137,7 +137,8 @@ namespace ERPDAL.Tests
             uow.DocumentoRepo.Add(nominas);
             uow.Save(); // the query reads the line's document as ittran.documentoid, the same column as documentoID
 
-            var r = await uow.DocumentoRepo.GetDocsPeriocidadDiferenteAPeriocidadContrato(soloConteo: false, soloDocumentos: false);
+            using var leer = _host.NewUnitOfWork(); // a new context, as a caller opens it: nothing of the above is tracked
+            var r = await leer.DocumentoRepo.GetDocsPeriocidadDiferenteAPeriocidadContrato(soloConteo: false, soloDocumentos: false);
             Assert.Equal((2, 1, 1), (r.DocumentosTotales, r.DocumentosPeriocidad, r.DocumentosPeridocidadDiferente));
             var fuera = Assert.Single(r.DocumentosConIncongruencias);
             Assert.Equal(("PER-NOM-2", 1200m, 2000m - 300m - 1200m, "CT7"), (fuera.documento, fuera.SalarioPromedio1, fuera.valorIncongruente, fuera.contrato));

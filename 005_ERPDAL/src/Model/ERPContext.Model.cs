@@ -83,6 +83,11 @@ namespace ERP.DAL.Core
             modelBuilder.Entity<itcontab>().Property(i => i.@base).HasDefaultValue(0m); // el SQL de ProcessCompactAccounting inserta sin base
             modelBuilder.Entity<articulo>().HasMany(a => a.artkits_kitID).WithOne().HasForeignKey(k => k.kitID); // componentes del kit
             modelBuilder.Entity<nomitercofirma>().HasOne(n => n.nomicontrato).WithMany().HasForeignKey(n => n.docnomicontratoID); // el contrato que firma (docnomicontratoID, como lo leen los repositorios)
+            // la firma trae su tercero y su contrato, y el contrato su documento y su tipo: GetDocsPeriocidadDiferenteAPeriocidadContrato los lee sin Include
+            modelBuilder.Entity<nomitercofirma>().Navigation(n => n.tercero).AutoInclude();
+            modelBuilder.Entity<nomitercofirma>().Navigation(n => n.nomicontrato).AutoInclude();
+            modelBuilder.Entity<nomicontrato>().Navigation(c => c.docnomi).AutoInclude();
+            modelBuilder.Entity<nomicontrato>().Navigation(c => c.tipoContrato).AutoInclude();
             modelBuilder.Entity<fondoempleado>().HasOne(f => f.tercerofondo).WithMany().HasForeignKey(f => f.fondoID).IsRequired(false);
             modelBuilder.Entity<gspedidoservicio>().HasMany(p => p.gsitpedidoservicios).WithOne(i => i.gspedidoservicio).HasForeignKey(i => i.pedidoservicioID);
             modelBuilder.Entity<gsitpedidoservicio>().HasMany(i => i.gsitreparapedidoservicios).WithOne(r => r.gsitpedidoservicio).HasForeignKey(r => r.itpedidoservicioID);
