@@ -81,7 +81,7 @@ namespace ERPDAL.Tests
             uow.IncidenciaRepo.Add(new[]
             {
                 new incidencia { titulo = "Impresora no imprime", estado = "C", resolucion = "R", clienteID = 9001, logusucreoID = usu, logfechacreo = new DateTime(2036, 1, 2) },
-                new incidencia { titulo = "Impresora sin papel", estado = "A", resolucion = "N", clienteID = 9001, logusucreoID = usu, logfechacreo = new DateTime(2036, 1, 5) },
+                new incidencia { titulo = "Impresora sin papel", estado = "A", clienteID = 9001, logusucreoID = usu, logfechacreo = new DateTime(2036, 1, 5) },
                 new incidencia { titulo = "Pantalla rota", estado = "A", resolucion = "N", clienteID = 9002, logusucreoID = usu, logfechacreo = new DateTime(2036, 1, 6) }
             });
             uow.Save();
@@ -91,7 +91,7 @@ namespace ERPDAL.Tests
             Assert.Equal(("llamar", "sop"), uow.ContactoRepo.GetSegsIncidencia(abierta).Select(s => (s.comentario, s.nomusuario)).Single()); // the contact's follow-ups
 
             var res = uow.IncidenciaRepo.GetBusquedaRes("Impresora");
-            Assert.Equal(new[] { ("Impresora sin papel", "Abierta", "1"), ("Impresora no imprime", "Cerrada", "0") }, res.Select(r => (r.titulo, r.nomestado, r.cntSegIncidencia)));
+            Assert.Equal(new[] { ("Impresora sin papel", "Abierta", "No resuelta", "1"), ("Impresora no imprime", "Cerrada", "Resuelta", "0") }, res.Select(r => (r.titulo, r.nomestado, r.nomresolucion, r.cntSegIncidencia)));
             Assert.Equal("Soporte", res[0].nomusucreo);
             Assert.Equal(new[] { "Pantalla rota" }, uow.IncidenciaRepo.GetBusquedaRes(clienteID: 9002, vistaEstadoExclu: "C", tagsdefId: "").Select(r => r.titulo));
         }
