@@ -1,7 +1,9 @@
 // Example of the data layer: dotnet run --project 005_ERPDAL/example -- "Server=127.0.0.1,14330;Database=erp;User Id=sa;Password=x;Encrypt=False"
 using ERP.DAL;
+using ERP.DAL.POS;
 using ERP.DAL.Repositories;
 using ERP.Entities;
+using Microsoft.Data.SqlClient;
 using Microsoft.EntityFrameworkCore;
 
 if (args.Length == 0)
@@ -11,7 +13,16 @@ if (args.Length == 0)
 }
 
 using (var dc = DCUtil.CreateOC2(args[0]))
-    Console.WriteLine(dc.Database.EnsureCreated() ? "schema created" : "schema already there");
+    if (dc.Database.EnsureCreated())
+    {
+        Console.WriteLine("schema created");
+        // functions and procedures that the raw SQL calls (sql/ERPDAL.sql, batches separated by GO)
+        using var cn = new SqlConnection(args[0]);
+        cn.Open();
+        new EnableCTTriggersDB(0, cn).ExecuteMultiStatementScript(File.ReadAllText(Path.Combine(AppContext.BaseDirectory, "ERPDAL.sql")), cn);
+    }
+    else
+        Console.WriteLine("schema already there");
 
 using (var uow = new UnitOfWorkEF(DCUtil.CreateOC2(args[0])))
 {
