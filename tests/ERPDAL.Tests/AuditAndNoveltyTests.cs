@@ -141,7 +141,7 @@ namespace ERPDAL.Tests
             var r = await leer.DocumentoRepo.GetDocsPeriocidadDiferenteAPeriocidadContrato(soloConteo: false, soloDocumentos: false);
             Assert.Equal((2, 1, 1), (r.DocumentosTotales, r.DocumentosPeriocidad, r.DocumentosPeridocidadDiferente));
             var fuera = Assert.Single(r.DocumentosConIncongruencias);
-            Assert.Equal(("PER-NOM-2", 1200m, 2000m - 300m - 1200m, "CT7"), (fuera.documento, fuera.SalarioPromedio1, fuera.valorIncongruente, fuera.contrato));
+            Assert.Equal(("PER-NOM-2", 1200m, 2000m - 300m - 1200m, "CT7", "PER-REF"), (fuera.documento, fuera.SalarioPromedio1, fuera.valorIncongruente, fuera.contrato, fuera.dctoReferenciaFETipo));
         }
 
         [Fact]
