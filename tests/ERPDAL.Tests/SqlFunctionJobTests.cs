@@ -81,7 +81,7 @@ namespace ERPDAL.Tests
             uow.IncidenciaRepo.Add(new[]
             {
                 new incidencia { titulo = "Impresora no imprime", estado = "C", resolucion = "R", clienteID = 9001, logusucreoID = usu, logfechacreo = new DateTime(2036, 1, 2) },
-                new incidencia { titulo = "Impresora sin papel", estado = "A", clienteID = 9001, logusucreoID = usu, logfechacreo = new DateTime(2036, 1, 5) },
+                new incidencia { titulo = "Impresora sin papel", clienteID = 9001, logusucreoID = usu, logfechacreo = new DateTime(2036, 1, 5) },
                 new incidencia { titulo = "Pantalla rota", estado = "A", resolucion = "N", clienteID = 9002, logusucreoID = usu, logfechacreo = new DateTime(2036, 1, 6) }
             });
             uow.Save();

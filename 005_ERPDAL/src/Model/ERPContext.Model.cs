@@ -81,7 +81,9 @@ namespace ERP.DAL.Core
             // el tipo de documento se nombra por su código (documento.tipo), como en el SQL de los repositorios
             modelBuilder.Entity<documento>().HasOne(d => d.tipodoc).WithMany().HasForeignKey(d => d.tipo).HasPrincipalKey(t => t.codigo).IsRequired(false);
             modelBuilder.Entity<itcontab>().Property(i => i.@base).HasDefaultValue(0m); // el SQL de ProcessCompactAccounting inserta sin base
-            modelBuilder.Entity<incidencia>().Property(i => i.resolucion).HasDefaultValue(ERP.Constants.CRM.ResolucionIncidencia.NoResuelta.Codigo); // una incidencia nueva no está resuelta (GetBusquedaRes nombra su resolución)
+            // una incidencia nueva está abierta y no resuelta (GetBusquedaRes nombra su estado y su resolución)
+            modelBuilder.Entity<incidencia>().Property(i => i.estado).HasDefaultValue(ERP.Constants.CRM.EstadosIncidencia.Abierta.Codigo);
+            modelBuilder.Entity<incidencia>().Property(i => i.resolucion).HasDefaultValue(ERP.Constants.CRM.ResolucionIncidencia.NoResuelta.Codigo);
             modelBuilder.Entity<articulo>().HasMany(a => a.artkits_kitID).WithOne().HasForeignKey(k => k.kitID); // componentes del kit
             modelBuilder.Entity<nomitercofirma>().HasOne(n => n.nomicontrato).WithMany().HasForeignKey(n => n.docnomicontratoID); // el contrato que firma (docnomicontratoID, como lo leen los repositorios)
             // la firma trae su tercero y su contrato, y el contrato su documento y su tipo: GetDocsPeriocidadDiferenteAPeriocidadContrato los lee sin Include
