@@ -177,4 +177,36 @@ Public Class AccountReportTests
             host.Exec("delete from TrnIssue where EntNo = 1000992")
         End Try
     End Sub
+    <Fact>
+    Public Sub Check_data_of_the_property_master_lists_an_item_whose_book_amount_differs()
+        ' SHIM: a MIN of 5 at 10, 2 issued at 8 and 1 returned at 8 give a book amount of 42, while the 4 in stock at 10 are 40.
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, Data) values (651, 'I651', 'SHIM', 'NOS', 'ITM')")
+        host.Exec("insert into TrnMIN (EntNo, IsEditDel) values (1000993, 'C')")
+        host.Exec("insert into TrnMINL (EntNo, CdItem, Data, IsEditDel, ApprovedQty, Issueunitqty, NewRate) values (1000993, 651, 'MIN', 'C', 5, 2, 10)")
+        host.Exec("insert into TrnIssue (EntNo, IssueDt, IsEditDel) values (1000994, @p0, 'C')", Date.Today)
+        host.Exec("insert into TrnSubIssueL (EntNo, CdItem, Issue, Prate, MinNo) values (1000994, 651, 2, 8, 1000993)")
+        host.Exec("insert into TrnReturn (EntNo, IsEditDel) values (1000995, 'C')")
+        host.Exec("insert into TrnReturnL (EntNo, CdItem, RetQty, Rate) values (1000995, 651, 1, 8)")
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim p = OpenScreen(Of Frm111_PropertyMst)(main, main.ToolStripMenuItem1)
+                       p.btnChkData.PerformClick()
+                       Dim f = main.MdiChildren.OfType(Of Frm_MisMatchReport)().Single()
+                       If IO.File.Exists("C:\temp1\2.html") Then IO.File.Delete("C:\temp1\2.html")
+                       Dim said = Answering(Sub() f.Button2.PerformClick(), "OK")
+                       For Each br In Application.OpenForms.OfType(Of FrmBrowser)().ToList() : br.Close() : Next
+                       f.Close()
+                       Assert.True(IO.File.Exists("C:\temp1\2.html"), String.Join(" | ", said))
+                       Dim html = IO.File.ReadAllText("C:\temp1\2.html")
+                       Assert.Contains("Amount MisMatch Report", html)
+                       Assert.Contains("SHIM", html)
+                       CloseScreen(p)
+                       LogOff(main)
+                   End Sub)
+        Finally
+            host.Exec("delete from MstItm where CdItem = 651; delete from TrnMINL where EntNo = 1000993; delete from TrnMIN where EntNo = 1000993; " &
+                      "delete from TrnSubIssueL where EntNo = 1000994; delete from TrnIssue where EntNo = 1000994; delete from TrnReturnL where EntNo = 1000995; delete from TrnReturn where EntNo = 1000995")
+        End Try
+    End Sub
 End Class
