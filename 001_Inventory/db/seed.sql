@@ -305,7 +305,8 @@ INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'GENERAL', 'DEPARTMENT'
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'GENERAL', 'ITEM GROUP');
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'MAIN STORE', 'LOCATION');
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'GENERAL', 'COST HEAD');
-INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'GENERAL', 'PRODUCT GROUP');
+-- A product group holds its unit's name (Det1Eng) and its weight as text (Det2Eng), as Frm113 saves them; a weight of 0 converts nothing.
+INSERT INTO MstGen (MstID, Name, MstName, Det1Eng, Det2Eng) VALUES (10001, 'GENERAL', 'PRODUCT GROUP', 'NOS', '0');
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'GENERAL', 'ITEM CATEGORY');
 INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'GENERAL', 'COMMODITY');
 GO
