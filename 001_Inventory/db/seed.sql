@@ -2,7 +2,7 @@
 -- the setup row, the general-master list (Master, read by getmaster), the menu list (MenuMst, whose Ids are the
 -- Tags of MDIParent1's menu items that Get_Right checks), the administrator (MstAddUser) with the rights of every
 -- menu item (URights), one company with its financial year (MstCmp), the properties the screens read (MstProperty)
--- and a few general-master entries.
+-- a few general-master entries and the multi report's item list (R_Set_H, R_Set1).
 -- The SQL Server stand-in runs it once, after company.sql, when its data directory is new: --init 001_Inventory/db/seed.sql
 -- Administrator: user name admin, password admin.
 USE [Inventory];
@@ -386,3 +386,10 @@ INSERT INTO MstGen (MstID, Name, MstName) VALUES (10001, 'OPERATOR', 'DESIGNATIO
 -- without one: the first item of branch 1.
 INSERT INTO MstItm (CdItem, ItemNo, ItemNmE, ItemAliasE, Unit, ITCATE, ItGrCd, ItPGrCd, LocNm, PurchaseUnit, ChkActInact, Approve, Data, Rate, UnitStock, PurUnitStock)
 VALUES (1000001, '0001', 'GENERAL ITEM', 'GENERAL ITEM', 'NOS', 'GENERAL', 10001, 10001, 10001, 10001, 0, '1', 'ITM', 0, 0, 0);
+
+-- The multi report (NEWRep) lists the R_Set_H rows of formNM NewRep on its tabs (TabNm TabPage1.., ctnm the radio button R1..R10),
+-- runs their sql with ordby and lays the rows out by the R_Set1 rows (as Inst_RSet1 writes them) that rptnmrset names.
+INSERT INTO R_Set_H (RptNm, formNM, TabNm, ctnm, sql, ordby, rptnmrset, t1) VALUES ('ITEM LIST', 'NewRep', 'TabPage1', 'R1', 'select ItemNo, ItemNmE, Unit from MstItm where Data = ''ITM''', ' order by ItemNo', 'NRItemList', 'Item List');
+INSERT INTO R_Set1 (FNm, FHeder, Sz, DisplayOrd, DTyp, Ali, Spc, Frmt, Gtot1, Gtot2, BoldGroup1, BoldGroup2, Lt, AllPageTot, FontNm, ReportName, DupPrintYN, DupPrintField) VALUES ('ItemNo', 'Item No', 12, 1, 'T', 'L', 1, '', '', '', '', '', 'N', '', '', 'NRItemList', 'N', '');
+INSERT INTO R_Set1 (FNm, FHeder, Sz, DisplayOrd, DTyp, Ali, Spc, Frmt, Gtot1, Gtot2, BoldGroup1, BoldGroup2, Lt, AllPageTot, FontNm, ReportName, DupPrintYN, DupPrintField) VALUES ('ItemNmE', 'Item Name', 30, 1, 'T', 'L', 1, '', '', '', '', '', 'N', '', '', 'NRItemList', 'N', '');
+INSERT INTO R_Set1 (FNm, FHeder, Sz, DisplayOrd, DTyp, Ali, Spc, Frmt, Gtot1, Gtot2, BoldGroup1, BoldGroup2, Lt, AllPageTot, FontNm, ReportName, DupPrintYN, DupPrintField) VALUES ('Unit', 'Unit', 6, 1, 'T', 'L', 1, '', '', '', '', '', 'N', '', '', 'NRItemList', 'N', '');

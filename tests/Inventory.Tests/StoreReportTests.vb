@@ -26,7 +26,7 @@ Public Class StoreReportTests
                   "delete from TrnGPR where EntNo = -1000701; delete from TrnGPRL where EntNo = -1000701; delete from TrnFGIInward where EntNo = -1000601; " &
                   "delete from TrnFGIInwardL where EntNo = -1000601; delete from TrnScrapReturn where EntNo = -1000501; delete from TrnWorkOrder where EntNo = -1000401; " &
                   "delete from TrnWorkOrderL where EntNo = -1000401; delete from TrnTender where EntNo = -1000301; delete from TrnTenderL where EntNo = -1000301; " &
-                  "delete from R_Set_H where RptNm = 'INACTIVE ITEMS'; delete from TrnPur where InvNo in ('91', '92') and PartyNm = 'STEEL TRADERS'")
+                  "delete from TrnPur where InvNo in ('91', '92') and PartyNm = 'STEEL TRADERS'")
     End Sub
 
     ''' <summary>Opens the report from its menu item, lets the caller set its choices, presses Print and returns the HTML the preview shows.</summary>
@@ -192,17 +192,14 @@ Public Class StoreReportTests
     End Sub
 
     <Fact>
-    Public Sub Multi_report_runs_its_stored_query_and_the_status_screen_marks_a_bill()
-        ' A multi report on the first tab (its query, as a site defines it in R_Set_H), and two purchase bills without a status.
-        host.Exec("insert into R_Set_H (RptNm, formNM, TabNm, ctnm, sql, ordby, rptnmrset, t1) values ('INACTIVE ITEMS', 'NewRep', 'TabPage1', 'R1', 'select ItemNo, ItemNmE from MstItm where ChkActInact = 1', ' order by ItemNo', 'NRItems', 'Demo Company')")
+    Public Sub Multi_report_runs_the_shipped_item_list_and_the_status_screen_marks_a_bill()
+        ' Two purchase bills without a status.
         host.Exec("insert into TrnPur (InvNo, InvDT, PartyNm, Ta15, Tm_RecAmt, PenPayment, IsEditDel) values ('91', convert(datetime, convert(varchar(10), getdate(), 120)), 'STEEL TRADERS', 100, 0, 100, 'C'), ('92', convert(datetime, convert(varchar(10), getdate(), 120)), 'STEEL TRADERS', 200, 0, 200, 'C')")
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
-                   Inst_RSet1("ItemNo", "Item No", 12, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "NRItems", "N", "")
-                   Inst_RSet1("ItemNmE", "Item Name", 30, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "NRItems", "N", "")
                    Dim items = Print(main, main.MultiReportToolStripMenuItem, Sub(f)
                                                                                      Dim r = CType(f, NEWRep)
-                                                                                     Assert.Equal("INACTIVE ITEMS", r.R1.Text)
+                                                                                     Assert.Equal("ITEM LIST", r.R1.Text)
                                                                                      r.R1.Select()
                                                                                      r.R1.Checked = True
                                                                                  End Sub)
