@@ -217,7 +217,7 @@ Public Class StoreReportTests
                    grid.Row = row : grid.Col = 7
                    Answering(Sub() Raise(grid.Controls.OfType(Of DataGridView)().First(), "OnClick", EventArgs.Empty))
                    Assert.Equal("Y", host.Scalar("select Status from TrnPur where InvNo = '92'"))
-                   Assert.Equal(DBNull.Value, host.Scalar("select Status from TrnPur where InvNo = '91'"))
+                   Assert.Equal("N", host.Scalar("select Status from TrnPur where InvNo = '91'"))
                    st.Close()
                    LogOff(main)
                End Sub)
