@@ -147,31 +147,30 @@ Public Class AccountReportTests
         host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive, OpeBal, CrDr) values ('XL CASH', 9861, 9860, '1', 'CB', 'Ledger', 'N', 100, 'D')")
         host.Exec("insert into TrnLedger (CdAcc, DrAmt, CrAmt, EntNo, Etyp, LedDt, Data) values (9861, 250, 0, 7, 'JV', '2012-06-01', 'JV')")
         Dim said As New List(Of String)
-        Dim template As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Balance1.xls")
+        ' The template as the build ships it beside Inventory.exe, where the button's line looks (on Mono "net48\Balance1.xls" beside the exe folder).
+        Dim shipped As String = AppDomain.CurrentDomain.BaseDirectory.Replace(Path.Combine("tests", "Inventory.Tests"), Path.Combine("001_Inventory", "src")).TrimEnd("/"c) & "\Balance1.xls"
+        ' This host's StartupPath is the test host's folder: the shipped template goes where the line looks here, with the user's ledger code in column R.
+        Dim startup As String = Application.StartupPath & "\Balance1.xls"
         ' The program's own name for the desktop copy (on Mono a literal "Desktop\Balance1.xls" in the home folder).
         Dim desktop As String = Get_Desktop_Path() & "\Balance1.xls"
-        Ui.Run(Sub()
-                   Dim main As MDIParent1 = LogIn()
-                   Dim f = Open(Of Frm_TrialBalance)(main, main.TrialBalanceToolStripMenuItem)
-                   ' The test host's exe folder has no template: the button says so and stops.
-                   said.AddRange(Answering(Sub() f.btnExcel.PerformClick(), "OK"))
-                   ' The shipped template on the desktop, as the button copies it, with the user's ledger code in column R.
-                   File.Copy(template, desktop, True)
-                   Dim xl As New Microsoft.Office.Interop.Excel.Application()
-                   Dim book = xl.Workbooks.Open(desktop)
-                   For Each n In {1, 2, 3}
-                       CType(book.Worksheets(n), Microsoft.Office.Interop.Excel.Worksheet).Cells(9, 18).Value = 9861
-                   Next
-                   book.Close(True)
-                   said.AddRange(Answering(Sub()
-                                               f.Proc_Treding("TRIAL")
-                                               f.balance_Process()
-                                               f.NewPl_Process()
-                                               f.newTr_Process()
-                                           End Sub, "OK"))
-                   f.Close()
-                   LogOff(main)
-               End Sub)
+        File.Copy(shipped, startup, True)
+        Try
+            Dim xl As New Microsoft.Office.Interop.Excel.Application()
+            Dim book = xl.Workbooks.Open(startup)
+            For Each n In {1, 2, 3}
+                CType(book.Worksheets(n), Microsoft.Office.Interop.Excel.Worksheet).Cells(9, 18).Value = 9861
+            Next
+            book.Close(True)
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_TrialBalance)(main, main.TrialBalanceToolStripMenuItem)
+                       said.AddRange(Answering(Sub() f.btnExcel.PerformClick(), "OK"))
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+        Finally
+            File.Delete(startup)
+        End Try
         Dim filled = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(desktop)
         Dim trial = CType(filled.Worksheets(3), Microsoft.Office.Interop.Excel.Worksheet)
         ' Opening 100 Dr from the ledger master; closing 250 Dr from the 2012 entries the code reads.
@@ -180,7 +179,7 @@ Public Class AccountReportTests
         Assert.Equal({"250", "Dr", "100", "Dr"}, {CStr(balance.Cells(9, 4).Value), CStr(balance.Cells(9, 5).Value), CStr(balance.Cells(9, 10).Value), CStr(balance.Cells(9, 11).Value)})
         filled.Close()
         File.Delete(desktop)
-        Assert.Equal({"File Note Found", "data updated", "data updated", "data updated"}, said)
+        Assert.Equal({"data updated", "data updated", "data updated"}, said)
     End Sub
 
     <Fact>
