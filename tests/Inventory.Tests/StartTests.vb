@@ -27,6 +27,16 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub A_second_start_finds_the_work_folder_the_first_made()
+        Ui.Run(Sub()
+                   ' Each start checks for c:\temp1\ through CreateObject("Scripting.FileSystemObject") and makes C:\Temp1 with MkDir when it finds none.
+                   LogOff(LogIn())
+                   Assert.True(DirExists("c:\temp1\"))
+                   LogOff(LogIn())
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Wrong_password_is_refused_with_the_programs_message()
         Ui.Run(Sub()
                    Dim login As Frm_Login = ShowLogin()

@@ -303,13 +303,13 @@ Partial Module Module1
         TmpFoler = "C:\Temp1"
 
         If DirExists("c:\temp1\") = False Then
-            System.IO.Directory.CreateDirectory("C:\Temp1")
+            MkDir("C:\Temp1")
         End If
 
     End Sub
 
     Public Function DirExists(ByVal OrigFile As String)
-        Return System.IO.Directory.Exists(OrigFile)
+        Return CreateObject("Scripting.FileSystemObject").folderexists(OrigFile)
     End Function
 
     Public Function GetCoputerNameUserName(ByVal OnlyName As Byte) As String
