@@ -377,12 +377,6 @@ Namespace ADODB
             End Get
         End Property
 
-        Public ReadOnly Property DefinedSize As Integer
-            Get
-                Return mCol.MaxLength
-            End Get
-        End Property
-
         Public ReadOnly Property Type As DataTypeEnum
             Get
                 Return DataTypeOf(mCol.DataType)

@@ -16,7 +16,6 @@ Namespace Microsoft.Office.Interop.Excel
         Public Property DisplayAlerts As Boolean = True
         Public Property AlertBeforeOverwriting As Boolean = True
         Public Property Visible As Boolean
-        Public Property ScreenUpdating As Boolean = True
         Public ReadOnly Property Workbooks As Workbooks
 
         Public Sub New()
@@ -34,12 +33,6 @@ Namespace Microsoft.Office.Interop.Excel
             Get
                 If ActiveWorkbook Is Nothing Then Throw New InvalidOperationException("No workbook is open.")
                 Return ActiveWorkbook.Worksheets
-            End Get
-        End Property
-
-        Public ReadOnly Property Sheets As Sheets
-            Get
-                Return Worksheets
             End Get
         End Property
 
@@ -138,12 +131,6 @@ Namespace Microsoft.Office.Interop.Excel
             mActive = book.ActiveSheetIndex
         End Sub
 
-        Public ReadOnly Property Sheets As Sheets
-            Get
-                Return Worksheets
-            End Get
-        End Property
-
         Public ReadOnly Property Name As String
             Get
                 Return System.IO.Path.GetFileName(FullName)
@@ -156,10 +143,6 @@ Namespace Microsoft.Office.Interop.Excel
                 Return Worksheets(Math.Min(mActive, Book.NumberOfSheets - 1) + 1)
             End Get
         End Property
-
-        Friend Sub Activate(index As Integer)
-            mActive = index
-        End Sub
 
         Public Sub Save()
             If FullName = "" Then Throw New InvalidOperationException("The workbook has no file name; use SaveAs.")
@@ -262,10 +245,6 @@ Namespace Microsoft.Office.Interop.Excel
                 mBook.Book.SetSheetName(mBook.Book.GetSheetIndex(Sheet), value)
             End Set
         End Property
-
-        Public Sub Activate()
-            mBook.Activate(mBook.Book.GetSheetIndex(Sheet))
-        End Sub
 
         ''' <summary>All cells; Cells(r, c) is one cell (1-based).</summary>
         Public ReadOnly Property Cells As Range
