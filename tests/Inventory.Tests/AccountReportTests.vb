@@ -62,6 +62,40 @@ Public Class AccountReportTests
     End Sub
 
     <Fact>
+    Public Sub Bill_to_bill_outstanding_detail_lists_a_bill_saved_by_sale_entry()
+        Call New SalesTests(host).SaleMasters()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, Approve, AccTy, TableName, Deactive) values ('B2B SALES', 9871, '1', 'SB', 'Ledger', 'N'), ('B2B CUSTOMER', 9872, '1', 'SD', 'Ledger', 'N')")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   ' A bill of 2 x 10 + VAT 5% = 21, nothing received on it.
+                   Dim s = Open(Of Frm_SaleEntry)(main, main.SaleEntryToolStripMenuItem)
+                   s.GridtxtSalHead.TextBox1.Text = "B2B SALES"
+                   s.gridtxtDepartment.TextBox1.Text = "GENERAL"
+                   s.GridtxtPartyNm.TextBox1.Text = "B2B CUSTOMER"
+                   s.MSF.Col = 4
+                   KeyPress(s.MSF.Controls(0), ChrW(13))
+                   s.AtxtSet.TextBox1.Text = "SALE WIDGET"
+                   KeyPress(s.AtxtSet.TextBox1, ChrW(13))
+                   KeyPress(s.cmbunit, ChrW(13))
+                   s.TxtSet.Text = "2"
+                   KeyPress(s.TxtSet, ChrW(13))
+                   s.TxtSet.Text = "10"
+                   KeyPress(s.TxtSet, ChrW(13))
+                   KeyPress(s.TxtSet, ChrW(13))
+                   Dim bill As String = s.txtbillno.Text
+                   Assert.Equal({"Record Is Successfully Inserted !!"}, Messages(Sub() s.btnsave.PerformClick()))
+                   s.Close()
+                   Dim detail = Report(main, main.BillToBillReportToolStripMenuItem, "C:\temp1\5.html", Sub(f)
+                                                                                                           Dim b = CType(f, Frm_BilToBilReport)
+                                                                                                           b.ComboBox1.SelectedItem = "SALE"
+                                                                                                           b.RbOutDetail.Checked = True
+                                                                                                       End Sub)
+                   Assert.Contains("<tr><td class=""r"">" & bill & "</td><td>" & Date.Today.ToString("dd-MM-yy") & "</td><td></td><td></td><td class=""r"">21.00</td><td class=""r"">0.00</td><td class=""r"">21.00</td></tr>", detail)
+                   LogOff(main)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Stock_reports_list_items_short_of_their_minimum_class_the_issued_ones_and_count_finished_goods()
         ' Two items under their minimum stock; issues of 3 WASHER M10 at 10 and 1 RING M10 at 4 today.
         host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, ItCate, ItGrCd, MinQty, UnitStock, OpQty, InwQty, IssQty, ChkActInact, Approve, Data, LocNm, DeptCd, PurchaseUnit) values " &
@@ -113,31 +147,30 @@ Public Class AccountReportTests
         host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive, OpeBal, CrDr) values ('XL CASH', 9861, 9860, '1', 'CB', 'Ledger', 'N', 100, 'D')")
         host.Exec("insert into TrnLedger (CdAcc, DrAmt, CrAmt, EntNo, Etyp, LedDt, Data) values (9861, 250, 0, 7, 'JV', '2012-06-01', 'JV')")
         Dim said As New List(Of String)
-        Dim template As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Balance1.xls")
+        ' The template as the build ships it beside Inventory.exe, where the button's line looks (on Mono "net48\Balance1.xls" beside the exe folder).
+        Dim shipped As String = AppDomain.CurrentDomain.BaseDirectory.Replace(Path.Combine("tests", "Inventory.Tests"), Path.Combine("001_Inventory", "src")).TrimEnd("/"c) & "\Balance1.xls"
+        ' This host's StartupPath is the test host's folder: the shipped template goes where the line looks here, with the user's ledger code in column R.
+        Dim startup As String = Application.StartupPath & "\Balance1.xls"
         ' The program's own name for the desktop copy (on Mono a literal "Desktop\Balance1.xls" in the home folder).
         Dim desktop As String = Get_Desktop_Path() & "\Balance1.xls"
-        Ui.Run(Sub()
-                   Dim main As MDIParent1 = LogIn()
-                   Dim f = Open(Of Frm_TrialBalance)(main, main.TrialBalanceToolStripMenuItem)
-                   ' The test host's exe folder has no template: the button says so and stops.
-                   said.AddRange(Answering(Sub() f.btnExcel.PerformClick(), "OK"))
-                   ' The shipped template on the desktop, as the button copies it, with the user's ledger code in column R.
-                   File.Copy(template, desktop, True)
-                   Dim xl As New Microsoft.Office.Interop.Excel.Application()
-                   Dim book = xl.Workbooks.Open(desktop)
-                   For Each n In {1, 2, 3}
-                       CType(book.Worksheets(n), Microsoft.Office.Interop.Excel.Worksheet).Cells(9, 18).Value = 9861
-                   Next
-                   book.Close(True)
-                   said.AddRange(Answering(Sub()
-                                               f.Proc_Treding("TRIAL")
-                                               f.balance_Process()
-                                               f.NewPl_Process()
-                                               f.newTr_Process()
-                                           End Sub, "OK"))
-                   f.Close()
-                   LogOff(main)
-               End Sub)
+        File.Copy(shipped, startup, True)
+        Try
+            Dim xl As New Microsoft.Office.Interop.Excel.Application()
+            Dim book = xl.Workbooks.Open(startup)
+            For Each n In {1, 2, 3}
+                CType(book.Worksheets(n), Microsoft.Office.Interop.Excel.Worksheet).Cells(9, 18).Value = 9861
+            Next
+            book.Close(True)
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_TrialBalance)(main, main.TrialBalanceToolStripMenuItem)
+                       said.AddRange(Answering(Sub() f.btnExcel.PerformClick(), "OK"))
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+        Finally
+            File.Delete(startup)
+        End Try
         Dim filled = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(desktop)
         Dim trial = CType(filled.Worksheets(3), Microsoft.Office.Interop.Excel.Worksheet)
         ' Opening 100 Dr from the ledger master; closing 250 Dr from the 2012 entries the code reads.
@@ -146,7 +179,7 @@ Public Class AccountReportTests
         Assert.Equal({"250", "Dr", "100", "Dr"}, {CStr(balance.Cells(9, 4).Value), CStr(balance.Cells(9, 5).Value), CStr(balance.Cells(9, 10).Value), CStr(balance.Cells(9, 11).Value)})
         filled.Close()
         File.Delete(desktop)
-        Assert.Equal({"File Note Found", "data updated", "data updated", "data updated"}, said)
+        Assert.Equal({"data updated", "data updated", "data updated"}, said)
     End Sub
 
     <Fact>
