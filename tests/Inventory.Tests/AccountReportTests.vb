@@ -62,40 +62,6 @@ Public Class AccountReportTests
     End Sub
 
     <Fact>
-    Public Sub Bill_to_bill_outstanding_detail_lists_a_bill_saved_by_sale_entry()
-        Call New SalesTests(host).SaleMasters()
-        host.Exec("insert into MstLedger (LedNmE, CdLed, Approve, AccTy, TableName, Deactive) values ('B2B SALES', 9871, '1', 'SB', 'Ledger', 'N'), ('B2B CUSTOMER', 9872, '1', 'SD', 'Ledger', 'N')")
-        Ui.Run(Sub()
-                   Dim main As MDIParent1 = LogIn()
-                   ' A bill of 2 x 10 + VAT 5% = 21, nothing received on it.
-                   Dim s = Open(Of Frm_SaleEntry)(main, main.SaleEntryToolStripMenuItem)
-                   s.GridtxtSalHead.TextBox1.Text = "B2B SALES"
-                   s.gridtxtDepartment.TextBox1.Text = "GENERAL"
-                   s.GridtxtPartyNm.TextBox1.Text = "B2B CUSTOMER"
-                   s.MSF.Col = 4
-                   KeyPress(s.MSF.Controls(0), ChrW(13))
-                   s.AtxtSet.TextBox1.Text = "SALE WIDGET"
-                   KeyPress(s.AtxtSet.TextBox1, ChrW(13))
-                   KeyPress(s.cmbunit, ChrW(13))
-                   s.TxtSet.Text = "2"
-                   KeyPress(s.TxtSet, ChrW(13))
-                   s.TxtSet.Text = "10"
-                   KeyPress(s.TxtSet, ChrW(13))
-                   KeyPress(s.TxtSet, ChrW(13))
-                   Dim bill As String = s.txtbillno.Text
-                   Assert.Equal({"Record Is Successfully Inserted !!"}, Messages(Sub() s.btnsave.PerformClick()))
-                   s.Close()
-                   Dim detail = Report(main, main.BillToBillReportToolStripMenuItem, "C:\temp1\5.html", Sub(f)
-                                                                                                           Dim b = CType(f, Frm_BilToBilReport)
-                                                                                                           b.ComboBox1.SelectedItem = "SALE"
-                                                                                                           b.RbOutDetail.Checked = True
-                                                                                                       End Sub)
-                   Assert.Contains("<tr><td class=""r"">" & bill & "</td><td>" & Date.Today.ToString("dd-MM-yy") & "</td><td></td><td></td><td class=""r"">21.00</td><td class=""r"">0.00</td><td class=""r"">21.00</td></tr>", detail)
-                   LogOff(main)
-               End Sub)
-    End Sub
-
-    <Fact>
     Public Sub Stock_reports_list_items_short_of_their_minimum_class_the_issued_ones_and_count_finished_goods()
         ' Two items under their minimum stock; issues of 3 WASHER M10 at 10 and 1 RING M10 at 4 today.
         host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, ItCate, ItGrCd, MinQty, UnitStock, OpQty, InwQty, IssQty, ChkActInact, Approve, Data, LocNm, DeptCd, PurchaseUnit) values " &

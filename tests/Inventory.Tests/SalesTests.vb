@@ -19,7 +19,7 @@ Public Class SalesTests
     End Sub
 
     <Fact>
-    Public Sub Sale_entry_saves_a_bill_with_its_lines_posts_the_ledger_opens_and_prints_it_again()
+    Public Sub Sale_entry_saves_a_bill_with_its_lines_posts_the_ledger_opens_prints_it_again_and_lists_it_outstanding()
         SaleMasters()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
@@ -60,6 +60,12 @@ Public Class SalesTests
                    Assert.True(Global.My.MyProject.Forms.FrmBrowser.Visible)
                    Global.My.MyProject.Forms.FrmBrowser.Close()
                    f.Close()
+                   ' Nothing is received on the new bill: the bill-to-bill report lists it as outstanding.
+                   Dim detail = New AccountReportTests(host).Report(main, main.BillToBillReportToolStripMenuItem, "C:\temp1\5.html", Sub(r)
+                                                                                                                                 CType(r, Frm_BilToBilReport).ComboBox1.SelectedItem = "SALE"
+                                                                                                                                 CType(r, Frm_BilToBilReport).RbOutDetail.Checked = True
+                                                                                                                             End Sub)
+                   Assert.Contains("<tr><td class=""r"">" & bill & "</td><td>" & Date.Today.ToString("dd-MM-yy") & "</td><td></td><td></td><td class=""r"">37.00</td><td class=""r"">0.00</td><td class=""r"">37.00</td></tr>", detail)
                    LogOff(main)
                End Sub)
         Dim printed As String = IO.File.ReadAllText(IO.Path.Combine(host.AppDir, "C:\Temp1\Inv001.html"))
