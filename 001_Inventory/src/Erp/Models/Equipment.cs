@@ -132,7 +132,7 @@ namespace Erp.Models
         public static string GenerateIdTemp()
         {
             App app = Xamarin.Forms.Application.Current as App;
-            return "E-" + System.DateTime.Now.ToString() + "-" + app.UserID;
+            return "E-" + System.DateTime.Now.ToString() + "-" + System.Guid.NewGuid().ToString("N") + "-" + app.UserID;
         }
     }
 }
