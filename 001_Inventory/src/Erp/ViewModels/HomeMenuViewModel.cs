@@ -26,7 +26,8 @@ namespace Erp.ViewModels
             try
             {
                 Company company = DbConnection.Table<Company>().FirstOrDefaultAsync().Result;
-                LogoPhotoSource = ImageSource.FromStream(() => { return new MemoryStream(Convert.FromBase64String(company.Logo)); });
+                if (company?.Logo != null)
+                    LogoPhotoSource = ImageSource.FromStream(() => { return new MemoryStream(Convert.FromBase64String(company.Logo)); });
             }
             catch(Exception)
             {
