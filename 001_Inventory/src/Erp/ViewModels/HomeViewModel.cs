@@ -239,7 +239,7 @@ namespace Erp.ViewModels
             StopWorkCommand = new Command(StopWorkingHours);
 
             //Load tasks before user requests
-            Task.Run(async () => { await LoadBdUserTasksAsync(); });
+            Device.BeginInvokeOnMainThread(async () => { await LoadBdUserTasksAsync(); });
 
             Task.Run(async () => { await LoadOngoingUserTaskHours(); });
 
