@@ -31,7 +31,7 @@ namespace Erp.ViewModels
             LoadBdIncidencesAsyncCommand = new Command(async () => await LoadBdIncidencesAsync());
 
             //Load incidences before user requests
-            Task.Run(async () => { await LoadBdIncidencesAsync(); });
+            Device.BeginInvokeOnMainThread(async () => { await LoadBdIncidencesAsync(); });
         }
         #endregion
 
