@@ -66,7 +66,17 @@ namespace Erp.ViewModels
 
             TaskIsFinished = IsTaskFinished();
 
-            Task.Run(async () => await LoadBdUserTaskComponentsAsync());
+            Device.BeginInvokeOnMainThread(async () =>
+            {
+                try
+                {
+                    await LoadBdUserTaskComponentsAsync();
+                }
+                catch (Exception ex)
+                {
+                    await Application.Current.MainPage.DisplayAlert("Error", ex.Message, "Ok");
+                }
+            });
         }
         #endregion constructor
 
@@ -89,7 +99,7 @@ namespace Erp.ViewModels
             if (IsBusy) return; //don't try to load db if it's already loading
 
             await DbConnection.CreateTableAsync<UserTaskComponent>();
-            UserTaskComponent[] savedUTComponents = DbConnection.Table<UserTaskComponent>().Where(c => c.IdTarea == UserTask.Id).ToArrayAsync().Result;
+            UserTaskComponent[] savedUTComponents = await DbConnection.Table<UserTaskComponent>().Where(c => c.IdTarea == UserTask.Id).ToArrayAsync();
             if (savedUTComponents == null || !savedUTComponents.Any())
             {
                 await GetUserTaskComponentsAsync();
