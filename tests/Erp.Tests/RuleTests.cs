@@ -96,5 +96,26 @@ namespace Erp.Tests
             Assert.Equal("No aplica", yesNo.A.Respuesta);
             Assert.Null(survey.SurveyItems.Single(i => i.Q.Id == 2).A.Respuesta);
         }
+
+        [Fact]
+        public void SavingASurveyAgainUpdatesTheAnswersSavedBefore()
+        {
+            using var s = new AppSession();
+            s.SignIn();
+            s.Db.InsertAsync(new Answer { IdCuestionario = 1, IdCuestionarioPreguntas = 1, IdTarea = 500, IdTareaEquipo = 700, Respuesta = "Pasillo" }).Wait();
+            var ute = s.Db.Table<UserTaskEquipment>().Where(u => u.Id == 700).FirstAsync().Result;
+            var family = s.Db.GetAsync<EquipmentFamily>(1).Result;
+            var survey = new UTEquipmentSurveyViewModel(ute, false, family, true, ute) { Navigation = s.Page.Navigation };
+            s.Until(() => survey.SurveyItems.Count == 8);
+            StandInPlatform.Invoke(() =>
+            {
+                survey.SurveyItems.Single(i => i.Q.Id == 1).A.Respuesta = "Escalera";
+                survey.SaveUTESurveyCommand.Execute(null);
+            });
+            s.Until(() => s.Rows("Respuesta").Count == 8);
+
+            var saved = s.Db.Table<Answer>().Where(a => a.IdCuestionarioPreguntas == 1).ToListAsync().Result;
+            Assert.Equal("Escalera", Assert.Single(saved).Respuesta);
+        }
     }
 }

@@ -64,7 +64,13 @@ namespace Erp.ViewModels
             {
                 IsBusy = true;
                 Answer[] answerList = PrepareSurveyAnswersToSaveAsync();
-                await DbConnection.InsertAllAsync(answerList);
+                foreach (Answer answer in answerList)
+                {
+                    if (await DbConnection.UpdateAsync(answer) == 0)
+                    {
+                        await DbConnection.InsertAsync(answer);
+                    }
+                }
                 Answer[] answers = await DataService.SaveSurveyAsync(answerList);
                 await DbConnection.UpdateAllAsync(answers);
                 DependencyService.Get<Services.IMessage>().LongAlert("Acta enviada");
@@ -128,7 +134,12 @@ namespace Erp.ViewModels
             this.ShowNoSurveyMessage = false;
             int oldSurveyId = survey != null ? survey.Id : 0;
             await DbConnection.CreateTableAsync<Survey>();
-            survey = await DbConnection.GetAsync<Survey>(EquipmentFamily.IdCuestionario);
+            survey = await DbConnection.FindAsync<Survey>(EquipmentFamily.IdCuestionario);
+            if (survey is null)
+            {
+                this.ShowNoSurveyMessage = true;
+                return;
+            }
 
             if (survey.Id != oldSurveyId)
             {
