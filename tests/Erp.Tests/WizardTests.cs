@@ -121,6 +121,22 @@ namespace Erp.Tests
         }
 
         [Fact]
+        public void OffersOnlyTheEquipmentOfTheChosenType()
+        {
+            using var s = new AppSession();
+            s.Server.Table("Equipo").Add(new System.Text.Json.Nodes.JsonObject { ["Id"] = 1005, ["Nombre"] = "SN-STOCK-3", ["IdTipoEquipo"] = 2, ["IdCliente"] = 1 });
+            var tabs = OpenTask(s, 500);
+            var equipmentPage = (UTEquipmentsPage)tabs.Children[1];
+            StandInPlatform.Invoke(() => tabs.CurrentPage = equipmentPage);
+            var equipments = (UTEquipmentsViewModel)equipmentPage.BindingContext;
+            s.Click(ButtonOf(equipmentPage, "Añadir equipo"));
+            var boxes = All(Find<Syncfusion.XForms.PopupLayout.SfPopupLayout>(equipmentPage).PopupContent).OfType<SfAutoComplete>().ToList();
+            Pick(s, boxes[0], "extin");
+            Pick(s, boxes[1], "CO5");
+            Assert.Equal(new[] { "SN-STOCK-3" }, equipments.Equipments.Select(e => e.Nombre).ToArray());
+        }
+
+        [Fact]
         public void ReplacesAnEquipmentByANewOneThroughStepTwoOne()
         {
             using var s = new AppSession();

@@ -334,7 +334,7 @@ namespace Erp.ViewModels
 
         public List<Equipment> GetEquipments(int idTipoEquipo)
         {
-            var list = DbConnection.QueryAsync<Equipment>("select * from Equipment EQ where (EQ.IdCliente == 1 or EQ.IdCliente == ? ) and EQ.Id not in (select EQ.Id from Equipment EQ inner join UserTaskEquipment UTE on EQ.Id = UTE.IdEquipo where EQ.IdCliente == ?)", UserTask.IdCliente, UserTask.IdCliente).Result;
+            var list = DbConnection.QueryAsync<Equipment>("select * from Equipment EQ where (EQ.IdCliente == 1 or EQ.IdCliente == ? ) and EQ.Id not in (select EQ.Id from Equipment EQ inner join UserTaskEquipment UTE on EQ.Id = UTE.IdEquipo where EQ.IdCliente == ?) and EQ.IdTipoEquipo == ?", UserTask.IdCliente, UserTask.IdCliente, idTipoEquipo).Result;
             return list;
         }
 
