@@ -26,6 +26,7 @@ namespace Erp.ViewModels
         bool taskHoursEnabled;
 
         System.Timers.Timer timerTask = App.USERTASK_TIMER;
+        static ElapsedEventHandler timedEventHandler;
 
         public UserClient UserClient { get; set; }
 
@@ -386,6 +387,8 @@ namespace Erp.ViewModels
 
         public void MailTo()
         {
+            if (UserClient == null)
+                return;
             Launcher.TryOpenAsync(new Uri("mailto:" + UserClient.Email1));
         }
 
@@ -468,7 +471,10 @@ namespace Erp.ViewModels
         public void LoadOngoingUserTaskHours()
         {
             timerTask.Interval = 100; //Cada 100 milisegundos se ejecutará el evento
-            timerTask.Elapsed += OnTimedEvent;
+            if (timedEventHandler != null)
+                timerTask.Elapsed -= timedEventHandler;
+            timedEventHandler = OnTimedEvent;
+            timerTask.Elapsed += timedEventHandler;
 
             if (app.OngoingUserTaskHours == "")
             {
