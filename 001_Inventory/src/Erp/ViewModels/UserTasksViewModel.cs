@@ -29,7 +29,7 @@ namespace Erp.ViewModels
             GetUserTasksCommand = new Command(async () => await GetUserTasksAsync());
             LoadBdUserTasksAsyncCommand = new Command(async () => await LoadBdUserTasksAsync());
 
-            Task.Run(async () => await LoadBdUserTasksAsync());
+            Device.BeginInvokeOnMainThread(async () => await LoadBdUserTasksAsync());
         }
 
         public string EmptyText
