@@ -38,6 +38,10 @@ namespace Erp.Views
         public void Handle_SelectionChanged_Brand(System.Object sender, Syncfusion.SfAutoComplete.XForms.SelectionChangedEventArgs e)
         {
             Brand brand = e.AddedItems as Brand;
+            if (brand == null)
+            {
+                return;
+            }
             ViewModel.UserTaskEquipment.MarcaNombre = brand.Nombre;
             ViewModel.UserTaskEquipment.IdMarca = brand.Id;
 
@@ -67,6 +71,10 @@ namespace Erp.Views
         public void Handle_SelectionChanged_Model(System.Object sender, Syncfusion.SfAutoComplete.XForms.SelectionChangedEventArgs e)
         {
             Model model = e.AddedItems as Model;
+            if (model == null)
+            {
+                return;
+            }
             ViewModel.UserTaskEquipment.ModeloNombre = model.Nombre;
             ViewModel.UserTaskEquipment.IdModelo = model.Id;
         }
