@@ -55,6 +55,7 @@ namespace Erp.Views
         public void Handle_SelectionChanged_Family(object sender, Syncfusion.SfAutoComplete.XForms.SelectionChangedEventArgs e)
         {
             var selectedOption = e.AddedItems as EquipmentFamily;
+            if (selectedOption == null) return;
 
             ViewModel.NewUserTaskEquipment.FamiliaTipoEquipoNombre = selectedOption.Nombre;
             ViewModel.NewUserTaskEquipment.IdFamiliaTipoEquipo = selectedOption.Id;
@@ -68,6 +69,7 @@ namespace Erp.Views
         public void Handle_SelectionChanged_Type(object sender, Syncfusion.SfAutoComplete.XForms.SelectionChangedEventArgs e)
         {
             var selectedOption = e.AddedItems as EquipmentType;
+            if (selectedOption == null) return;
 
             ViewModel.NewUserTaskEquipment.TipoEquipoNombre = selectedOption.Codigo;
             ViewModel.NewUserTaskEquipment.IdTipoEquipo = selectedOption.Id;
@@ -94,6 +96,7 @@ namespace Erp.Views
         public void Handle_SelectionChanged_Equipment(object sender, Syncfusion.SfAutoComplete.XForms.SelectionChangedEventArgs e)
         {
             var selectedOption = e.AddedItems as Equipment;
+            if (selectedOption == null) return;
 
             ViewModel.NewUserTaskEquipment.EquipoNombre = selectedOption.Nombre;
             ViewModel.NewUserTaskEquipment.IdEquipo = selectedOption.Id;
