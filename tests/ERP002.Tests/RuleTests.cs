@@ -23,5 +23,23 @@ namespace ERP002.Tests
             StandInPlatform.Invoke(async () => report = await new StockAPI().GetStockReport("C1001"));
             Assert.Null(report); // the server answered 401
         }
+
+        [Fact]
+        public void ClosedCheckInPageStopsItsClock()
+        {
+            using var s = new AppSession();
+            s.LogIn("operator", "operator1");
+            s.WaitFor<MainPageDetail>();
+            s.Tap("UtilityStack");
+            s.WaitFor<UtilityPage>();
+            s.Tap("OutlookStack");
+            var page = s.WaitFor<CheckinPage>();
+            StandInPlatform.Invoke(() => page.Navigation.PopAsync());
+            s.WaitFor<UtilityPage>();
+            var shown = page.checkinoutmodel.CurrentTime;
+            var end = System.DateTime.Now.AddSeconds(2.5);
+            StandInPlatform.RunUntil(() => System.DateTime.Now > end);
+            Assert.Equal(shown, page.checkinoutmodel.CurrentTime);
+        }
     }
 }

@@ -13,6 +13,8 @@ namespace ERP.Views
     {
         public CheckInOutService checkinout = new CheckInOutService();
         public CheckInOutViewModel checkinoutmodel = new CheckInOutViewModel();
+        private bool isPageVisible;
+        private bool isTimerRunning;
         public CheckinPage()
         {
             InitializeComponent();
@@ -21,17 +23,32 @@ namespace ERP.Views
 
         protected override async void OnAppearing()
         {
+            isPageVisible = true;
             CheckInActivityStack.IsVisible = true;
             CheckinActivity.IsRunning = true;
             checkinoutmodel.CheckInObject = await checkinout.CheckStatusAsync();
             CheckinActivity.IsRunning = false;
             CheckInActivityStack.IsVisible = false;
             
+            if (isTimerRunning)
+                return;
+            isTimerRunning = true;
             Device.StartTimer(TimeSpan.FromSeconds(1), () =>
             {
+                if (!isPageVisible)
+                {
+                    isTimerRunning = false;
+                    return false;
+                }
                 checkinoutmodel.CurrentTime = DateTime.Now;
                 return true; // True = Repeat again, False = Stop the timer
             });
+        }
+
+        protected override void OnDisappearing()
+        {
+            isPageVisible = false;
+            base.OnDisappearing();
         }
 
         private async void CheckIn_Clicked(object sender, EventArgs e)
