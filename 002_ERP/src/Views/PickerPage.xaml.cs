@@ -27,7 +27,7 @@ namespace ERP.Views
             {
                 case po_num:
                     await Navigation.PushAsync(new PONumberPage());
-                    break;
+                    return;
                 case customer:
                     break;
             }
