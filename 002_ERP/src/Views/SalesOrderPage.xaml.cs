@@ -34,6 +34,9 @@ namespace ERP.Views
             if (string.IsNullOrWhiteSpace(cname) || string.IsNullOrWhiteSpace(po_num))
             {
                 await DisplayAlert("Error", "Please Enter company name and PO#", "OK");
+                SalesorderActivityStack.IsVisible = false;
+                SalesorderActivity.IsRunning = false;
+                return;
             }
             
                 var result = (await sos.GetSalesOrders(cname, po_num));
