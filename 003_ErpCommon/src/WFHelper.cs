@@ -126,7 +126,7 @@ namespace Erp.Common
         public object GetAppSetting(String recordid,String key)
         {
           var ltDtUserSetting = App.GetAppSettings(Cfg);
-          return Settings.Appsettings[recordid, key, ltDtUserSetting].C2Bool();
+          return Settings.Appsettings[recordid, key, ltDtUserSetting];
         }
 
         public WFHelper()
