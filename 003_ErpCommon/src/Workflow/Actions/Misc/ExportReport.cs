@@ -90,7 +90,7 @@ namespace Erp.Common.Workflow.Actions.Misc
                 xd.XmlResolver = null;
                 try { xd.LoadXml("<Setting>"+Settings.Get(context).C2Str()+"</Setting>"); }
                 catch { }
-                Result.Set(context, r.ExportReport(ReportFormat.Get(context), null));
+                Result.Set(context, r.ExportReport(ReportFormat.Get(context), xd));
             }
             catch (Exception e)
             {
