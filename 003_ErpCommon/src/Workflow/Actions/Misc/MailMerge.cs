@@ -40,6 +40,13 @@ namespace Erp.Common.Workflow.Actions.Misc
             set;
         }
 
+        [Category("Output")]
+        public OutArgument<string> ErrorMessage
+        {
+            get;
+            set;
+        }
+
 
 
         protected override void Execute(NativeActivityContext context)
@@ -70,7 +77,10 @@ namespace Erp.Common.Workflow.Actions.Misc
                 ent.ReplaceLetterTokens(ref subject, ref body, false, "", "", "", context, ent.MetaData, runTimeParams);
                 Result.Set(context,body);
             }
-            catch  { }
+            catch (System.Exception e)
+            {
+                ErrorMessage.Set(context, e.Message);
+            }
             
         }
     }
