@@ -45,6 +45,14 @@ namespace ErpCommon.Tests
         }
 
         [Fact]
+        public void MailFromANonAddressIsLoggedWithItsError()
+        {
+            string subject = "Bad from " + Guid.NewGuid().ToString("N");
+            _h.Run(MailOut, "", SendMail("EC1", "x@cust.test", subject, false).Replace("<m:SendMail ", "<m:SendMail From=\"sales\" "));
+            Assert.Equal(true, _h.Scalar("select EmailError from tbl_CORE_MailLog where EmailSubject=@s", new Dictionary<string, object> { { "@s", subject } }));
+        }
+
+        [Fact]
         public void MailWithAnUnknownConfigurationFails()
         {
             var o = _h.Run(MailOut, "", SendMail("NOPE", "x@cust.test", "never", true));

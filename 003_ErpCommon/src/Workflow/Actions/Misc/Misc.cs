@@ -242,10 +242,11 @@ namespace Erp.Common.Workflow.Actions.Misc
                         e.ReplaceLetterTokens(ref subject, ref body, false, Util.GetCurrentDecisionTaker(context), "tbl_SYS_Users", "CurrentDecisionTaker", context, e.MetaData, template);
 
                     }
-                    catch
+                    catch (Exception tokenEx)
                     {
                         subject = "";
                         body = "";
+                        if (ex == null) ex = tokenEx;
                     }
                 }
 
@@ -320,7 +321,7 @@ namespace Erp.Common.Workflow.Actions.Misc
             Dictionary<string, object> ps = new Dictionary<string, object>();
             ps["@Company_fid"] = Util.GetWFCompanyID(context);
             ps["@EmailConfig_Fid"] = id;
-            ps["@EmailFrom"] = msg.From.Address;
+            ps["@EmailFrom"] = msg.From != null ? msg.From.Address : "";
             string str = "";
             for (int i = 0; i < msg.To.Count; i++) { str += msg.To[i].Address + ","; }
             ps["@EmailTo"] = str.Trim(',');
