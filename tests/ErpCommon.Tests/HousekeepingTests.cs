@@ -33,6 +33,15 @@ namespace ErpCommon.Tests
         }
 
         [Fact]
+        public void MovementReportsAFailedStatement()
+        {
+            var o = _h.Run("<x:Property Name=\"Err\" Type=\"OutArgument(x:String)\" />", "<Variable x:TypeArguments=\"c:ErpEntity\" Name=\"c\" />",
+                "<m:CurrentEntity Result=\"[c]\" /><m:WFMovement ReferenceEntity=\"[c]\" ReferenceField=\"NoSuchRef\" UserID=\"U1\" Action=\"Checked\" ErrorMessage=\"[Err]\" />",
+                "tst_Customer", "C1");
+            Assert.Contains("NoSuchRef", (string)o["Err"]);
+        }
+
+        [Fact]
         public void ListReloadRereadsChangedRecords()
         {
             var o = _h.Run("<x:Property Name=\"Before\" Type=\"OutArgument(x:Object)\" /><x:Property Name=\"After\" Type=\"OutArgument(x:Object)\" />",

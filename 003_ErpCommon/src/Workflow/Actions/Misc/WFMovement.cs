@@ -69,6 +69,13 @@ namespace Erp.Common.Workflow.Actions.Misc
             set;
         }
 
+        [Category("Output")]
+        public OutArgument<string> ErrorMessage
+        {
+            get;
+            set;
+        }
+
         protected override void Execute(NativeActivityContext context)
         {
             try
@@ -97,10 +104,13 @@ namespace Erp.Common.Workflow.Actions.Misc
 
                 }
                 dal.Execute(sqlMovement, parameters);
+                ErrorMessage.Set(context, dal.ErrorMessage);
                 MovementID.Set(context,parameters["@workflowaction_pid"].C2Str());
             }
             catch (Exception e)
-            { }
+            {
+                ErrorMessage.Set(context, e.Message);
+            }
           
             
         }
