@@ -1,5 +1,6 @@
 using ERP.Model.Catalog;
 using ERP.Model.Sales;
+using System.Collections.Generic;
 using Xunit;
 
 namespace ERPModel.Tests
@@ -33,6 +34,15 @@ namespace ERPModel.Tests
             Assert.True(unloaded.Equals(unloaded));
             Assert.False(unloaded.Equals(new Account { DomainSectionId = 1, TableNo = 4 }));
             Assert.False(table.Equals("Garden - Masa : 4"));
+        }
+
+        [Fact]
+        public void AccountHash_FindsAnEqualAccountInASet()
+        {
+            var table = new Account { DomainSectionId = 1, Section = new DomainSection { Id = 1 }, TableNo = 4 };
+            Assert.True(new HashSet<Account> { table }.Contains(new Account { DomainSectionId = 1, TableNo = 4 }));
+            var takeAway = new Account { CustomerId = 7, Customer = new Customer { Id = 7 } };
+            Assert.True(new HashSet<Account> { takeAway }.Contains(new Account { CustomerId = 7 }));
         }
 
         [Fact]

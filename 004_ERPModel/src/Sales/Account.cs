@@ -41,7 +41,9 @@ namespace ERP.Model.Sales
         }
         public override int GetHashCode()
         {
-            return base.GetHashCode();
+            // Equals matches by section and table or by customer, whichever this side has loaded,
+            // so no key is shared by all equal accounts and only a constant hash agrees with it.
+            return 0;
         }
     }
 }
