@@ -67,7 +67,7 @@ namespace ERP.DAL
 				.Join(UOW.ArtOpcionesValorTipoAtributoRepo.GetArtOpcionesValorTextoTipoatributoResults2()
 				, c => c.r2.id, r3 => r3.valorID, (c, r3) => new { c, r3 })
 				.Join(artatributoList, c => c.r3.tipoatributoID, r4 => r4.tipoatributoID, (c, r4) => new { c, r4 })
-				.Join(ArtValorAtributoList.FirstOrDefault().ArtValoresTextoGroup, c => c.c.r3.valorID, r5 => r5.artbasemaestro.valorID, (c, r5) => new { c.c.c.r1.id, c.c.c.r2.valortexto, c.c.r3.tipoatributoID })
+				.Join(ArtValorAtributoList.Take(1).SelectMany(g => g.ArtValoresTextoGroup), c => c.c.r3.valorID, r5 => r5.artbasemaestro.valorID, (c, r5) => new { c.c.c.r1.id, c.c.c.r2.valortexto, c.c.r3.tipoatributoID })
 				.ToList();
 
 			var artVarianteCombinacionList = GetArtVarianteCombinacionHijosResults(articulobaemaestroID)
