@@ -319,7 +319,7 @@ namespace ERP.DAL
                             nomgrupoart = a.grupo.nombre,
                             nomlinea = a.linea.nombre,
                         }).SingleOrDefault();
-            LoadIncludesSearchedArticle(item.articulo.codigo);
+            LoadIncludesSearchedArticle(item?.articulo.codigo);
             return item;
         }
 
@@ -620,7 +620,7 @@ namespace ERP.DAL
             {
                 presentacionID = (int?)_Presentacion;
             }
-            return GetSalesPrice(articuloID, listaPos, _ListaPrecioID, presentacionID, vendedorID, cantidad, null);
+            return GetSalesPrice(articuloID, listaPos, _ListaPrecioID, presentacionID, vendedorID, cantidad, articulomaestroID);
         }
 
         public decimal GetSalesPrice(string articuloID, bool listaPos, string ListaPrecioID, int? presentacionID, string vendedorID, decimal cantidad = 0M, string articulomaestroID = null)
