@@ -45,7 +45,8 @@ namespace ERP.DAL
         public List<ArticulobaseBusquedaResult> GetResultBusquedaPor(string palabrabusqueda, int articulobasemaestroID)
         {
 
-            return DC.articulobase.Where(t => t.articulobasepadreID == articulobasemaestroID).Select(q => new ArticulobaseBusquedaResult()
+            return DC.articulobase.Where(t => t.articulobasepadreID == articulobasemaestroID
+                && (string.IsNullOrEmpty(palabrabusqueda) || t.codigo.Contains(palabrabusqueda) || t.nombrebusqueda.Contains(palabrabusqueda))).Select(q => new ArticulobaseBusquedaResult()
             {
 
 
