@@ -134,7 +134,7 @@ namespace ERP.DAL
                 //este caso es el normal de todas las nominas que no sean la liquidacion definitiva de vacaciones
                 if (periodoNomi == null)
                 {
-                    ctosC = ctosC.Where(q => q.fechafin >= FechaInicioPeriodoNomina || q.fechaini <= FechaFinPeriodoNomina);
+                    ctosC = ctosC.Where(q => q.fechafin >= FechaInicioPeriodoNomina && q.fechaini <= FechaFinPeriodoNomina);
                 }
                 else
                 {
@@ -164,7 +164,7 @@ namespace ERP.DAL
 
             if (terceroID != null)
             {
-                ctosC = ctosC.Where(q => terceroID.Contains(q.id.ToString()));
+                ctosC = ctosC.Where(q => terceroID.Contains(q.terceroID.ToString()));
             }
 
             if (periocidadnominaID != null)

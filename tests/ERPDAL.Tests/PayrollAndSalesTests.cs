@@ -79,6 +79,20 @@ namespace ERPDAL.Tests
             Assert.Equal(24m, uow.HorasLabRepo.GetContratoHorasLabDTO(pn.id, c2.id).Sum(h => h.canthoraslab)); // three days of contract
         }
         [Fact]
+        public void PayrollContracts_WithoutThePeriodRow_AreTheEmployeesContractsInForceBetweenTheDates()
+        {
+            using var uow = _host.NewUnitOfWork();
+            uow.TerceroRepo.Add(new[] { new tercero { id = "NOM-EVA", nombrecompleto = "Eva" }, new tercero { id = "NOM-IVAN", nombrecompleto = "Iván" } });
+            uow.NominaRepo.Add(new nomina { codigo = "NM4", nombre = "Mensual" });
+            contrato C(string tercero, int desde, int hasta) => new contrato { terceroID = tercero, nominaID = "NM4", empresaID = 1, estado = "A", fechaini = new DateTime(desde, 1, 1), fechafin = new DateTime(hasta, 12, 31), horasturnolaboral = 8, horasmeslaboral = 240, diasmeslaboral = 30, horasturnolaboralapagar = 8, diasvaca = 15, diasparavaca = 360 };
+            var vigente = C("NOM-EVA", 2094, 2094);
+            uow.ContratoRepo.Add(new[] { vigente, C("NOM-EVA", 2092, 2093), C("NOM-EVA", 2095, 2095), C("NOM-IVAN", 2094, 2094) });
+            uow.Save();
+
+            var cts = uow.ContratoRepo.GetContratosNomina(6, false, "NO", new DateTime(2094, 7, 1), new DateTime(2094, 7, 31), nomiID: "NM4", CargarInfoAjusteFinal: false, terceroID: "NOM-EVA");
+            Assert.Equal(vigente.id, Assert.Single(cts).id);
+        }
+        [Fact]
         public void Prices_ComeFromTheListOrItsSubstituteWhenRestricted()
         {
             using var uow = _host.NewUnitOfWork();
