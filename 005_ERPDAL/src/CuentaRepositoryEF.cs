@@ -243,7 +243,7 @@ namespace ERP.DAL
             IEnumerable<string> TiposStr;            
             try
             {
-                if (LocalCtas == null && DC.ctas.Local.Count == 0)
+                if (LocalCtas == null)
                 {
                     DC.ctas.Load();
                     LocalCtas = DC.ctas.Local.ToList();
