@@ -188,7 +188,7 @@ namespace ERP.DAL
                                     join tc in DC.tercero on d.terceroID equals tc.id
                                     join em in DC.tercero on d.empleado equals em.id
                                     join c in DC.itcomprobante on d.id equals c.documentoID into compb
-                                    from c in compb.DefaultIfEmpty()
+                                    from c in compb.Take(1).DefaultIfEmpty()
                                     where d.claseID == clasedoc && d.FechaDocu >= fechaini && d.FechaDocu <= fechafin && d.anulado == false && (d.docValidacionStateID == (int)DocSalesOrderValidationState.Aprobado || d.docValidacionStateID == (int)DocSalesOrderValidationState.NoAprobado)
                                     orderby d.fecha
                                     select new
@@ -214,7 +214,7 @@ namespace ERP.DAL
                                         NombreJustificacionRechazo = d.JustificacionRechazoName,
                                         DescripcionJustificacionRechazo = d.JustificacionRechazoDescription
                                     }
-                    join it in DC.itDocPedido on doc.Id equals it.pedidoID
+                    where DC.itDocPedido.Any(it => it.pedidoID == doc.Id)
                     select new PedidoVentaAprobaResult
                     {
                         Id = doc.Id,
@@ -273,7 +273,7 @@ namespace ERP.DAL
                                     join tc in DC.tercero on d.terceroID equals tc.id
                                     join em in DC.tercero on d.empleado equals em.id
                                     join c in DC.itcomprobante on d.id equals c.documentoID into compb
-                                    from c in compb.DefaultIfEmpty()
+                                    from c in compb.Take(1).DefaultIfEmpty()
                                     where clasedocs.Contains(d.claseID) && d.FechaDocu >= fechaini && d.FechaDocu <= fechafin && d.anulado == false
                                     orderby d.fecha
                                     select new
@@ -296,7 +296,7 @@ namespace ERP.DAL
                                         EstadoFludoc = d.docValidacionState.Text,
                                         Observacion = d.observacion1
                                     }
-                    join it in DC.itDocPedido on doc.Id equals it.pedidoID
+                    where DC.itDocPedido.Any(it => it.pedidoID == doc.Id)
                     select new PedidoVentaAprobaResult()
                     {
                         Id = doc.Id,

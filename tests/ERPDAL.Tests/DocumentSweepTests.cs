@@ -207,6 +207,21 @@ namespace ERPDAL.Tests
         }
 
         [Fact]
+        public async Task OrderApproval_ListsAnOrderOnceWhateverItsLines()
+        {
+            using var uow = _host.NewUnitOfWork();
+            uow.TerceroRepo.Add(new tercero { id = "DSW-C5", nombrecompleto = "Hotel Mar" });
+            var pedido = Doc(new tipodoc { codigo = "DSW-OP5" }, "1", 95, new DateTime(2092, 6, 2));
+            pedido.terceroID = "DSW-C5"; pedido.empleado = "DSW-C5"; pedido.claseID = "DSWOP5"; pedido.FechaDocu = pedido.fecha;
+            uow.DocumentoRepo.Add(pedido);
+            uow.Save();
+            uow.DC.AddRange(new itDocPedido { pedidoID = pedido.id }, new itDocPedido { pedidoID = pedido.id }, new itcomprobante { documentoID = pedido.id }, new itcomprobante { documentoID = pedido.id });
+            uow.Save();
+
+            Assert.Single(await uow.DocumentoRepo.GetOpVentaPedidoPagoAprobarListAsync(new[] { "DSWOP5" }, pedido.fecha, pedido.fecha, new int[0], null));
+        }
+
+        [Fact]
         public async Task Costing_MarksTheItemsOfTheArticleSinceTheDate_AndPostingIndexesComeAndGo()
         {
             using var uow = _host.NewUnitOfWork();
