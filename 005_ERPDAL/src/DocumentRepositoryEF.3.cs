@@ -151,8 +151,8 @@ namespace ERP.DAL
 	                        ,cast(d.anulado as bit) as Anulado
 	                        ,cast(case when ita.ReContabilizar = 1 then 0 else 1 end as bit) as Imputado
 	                        ,cast(d.estadoproceso as int) as EstadoProceso
-	                        ,ita.ReContabilizar
-	                        ,ita.ReInventariar
+	                        ,coalesce(ita.ReContabilizar,cast(0 as bit)) as ReContabilizar
+	                        ,coalesce(ita.ReInventariar,cast(0 as bit)) as ReInventariar
 							,cast(p.cerrado as bit) as PeriodoCerrado
 							,cast(0 as bit) as Seleccionado
                         from
@@ -164,7 +164,7 @@ namespace ERP.DAL
                         )r inner join dbo.documento d on d.id=r.DocumentoID
 						   inner join dbo.periodos p on p.id=d.periodoID
                            inner join dbo.tipodoc td on td.codigo=d.tipo
-                           cross apply (select rx.ValorItart
+                           outer apply (select rx.ValorItart
 											  ,cast(case when td.clasedoc!='NT' and valorContable!=rx.valorItart and d.fecha>=@p4 then 1 else 0 end as bit) ReContabilizar
 											  ,cast(case when (case when td.clasedoc!='NT' and valorContable!=rx.valorItart then 1 else 0 end)=0 and d.fecha>=@p4 and  abs(valorInventario)!=rx.valorItart then 1 else 0 end as bit) ReInventariar
 										from(

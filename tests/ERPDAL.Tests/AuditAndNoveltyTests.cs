@@ -75,6 +75,26 @@ namespace ERPDAL.Tests
         }
 
         [Fact]
+        public async Task AccountingVsInventorySummary_ListsADocumentWithoutArticleLines()
+        {
+            const int empresa = 187;
+            using var uow = _host.NewUnitOfWork();
+            var periodo = new periodos { ano = 2093, mes = 1, empresaID = empresa };
+            uow.PeriodosRepo.Add(periodo);
+            uow.CuentaRepo.Add(new cuenta { codigo = "RSN-1435", reqartacum = true });
+            uow.TipoDocRepo.Add(new tipodoc { codigo = "RSN-NT", clasedoc = "NT", subtipodoc = "NT" });
+            uow.Save();
+            var d = new documento { tipo = "RSN-NT", numero = "1", fecha = new DateTime(2093, 1, 10), empresaID = empresa, inventariado = true, periodoID = periodo.id, estado = EstadoDocumento.Verificado };
+            d.itcontabs.Add(new itcontab { cuentaID = "RSN-1435", debito = 30m, empresaID = empresa });
+            uow.DocumentoRepo.Add(d);
+            uow.Save();
+            uow.DC.CurrentTransactionEnterpriseID = empresa;
+
+            var r = Assert.Single(await uow.DocumentoRepo.GetDocumentsWithDiferencesBetweenInventoredAndAccountingSummarizedResults(new DateTime(2093, 1, 1), new DateTime(2093, 1, 31), 10, new DateTime(2093, 1, 1)));
+            Assert.Equal((d.id, 30m, 0m, 0m), (r.DocumentoID, r.ValorContable, r.ValorInventario, r.ValorItart));
+        }
+
+        [Fact]
         public void FixedAssets_BalancesToDepreciateNetTheAccumulatedDepreciationAndTheSalvage()
         {
             const int empresa = 84;
