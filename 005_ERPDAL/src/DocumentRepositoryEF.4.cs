@@ -299,7 +299,7 @@ namespace ERP.DAL
 
             return await DC.documento
                     .Include(t => t.tercero)
-                    .Where(d => d.fecha >= Fecha1 & d.fecha <= Fecha2 & d.tipo.Contains(tipodocs))
+                    .Where(d => d.fecha >= Fecha1 & d.fecha <= Fecha2 & tipodocs.Contains(d.tipo))
                     .Select(d => new Entities.Results.Document.DocumentoComprobanteResult
                     {
                         tipo = d.tipo,
@@ -396,7 +396,7 @@ namespace ERP.DAL
             .IncludeOptimized(p => p.itarts.Select(p1 => p1.articulo.grupoctas))
             .IncludeOptimized(p => p.itarts.Select(p1 => p1.bodega))
             .Where(d => d.id == documentID).SingleOrDefaultAsync()
-            .ContinueWith(i => new ERP.Entities.Results.Document.DocumentEntityWithResult(i.Result), TaskScheduler.FromCurrentSynchronizationContext());
+            .ContinueWith(i => new ERP.Entities.Results.Document.DocumentEntityWithResult(i.Result), TaskScheduler.Default);
 
             return rdocres.Result;
 
@@ -428,7 +428,7 @@ namespace ERP.DAL
                        pendientesProcesar = gd.Where(d => d.estadoproceso == 0).Count(),
                        cantidad = gd.Count(),
                        tipodocnombre = gd.Min(d => d.tipodoc.nombre)
-                   }).ToListAsync().ContinueWith(r => r.Result, TaskScheduler.FromCurrentSynchronizationContext());
+                   }).ToListAsync().ContinueWith(r => r.Result, TaskScheduler.Default);
                     break;
                 case Constants.TipoFiltroAuditoriaDocumento.DocumentIds:
                     result = await DC.documento
@@ -446,7 +446,7 @@ namespace ERP.DAL
                         pendientesProcesar = gd.Where(d => d.estadoproceso == 0).Count(),
                         cantidad = gd.Count(),
                         tipodocnombre = gd.Min(d => d.tipodoc.nombre)
-                    }).ToListAsync().ContinueWith(r => r.Result, TaskScheduler.FromCurrentSynchronizationContext());
+                    }).ToListAsync().ContinueWith(r => r.Result, TaskScheduler.Default);
                     break;
                 case Constants.TipoFiltroAuditoriaDocumento.DocumentInvAccDifList:
                     result = await DC.documento
@@ -463,7 +463,7 @@ namespace ERP.DAL
                            pendientesProcesar = gd.Where(d => d.estadoproceso == 0).Count(),
                            cantidad = gd.Count(),
                            tipodocnombre = gd.Min(d => d.tipodoc.nombre)
-                       }).ToListAsync().ContinueWith(r => r.Result, TaskScheduler.FromCurrentSynchronizationContext());
+                       }).ToListAsync().ContinueWith(r => r.Result, TaskScheduler.Default);
                     break;
             }
 

@@ -119,6 +119,27 @@ namespace ERPDAL.Tests
             Assert.Empty(await uow.DocumentoRepo.ObtenerMaestroDocumentosAuditoria(null, new List<int> { -1 }, TipoFiltroAuditoriaDocumento.Recent));
         }
         [Fact]
+        public async Task Vouchers_OfEachTypeInTheList_AreListed()
+        {
+            using var uow = _host.NewUnitOfWork();
+            uow.DocumentoRepo.Add(new[] { Doc(new tipodoc { codigo = "CPB-FV" }, "1", 1, new DateTime(2091, 2, 1)), Doc(new tipodoc { codigo = "CPB-NC" }, "2", 1, new DateTime(2091, 2, 2)), Doc(new tipodoc { codigo = "CPB-RC" }, "3", 1, new DateTime(2091, 2, 3)) });
+            uow.Save();
+
+            var comprobantes = await uow.DocumentoRepo.GetComprobantes(new DateTime(2091, 2, 1), new DateTime(2091, 2, 28), "CPB-FV,CPB-NC", null, null);
+            Assert.Equal(new[] { "CPB-FV", "CPB-NC" }, comprobantes.Select(c => c.tipo).OrderBy(t => t));
+        }
+        [Fact]
+        public async Task ProcessAudit_RunsOnAThreadWithoutSynchronizationContext()
+        {
+            using var uow = _host.NewUnitOfWork();
+            var d = Doc(new tipodoc { codigo = "PRA-FV", nombre = "Factura" }, "1", 1, new DateTime(2091, 3, 1));
+            uow.DocumentoRepo.Add(d);
+            uow.Save();
+
+            var grupos = await Task.Run(() => uow.DocumentoRepo.GetDocumentsProcessResults(TipoFiltroAuditoriaDocumento.DocumentIds, new List<int> { d.id }));
+            Assert.Equal(("PRA-FV", 1, 1), grupos.Select(g => (g.tipo, g.cantidad, g.pendientesProcesar)).Single());
+        }
+        [Fact]
         public async Task ElectronicBillingQueue_HoldsTheUnsentSalesWithAnIdentifiedCustomer()
         {
             using var uow = _host.NewUnitOfWork();
