@@ -127,6 +127,7 @@ namespace ERP.DAL
                                  DocRela1Fecha = d.documento2.fecha,
                                  DocNoAceptado = d.documento2.docnoaceptado,
                                  DocRela1Id = d.docrela1id,
+                                 DocNomiContratoId = (int?)n.id,
                                  DocNomiContratoObservac = n.observac,
                                  DocNomiContratoDynamicLinkOptionalValue = n.DynamicLinkOptionalValue,
                                  Obsfe = d.obsfe,
@@ -262,7 +263,7 @@ namespace ERP.DAL
         public async System.Threading.Tasks.Task<List<DocumentElectronicBillingResult>> GetEletronicDocumentsByStateResults(EstadoDocumentoFE[] estadosFEs, string[] claseDocs, int limitRows, DateTime? filtroFechaEstadoDesde, DateTime? filtroFechaEstadoHasta, bool EmitirDocumentosPOSComoElectronico = false)
         {
             string[] clasesDesinc = new string[] { TiposClaseComprobante.Venta.Codigo, TiposClaseComprobante.Nomina.Codigo };
-            var stringclaseDocs = string.Join(",", clasesDesinc.Where(cl => claseDocs.Any(x => x == cl)).Select(c => c));
+            var stringclaseDocs = string.Join(",", clasesDesinc.Where(cl => claseDocs == null || claseDocs.Any(x => x == cl)).Select(c => c));
             var documents = from d in DC.documento.Where(itran => itran.estadofe == (int)EstadoDocumentoFE.NoProcesado && !itran.anulado && !itran.nofacturavalormenor).AsNoTracking()
                             join dnc in DC.documento on d.id equals dnc.docrela1id into temp
                             from dnc in temp.DefaultIfEmpty()
@@ -384,11 +385,12 @@ namespace ERP.DAL
 
             if (filtroFechaEstadoDesde != null)
             {
+                var fechaHastaLimite = filtroFechaEstadoHasta?.AddDays(1);
                 documents = from d in documents
                             let fechafechahora = (from itestadofe in DC.itestadofe
                                                   where itestadofe.documentID == d.Id
                                                   && itestadofe.estadofe == d.EstadoFE
-                                                  where itestadofe.fechahora >= filtroFechaEstadoDesde.Value && itestadofe.fechahora < filtroFechaEstadoHasta.Value.AddDays(1)
+                                                  where itestadofe.fechahora >= filtroFechaEstadoDesde.Value && (fechaHastaLimite == null || itestadofe.fechahora < fechaHastaLimite)
                                                   select itestadofe.fechahora).Max()
                             orderby fechafechahora ascending
                             select d;
