@@ -146,8 +146,8 @@ namespace ERP.DAL
                                                   ) " : "")}
 
                      {(numexterno != null ? " AND (d2.numexterno = @numexterno) " : "")}
-                     {(docSinImputar.HasValue ? " AND (d2.imputado = 0) " : "")}
-                     {(revisado.HasValue ? " AND (d2.revisado = 0) " : "")}
+                     {(docSinImputar.HasValue ? " AND (d2.imputado = CASE WHEN @docSinImputar = 1 THEN 0 ELSE 1 END) " : "")}
+                     {(revisado.HasValue ? " AND (d2.revisado = @revisado) " : "")}
                      {(areadatosID != null ? @" AND ( d2.areadatosID in(select pvalor from dbo.fnSplitTable(@areadatosID,',')) 
                                                       OR  boddest.areadatosID in(select pvalor from dbo.fnSplitTable(@areadatosID,','))   
                                                     ) " : "")}
