@@ -390,6 +390,8 @@ namespace ERP.DAL
 					tipoImpresion = d.TipodocForma.formaprint,
 				}).FirstOrDefaultAsync();
 
+            if (res == null) return res;
+
             IEnumerable<int> recaudoIds = new List<int>() { res.id };
 
             var itarts = Enum.GetValues(typeof(ERP.Entities.Consts.Consts.ITFP.Formas)).Cast<int>().Contains(int.Parse(res.codigoconcepto)) ?
@@ -466,7 +468,7 @@ namespace ERP.DAL
 				from d in DC.documento
 				where 
 					d.anulado == false					
-				  && d.numero == docId
+				  && d.id == docId
                 select new DocumentVerifierResult()
 				{
 					id = d.id,
@@ -478,6 +480,7 @@ namespace ERP.DAL
 					periodoperacionfinTraslado = d.fecha
 				}).FirstOrDefaultAsync();
 
+            if (res == null) return res;
 
             IEnumerable<int> trasladosIds = new List<int>() { res.id };
 
@@ -576,6 +579,7 @@ namespace ERP.DAL
 																								  where d.tipoNomi == 13
 																								  && d.TipodocForma.formaprint == 11 && d.tipodoc.subtipodoc == Subtipodoc
 																								  && d.idvalida == null
+																								  && (docNomiContratoId == -1 || d.docNomi.contratoID == docNomiContratoId)
 																								  orderby d.fecha descending
 																								  select new DocumentForElectronicPayRollResult()
 																								  {
@@ -621,6 +625,7 @@ namespace ERP.DAL
 
 			DocumentForElectronicPayRollResult documentForElectronicPayRollResult = new DocumentForElectronicPayRollResult();
 			documentForElectronicPayRollResult = documentForElectronicPayRollResults.FirstOrDefault();
+			if (documentForElectronicPayRollResult == null) return null;
 			documentForElectronicPayRollResult.itdocs = await (from itd in DC.itdoc
 															   where itd.itdetalle.valornomdet != 0 &&
 															   (itd.itdetalle.catdec.documentofe100 == 0 || itd.itdetalle.catdec.documentofe100 == null) &&
@@ -857,7 +862,7 @@ namespace ERP.DAL
 			}
 			documentForElectronicPayRollResult.itdocs = documentForElectronicPayRollResult.itdocs.Where(x => x.id != 0).ToList();
 			List<ItfpagoResult> itfpagoIDs = await DC.itfp.Where(x => x.documentID == documentForElectronicPayRollResult.id).Select(x => new ItfpagoResult() { id = x.id, ItfpEntity = x, validaconsumo = x.validaconsumo }).ToListAsync();
-			if (documentForElectronicPayRollResult.formapagoID == 3)
+			if (documentForElectronicPayRollResult.formapagoID == 3 && itfpagoIDs.Count > 0)
 			{
 				List<CuposEPCTVResult> cuposEPCTVItfpagoIDs = await DC.cuposepctv.Where(x => x.itfpagoID == itfpagoIDs.FirstOrDefault().id && x.nomiContratoID == docNomiContratoId).Select(x => new CuposEPCTVResult()
 				{
@@ -1063,15 +1068,15 @@ namespace ERP.DAL
 			var resultadoConsulta = new ResultadoConsultaDocsPeriocidadDifContrato();
 			resultadoConsulta.CantidadMesActual = pGeneraTodo ? await DC.cabcontratoperiodicidad.Where(x => x.id == pIDCabContratoPeriocidad).SelectMany(x => x.CONTRATO.DOCUMENTO)
 																  .Where(y => y.DOCUMENTO_PERIOCIDAD.cabcontratoperiodicidadID == pIDCabContratoPeriocidad)
-																  .Where(x => x.DOCUMENTO_PERIOCIDAD.fecha.Month >= DC.GetDateTime().Month &&
-																			  x.DOCUMENTO_PERIOCIDAD.fecha.Year >= DC.GetDateTime().Year)
+																  .Where(x => x.DOCUMENTO_PERIOCIDAD.fecha.Year > DC.GetDateTime().Year ||
+																			  (x.DOCUMENTO_PERIOCIDAD.fecha.Year == DC.GetDateTime().Year && x.DOCUMENTO_PERIOCIDAD.fecha.Month >= DC.GetDateTime().Month))
 																  .Select(j => new DetalleDocumentoPeriocidad() { IDEncabezadoContratoDocumentoPeriocidad = j.DOCUMENTO_PERIOCIDAD.id }).CountAsync()
 																: 0;
 			resultadoConsulta.DocumentosConPeriocidadMensualDistintaContrato = soloConteo ? null :
 																			  await DC.cabcontratoperiodicidad.Where(x => x.id == pIDCabContratoPeriocidad).SelectMany(x => x.CONTRATO.DOCUMENTO)
 																				.Where(y => y.DOCUMENTO_PERIOCIDAD.cabcontratoperiodicidadID == pIDCabContratoPeriocidad)
-																				.Where(x => x.DOCUMENTO_PERIOCIDAD.fecha.Month < DC.GetDateTime().Month &&
-																							x.DOCUMENTO_PERIOCIDAD.fecha.Year < DC.GetDateTime().Year)
+																				.Where(x => x.DOCUMENTO_PERIOCIDAD.fecha.Year < DC.GetDateTime().Year ||
+																							(x.DOCUMENTO_PERIOCIDAD.fecha.Year == DC.GetDateTime().Year && x.DOCUMENTO_PERIOCIDAD.fecha.Month < DC.GetDateTime().Month))
 																				.Select(j => new DetalleDocumentoPeriocidad()
 																				{
 																					Periodicidad = (ClaseConsulta.Periodicidad)j.DOCUMENTO_PERIOCIDAD.cabcontratoperiodicidad.periodicadID,
