@@ -45,7 +45,7 @@ namespace ERP.DAL
                 query = query.Where(q => claseDocsInventored.Contains(q.td.clasedoc) && q.d.inventariado == inventariado);
 
                 if (topRows > 0) {
-                    query = query.Take(topRows);
+                    query = query.OrderBy(q => q.d.fecha).Take(topRows);
                 }
             }
 
