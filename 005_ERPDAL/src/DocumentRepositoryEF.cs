@@ -250,6 +250,11 @@ namespace ERP.DAL
                 List<itinvent> itinventsTemp = queries.Item6.ToList();                
                 DC.Entry(doc).Collection(t => t.itinvents).IsLoaded = true;
             }
+            if (queries.Item7 != null)
+            {
+                List<itestadofe> itestadofesTemp = queries.Item7.ToList();
+                DC.Entry(doc).Collection(t => t.itestadofes).IsLoaded = true;
+            }
 
             InternalFilterItcontab(doc, includeItcontabs, includeItcontabsAuto);
 
