@@ -147,17 +147,27 @@ namespace ERP.Dal.Implemention
                         .FirstOrDefault());
                     if (checkExist == null)
                     {
-                        FinancialYearMaster financialYear = new FinancialYearMaster();
+                        FinancialYearMaster financialYear = context.FinancialYearMasters.Where(f => f.FinancialYearID == p_FinancialYear.FinancialYearId).FirstOrDefault();
+                        bool isNew = financialYear == null;
+                        if (isNew)
+                            financialYear = new FinancialYearMaster();
                         {
-                            financialYear.FinancialYearID = Guid.NewGuid();
+                            if (isNew)
+                                financialYear.FinancialYearID = Guid.NewGuid();
                             financialYear.FinancialYear = p_FinancialYear.FinancialYearText;
                             financialYear.Year = p_FinancialYear.Year;
                             financialYear.IsActive = true;
-                            financialYear.CreatedDate = DateTime.Now;
-                            financialYear.CreatedBy = p_UserId;
+                            if (isNew)
+                            {
+                                financialYear.CreatedDate = DateTime.Now;
+                                financialYear.CreatedBy = p_UserId;
+                            }
+                            else
+                                financialYear.ModifiedBy = p_UserId;
                             financialYear.ModifiedDate = DateTime.Now;
                         }
-                        context.FinancialYearMasters.Add(financialYear);
+                        if (isNew)
+                            context.FinancialYearMasters.Add(financialYear);
                         context.SaveChanges();
                         result.IsSuccess = true;
                         result.Id = Convert.ToString(financialYear.FinancialYearID);
