@@ -51,6 +51,8 @@ namespace ERP.Dal.Implemention
                         ipInformation.CreatedDate = DateTime.Now;
                         db.IpInformations.Add(ipInformation);
                         db.SaveChanges();
+                        result.IsSuccess = true;
+                        result.Data = true;
                     }
                 }
             }
