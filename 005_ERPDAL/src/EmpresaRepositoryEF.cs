@@ -214,7 +214,7 @@ namespace ERP.DAL
         public List<EmpresaWPResult> GetEmpresaWPResults()
         {
             return (from r in DC.empresa
-                    from log in DC.logoempresa.Where(t => t.empresaID == DC.CurrentTransactionEnterpriseID)
+                    from log in DC.logoempresa.Where(t => t.empresaID == DC.CurrentTransactionEnterpriseID).Take(1).DefaultIfEmpty()
                     where r.id == DC.CurrentTransactionEnterpriseID
                     select new EmpresaWPResult
                     {
