@@ -14,6 +14,8 @@ namespace ERP.DAL
 	{
 
 		private List<fpago> _ListFpago;
+		private string _ListFpagoTipodoc;
+		private AplicaFpago _ListFpagoAplica;
 
 		public FPagoRepositoryEF(UnitOfWorkEF uow) : base(uow)
 		{ }
@@ -23,7 +25,7 @@ namespace ERP.DAL
 		/// </summary>
 		public List<fpago> GetFpagosAplicablesTipodoc(tipodoc Tipodoc, AplicaFpago aplicatipo)
 		{
-			if (_ListFpago == null)
+			if (_ListFpago == null || _ListFpagoTipodoc != Tipodoc.codigo || _ListFpagoAplica != aplicatipo)
 			{
 				var queryFps = DC.fpago
 					.Include(t => t.redondefectifpago)
@@ -148,6 +150,9 @@ namespace ERP.DAL
 						_ListFpago.Add(fpDefecto);
 					}
 				}
+
+				_ListFpagoTipodoc = Tipodoc.codigo;
+				_ListFpagoAplica = aplicatipo;
 			} //if
 
 			return _ListFpago;

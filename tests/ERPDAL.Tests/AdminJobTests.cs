@@ -75,6 +75,7 @@ namespace ERPDAL.Tests
             uow.Save();
 
             Assert.Equal(new[] { "FP-EF" }, uow.FPagoRepo.GetFpagosAplicablesTipodoc(new tipodoc { codigo = "FP-V" }, AplicaFpago.FVenta).Select(f => f.codigo).Where(c => c.StartsWith("FP-")));
+            Assert.Equal(new[] { "FP-EF", "FP-TC" }, uow.FPagoRepo.GetFpagosAplicablesTipodoc(new tipodoc { codigo = "FP-X" }, AplicaFpago.FVenta).Select(f => f.codigo).Where(c => c.StartsWith("FP-")));
             Assert.Equal(new[] { "FP-CH", "FP-TC" }, uow.FPagoRepo.FpagoPorTipoCuenta(TipoCuentaEnum.Banco).Select(f => f.codigo).Where(c => c.StartsWith("FP-")).OrderBy(c => c));
             Assert.Equal("FP-CH", Assert.Single(uow.FPagoRepo.FpagoPorTipoCuenta(TipoCuentaEnum.Banco, 2)).codigo);
         }
