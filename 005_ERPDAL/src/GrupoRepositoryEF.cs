@@ -105,7 +105,7 @@ namespace ERP.DAL
                 if (!reference.IsLoaded)
                     reference.Load();
                 grupHijo.grupo_grupopadre = gruposTodo != null ?
-                    gruposTodo.SingleOrDefault(t => t.codigo == grupHijo.grupopadre) : GetById(grupHijo.grupopadre);
+                    gruposTodo.SingleOrDefault(t => t.codigo == grupHijo.grupopadre) ?? grupHijo.grupo_grupopadre : GetById(grupHijo.grupopadre);
                 grupHijo = grupHijo.grupo_grupopadre;
             }
             return lis;

@@ -78,6 +78,7 @@ namespace ERPDAL.Tests
                 Assert.Equal(new[] { "GRP-2", "GRP-1" }, Assert.Single(grupos).JerarqIds);
                 var todos = uow.GrupoRepo.GetQuery().ToList();
                 Assert.Equal(new[] { "GRP-2", "GRP-3" }, uow.GrupoRepo.GetHijosMultiplesIds(new List<GrupoResult> { new GrupoResult { codigo = "GRP-2" } }, todos));
+                Assert.Equal(new[] { "GRP-3", "GRP-2", "GRP-1" }, Assert.Single(await uow.GrupoRepo.GetAllWithHierarchy(new List<string> { "GRP-3" })).JerarqIds);
             }
         }
 
