@@ -16,6 +16,8 @@ namespace ERP.DAL
         public List<ImptoimpuestoSearchResult> SearchImptoImpuesto(string palabrabusque)
         {
             var query = DC.imptoimpuesto.Select(i => i);
+            if (!string.IsNullOrEmpty(palabrabusque))
+                query = query.Where(i => i.nombre.Contains(palabrabusque) | i.codigo.Contains(palabrabusque));
 
             return query.Select(q => new ImptoimpuestoSearchResult()
             {
