@@ -39,7 +39,7 @@ namespace ERP.DAL
                 tipooper = q.lg.tipooper,
                 tipo = q.lg.tipo,
                 numero = q.lg.numero,
-                fechadoc = q.lg.fechadoc.Value,
+                fechadoc = q.lg.fechadoc ?? default(DateTime),
                 terceroID = q.lg.terceroID,
                 articuloID = q.lg.articuloID,
                 logpcname = q.lg.logpcname,
