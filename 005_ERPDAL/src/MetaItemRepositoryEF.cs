@@ -18,7 +18,7 @@ namespace ERP.DAL
         {
             var Mi = from m in DC.meta
                      from mi in DC.metaitem.Where(mi => mi.metaID == m.id)
-                     where !fechaPeriodoDesde.HasValue || (mi.fdesde == null || mi.fhasta == null) || (mi.fdesde.Month <= fechaPeriodoDesde.Value.Month && mi.fhasta.Month >= fechaPeriodoDesde.Value.Month)
+                     where !fechaPeriodoDesde.HasValue || (mi.fdesde == null || mi.fhasta == null) || (mi.fdesde.Year * 12 + mi.fdesde.Month <= fechaPeriodoDesde.Value.Year * 12 + fechaPeriodoDesde.Value.Month && mi.fhasta.Year * 12 + mi.fhasta.Month >= fechaPeriodoDesde.Value.Year * 12 + fechaPeriodoDesde.Value.Month)
                      orderby (int)m.clasemeta descending, m.nombre descending
                      group new { m, mi } by m into meta
                      where metaID == null || meta.Key.id == Convert.ToInt32(metaID)
