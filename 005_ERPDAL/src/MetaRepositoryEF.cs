@@ -29,7 +29,7 @@ namespace ERP.DAL
                          Nombre = m.nombre,
                          DimensionMeta = m.dimensionmeta,
                          ClaseMeta = m.clasemeta,
-                         MetaitemsResult = m.metaitems.Where(mi => fechaPeriodo == null || mi.fhasta.Month == fechaPeriodo.Value.Month).Select(mi => new MetaItemResult
+                         MetaitemsResult = m.metaitems.Where(mi => fechaPeriodo == null || (mi.fhasta.Month == fechaPeriodo.Value.Month && mi.fhasta.Year == fechaPeriodo.Value.Year)).Select(mi => new MetaItemResult
                          {
                              Id = mi.id,
                              VendedorID = mi.vendedorID,
