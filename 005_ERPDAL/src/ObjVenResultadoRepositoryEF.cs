@@ -14,7 +14,7 @@ namespace ERP.DAL
 
         public List<ObjVenResultadoDTO> GetMetasDTOs(string Tipo = null, int? metaID = null, bool? MesVencido = null, DateTime? FechaComi = null)
         {
-            var dats = DC.objvenresultado.OrderBy(t => t.vendedorID).Where(t => (MesVencido == null || t.fecha.Month == (MesVencido.Value == true ? FechaComi.Value.AddMonths(-1).Month : FechaComi.Value.Month)) && (Tipo == null || t.tipomedida == (Tipo == TipoComision.Venta.Codigo ? "1" : "2")));
+            var dats = DC.objvenresultado.OrderBy(t => t.vendedorID).Where(t => (MesVencido == null || (t.fecha.Month == (MesVencido.Value == true ? FechaComi.Value.AddMonths(-1).Month : FechaComi.Value.Month) && t.fecha.Year == (MesVencido.Value == true ? FechaComi.Value.AddMonths(-1).Year : FechaComi.Value.Year))) && (Tipo == null || t.tipomedida == (Tipo == TipoComision.Venta.Codigo ? "1" : "2")));
             if (metaID != null)
             {
                 dats = dats.Where(q => q.id == metaID);
