@@ -107,11 +107,16 @@ namespace ERP.DAL {
         /// <returns></returns>
         public virtual async Task<bool> PeriodoCerradoAsync(DateTime fecha)
         {
-            int periodoId = DC.periodos.Where(p => p.ano == fecha.Year && p.mes == fecha.Month && p.escierre == false
+            if (DC.IsLocalPOS)
+                return false;
+
+            int? periodoId = DC.periodos.Where(p => p.ano == fecha.Year && p.mes == fecha.Month && p.escierre == false
                                              && p.empresaID== DC.CurrentTransactionEnterpriseID)
-                                       .Select(p => p.id)
-                                       .Single();
-            return await PeriodoCerradoAsync(periodoId);
+                                       .Select(p => (int?) p.id)
+                                       .SingleOrDefault();
+            if (periodoId == null)
+                return false;
+            return await PeriodoCerradoAsync(periodoId.Value);
         }
 
 
@@ -297,7 +302,8 @@ namespace ERP.DAL {
         public periodos ObtenerPeriodo(DateTime Fecha)
         {
             return DC.periodos
-                     .Where(per => per.ano == Fecha.Year & per.mes == Fecha.Month)
+                     .Where(per => per.ano == Fecha.Year & per.mes == Fecha.Month & per.escierre == false
+                                   & per.empresaID == DC.CurrentTransactionEnterpriseID)
                      .FirstOrDefault();
         }
 
