@@ -139,7 +139,7 @@ namespace ERP.DAL.Repositories
         /// <param name="items">Entidades a agregar</param>
         public void Add(IEnumerable<TEntity> items)
         {
-            InnerRepository.Add((IEnumerable<TEntityOrigin>)items);
+            InnerRepository.Add(items.Cast<TEntityOrigin>());
         }
 
         /// <summary>
@@ -158,7 +158,7 @@ namespace ERP.DAL.Repositories
         /// <param name="items">Entidades a eliminar</param>
         public void Remove(IEnumerable<TEntity> items)
         {
-            InnerRepository.Remove((IEnumerable<TEntityOrigin>)items);
+            InnerRepository.Remove(items.Cast<TEntityOrigin>());
         }
 
 
@@ -188,7 +188,7 @@ namespace ERP.DAL.Repositories
         /// <param name="items">Entidades que se desea modificar en el contexto</param>
         public void Update(IEnumerable<TEntity> items)
         {
-            InnerRepository.Update((IEnumerable<TEntityOrigin>)(object)items);
+            InnerRepository.Update(items.Cast<TEntityOrigin>());
         }
 
         public void Attach(TEntity item, RepositoryEntityState state)
