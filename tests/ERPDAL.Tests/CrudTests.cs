@@ -50,5 +50,22 @@ namespace ERPDAL.Tests
                 Assert.Equal(0, uow.BodegaRepo.Count(b => b.codigo.StartsWith("CRUD")));
             }
         }
+
+        [Fact]
+        public void Remove_DeletesAnEntityBuiltWithItsKeyOnly()
+        {
+            using (var uow = _host.NewUnitOfWork())
+            {
+                uow.BodegaRepo.Add(new bodega { codigo = "REM1", nombre = "Retirada" });
+                uow.Save();
+            }
+
+            using (var uow = _host.NewUnitOfWork())
+            {
+                uow.BodegaRepo.Remove(new bodega { codigo = "REM1" });
+                uow.Save();
+                Assert.Null(uow.BodegaRepo.GetById("REM1"));
+            }
+        }
     }
 }

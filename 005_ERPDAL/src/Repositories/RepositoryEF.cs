@@ -170,7 +170,7 @@ namespace ERP.DAL.Repositories
         /// <param name="item">Entidad que se eliminará</param>
         public void Remove(TEntity item)
         {
-            if (GetRepositoryEntityState(item) != RepositoryEntityState.Detached)
+            if (item is not null)
             {
                 DBSet.Remove(item);
             }
