@@ -43,7 +43,7 @@ namespace ERP.DAL
             {
                 rutavendet entity = CloneHelper.Clone<rutavendet>(rutavendet, null, null, true);
                 Add(entity);
-                rutavendet.diasemana = ConDiaSemana;
+                entity.diasemana = ConDiaSemana;
                 DC.SaveChanges();
             }
             catch (Exception ex)

@@ -150,6 +150,7 @@ namespace ERPDAL.Tests
                 Assert.Equal("SWR Tienda", Assert.Single(uow.RutaVenRepo.GetRouteDay(new DateTime(2038, 1, 5), rutaID)).nomcliente);
                 uow.RutaVenDetRepo.CopiarRutaVenDet(det.id, 4); // the visit copied to Thursday
                 Assert.Equal(new short?[] { 2, 4 }, uow.DC.rutavendet.Where(v => v.rutavenID == rutaID).Select(v => (short?)v.diasemana).OrderBy(d => d).ToArray());
+                Assert.Equal(2, uow.RutaVenDetRepo.GetById(det.id).diasemana); // the original visit stays on Tuesday
             }
         }
 
