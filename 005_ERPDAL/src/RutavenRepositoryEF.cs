@@ -343,7 +343,7 @@ namespace ERP.DAL
                         //si el cliente tiene documentos en ese día
                         var rdocseg = new seguimientoruta
                         {
-                            fechahora = rdoc.logfecreopkt.Value,
+                            fechahora = rdoc.logfecreopkt ?? fechadiaselecciona,
                             terceroID = rdoc.terceroID1,
                             vendedorID = rdoc.vendedorID ?? rdoc.cobradorID,
                             observacion = "",
