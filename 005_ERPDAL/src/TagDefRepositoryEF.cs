@@ -17,6 +17,9 @@ namespace ERP.DAL
             var query = DC.tagdef
                         .Select(tdef => tdef);
 
+            if (!string.IsNullOrEmpty(palabrabusqueda))
+                query = query.Where(q => q.nombre.Contains(palabrabusqueda));
+
             if (principal.HasValue)
                 query = query.Where(q => q.principal == principal == true);
 
