@@ -83,7 +83,7 @@ namespace ERP.DAL
                 switch (TipoRete)
                 {
                     case TipoImpuesto.iva:
-                        query = DC.tarica.Where(p => p.tiporetencion == (int?)TipoImpuesto.iva);
+                        query = DC.tarica.Where(p => p.tiporetencion == (int?)TipoImpuesto.iva && (p.activo || p.activo==UsarSoloActivo));
                         break;
                     case TipoImpuesto.retefuente:
                         query = DC.tarica.Where(p => p.tiporetencion == (int?)TipoImpuesto.retefuente && (p.activo || p.activo==UsarSoloActivo)); 
