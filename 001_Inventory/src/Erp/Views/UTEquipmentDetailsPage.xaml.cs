@@ -28,6 +28,7 @@ namespace Erp.Views
         public void Handle_SelectionChanged_Type(object sender, Syncfusion.SfAutoComplete.XForms.SelectionChangedEventArgs e)
         {
             var selected = e.AddedItems as EquipmentType;
+            if (selected == null) return;
             ViewModel.UserTaskEquipment.TipoEquipoNombre = selected.Nombre;
             ViewModel.UserTaskEquipment.IdTipoEquipo = selected.Id;
         }
@@ -42,6 +43,7 @@ namespace Erp.Views
         public void Handle_SelectionChanged_Brand(object sender, Syncfusion.SfAutoComplete.XForms.SelectionChangedEventArgs e)
         {
             var selected = e.AddedItems as Brand;
+            if (selected == null) return;
             ViewModel.UserTaskEquipment.MarcaNombre = selected.Nombre;
             ViewModel.UserTaskEquipment.IdMarca = selected.Id;
             // Picking a brand narrows the model list to that brand's models.
@@ -63,6 +65,7 @@ namespace Erp.Views
         public void Handle_SelectionChanged_Model(object sender, Syncfusion.SfAutoComplete.XForms.SelectionChangedEventArgs e)
         {
             var selected = e.AddedItems as Model;
+            if (selected == null) return;
             ViewModel.UserTaskEquipment.ModeloNombre = selected.Nombre;
             ViewModel.UserTaskEquipment.IdModelo = selected.Id;
         }
