@@ -50,6 +50,7 @@ namespace Erp.Views
         public void Handle_SelectionChanged_Equipment_ReplaceTemp(object sender, SelectionChangedEventArgs e)
         {
             var selectedEquipment = e.AddedItems as Equipment;
+            if (selectedEquipment == null) return;
             ViewModel.UserTaskEquipment.EquipoSubNombre = selectedEquipment.Nombre;
             ViewModel.UserTaskEquipment.IdEquipoSub = selectedEquipment.Id;
             ViewModel.UserTaskEquipment.IdTempEquipoSub = null;
@@ -84,6 +85,7 @@ namespace Erp.Views
             if ((sender as SfAutoComplete).IsFocused)
             {
                 var selectedType = e.AddedItems as EquipmentType;
+                if (selectedType == null) return;
                 ViewModel.UserTaskEquipment.TipoEquipoNombre = selectedType.Codigo;
                 ViewModel.UserTaskEquipment.IdTipoEquipo = selectedType.Id;
                 // Narrows the units offered to those of the selected type.
@@ -105,6 +107,7 @@ namespace Erp.Views
         public void Handle_SelectionChanged_Equipment_Replace(object sender, SelectionChangedEventArgs e)
         {
             var selectedEquipment = e.AddedItems as Equipment;
+            if (selectedEquipment == null) return;
             ViewModel.UserTaskEquipment.EquipoNombre = selectedEquipment.Nombre;
             ViewModel.UserTaskEquipment.IdEquipo = selectedEquipment.Id;
             ViewModel.UserTaskEquipment.IdTempEquipo = null;
