@@ -14,12 +14,12 @@ namespace Erp.Models
     public class UserTaskEquipment : ObservableObject
     {
         /// <summary>
-        /// Builds IdTemp from the clock and the user. DateTime.Now.ToString() uses the current
-        /// culture's general format, which stops at whole seconds. Two ids made by the same user
-        /// within one second are therefore equal, and the text differs between device cultures.
+        /// Builds IdTemp from the clock, a new Guid and the user. DateTime.Now.ToString() uses the
+        /// current culture's general format, which stops at whole seconds; the Guid keeps two ids
+        /// made by the same user within one second apart. The text differs between device cultures.
         /// Throws NullReferenceException if Application.Current is not an App.
         /// </summary>
-        public static string GenerateIdTemp() => string.Format("UTE-{0}-{1}", DateTime.Now.ToString(), (Application.Current as App).UserID);
+        public static string GenerateIdTemp() => string.Format("UTE-{0}-{1}-{2}", DateTime.Now.ToString(), Guid.NewGuid().ToString("N"), (Application.Current as App).UserID);
 
         /// <summary>
         /// SQLite-net puts a unique index on this column, so inserting a second row with the same
