@@ -26,6 +26,7 @@ namespace Erp.ViewModels
         }
 
         System.Timers.Timer timerTask = App.WORKINGHOURS_TIMER;
+        static System.Timers.ElapsedEventHandler timedEventHandler;
 
         WorkingHours currentWorkingHours = new WorkingHours();
         public WorkingHours CurrentWorkingHours
@@ -164,7 +165,10 @@ namespace Erp.ViewModels
         public void LoadOngoingWorkingHours()
         {
             timerTask.Interval = 100;
-            timerTask.Elapsed += OnTimedEvent;
+            if (timedEventHandler != null)
+                timerTask.Elapsed -= timedEventHandler;
+            timedEventHandler = OnTimedEvent;
+            timerTask.Elapsed += timedEventHandler;
 
             if (app.OngoingWorkingHours == "")
             {
