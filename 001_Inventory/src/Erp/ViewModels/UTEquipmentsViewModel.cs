@@ -206,7 +206,7 @@ namespace Erp.ViewModels
 
                 EquipmentFamilies.ReplaceRange(GetEquipmentFamilies());
 
-                Task.Run(async () => await LoadBdUserTaskEquipmentsAsync());
+                Device.BeginInvokeOnMainThread(async () => await LoadBdUserTaskEquipmentsAsync());
             }
             catch (Exception ex)
             {
