@@ -39,7 +39,7 @@ namespace Erp.ViewModels
 
             SurveyItems = new ObservableRangeCollection<SurveyItem>();
             SetUpMenu();
-            Task.Run(async () => await GetSurveyDataAsync());
+            Device.BeginInvokeOnMainThread(async () => await GetSurveyDataAsync());
         }
         #endregion
 
