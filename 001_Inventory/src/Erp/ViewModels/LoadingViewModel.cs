@@ -264,10 +264,11 @@ namespace Erp.ViewModels
             try
             {
                 Company c = DbConnection.Table<Company>().FirstOrDefaultAsync().Result;
-                LogoPhotoSource = ImageSource.FromStream(() =>
-                {
-                    return new MemoryStream(Convert.FromBase64String(c.Logo));
-                });
+                if (c?.Logo != null)
+                    LogoPhotoSource = ImageSource.FromStream(() =>
+                    {
+                        return new MemoryStream(Convert.FromBase64String(c.Logo));
+                    });
             }
             catch (Exception ex)
             {
