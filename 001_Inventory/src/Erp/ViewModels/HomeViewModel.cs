@@ -26,6 +26,7 @@ namespace Erp.ViewModels
         }
 
         System.Timers.Timer timerTask = App.WORKINGHOURS_TIMER;
+        static System.Timers.ElapsedEventHandler timedEventHandler;
 
         WorkingHours currentWorkingHours = new WorkingHours();
         public WorkingHours CurrentWorkingHours
@@ -164,7 +165,10 @@ namespace Erp.ViewModels
         public void LoadOngoingWorkingHours()
         {
             timerTask.Interval = 100;
-            timerTask.Elapsed += OnTimedEvent;
+            if (timedEventHandler != null)
+                timerTask.Elapsed -= timedEventHandler;
+            timedEventHandler = OnTimedEvent;
+            timerTask.Elapsed += timedEventHandler;
 
             if (app.OngoingWorkingHours == "")
             {
@@ -239,7 +243,7 @@ namespace Erp.ViewModels
             StopWorkCommand = new Command(StopWorkingHours);
 
             //Load tasks before user requests
-            Task.Run(async () => { await LoadBdUserTasksAsync(); });
+            Device.BeginInvokeOnMainThread(async () => { await LoadBdUserTasksAsync(); });
 
             Task.Run(async () => { await LoadOngoingUserTaskHours(); });
 
