@@ -733,13 +733,13 @@ Partial Public Class Frm_GRN
                             ms = ""
                         End If
                     End If
-                    ' Column 32 gets challan quantity minus received quantity, and the MaxLine
+                    ' Column 32 gets challan quantity minus received quantity, and column 34
                     ' column gets received minus approved. Val turns empty cells into 0. With 100
                     ' on the challan, 95 received and 90 approved, both come to 5.
                     ms = Val(MSF.TextMatrix(MSF.Row, 8)) - Val(MSF.TextMatrix(MSF.Row, 10))
                     MSF.TextMatrix(MSF.Row, 32) = ms.ToString
                     ms = Val(MSF.TextMatrix(MSF.Row, 10)) - Val(MSF.TextMatrix(MSF.Row, 12))
-                    MSF.TextMatrix(MSF.Row, MaxLine) = ms.ToString
+                    MSF.TextMatrix(MSF.Row, 34) = ms.ToString
                     ' A row is added after every record, so the grid always ends with an empty
                     ' row.
                     MSF.Rows = MSF.Rows + 1

@@ -356,12 +356,12 @@ Partial Public Class Frm_GRN
                 strData = ""
             End If
 
-            ' Derived columns: 32 = col 8 - col 10, and MaxLine = col 10 - col 12. For example,
+            ' Derived columns: 32 = col 8 - col 10, and 34 = col 10 - col 12. For example,
             ' 100, 80 and 75 give 20 and 5. Val reads a blank cell as 0.
             strData = Val(MSF.TextMatrix(MSF.Row, 8)) - Val(MSF.TextMatrix(MSF.Row, 10))
             MSF.TextMatrix(MSF.Row, 32) = strData.ToString
             strData = Val(MSF.TextMatrix(MSF.Row, 10)) - Val(MSF.TextMatrix(MSF.Row, 12))
-            MSF.TextMatrix(MSF.Row, MaxLine) = strData.ToString
+            MSF.TextMatrix(MSF.Row, 34) = strData.ToString
 
             ' Rows grows before Row advances, because Row cannot point past the last existing row.
             ' After the loop, Row sits on one empty trailing row.

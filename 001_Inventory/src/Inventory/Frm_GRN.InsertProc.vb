@@ -222,7 +222,7 @@ Partial Public Class Frm_GRN
 
 
                 For j = 1 To MSF.Rows - 2
-                    If Val(MSF.get_TextMatrix(j, MaxLine)) > 0 Then
+                    If Val(MSF.get_TextMatrix(j, 34)) > 0 Then
                         f1 = 1
                         Exit For
                     Else

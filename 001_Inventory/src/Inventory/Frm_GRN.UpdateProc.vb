@@ -206,7 +206,7 @@ Partial Public Class Frm_GRN
 
 				'check For valid pono
 				For i = 1 To MSF.Rows - 2
-					If Val(MSF.get_TextMatrix(i, MaxLine)) > 0 Then
+					If Val(MSF.get_TextMatrix(i, 34)) > 0 Then
 						f1 = 1
 						Exit For
 					Else

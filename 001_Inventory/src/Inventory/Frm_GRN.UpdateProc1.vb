@@ -231,7 +231,7 @@ Partial Public Class Frm_GRN
             ' Only rows 1 to Rows-2 are scanned here. With fewer than three rows the loop does not
             ' run and f1 keeps its earlier value.
             For det_saved = 1 To MSF.Rows - 2
-                If Val(MSF.TextMatrix(det_saved, MaxLine)) > 0 Then
+                If Val(MSF.TextMatrix(det_saved, 34)) > 0 Then
                     f1 = 1
                     Exit For
                 Else
@@ -241,7 +241,7 @@ Partial Public Class Frm_GRN
 
             If f1 = 1 Then
                 ' The rejection number is carried over from the old entry only when some line has
-                ' a MaxLine value above zero. Errors are swallowed and leave rejectionno as it
+                ' a column 34 value above zero. Errors are swallowed and leave rejectionno as it
                 ' was.
                 sql = "Set Transaction Isolation Level Read Uncommitted select RejectionNo from TrnGRN Where entno=@entno"
                 Try
