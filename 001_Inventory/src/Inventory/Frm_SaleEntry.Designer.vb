@@ -714,7 +714,7 @@ Partial Class Frm_SaleEntry
         Me.lblPassingAmt.Location = New System.Drawing.Point(793, 271)
         Me.lblPassingAmt.Name = "lblPassingAmt"
         Me.lblPassingAmt.Size = New System.Drawing.Size(51, 13)
-        Me.lblPassingAmt.TabIndex = MaxLine
+        Me.lblPassingAmt.TabIndex = 34
         Me.lblPassingAmt.Text = "Pass.Amt"
         '
         'Button1
@@ -1674,7 +1674,7 @@ Partial Class Frm_SaleEntry
         Me.Panel7.Controls.Add(Me.MSF1)
         Me.Panel7.Controls.Add(Me.Panel4)
         Me.Panel7.Controls.Add(Me.MSF)
-        Me.Panel7.Location = New System.Drawing.Point(4, MaxLine)
+        Me.Panel7.Location = New System.Drawing.Point(4, 34)
         Me.Panel7.Name = "Panel7"
         Me.Panel7.Size = New System.Drawing.Size(783, 474)
         Me.Panel7.TabIndex = 0

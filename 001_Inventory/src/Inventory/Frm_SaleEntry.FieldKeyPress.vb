@@ -332,10 +332,8 @@ Partial Public Class Frm_SaleEntry
                 ElseIf MSF.Col = 30 Then
                     MSF.Col = 32
                 ElseIf MSF.Col = 32 Then
-                    ' MaxLine is used here as column 34; changing the constant changes this step
-                    ' and the branch below.
-                    MSF.Col = MaxLine
-                ElseIf MSF.Col = MaxLine Then
+                    MSF.Col = 34
+                ElseIf MSF.Col = 34 Then
                     MSF.Col = 36
                 ElseIf MSF.Col = 36 Then
                     MSF.Col = 38

@@ -421,9 +421,8 @@ Partial Public Class Frm_SaleEntry
             End If
             If Convert.ToString(dr1.GetValue(10)) <> "" And Not dr1.IsDBNull(10) Then
                 vrnt = dr1.GetValue(10)
-                ' The VAT percent goes to the column whose index is MaxLine, so its position
-                ' follows that value.
-                Me.MSF.set_TextMatrix(Me.MSF.Row, MaxLine, vrnt.ToString)
+                ' The VAT percent goes to column 34.
+                Me.MSF.set_TextMatrix(Me.MSF.Row, 34, vrnt.ToString)
             End If
             If Convert.ToString(dr1.GetValue(11)) <> "" And Not dr1.IsDBNull(11) Then
                 vrnt = dr1.GetValue(11)

@@ -333,7 +333,7 @@ Partial Public Class Frm_SaleEntry
                 End If
                 If Convert.ToString(dr1.GetValue(10)) <> " " And dr1.IsDBNull(10) = False Then
                     t2 = dr1.GetDouble(10)
-                    MSF.set_TextMatrix(MSF.Row, MaxLine, t2.ToString)
+                    MSF.set_TextMatrix(MSF.Row, 34, t2.ToString)
                 End If
                 If Convert.ToString(dr1.GetValue(11)) <> " " And dr1.IsDBNull(11) = False Then
                     t2 = dr1.GetDouble(11)

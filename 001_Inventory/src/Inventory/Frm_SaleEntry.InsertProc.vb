@@ -400,9 +400,9 @@ Partial Public Class Frm_SaleEntry
 
                         CmdCommit.CommandText = sql
                         CmdCommit.Connection = ConCommit
-                        ' Item columns map out of order. Column 34 (MaxLine) goes to VatPer, 36 to
+                        ' Item columns map out of order. Column 34 goes to VatPer, 36 to
                         ' VatAmt, 39 to AVatPer, 37 to AVatAmt and 38 to ItAmt.
-                        SetSqlParams(CmdCommit, txtcode.Text, Cditem, MSF.get_TextMatrix(rowcount, 6), unit.ToString, cdcomp.ToString, MSF.get_TextMatrix(rowcount, 16), MSF.get_TextMatrix(rowcount, 18), MSF.get_TextMatrix(rowcount, 20), MSF.get_TextMatrix(rowcount, 22), MSF.get_TextMatrix(rowcount, 24), MSF.get_TextMatrix(rowcount, 26), MSF.get_TextMatrix(rowcount, 28), MSF.get_TextMatrix(rowcount, 30), MSF.get_TextMatrix(rowcount, 32), MSF.get_TextMatrix(rowcount, MaxLine), MSF.get_TextMatrix(rowcount, 36), MSF.get_TextMatrix(rowcount, 39), MSF.get_TextMatrix(rowcount, 37), MSF.get_TextMatrix(rowcount, 38), MSF.get_TextMatrix(rowcount, 42), eno)
+                        SetSqlParams(CmdCommit, txtcode.Text, Cditem, MSF.get_TextMatrix(rowcount, 6), unit.ToString, cdcomp.ToString, MSF.get_TextMatrix(rowcount, 16), MSF.get_TextMatrix(rowcount, 18), MSF.get_TextMatrix(rowcount, 20), MSF.get_TextMatrix(rowcount, 22), MSF.get_TextMatrix(rowcount, 24), MSF.get_TextMatrix(rowcount, 26), MSF.get_TextMatrix(rowcount, 28), MSF.get_TextMatrix(rowcount, 30), MSF.get_TextMatrix(rowcount, 32), MSF.get_TextMatrix(rowcount, 34), MSF.get_TextMatrix(rowcount, 36), MSF.get_TextMatrix(rowcount, 39), MSF.get_TextMatrix(rowcount, 37), MSF.get_TextMatrix(rowcount, 38), MSF.get_TextMatrix(rowcount, 42), eno)
                         res = CmdCommit.ExecuteNonQuery
                         If cmbEntryType.Text = "Work Order" Then
                             Dim wqty As Double

@@ -208,10 +208,10 @@ Partial Public Class Frm_SaleEntry
             dr = cmd.ExecuteReader
             If dr.Read = True Then
                 ' GetDouble does no conversion, so TaxRate and cess must be non-null float
-                ' columns. When no rate row is found, columns MaxLine and 39 keep what they held.
+                ' columns. When no rate row is found, columns 34 and 39 keep what they held.
                 tr = dr.GetDouble(0)
                 ce = dr.GetDouble(1)
-                MSF.TextMatrix(MSF.Row, MaxLine) = tr.ToString
+                MSF.TextMatrix(MSF.Row, 34) = tr.ToString
                 MSF.TextMatrix(MSF.Row, 39) = ce.ToString
             End If
             cn.Close()
@@ -326,7 +326,7 @@ Partial Public Class Frm_SaleEntry
         MSF.ColWidth(28) = 900
         MSF.ColWidth(30) = 725
         MSF.ColWidth(32) = 900
-        MSF.ColWidth(MaxLine) = 725
+        MSF.ColWidth(34) = 725
         MSF.ColWidth(36) = 900
         MSF.ColWidth(37) = 900
         If CNo = 1 Then
@@ -336,7 +336,7 @@ Partial Public Class Frm_SaleEntry
                 MSF.ColWidth(14) = 0
                 MSF.ColWidth(16) = 0
                 MSF.ColWidth(18) = 0
-                MSF.ColWidth(MaxLine) = 0
+                MSF.ColWidth(34) = 0
                 MSF.ColWidth(36) = 0
                 MSF.ColWidth(37) = 0
                 MSF.ColWidth(26) = 0
@@ -360,7 +360,7 @@ Partial Public Class Frm_SaleEntry
             If chkimtoimvat.Checked = False Then
                 MSF.ColWidth(10) = 0
                 MSF.ColWidth(12) = 0
-                MSF.ColWidth(MaxLine) = 0
+                MSF.ColWidth(34) = 0
                 MSF.ColWidth(36) = 0
                 MSF.ColWidth(37) = 0
                 MSF.ColWidth(26) = 0
@@ -385,7 +385,7 @@ Partial Public Class Frm_SaleEntry
                 MSF.ColWidth(14) = 0
                 MSF.ColWidth(16) = 0
                 MSF.ColWidth(18) = 0
-                MSF.ColWidth(MaxLine) = 0
+                MSF.ColWidth(34) = 0
                 MSF.ColWidth(36) = 0
                 MSF.ColWidth(37) = 0
                 MSF.ColWidth(26) = 0

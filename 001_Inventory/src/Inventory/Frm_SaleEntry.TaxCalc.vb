@@ -57,7 +57,7 @@ Partial Public Class Frm_SaleEntry
 
                 ElseIf MSF1.TextMatrix(i, 7) = "7" Then
 
-                    If (MSF.Col = MaxLine) Then
+                    If (MSF.Col = 34) Then
                         per = "0"
 
 
@@ -68,10 +68,10 @@ Partial Public Class Frm_SaleEntry
                             per = Val(MSF1.TextMatrix(i, 4)) + Val(MSF.TextMatrix(j, 36))
                             MSF1.TextMatrix(i, 4) = per.ToString()
                         Next
-                    ElseIf MSF.ColWidth(MaxLine) = 0 Then
+                    ElseIf MSF.ColWidth(34) = 0 Then
 
 
-                        ' With the MaxLine column hidden, both VAT and additional VAT rows are
+                        ' With column 34 hidden, both VAT and additional VAT rows are
                         ' cleared to 0.
                         VT = 0
                         For n = 1 To MSF1.Rows - 1
@@ -87,7 +87,7 @@ Partial Public Class Frm_SaleEntry
 
                 ElseIf MSF1.TextMatrix(i, 7) = "8" Then
 
-                    If (MSF.Col = MaxLine) Then
+                    If (MSF.Col = 34) Then
 
                         per = "0"
                         MSF1.TextMatrix(i, 4) = per.ToString()
@@ -97,7 +97,7 @@ Partial Public Class Frm_SaleEntry
                             MSF1.TextMatrix(i, 4) = per.ToString()
                         Next
 
-                    ElseIf MSF.ColWidth(MaxLine) = 0 Then
+                    ElseIf MSF.ColWidth(34) = 0 Then
 
                         avt = 0
                         For n = 1 To MSF1.Rows - 1

@@ -326,7 +326,7 @@ Partial Public Class Frm_SaleEntry
                     GridRota()
                 ElseIf MSF.Col = 32 Then
                     GridRota()
-                ElseIf MSF.Col = MaxLine Then
+                ElseIf MSF.Col = 34 Then
                     GridRota()
                 ElseIf MSF.Col = 36 Then
                     GridRota()

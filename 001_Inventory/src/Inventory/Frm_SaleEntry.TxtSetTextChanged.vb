@@ -83,11 +83,11 @@ Partial Public Class Frm_SaleEntry
                 Dim dvat As Double = IIf(disp1 = 0, 1, disp1)
                 vatper = (100 * (Val(MSF.TextMatrix(MSF.Row, 36))) / dvat)
                 vatper = Format(vatper, "0.000")
-                MSF.TextMatrix(MSF.Row, MaxLine) = vatper.ToString
-            ElseIf Val(TxtSet.Text) > 100 And MSF.Col = MaxLine Then
+                MSF.TextMatrix(MSF.Row, 34) = vatper.ToString
+            ElseIf Val(TxtSet.Text) > 100 And MSF.Col = 34 Then
                 TxtSet.Text = ""
             Else
-                vatamt = disp1 * (Val(MSF.TextMatrix(MSF.Row, MaxLine)) / 100)
+                vatamt = disp1 * (Val(MSF.TextMatrix(MSF.Row, 34)) / 100)
                 vatamt = Format(vatamt, "0.00")
                 MSF.TextMatrix(MSF.Row, 36) = vatamt.ToString
                 vamt = 0
@@ -123,7 +123,7 @@ Partial Public Class Frm_SaleEntry
             If Val(MSF.TextMatrix(MSF.Row, 22)) = 0 Then
                 MSF.TextMatrix(MSF.Row, 22) = Convert.ToDouble("1")
             End If
-            Dim VatPerc As Double = Val(MSF.TextMatrix(MSF.Row, MaxLine))
+            Dim VatPerc As Double = Val(MSF.TextMatrix(MSF.Row, 34))
             Dim AddVatPerc As Double = Val(MSF.TextMatrix(MSF.Row, 39))
             VatPerc = VatPerc + AddVatPerc
             ' Takes both tax percents out of the total and divides by quantity. For example, 105
@@ -145,7 +145,7 @@ Partial Public Class Frm_SaleEntry
             skimamt = Val(rd) * ((Val(MSF.TextMatrix(MSF.Row, 30)) / 100) * Val(MSF.TextMatrix(MSF.Row, 22)))
             skimamt = Format(skimamt, "0.00")
             MSF.TextMatrix(MSF.Row, 32) = skimamt.ToString
-            vatamt = Val(rt) * ((Val(MSF.TextMatrix(MSF.Row, MaxLine)) / 100) * Val(MSF.TextMatrix(MSF.Row, 22)))
+            vatamt = Val(rt) * ((Val(MSF.TextMatrix(MSF.Row, 34)) / 100) * Val(MSF.TextMatrix(MSF.Row, 22)))
             vatamt = Format(vatamt, "0.00")
             MSF.TextMatrix(MSF.Row, 36) = vatamt.ToString
             addvatamt = Val(rt) * ((Val(MSF.TextMatrix(MSF.Row, 39)) / 100) * Val(MSF.TextMatrix(MSF.Row, 22)))
@@ -391,8 +391,8 @@ Partial Public Class Frm_SaleEntry
                 ElseIf MSF.Col = 30 Then
                     MSF.Col = 32
                 ElseIf MSF.Col = 32 Then
-                    MSF.Col = MaxLine
-                ElseIf MSF.Col = MaxLine Then
+                    MSF.Col = 34
+                ElseIf MSF.Col = 34 Then
                     MSF.Col = 36
                 ElseIf MSF.Col = 36 Then
                     MSF.Col = 38
