@@ -166,7 +166,7 @@ Partial Class Frm_Issue
         Me.panelmain.Controls.Add(Me.chkSavePrint)
         Me.panelmain.Controls.Add(Me.CmbIssHd)
         Me.panelmain.Controls.Add(Me.cmblifofifo)
-        Me.panelmain.Location = New System.Drawing.Point(4, MaxLine)
+        Me.panelmain.Location = New System.Drawing.Point(4, 31)
         Me.panelmain.Name = "panelmain"
         Me.panelmain.Size = New System.Drawing.Size(753, 424)
         Me.panelmain.TabIndex = 0
@@ -769,7 +769,7 @@ Partial Class Frm_Issue
         '
         Me.lblmachineid.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblmachineid.ForeColor = System.Drawing.Color.DarkBlue
-        Me.lblmachineid.Location = New System.Drawing.Point(431, MaxLine)
+        Me.lblmachineid.Location = New System.Drawing.Point(431, 31)
         Me.lblmachineid.Name = "lblmachineid"
         Me.lblmachineid.Size = New System.Drawing.Size(185, 21)
         Me.lblmachineid.TabIndex = 509
@@ -840,7 +840,7 @@ Partial Class Frm_Issue
         '
         Me.lblissuedt.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblissuedt.ForeColor = System.Drawing.Color.DarkBlue
-        Me.lblissuedt.Location = New System.Drawing.Point(3, MaxLine)
+        Me.lblissuedt.Location = New System.Drawing.Point(3, 31)
         Me.lblissuedt.Name = "lblissuedt"
         Me.lblissuedt.Size = New System.Drawing.Size(100, 21)
         Me.lblissuedt.TabIndex = 0
