@@ -291,8 +291,9 @@ Partial Public Class Frm_PaymentReceipt
                 MsgBox("Maximum 250 Character Allowed ", MsgBoxStyle.OkOnly, MsgTitle)
             End If
         End If
-        ' The apostrophe (39) is replaced with ChrW(1), so the character never reaches the text.
-        If Asc(e.KeyChar) = 39 Or Asc(e.KeyChar) = MaxLine Then
+        ' The apostrophe (39) and the double quote (34) are replaced with ChrW(1), so neither
+        ' reaches the text.
+        If Asc(e.KeyChar) = 39 Or Asc(e.KeyChar) = 34 Then
             MsgBox("Not Allowed " & e.KeyChar, MsgBoxStyle.OkOnly, MsgTitle)
             e.KeyChar = ChrW(1)
         End If

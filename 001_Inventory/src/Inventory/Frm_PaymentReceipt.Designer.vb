@@ -195,7 +195,7 @@ Partial Class Frm_PaymentReceipt
         '
         Me.lblpartynm.AutoSize = True
         Me.lblpartynm.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblpartynm.Location = New System.Drawing.Point(81, MaxLine)
+        Me.lblpartynm.Location = New System.Drawing.Point(81, 34)
         Me.lblpartynm.Name = "lblpartynm"
         Me.lblpartynm.Size = New System.Drawing.Size(83, 15)
         Me.lblpartynm.TabIndex = 9
