@@ -927,7 +927,7 @@ Partial Class Frm_PurchaseOrder
         Me.lblrefno.Location = New System.Drawing.Point(1, 50)
         Me.lblrefno.Name = "lblrefno"
         Me.lblrefno.Size = New System.Drawing.Size(80, 21)
-        Me.lblrefno.TabIndex = MaxLine
+        Me.lblrefno.TabIndex = 60
         Me.lblrefno.Text = "Ref. No."
         Me.lblrefno.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
@@ -1428,7 +1428,7 @@ Partial Class Frm_PurchaseOrder
         Me.Label3.Location = New System.Drawing.Point(330, 41)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(119, 20)
-        Me.Label3.TabIndex = MaxLine
+        Me.Label3.TabIndex = 60
         Me.Label3.Text = "Payment Terms"
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
