@@ -116,9 +116,9 @@ Partial Public Class Frm_MIN
                 Exit Sub
             End If
             Dim lencount As Integer = dset.Tables(0).Rows.Count
-            ' Rough page count used to size the array. Example: 50 item rows, 1 tax row and MaxLn
-            ' 70 give 121 / 60 = 2.016…
-            Dim Linecount As String = CDbl(dset.Tables(0).Rows.Count + dsetVatDet.Tables(0).Rows.Count + MaxLn) / 60
+            ' Rough page count used to size the array. Example: 50 item rows and 1 tax row give
+            ' (50 + 1 + 60) / 60 = 1.85.
+            Dim Linecount As String = CDbl(dset.Tables(0).Rows.Count + dsetVatDet.Tables(0).Rows.Count + MaxLn) / MaxLine
             If Linecount > 1 Then
                 Dim LTrim As String = Linecount
                 Dim facpoint As Integer = InStr(".", Linecount)
