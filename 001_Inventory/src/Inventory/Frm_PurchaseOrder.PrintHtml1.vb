@@ -119,11 +119,11 @@ Partial Public Class Frm_PurchaseOrder
             Else
                 k = dset.Tables(0).Rows.Count
                 ' q and rem are Strings, so the sum and the quotient are converted to text, and
-                ' the comparison with 1 converts back to a number. Example: 70 rows and MaxLine 50
-                ' give q "120" and rem "2". InStr returns 0, so x is the first character "2", and
-                ' myArr is sized 50 + 70 + (2 + 1) * 5 = 135.
+                ' the comparison with 1 converts back to a number. Example: 70 rows and MaxLine 60
+                ' give q "130" and rem "2.1666…". InStr returns 0, so x is the first character "2",
+                ' and myArr is sized 60 + 70 + (2 + 1) * 5 = 145.
                 q = dset.Tables(0).Rows.Count + maxLines
-                [rem] = q / 60
+                [rem] = q / MaxLine
                 If [rem] > 1 Then
                     x = Mid([rem], 1, InStr(".", [rem]).ToString.Length)
                     ReDim myArr(maxLines + dset.Tables(0).Rows.Count + ((CInt(x) + 1) * 5))

@@ -127,7 +127,7 @@ Partial Public Class Frm_PurchaseOrder
                 MsgBox("No Data Found.")
                 Exit Sub
             End If
-            tot = (dset.Tables(0).Rows.Count + RowsUsedInFileLast) / 60 'total print row 60
+            tot = (dset.Tables(0).Rows.Count + RowsUsedInFileLast) / MaxLine 'total print row 60
             If tot > 1 Then
                 C = InStr(".", tot)
                 unit = Mid(tot, 1, C.ToString.Length)
