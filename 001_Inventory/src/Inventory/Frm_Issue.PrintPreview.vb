@@ -125,7 +125,7 @@ Partial Public Class Frm_Issue
                 ' extra term reserves room for continuation blocks once the total passes 31 lines.
                 ' With 10 items, 44 / 31 is above 1, so the larger size is used.
                 rcd1 = dset.Tables(0).Rows.Count + cnt
-                LFED1 = rcd1 / 31
+                LFED1 = rcd1 / MaxLine
                 If LFED1 > 1 Then
                     [rem] = Mid(LFED1, 1, InStr(".", LFED1).ToString.Length)
                     ReDim strs(cnt + dset.Tables(0).Rows.Count + ((CInt([rem]) + 1) * 4))
