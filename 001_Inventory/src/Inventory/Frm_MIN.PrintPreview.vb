@@ -116,15 +116,15 @@ Partial Public Class Frm_MIN
                 Exit Sub
             End If
             Dim lencount As Integer = dset.Tables(0).Rows.Count
-            ' Rough page count used to size the array. Example: 50 item rows and 1 tax row give
-            ' (50 + 1 + 60) / 60 = 1.85.
+            ' Rough page count used to size the array. Example: 70 item rows and 1 tax row give
+            ' (70 + 1 + 60) / 60 = 2.18…
             Dim Linecount As String = CDbl(dset.Tables(0).Rows.Count + dsetVatDet.Tables(0).Rows.Count + MaxLn) / MaxLine
             If Linecount > 1 Then
                 Dim LTrim As String = Linecount
                 Dim facpoint As Integer = InStr(".", Linecount)
                 Dim code As String
                 ' facpoint is 0 here, so code is the first character of Linecount. In the example
-                ' that is "2", giving 70 + 50 + (2 + 1) * 4 = 132 as the upper bound.
+                ' that is "2", giving 60 + 70 + (2 + 1) * 4 = 142 as the upper bound.
                 code = CStr(Mid(LTrim, 1, facpoint.ToString.Length))
                 ReDim ArrStr(MaxLn + dset.Tables(0).Rows.Count + (CInt(code) + 1) * 4)
             Else
