@@ -27,7 +27,7 @@ Partial Public Class Frm_Issue
 
         ' The issue type decides which header query runs. A missing slip leaves issType empty,
         ' which falls through to the query without a department join.
-        sql = "SELECT IssueTyp FROM TrnIssue WHERE EntNo = '" & CStr(issuecd) & "' "
+        sql = "SELECT IssueTyp FROM TrnIssue WHERE EntNo = '" & issuecd & "' "
 
         ' Open runs only when the connection is closed, because Open on an already open
         ' SqlConnection throws.
@@ -49,18 +49,18 @@ Partial Public Class Frm_Issue
             ' Machine slips also inner-join TrnEQP on Series + '-' + DocNo, for example "A-12". If
             ' MachineId matches no equipment, no header row comes back and the header fields keep
             ' their previous contents.
-            cmd = New SqlCommand("SELECT dbo.TrnIssue.EntNo, dbo.TrnIssue.Series, dbo.TrnIssue.CdIssueNo, dbo.TrnIssue.IssueDt, dbo.MstGen.Name, dbo.TrnIssue.SlipNo, dbo.TrnIssue.FifoLifo, TrnIssue.MachineId, dbo.MstEmp.empnm, MstEmp_1.empnm AS Issueto, dbo.TrnIssue.Remks,dbo.TrnIssue.CdFinishGoods, TrnIssue.IssueTyp,TrnIssue.IssueHead FROM  dbo.TrnIssue INNER JOIN dbo.MstGen ON dbo.TrnIssue.CdDept = dbo.MstGen.MstID INNER JOIN dbo.MstEmp ON dbo.TrnIssue.IssueBy = dbo.MstEmp.empid INNER JOIN dbo.MstEmp MstEmp_1 ON dbo.TrnIssue.IssuetoCd = MstEmp_1.empid INNER JOIN TrnEQP ON TrnIssue.MachineId = TrnEQP.Series + '-' + LTRIM(STR(TrnEQP.DocNo)) WHERE dbo.MstGen.MstName = 'DEPARTMENT' AND dbo.TrnIssue.EntNo = '" & CStr(issuecd) & "'", cn)
+            cmd = New SqlCommand("SELECT dbo.TrnIssue.EntNo, dbo.TrnIssue.Series, dbo.TrnIssue.CdIssueNo, dbo.TrnIssue.IssueDt, dbo.MstGen.Name, dbo.TrnIssue.SlipNo, dbo.TrnIssue.FifoLifo, TrnIssue.MachineId, dbo.MstEmp.empnm, MstEmp_1.empnm AS Issueto, dbo.TrnIssue.Remks,dbo.TrnIssue.CdFinishGoods, TrnIssue.IssueTyp,TrnIssue.IssueHead FROM  dbo.TrnIssue INNER JOIN dbo.MstGen ON dbo.TrnIssue.CdDept = dbo.MstGen.MstID INNER JOIN dbo.MstEmp ON dbo.TrnIssue.IssueBy = dbo.MstEmp.empid INNER JOIN dbo.MstEmp MstEmp_1 ON dbo.TrnIssue.IssuetoCd = MstEmp_1.empid INNER JOIN TrnEQP ON TrnIssue.MachineId = TrnEQP.Series + '-' + LTRIM(STR(TrnEQP.DocNo)) WHERE dbo.MstGen.MstName = 'DEPARTMENT' AND dbo.TrnIssue.EntNo = '" & issuecd & "'", cn)
         ElseIf issType = "DEPT" Then
-            cmd = New SqlCommand("SELECT TrnIssue.EntNo, TrnIssue.Series, TrnIssue.CdIssueNo, TrnIssue.IssueDt, MstGen.Name, TrnIssue.SlipNo, TrnIssue.FifoLifo, TrnIssue.MachineId, MstEmp.empnm, MstEmp_1.empnm AS Issueto, TrnIssue.Remks, TrnIssue.CdFinishGoods, TrnIssue.IssueTyp,TrnIssue.IssueHead FROM TrnIssue INNER JOIN MstGen ON TrnIssue.CdDept = MstGen.MstID INNER JOIN MstEmp ON TrnIssue.IssueBy = MstEmp.empid INNER JOIN MstEmp MstEmp_1 ON TrnIssue.IssuetoCd = MstEmp_1.empid WHERE MstGen.MstName = 'DEPARTMENT' AND TrnIssue.EntNo = '" & CStr(issuecd) & "'", cn)
+            cmd = New SqlCommand("SELECT TrnIssue.EntNo, TrnIssue.Series, TrnIssue.CdIssueNo, TrnIssue.IssueDt, MstGen.Name, TrnIssue.SlipNo, TrnIssue.FifoLifo, TrnIssue.MachineId, MstEmp.empnm, MstEmp_1.empnm AS Issueto, TrnIssue.Remks, TrnIssue.CdFinishGoods, TrnIssue.IssueTyp,TrnIssue.IssueHead FROM TrnIssue INNER JOIN MstGen ON TrnIssue.CdDept = MstGen.MstID INNER JOIN MstEmp ON TrnIssue.IssueBy = MstEmp.empid INNER JOIN MstEmp MstEmp_1 ON TrnIssue.IssuetoCd = MstEmp_1.empid WHERE MstGen.MstName = 'DEPARTMENT' AND TrnIssue.EntNo = '" & issuecd & "'", cn)
         ElseIf issType = "FIGD" Then
-            cmd = New SqlCommand("SELECT TrnIssue.EntNo, TrnIssue.Series, TrnIssue.CdIssueNo, TrnIssue.IssueDt, MstGen.Name, TrnIssue.SlipNo, TrnIssue.FifoLifo, TrnIssue.MachineId, MstEmp.empnm, MstEmp_1.empnm AS Issueto, TrnIssue.Remks, TrnIssue.CdFinishGoods, TrnIssue.IssueTyp,TrnIssue.IssueHead FROM TrnIssue INNER JOIN MstGen ON TrnIssue.CdDept = MstGen.MstID INNER JOIN MstEmp ON TrnIssue.IssueBy = MstEmp.empid INNER JOIN MstEmp MstEmp_1 ON TrnIssue.IssuetoCd = MstEmp_1.empid WHERE MstGen.MstName = 'DEPARTMENT' AND TrnIssue.EntNo = '" & CStr(issuecd) & "'", cn)
+            cmd = New SqlCommand("SELECT TrnIssue.EntNo, TrnIssue.Series, TrnIssue.CdIssueNo, TrnIssue.IssueDt, MstGen.Name, TrnIssue.SlipNo, TrnIssue.FifoLifo, TrnIssue.MachineId, MstEmp.empnm, MstEmp_1.empnm AS Issueto, TrnIssue.Remks, TrnIssue.CdFinishGoods, TrnIssue.IssueTyp,TrnIssue.IssueHead FROM TrnIssue INNER JOIN MstGen ON TrnIssue.CdDept = MstGen.MstID INNER JOIN MstEmp ON TrnIssue.IssueBy = MstEmp.empid INNER JOIN MstEmp MstEmp_1 ON TrnIssue.IssuetoCd = MstEmp_1.empid WHERE MstGen.MstName = 'DEPARTMENT' AND TrnIssue.EntNo = '" & issuecd & "'", cn)
         ElseIf issType = "GTPS" Then
-            cmd = New SqlCommand("SELECT TrnIssue.EntNo, TrnIssue.Series, TrnIssue.CdIssueNo, TrnIssue.IssueDt, MstGen.Name, TrnIssue.SlipNo, TrnIssue.FifoLifo, TrnIssue.MachineId, MstEmp.empnm, MstEmp_1.empnm AS Issueto, TrnIssue.Remks, TrnIssue.CdFinishGoods, TrnIssue.IssueTyp,TrnIssue.IssueHead FROM TrnIssue INNER JOIN MstGen ON TrnIssue.CdDept = MstGen.MstID INNER JOIN MstEmp ON TrnIssue.IssueBy = MstEmp.empid INNER JOIN MstEmp MstEmp_1 ON TrnIssue.IssuetoCd = MstEmp_1.empid WHERE MstGen.MstName = 'DEPARTMENT' AND TrnIssue.EntNo = '" & CStr(issuecd) & "'", cn)
+            cmd = New SqlCommand("SELECT TrnIssue.EntNo, TrnIssue.Series, TrnIssue.CdIssueNo, TrnIssue.IssueDt, MstGen.Name, TrnIssue.SlipNo, TrnIssue.FifoLifo, TrnIssue.MachineId, MstEmp.empnm, MstEmp_1.empnm AS Issueto, TrnIssue.Remks, TrnIssue.CdFinishGoods, TrnIssue.IssueTyp,TrnIssue.IssueHead FROM TrnIssue INNER JOIN MstGen ON TrnIssue.CdDept = MstGen.MstID INNER JOIN MstEmp ON TrnIssue.IssueBy = MstEmp.empid INNER JOIN MstEmp MstEmp_1 ON TrnIssue.IssuetoCd = MstEmp_1.empid WHERE MstGen.MstName = 'DEPARTMENT' AND TrnIssue.EntNo = '" & issuecd & "'", cn)
         Else
             ' Types other than the four codes get no department join. Name is a literal empty
             ' string so every query keeps the same 14-column order that the reader code below
             ' depends on.
-            cmd = New SqlCommand("SELECT TrnIssue.EntNo, TrnIssue.Series, TrnIssue.CdIssueNo, TrnIssue.IssueDt, '' As Name, TrnIssue.SlipNo, TrnIssue.FifoLifo, TrnIssue.MachineId, MstEmp.empnm, MstEmp_1.empnm AS Issueto, TrnIssue.Remks, TrnIssue.CdFinishGoods, TrnIssue.IssueTyp,TrnIssue.IssueHead FROM TrnIssue INNER JOIN MstEmp ON TrnIssue.IssueBy = MstEmp.empid INNER JOIN MstEmp MstEmp_1 ON TrnIssue.IssuetoCd = MstEmp_1.empid WHERE  TrnIssue.EntNo = '" & CStr(issuecd) & "'", cn)
+            cmd = New SqlCommand("SELECT TrnIssue.EntNo, TrnIssue.Series, TrnIssue.CdIssueNo, TrnIssue.IssueDt, '' As Name, TrnIssue.SlipNo, TrnIssue.FifoLifo, TrnIssue.MachineId, MstEmp.empnm, MstEmp_1.empnm AS Issueto, TrnIssue.Remks, TrnIssue.CdFinishGoods, TrnIssue.IssueTyp,TrnIssue.IssueHead FROM TrnIssue INNER JOIN MstEmp ON TrnIssue.IssueBy = MstEmp.empid INNER JOIN MstEmp MstEmp_1 ON TrnIssue.IssuetoCd = MstEmp_1.empid WHERE  TrnIssue.EntNo = '" & issuecd & "'", cn)
 
         End If
 
@@ -73,105 +73,105 @@ Partial Public Class Frm_Issue
             ' A column counts as empty when it is DBNull or exactly one space; an empty string
             ' passes and is written as-is. Convert.ToString turns DBNull into "", so the IsDBNull
             ' test is what keeps nulls away from the typed getters.
-            If (Convert.ToString(dr.GetValue(0)) <> CStr(" ") And Not dr.IsDBNull(0) = True) Then
+            If (Convert.ToString(dr.GetValue(0)) <> " " And Not dr.IsDBNull(0) = True) Then
                 ' GetInt64, GetString, GetDouble and GetDateTime accept only bigint, character,
                 ' float and datetime columns respectively. Any other SQL type raises
                 ' InvalidCastException in these reads.
                 txtcode.Text = dr.GetInt64(0)
             Else
-                txtcode.Text = CStr("")
+                txtcode.Text = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(1)) <> CStr(" ") And Not dr.IsDBNull(1) = True) Then
+            If (Convert.ToString(dr.GetValue(1)) <> " " And Not dr.IsDBNull(1) = True) Then
                 gridtxtissueseries.TextBox1.Text = dr.GetString(1)
 
                 gridtxtissueseries.gridvis()
             Else
-                gridtxtissueseries.TextBox1.Text = CStr("")
+                gridtxtissueseries.TextBox1.Text = ""
                 gridtxtissueseries.gridvis()
 
             End If
 
-            If (Convert.ToString(dr.GetValue(2)) <> CStr(" ") And Not dr.IsDBNull(2) = True) Then
+            If (Convert.ToString(dr.GetValue(2)) <> " " And Not dr.IsDBNull(2) = True) Then
                 txtissueno.Text = dr.GetInt64(2)
             Else
-                txtissueno.Text = CStr("")
+                txtissueno.Text = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(3)) <> CStr(" ") And Not dr.IsDBNull(3) = True) Then
+            If (Convert.ToString(dr.GetValue(3)) <> " " And Not dr.IsDBNull(3) = True) Then
                 mktissuedt.Text = Format(dr.GetDateTime(3).Date, "dd/mm/yyyy")
             Else
-                mktissuedt.Text = CStr("")
+                mktissuedt.Text = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(4)) <> CStr(" ") And Not dr.IsDBNull(4) = True) Then
+            If (Convert.ToString(dr.GetValue(4)) <> " " And Not dr.IsDBNull(4) = True) Then
                 ' The department, machine and finished-goods lookups are enabled only when the
                 ' slip holds a value, and disabled when it is blank.
                 griddepart.TextBox1.Enabled = True
                 griddepart.TextBox1.Text = dr.GetString(4)
                 griddepart.gridvis()
             Else
-                griddepart.TextBox1.Text = CStr("")
+                griddepart.TextBox1.Text = ""
                 griddepart.gridvis()
                 griddepart.TextBox1.Enabled = False
             End If
 
-            If (Convert.ToString(dr.GetValue(5)) <> CStr(" ") And Not dr.IsDBNull(5) = True) Then
+            If (Convert.ToString(dr.GetValue(5)) <> " " And Not dr.IsDBNull(5) = True) Then
                 txtslipno.Text = dr.GetString(5)
             Else
-                txtslipno.Text = CStr("")
+                txtslipno.Text = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(6)) <> CStr(" ") And Not dr.IsDBNull(6) = True) Then
+            If (Convert.ToString(dr.GetValue(6)) <> " " And Not dr.IsDBNull(6) = True) Then
                 cmblifofifo.Text = dr.GetString(6)
             Else
-                cmblifofifo.Text = CStr("")
+                cmblifofifo.Text = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(7)) <> CStr(" ") And Not dr.IsDBNull(7) = True) Then
+            If (Convert.ToString(dr.GetValue(7)) <> " " And Not dr.IsDBNull(7) = True) Then
                 gridtxtmachineid.TextBox1.Enabled = True
                 gridtxtmachineid.TextBox1.Text = dr.GetString(7)
                 gridtxtmachineid.gridvis()
             Else
-                gridtxtmachineid.TextBox1.Text = CStr("")
+                gridtxtmachineid.TextBox1.Text = ""
                 gridtxtmachineid.gridvis()
                 gridtxtmachineid.TextBox1.Enabled = False
             End If
 
-            If (Convert.ToString(dr.GetValue(8)) <> CStr(" ") And Not dr.IsDBNull(8) = True) Then
+            If (Convert.ToString(dr.GetValue(8)) <> " " And Not dr.IsDBNull(8) = True) Then
 
                 gridtxtissueby.TextBox1.Text = dr.GetString(8)
                 gridtxtissueby.gridvis()
             Else
-                gridtxtissueby.TextBox1.Text = CStr("")
+                gridtxtissueby.TextBox1.Text = ""
                 gridtxtissueby.gridvis()
             End If
 
-            If (Convert.ToString(dr.GetValue(9)) <> CStr(" ") And Not dr.IsDBNull(9) = True) Then
+            If (Convert.ToString(dr.GetValue(9)) <> " " And Not dr.IsDBNull(9) = True) Then
                 gridtxtissueto.TextBox1.Text = dr.GetString(9)
                 gridtxtissueto.gridvis()
             Else
-                gridtxtissueto.TextBox1.Text = CStr("")
+                gridtxtissueto.TextBox1.Text = ""
                 gridtxtissueto.gridvis()
             End If
 
-            If (Convert.ToString(dr.GetValue(10)) <> CStr(" ") And Not dr.IsDBNull(10) = True) Then
+            If (Convert.ToString(dr.GetValue(10)) <> " " And Not dr.IsDBNull(10) = True) Then
                 txtremarks.Text = dr.GetString(10)
             Else
-                txtremarks.Text = CStr("")
+                txtremarks.Text = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(11)) <> CStr(" ") And Not dr.IsDBNull(11) = True) Then
+            If (Convert.ToString(dr.GetValue(11)) <> " " And Not dr.IsDBNull(11) = True) Then
                 gridtxtfinishgoodsid.TextBox1.Enabled = True
                 gridtxtfinishgoodsid.TextBox1.Text = dr.GetString(11)
                 gridtxtfinishgoodsid.gridvis()
             Else
-                gridtxtfinishgoodsid.TextBox1.Text = CStr("")
+                gridtxtfinishgoodsid.TextBox1.Text = ""
                 gridtxtfinishgoodsid.gridvis()
                 gridtxtfinishgoodsid.TextBox1.Enabled = False
             End If
 
-            If (Convert.ToString(dr.GetValue(12)) <> CStr(" ") And Not dr.IsDBNull(12) = True) Then
+            If (Convert.ToString(dr.GetValue(12)) <> " " And Not dr.IsDBNull(12) = True) Then
                 ' Codes outside these four leave cmbtype showing whatever it held before.
                 If dr.GetString(12) = "DEPT" Then
                     cmbtype.Text = "Department"
@@ -186,7 +186,7 @@ Partial Public Class Frm_Issue
 
             ' IssueHead is compared with "" rather than " ". FillCmbIssHd runs first so the stored
             ' head can be found among the items.
-            If (Convert.ToString(dr.GetValue(13)) <> CStr("") And Not dr.IsDBNull(13) = True) Then
+            If (Convert.ToString(dr.GetValue(13)) <> "" And Not dr.IsDBNull(13) = True) Then
                 FillCmbIssHd()
                 CmbIssHd.SelectedItem = dr(13)
             Else
@@ -202,71 +202,71 @@ Partial Public Class Frm_Issue
         MSF1.Rows = 2
         ' Inner joins on the unit and cost-head master rows mean an item line lacking either is
         ' not shown. Only slips with IsEditDel = 'C' load.
-        cmd = New SqlCommand("SELECT dbo.MstItm.ItemNo, dbo.MstItm.ItemNmE, dbo.MstItm.Unit, dbo.MstGen.Name, dbo.TrnIssueL.Stock, dbo.TrnIssueL.IssueQty,MstGen_1.Name AS Costhead, dbo.TrnIssueL.Amt,dbo.MstItm.CdItem,dbo.TrnIssueL.Pqty FROM dbo.TrnIssue INNER JOIN dbo.TrnIssueL ON dbo.TrnIssue.EntNo = dbo.TrnIssueL.EntNo INNER JOIN dbo.MstItm ON dbo.TrnIssueL.CdItem = dbo.MstItm.CdItem INNER JOIN dbo.MstGen ON dbo.MstItm.PurchaseUnit = dbo.MstGen.MstID INNER JOIN dbo.MstGen MstGen_1 ON dbo.TrnIssueL.CostHead = MstGen_1.MstID WHERE dbo.MstItm.Data = 'ITM' AND dbo.MstGen.MstName = 'UNIT' AND MstGen_1.MstName = 'COST HEAD' AND dbo.TrnIssue.IsEditDel = 'C' AND dbo.TrnIssue.EntNo = '" & CStr(issuecd) & "'", cn)
+        cmd = New SqlCommand("SELECT dbo.MstItm.ItemNo, dbo.MstItm.ItemNmE, dbo.MstItm.Unit, dbo.MstGen.Name, dbo.TrnIssueL.Stock, dbo.TrnIssueL.IssueQty,MstGen_1.Name AS Costhead, dbo.TrnIssueL.Amt,dbo.MstItm.CdItem,dbo.TrnIssueL.Pqty FROM dbo.TrnIssue INNER JOIN dbo.TrnIssueL ON dbo.TrnIssue.EntNo = dbo.TrnIssueL.EntNo INNER JOIN dbo.MstItm ON dbo.TrnIssueL.CdItem = dbo.MstItm.CdItem INNER JOIN dbo.MstGen ON dbo.MstItm.PurchaseUnit = dbo.MstGen.MstID INNER JOIN dbo.MstGen MstGen_1 ON dbo.TrnIssueL.CostHead = MstGen_1.MstID WHERE dbo.MstItm.Data = 'ITM' AND dbo.MstGen.MstName = 'UNIT' AND MstGen_1.MstName = 'COST HEAD' AND dbo.TrnIssue.IsEditDel = 'C' AND dbo.TrnIssue.EntNo = '" & issuecd & "'", cn)
 
         cn.Open()
         dr = cmd.ExecuteReader
         While dr.Read
             MSF1.TextMatrix(MSF1.Row, 0) = MSF1.Row
-            If (Convert.ToString(dr.GetValue(0)) <> CStr(" ") And Not dr.IsDBNull(0) = True) Then
+            If (Convert.ToString(dr.GetValue(0)) <> " " And Not dr.IsDBNull(0) = True) Then
 
                 MSF1.TextMatrix(MSF1.Row, 2) = dr.GetString(0)
             Else
-                MSF1.TextMatrix(MSF1.Row, 2) = CStr("")
+                MSF1.TextMatrix(MSF1.Row, 2) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(1)) <> CStr(" ") And Not dr.IsDBNull(1) = True) Then
+            If (Convert.ToString(dr.GetValue(1)) <> " " And Not dr.IsDBNull(1) = True) Then
                 MSF1.TextMatrix(MSF1.Row, 4) = dr.GetString(1)
             Else
-                MSF1.TextMatrix(MSF1.Row, 4) = CStr("")
+                MSF1.TextMatrix(MSF1.Row, 4) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(2)) <> CStr(" ") And Not dr.IsDBNull(2) = True) Then
+            If (Convert.ToString(dr.GetValue(2)) <> " " And Not dr.IsDBNull(2) = True) Then
                 MSF1.TextMatrix(MSF1.Row, 6) = dr.GetString(2)
             Else
-                MSF1.TextMatrix(MSF1.Row, 6) = CStr("")
+                MSF1.TextMatrix(MSF1.Row, 6) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(3)) <> CStr(" ") And Not dr.IsDBNull(3) = True) Then
+            If (Convert.ToString(dr.GetValue(3)) <> " " And Not dr.IsDBNull(3) = True) Then
                 MSF1.TextMatrix(MSF1.Row, 7) = dr.GetString(3)
             Else
-                MSF1.TextMatrix(MSF1.Row, 7) = CStr("")
+                MSF1.TextMatrix(MSF1.Row, 7) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(4)) <> CStr(" ") And Not dr.IsDBNull(4) = True) Then
+            If (Convert.ToString(dr.GetValue(4)) <> " " And Not dr.IsDBNull(4) = True) Then
                 MSF1.TextMatrix(MSF1.Row, 9) = Format(dr.GetDouble(4), "0.00")
             Else
-                MSF1.TextMatrix(MSF1.Row, 9) = CStr("")
+                MSF1.TextMatrix(MSF1.Row, 9) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(5)) <> CStr(" ") And Not dr.IsDBNull(5) = True) Then
+            If (Convert.ToString(dr.GetValue(5)) <> " " And Not dr.IsDBNull(5) = True) Then
                 MSF1.TextMatrix(MSF1.Row, 11) = Format(dr.GetDouble(5), "0.00")
                 ' OldUQty and OldPUQty are overwritten on every row, so after the loop they hold
                 ' the last item line's values.
                 OldUQty = dr.GetDouble(5)
             Else
-                MSF1.TextMatrix(MSF1.Row, 11) = CStr("")
+                MSF1.TextMatrix(MSF1.Row, 11) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(6)) <> CStr(" ") And Not dr.IsDBNull(6) = True) Then
+            If (Convert.ToString(dr.GetValue(6)) <> " " And Not dr.IsDBNull(6) = True) Then
                 MSF1.TextMatrix(MSF1.Row, 13) = dr.GetString(6)
             Else
-                MSF1.TextMatrix(MSF1.Row, 13) = CStr("")
+                MSF1.TextMatrix(MSF1.Row, 13) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(7)) <> CStr(" ") And Not dr.IsDBNull(7) = True) Then
+            If (Convert.ToString(dr.GetValue(7)) <> " " And Not dr.IsDBNull(7) = True) Then
                 MSF1.TextMatrix(MSF1.Row, 15) = Format(dr.GetDouble(7), "0.00")
             Else
-                MSF1.TextMatrix(MSF1.Row, 15) = CStr("")
+                MSF1.TextMatrix(MSF1.Row, 15) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(8)) <> CStr(" ") And Not dr.IsDBNull(8) = True) Then
+            If (Convert.ToString(dr.GetValue(8)) <> " " And Not dr.IsDBNull(8) = True) Then
                 MSF1.TextMatrix(MSF1.Row, 16) = dr.GetInt64(8)
             Else
-                MSF1.TextMatrix(MSF1.Row, 16) = CStr("")
+                MSF1.TextMatrix(MSF1.Row, 16) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(9)) <> CStr(" ") And Not dr.IsDBNull(9) = True) Then
+            If (Convert.ToString(dr.GetValue(9)) <> " " And Not dr.IsDBNull(9) = True) Then
                 MSF1.TextMatrix(MSF1.Row, 17) = Format(dr.GetDouble(9), "0.00")
                 ' When the item unit (column 6) equals the purchase unit name (column 7), the
                 ' issue quantity is used instead of Pqty.
@@ -310,80 +310,80 @@ Partial Public Class Frm_Issue
 
         ' Available stock is approved qty minus issued plus returned. For example, 100 approved,
         ' 60 issued and 5 returned leaves 45.
-        cmd = New SqlCommand("SELECT dbo.TrnSubIssueL.CdItem,  dbo.TrnMINL.appUnitQty - dbo.TrnMINL.Issueunitqty + TrnMINL.IssRqty AS stock, dbo.TrnMINL.Issueunitqty,dbo.TrnSubIssueL.Issue, dbo.TrnSubIssueL.Rate,TrnSubIssueL.MINNo, dbo.TrnMINL.IssRQty ,dbo.TrnSubIssueL.Pqty,dbo.TrnMINL.DATA, TrnSubIssueL.atonominl FROM dbo.TrnSubIssueL INNER JOIN dbo.TrnIssue ON dbo.TrnSubIssueL.EntNo = dbo.TrnIssue.EntNo INNER JOIN dbo.TrnMINL ON dbo.TrnSubIssueL.CdItem = dbo.TrnMINL.CdItem AND dbo.TrnSubIssueL.MINNo = dbo.TrnMINL.EntNo WHERE dbo.TrnIssue.IsEditDel = 'C' AND dbo.TrnIssue.EntNo = '" & CStr(issuecd) & "' AND dbo.TrnMINL.IsEditDel = 'C' AND dbo.TrnSubIssueL.POENTNO = 0 AND dbo.TrnMINL.Data = 'OPN' ORDER BY dbo.TrnSubIssueL.AutoNo", cn)
+        cmd = New SqlCommand("SELECT dbo.TrnSubIssueL.CdItem,  dbo.TrnMINL.appUnitQty - dbo.TrnMINL.Issueunitqty + TrnMINL.IssRqty AS stock, dbo.TrnMINL.Issueunitqty,dbo.TrnSubIssueL.Issue, dbo.TrnSubIssueL.Rate,TrnSubIssueL.MINNo, dbo.TrnMINL.IssRQty ,dbo.TrnSubIssueL.Pqty,dbo.TrnMINL.DATA, TrnSubIssueL.atonominl FROM dbo.TrnSubIssueL INNER JOIN dbo.TrnIssue ON dbo.TrnSubIssueL.EntNo = dbo.TrnIssue.EntNo INNER JOIN dbo.TrnMINL ON dbo.TrnSubIssueL.CdItem = dbo.TrnMINL.CdItem AND dbo.TrnSubIssueL.MINNo = dbo.TrnMINL.EntNo WHERE dbo.TrnIssue.IsEditDel = 'C' AND dbo.TrnIssue.EntNo = '" & issuecd & "' AND dbo.TrnMINL.IsEditDel = 'C' AND dbo.TrnSubIssueL.POENTNO = 0 AND dbo.TrnMINL.Data = 'OPN' ORDER BY dbo.TrnSubIssueL.AutoNo", cn)
 
         cn.open()
 
         dr = cmd.executereader
         While dr.Read
             MSF3.TextMatrix(MSF3.Row, 0) = MSF3.Row
-            If (Convert.ToString(dr.GetValue(0)) <> CStr(" ") And Not dr.IsDBNull(0) = True) Then
+            If (Convert.ToString(dr.GetValue(0)) <> " " And Not dr.IsDBNull(0) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 2) = dr.GetInt64(0)
             Else
-                MSF3.TextMatrix(MSF3.Row, 2) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 2) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(1)) <> CStr(" ") And Not dr.IsDBNull(1) = True) Then
+            If (Convert.ToString(dr.GetValue(1)) <> " " And Not dr.IsDBNull(1) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 4) = dr.GetDouble(1)
             Else
-                MSF3.TextMatrix(MSF3.Row, 4) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 4) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(2)) <> CStr(" ") And Not dr.IsDBNull(2) = True) Then
+            If (Convert.ToString(dr.GetValue(2)) <> " " And Not dr.IsDBNull(2) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 6) = dr.GetDouble(2)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 6) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 6) = ""
 
 
             End If
 
-            If (Convert.ToString(dr.GetValue(3)) <> CStr(" ") And Not dr.IsDBNull(3) = True) Then
+            If (Convert.ToString(dr.GetValue(3)) <> " " And Not dr.IsDBNull(3) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 8) = dr.GetDouble(3)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 8) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 8) = ""
 
             End If
 
-            If (Convert.ToString(dr.GetValue(4)) <> CStr(" ") And Not dr.IsDBNull(4) = True) Then
+            If (Convert.ToString(dr.GetValue(4)) <> " " And Not dr.IsDBNull(4) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 10) = dr.GetDouble(4)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 10) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 10) = ""
 
             End If
 
-            If (Convert.ToString(dr.GetValue(5)) <> CStr(" ") And Not dr.IsDBNull(5) = True) Then
+            If (Convert.ToString(dr.GetValue(5)) <> " " And Not dr.IsDBNull(5) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 17) = dr.GetInt64(5)
             Else
-                MSF3.TextMatrix(MSF3.Row, 17) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 17) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(6)) <> CStr(" ") And Not dr.IsDBNull(6) = True) Then
+            If (Convert.ToString(dr.GetValue(6)) <> " " And Not dr.IsDBNull(6) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 19) = dr.GetDouble(6)
 
             Else
 
-                MSF3.TextMatrix(MSF3.Row, 19) = CStr(0)
+                MSF3.TextMatrix(MSF3.Row, 19) = "0"
 
             End If
 
-            If (Convert.ToString(dr.GetValue(7)) <> CStr(" ") And Not dr.IsDBNull(7) = True) Then
+            If (Convert.ToString(dr.GetValue(7)) <> " " And Not dr.IsDBNull(7) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 21) = dr.GetDouble(7)
 
             Else
 
-                MSF3.TextMatrix(MSF3.Row, 21) = CStr(0)
+                MSF3.TextMatrix(MSF3.Row, 21) = "0"
 
             End If
 
-            If (Convert.ToString(dr.GetValue(8)) <> CStr(" ") And Not dr.IsDBNull(8) = True) Then
+            If (Convert.ToString(dr.GetValue(8)) <> " " And Not dr.IsDBNull(8) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 14) = dr.GetString(8)
 
             Else
 
-                MSF3.TextMatrix(MSF3.Row, 14) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 14) = ""
 
             End If
 
@@ -392,7 +392,7 @@ Partial Public Class Frm_Issue
 
             Else
 
-                MSF3.TextMatrix(MSF3.Row, 13) = CStr(0)
+                MSF3.TextMatrix(MSF3.Row, 13) = "0"
 
             End If
 
@@ -403,7 +403,7 @@ Partial Public Class Frm_Issue
         cn.Close()
         ' This stock also nets the previous year's movements: 100 - 60 - 10 + 5 + 2 = 37 when 10
         ' were issued and 2 returned in the prior year.
-        sql = "SELECT TrnSubIssueL.CdItem, TrnMINL.AppUnitqty - TrnMINL.Issueunitqty-TrnMINL.PreYearIssue + TrnMINL.IssRqty + TrnMINL.Preyearreturn AS stock, TrnMINL.Issueunitqty, TrnSubIssueL.Issue, TrnSubIssueL.Rate, TrnSubIssueL.MINDt, TrnMIN.Series, TrnMIN.CdMINNo, TrnSubIssueL.CrNo, TrnSubIssueL.MINNo, TrnSubIssueL.PONOSEREIS, TrnMINL.IssRQty , TrnSubIssueL.Pqty, TrnMINL.AutoNo  FROM TrnMINL INNER JOIN TrnMIN ON TrnMINL.EntNo = TrnMIN.EntNo INNER JOIN TrnSubIssueL INNER JOIN TrnIssue ON TrnSubIssueL.EntNo = TrnIssue.EntNo ON TrnMINL.CdItem = TrnSubIssueL.CdItem AND TrnMINL.EntNo = TrnSubIssueL.MINNo WHERE TrnIssue.IsEditDel = 'C' AND TrnMIN.IsEditDel = 'C' AND TrnSubIssueL.POENTNO = 0 AND TrnIssue.EntNo = '" & CStr(issuecd) & "'  ORDER BY TrnSubIssueL.AutoNo"
+        sql = "SELECT TrnSubIssueL.CdItem, TrnMINL.AppUnitqty - TrnMINL.Issueunitqty-TrnMINL.PreYearIssue + TrnMINL.IssRqty + TrnMINL.Preyearreturn AS stock, TrnMINL.Issueunitqty, TrnSubIssueL.Issue, TrnSubIssueL.Rate, TrnSubIssueL.MINDt, TrnMIN.Series, TrnMIN.CdMINNo, TrnSubIssueL.CrNo, TrnSubIssueL.MINNo, TrnSubIssueL.PONOSEREIS, TrnMINL.IssRQty , TrnSubIssueL.Pqty, TrnMINL.AutoNo  FROM TrnMINL INNER JOIN TrnMIN ON TrnMINL.EntNo = TrnMIN.EntNo INNER JOIN TrnSubIssueL INNER JOIN TrnIssue ON TrnSubIssueL.EntNo = TrnIssue.EntNo ON TrnMINL.CdItem = TrnSubIssueL.CdItem AND TrnMINL.EntNo = TrnSubIssueL.MINNo WHERE TrnIssue.IsEditDel = 'C' AND TrnMIN.IsEditDel = 'C' AND TrnSubIssueL.POENTNO = 0 AND TrnIssue.EntNo = '" & issuecd & "'  ORDER BY TrnSubIssueL.AutoNo"
         ' Closing before opening lets Open succeed whatever state the previous step left the
         ' connection in.
         cn.Close()
@@ -412,40 +412,40 @@ Partial Public Class Frm_Issue
         dr = cmd.ExecuteReader
         While dr.Read
             MSF3.TextMatrix(MSF3.Row, 0) = MSF3.Row
-            If (Convert.ToString(dr.GetValue(0)) <> CStr(" ") And Not dr.IsDBNull(0) = True) Then
+            If (Convert.ToString(dr.GetValue(0)) <> " " And Not dr.IsDBNull(0) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 2) = dr.GetInt64(0)
             Else
-                MSF3.TextMatrix(MSF3.Row, 2) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 2) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(1)) <> CStr(" ") And Not dr.IsDBNull(1) = True) Then
+            If (Convert.ToString(dr.GetValue(1)) <> " " And Not dr.IsDBNull(1) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 4) = dr.GetDouble(1)
             Else
-                MSF3.TextMatrix(MSF3.Row, 4) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 4) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(2)) <> CStr(" ") And Not dr.IsDBNull(2) = True) Then
+            If (Convert.ToString(dr.GetValue(2)) <> " " And Not dr.IsDBNull(2) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 6) = dr.GetDouble(2)
             Else
-                MSF3.TextMatrix(MSF3.Row, 6) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 6) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(3)) <> CStr(" ") And Not dr.IsDBNull(3) = True) Then
+            If (Convert.ToString(dr.GetValue(3)) <> " " And Not dr.IsDBNull(3) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 8) = dr.GetDouble(3)
             Else
-                MSF3.TextMatrix(MSF3.Row, 8) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 8) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(4)) <> CStr(" ") And Not dr.IsDBNull(4) = True) Then
+            If (Convert.ToString(dr.GetValue(4)) <> " " And Not dr.IsDBNull(4) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 10) = dr.GetDouble(4)
             Else
-                MSF3.TextMatrix(MSF3.Row, 10) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 10) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(5)) <> CStr(" ") And Not dr.IsDBNull(5) = True) Then
+            If (Convert.ToString(dr.GetValue(5)) <> " " And Not dr.IsDBNull(5) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 12) = Format(dr.GetDateTime(5).Date, "dd/mm/yyyy")
             Else
-                MSF3.TextMatrix(MSF3.Row, 12) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 12) = ""
             End If
 
             ' There is no else branch here, so a blank auto number leaves column 13 as it was; the
@@ -454,14 +454,14 @@ Partial Public Class Frm_Issue
                 MSF3.TextMatrix(MSF3.Row, 13) = dr.GetValue(13)
             End If
 
-            If (Convert.ToString(dr.GetValue(6)) <> CStr(" ") And Not dr.IsDBNull(6) = True) Then
+            If (Convert.ToString(dr.GetValue(6)) <> " " And Not dr.IsDBNull(6) = True) Then
                 i = dr.GetString(6)
             Else
                 i = ""
             End If
 
 
-            If (Convert.ToString(dr.GetValue(7)) <> CStr(" ") And Not dr.IsDBNull(7) = True) Then
+            If (Convert.ToString(dr.GetValue(7)) <> " " And Not dr.IsDBNull(7) = True) Then
                 str5 = dr.GetInt64(7)
             Else
                 str5 = ""
@@ -473,44 +473,44 @@ Partial Public Class Frm_Issue
             ' instead.
             MSF3.TextMatrix(MSF3.Row, 14) = i & Space(1) & str5.ToString
 
-            If (Convert.ToString(dr.GetValue(8)) <> CStr(" ") And Not dr.IsDBNull(8) = True) Then
+            If (Convert.ToString(dr.GetValue(8)) <> " " And Not dr.IsDBNull(8) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 16) = dr.GetInt64(8)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 16) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 16) = ""
 
             End If
 
-            If (Convert.ToString(dr.GetValue(9)) <> CStr(" ") And Not dr.IsDBNull(9) = True) Then
+            If (Convert.ToString(dr.GetValue(9)) <> " " And Not dr.IsDBNull(9) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 17) = dr.GetInt64(9)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 17) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 17) = ""
 
             End If
 
-            If (Convert.ToString(dr.GetValue(10)) <> CStr(" ") And Not dr.IsDBNull(10) = True) Then
+            If (Convert.ToString(dr.GetValue(10)) <> " " And Not dr.IsDBNull(10) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 18) = dr.GetString(10)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 18) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 18) = ""
 
             End If
 
-            If (Convert.ToString(dr.GetValue(11)) <> CStr(" ") And Not dr.IsDBNull(11) = True) Then
+            If (Convert.ToString(dr.GetValue(11)) <> " " And Not dr.IsDBNull(11) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 19) = dr.GetDouble(11)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 19) = CStr(0)
+                MSF3.TextMatrix(MSF3.Row, 19) = "0"
 
             End If
 
 
-            If (Convert.ToString(dr.GetValue(12)) <> CStr(" ") And Not dr.IsDBNull(12) = True) Then
+            If (Convert.ToString(dr.GetValue(12)) <> " " And Not dr.IsDBNull(12) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 21) = dr.GetDouble(12)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 21) = CStr(0)
+                MSF3.TextMatrix(MSF3.Row, 21) = "0"
 
             End If
 
@@ -521,56 +521,56 @@ Partial Public Class Frm_Issue
         cn.Open()
         ' The extra join on PONOSEREIS = CdPONo limits each row to the receipt line whose CdPONo
         ' matches, besides item and receipt number.
-        cmd = New SqlCommand("SELECT dbo.TrnSubIssueL.CdItem, dbo.TrnMINL.AppUnitqty - dbo.TrnMINL.Issueunitqty-TrnMINL.PreYearIssue + TrnMINL.PreyearReturn + TrnMINL.IssRqty AS stock,dbo.TrnMINL.Issueunitqty,dbo.TrnSubIssueL.Issue, dbo.TrnSubIssueL.Rate, dbo.TrnSubIssueL.MINDt, dbo.TrnMIN.Series, dbo.TrnMIN.CdMINNo, dbo.TrnSubIssueL.CrNo,dbo.TrnSubIssueL.MINNo, dbo.TrnSubIssueL.PONOSEREIS, dbo.TrnMINL.IssRQty ,dbo.TrnSubIssueL.Pqty, TrnSubIssueL.atonominl FROM dbo.TrnMIN INNER JOIN dbo.TrnSubIssueL ON dbo.TrnMIN.EntNo = dbo.TrnSubIssueL.MINNo INNER JOIN dbo.TrnIssue ON dbo.TrnSubIssueL.EntNo = dbo.TrnIssue.EntNo INNER JOIN dbo.TrnMINL ON dbo.TrnMIN.EntNo = dbo.TrnMINL.EntNo AND dbo.TrnSubIssueL.CdItem = dbo.TrnMINL.CdItem AND dbo.TrnSubIssueL.PONOSEREIS = dbo.TrnMINL.CdPONo WHERE dbo.TrnIssue.IsEditDel = 'C' AND dbo.TrnMIN.IsEditDel = 'C' AND dbo.TrnSubIssueL.POENTNO <> 0 AND dbo.TrnIssue.EntNo = '" & CStr(issuecd) & "' ORDER BY dbo.TrnSubIssueL.AutoNo", cn)
+        cmd = New SqlCommand("SELECT dbo.TrnSubIssueL.CdItem, dbo.TrnMINL.AppUnitqty - dbo.TrnMINL.Issueunitqty-TrnMINL.PreYearIssue + TrnMINL.PreyearReturn + TrnMINL.IssRqty AS stock,dbo.TrnMINL.Issueunitqty,dbo.TrnSubIssueL.Issue, dbo.TrnSubIssueL.Rate, dbo.TrnSubIssueL.MINDt, dbo.TrnMIN.Series, dbo.TrnMIN.CdMINNo, dbo.TrnSubIssueL.CrNo,dbo.TrnSubIssueL.MINNo, dbo.TrnSubIssueL.PONOSEREIS, dbo.TrnMINL.IssRQty ,dbo.TrnSubIssueL.Pqty, TrnSubIssueL.atonominl FROM dbo.TrnMIN INNER JOIN dbo.TrnSubIssueL ON dbo.TrnMIN.EntNo = dbo.TrnSubIssueL.MINNo INNER JOIN dbo.TrnIssue ON dbo.TrnSubIssueL.EntNo = dbo.TrnIssue.EntNo INNER JOIN dbo.TrnMINL ON dbo.TrnMIN.EntNo = dbo.TrnMINL.EntNo AND dbo.TrnSubIssueL.CdItem = dbo.TrnMINL.CdItem AND dbo.TrnSubIssueL.PONOSEREIS = dbo.TrnMINL.CdPONo WHERE dbo.TrnIssue.IsEditDel = 'C' AND dbo.TrnMIN.IsEditDel = 'C' AND dbo.TrnSubIssueL.POENTNO <> 0 AND dbo.TrnIssue.EntNo = '" & issuecd & "' ORDER BY dbo.TrnSubIssueL.AutoNo", cn)
         dr = cmd.ExecuteReader
 
         While dr.Read
             MSF3.TextMatrix(MSF3.Row, 0) = MSF3.Row
-            If (Convert.ToString(dr.GetValue(0)) <> CStr(" ") And Not dr.IsDBNull(0) = True) Then
+            If (Convert.ToString(dr.GetValue(0)) <> " " And Not dr.IsDBNull(0) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 2) = dr.GetInt64(0)
             Else
-                MSF3.TextMatrix(MSF3.Row, 2) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 2) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(1)) <> CStr(" ") And Not dr.IsDBNull(1) = True) Then
+            If (Convert.ToString(dr.GetValue(1)) <> " " And Not dr.IsDBNull(1) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 4) = dr.GetDouble(1)
             Else
-                MSF3.TextMatrix(MSF3.Row, 4) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 4) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(2)) <> CStr(" ") And Not dr.IsDBNull(2) = True) Then
+            If (Convert.ToString(dr.GetValue(2)) <> " " And Not dr.IsDBNull(2) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 6) = dr.GetDouble(2)
             Else
-                MSF3.TextMatrix(MSF3.Row, 6) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 6) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(3)) <> CStr(" ") And Not dr.IsDBNull(3) = True) Then
+            If (Convert.ToString(dr.GetValue(3)) <> " " And Not dr.IsDBNull(3) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 8) = dr.GetDouble(3)
             Else
-                MSF3.TextMatrix(MSF3.Row, 8) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 8) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(4)) <> CStr(" ") And Not dr.IsDBNull(4) = True) Then
+            If (Convert.ToString(dr.GetValue(4)) <> " " And Not dr.IsDBNull(4) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 10) = dr.GetDouble(4)
             Else
-                MSF3.TextMatrix(MSF3.Row, 10) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 10) = ""
             End If
 
-            If (Convert.ToString(dr.GetValue(5)) <> CStr(" ") And Not dr.IsDBNull(5) = True) Then
+            If (Convert.ToString(dr.GetValue(5)) <> " " And Not dr.IsDBNull(5) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 12) = Format(dr.GetDateTime(5).Date, "dd/mm/yyyy")
             Else
-                MSF3.TextMatrix(MSF3.Row, 12) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 12) = ""
 
             End If
 
-            If (Convert.ToString(dr.GetValue(6)) <> CStr(" ") And Not dr.IsDBNull(6) = True) Then
+            If (Convert.ToString(dr.GetValue(6)) <> " " And Not dr.IsDBNull(6) = True) Then
                 i = dr.GetString(6)
             Else
                 i = ""
             End If
 
 
-            If (Convert.ToString(dr.GetValue(7)) <> CStr(" ") And Not dr.IsDBNull(7) = True) Then
+            If (Convert.ToString(dr.GetValue(7)) <> " " And Not dr.IsDBNull(7) = True) Then
                 str5 = dr.GetInt64(7)
             Else
                 str5 = ""
@@ -579,52 +579,52 @@ Partial Public Class Frm_Issue
 
             MSF3.TextMatrix(MSF3.Row, 14) = i & Space(1) & str5.ToString
 
-            If (Convert.ToString(dr.GetValue(8)) <> CStr(" ") And Not dr.IsDBNull(8) = True) Then
+            If (Convert.ToString(dr.GetValue(8)) <> " " And Not dr.IsDBNull(8) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 16) = dr.GetInt64(8)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 16) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 16) = ""
 
             End If
 
-            If (Convert.ToString(dr.GetValue(9)) <> CStr(" ") And Not dr.IsDBNull(9) = True) Then
+            If (Convert.ToString(dr.GetValue(9)) <> " " And Not dr.IsDBNull(9) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 17) = dr.GetInt64(9)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 17) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 17) = ""
 
             End If
 
-            If (Convert.ToString(dr.GetValue(10)) <> CStr(" ") And Not dr.IsDBNull(10) = True) Then
+            If (Convert.ToString(dr.GetValue(10)) <> " " And Not dr.IsDBNull(10) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 18) = dr.GetString(10)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 18) = CStr("")
+                MSF3.TextMatrix(MSF3.Row, 18) = ""
 
             End If
 
-            If (Convert.ToString(dr.GetValue(11)) <> CStr(" ") And Not dr.IsDBNull(11) = True) Then
+            If (Convert.ToString(dr.GetValue(11)) <> " " And Not dr.IsDBNull(11) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 19) = dr.GetDouble(11)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 19) = CStr(0)
+                MSF3.TextMatrix(MSF3.Row, 19) = "0"
 
             End If
 
 
-            If (Convert.ToString(dr.GetValue(12)) <> CStr(" ") And Not dr.IsDBNull(12) = True) Then
+            If (Convert.ToString(dr.GetValue(12)) <> " " And Not dr.IsDBNull(12) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 21) = dr.GetDouble(12)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 21) = CStr(0)
+                MSF3.TextMatrix(MSF3.Row, 21) = "0"
 
             End If
 
-            If (Convert.ToString(dr.GetValue(13)) <> CStr(" ") And Not dr.IsDBNull(13) = True) Then
+            If (Convert.ToString(dr.GetValue(13)) <> " " And Not dr.IsDBNull(13) = True) Then
                 MSF3.TextMatrix(MSF3.Row, 13) = dr.GetValue(13)
 
             Else
-                MSF3.TextMatrix(MSF3.Row, 13) = CStr(0)
+                MSF3.TextMatrix(MSF3.Row, 13) = "0"
 
             End If
 
@@ -732,7 +732,7 @@ Partial Public Class Frm_Issue
 
         ' Outer joins keep the slip even when its user or host row is missing; those values show
         ' as "NONE". UserDt is read with GetDateTime, so it must not be null.
-        sql = "SELECT MstAddUser.UserNm, TrnIssue.UserDt, MstHost.HostNm FROM TrnIssue LEFT OUTER JOIN MstHost ON TrnIssue.Host = MstHost.Id LEFT OUTER JOIN MstAddUser ON TrnIssue.CdUser = MstAddUser.CdUser WHERE TrnIssue.EntNo = '" & CStr(issuecd) & "'"
+        sql = "SELECT MstAddUser.UserNm, TrnIssue.UserDt, MstHost.HostNm FROM TrnIssue LEFT OUTER JOIN MstHost ON TrnIssue.Host = MstHost.Id LEFT OUTER JOIN MstAddUser ON TrnIssue.CdUser = MstAddUser.CdUser WHERE TrnIssue.EntNo = '" & issuecd & "'"
         cmd = New SqlCommand(sql, cn)
         cn.close()
         cn.open()
