@@ -53,14 +53,14 @@ Partial Public Class Frm_SaleEntry
                 End If
 
                 If Convert.ToString(dr1.GetValue(1)) <> " " And dr1.IsDBNull(1) = False Then
-                    s = CType(dr1.GetString(1), String)
+                    s = dr1.GetString(1)
 
                     MSF.set_TextMatrix(MSF.Row, 4, s.ToString)
 
                 End If
 
                 If Convert.ToString(dr1.GetValue(3)) <> " " And dr1.IsDBNull(3) = False Then
-                    s = CType(dr1.GetString(3), String)
+                    s = dr1.GetString(3)
                     MSF.set_TextMatrix(MSF.Row, 6, s.ToString)
                 End If
                 If Convert.ToString(dr1.GetValue(4)) <> " " And dr1.IsDBNull(4) = False Then
@@ -104,7 +104,7 @@ Partial Public Class Frm_SaleEntry
                     MSF.set_TextMatrix(MSF.Row, 38, irate.ToString)
                 End If
                 If Convert.ToString(dr1.GetValue(13)) <> " " And dr1.IsDBNull(13) = False Then
-                    s = CType(dr1.GetString(13), String)
+                    s = dr1.GetString(13)
                     MSF.set_TextMatrix(MSF.Row, 8, s.ToString)
                 End If
 
