@@ -134,8 +134,8 @@ Partial Public Class Frm_MIN
         arrser = sersearch.Split(CChar(" "))
 
         If Format(mydate, "dd/MMM/yyyy") >= Format(arrser(0), "dd/MMM/yyyy") AndAlso Format(mydate, "dd/MMM/yyyy") <= Format(arrser(5), "dd/MMM/yyyy") Then
-            dtpfrom.Text = CStr("01" & "/" & sermon & "/" & seryear)
-            dtpto.Text = CStr(mydate)
+            dtpfrom.Text = "01" & "/" & sermon & "/" & seryear
+            dtpto.Text = mydate
         Else
             dtpfrom.Text = arrser(0)
             dtpto.Text = arrser(5)

@@ -125,7 +125,7 @@ Partial Public Class Frm_MIN
                 Dim code As String
                 ' facpoint is 0 here, so code is the first character of Linecount. In the example
                 ' that is "2", giving 60 + 70 + (2 + 1) * 4 = 142 as the upper bound.
-                code = CStr(Mid(LTrim, 1, facpoint.ToString.Length))
+                code = Mid(LTrim, 1, facpoint.ToString.Length)
                 ReDim ArrStr(MaxLn + dset.Tables(0).Rows.Count + (CInt(code) + 1) * 4)
             Else
                 ReDim ArrStr(MaxLn + dset.Tables(0).Rows.Count)
