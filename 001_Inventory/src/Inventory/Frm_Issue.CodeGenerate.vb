@@ -83,7 +83,7 @@ Partial Public Class Frm_Issue
                 txtissueno.Text = CStr(max)
 
             Else
-                txtissueno.Text = CStr(1)
+                txtissueno.Text = "1"
             End If
         End If
         cn.Close()
