@@ -72,7 +72,7 @@ Partial Public Class Frm_Indent
             ' The ratio is rows plus the 34-line header budget over 34. With 40 rows, 74 / 34 is
             ' about 2.18, and the branch below takes its leading "2", so the array upper bound
             ' becomes 34 + 40 + (2 + 1) * 5 = 89. Each page is given five extra slots.
-            RemainPage = CDbl(CStr(dset.Tables(0).Rows.Count + TotalLines)) / MaxLine
+            RemainPage = (dset.Tables(0).Rows.Count + TotalLines) / MaxLine
             If RemainPage > 1 Then
                 stringline = InStr(".", RemainPage)
                 savefilename = Mid(RemainPage, 1, stringline.ToString.Length)
