@@ -58,7 +58,7 @@ Partial Public Class Frm_Indent
 
             Dim recordcount As Integer = dset.Tables(0).Rows.Count()
             Dim nolstr As String
-            nolstr = CStr(dset.Tables(0).Rows.Count() + lineint) / MaxLine
+            nolstr = (dset.Tables(0).Rows.Count() + lineint) / MaxLine
             Dim noloop As Integer
             Dim totala As String
 

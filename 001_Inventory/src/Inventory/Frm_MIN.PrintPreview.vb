@@ -118,7 +118,7 @@ Partial Public Class Frm_MIN
             Dim lencount As Integer = dset.Tables(0).Rows.Count
             ' Rough page count used to size the array. Example: 70 item rows and 1 tax row give
             ' (70 + 1 + 60) / 60 = 2.18…
-            Dim Linecount As String = CDbl(dset.Tables(0).Rows.Count + dsetVatDet.Tables(0).Rows.Count + MaxLn) / MaxLine
+            Dim Linecount As String = (dset.Tables(0).Rows.Count + dsetVatDet.Tables(0).Rows.Count + MaxLn) / MaxLine
             If Linecount > 1 Then
                 Dim LTrim As String = Linecount
                 Dim facpoint As Integer = InStr(".", Linecount)

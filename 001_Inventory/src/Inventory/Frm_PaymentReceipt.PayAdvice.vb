@@ -67,7 +67,7 @@ Partial Public Class Frm_PaymentReceipt
             d = dsetV.Tables(0).Rows.Count
             ' The row count is at least 1 here, so the quotient is always above 1. For example, 1
             ' row gives (1 + 34) / 34 ≈ 1.03.
-            dd = CStr(dsetV.Tables(0).Rows.Count + l1) / MaxLine
+            dd = (dsetV.Tables(0).Rows.Count + l1) / MaxLine
 
             If dd > 1 Then
                 ii = Mid(dd, 1, InStr(".", dd).ToString.Length)

@@ -191,7 +191,7 @@ Partial Public Class Frm_PurchaseOrder
                 Exit Sub
             End If
             ctr = dset.Tables(0).Rows.Count
-            StrLine = CStr(dset.Tables(0).Rows.Count + (ppline)) / MaxLine
+            StrLine = (dset.Tables(0).Rows.Count + ppline) / MaxLine
             If StrLine > 1 Then
                 StrNo = Mid(StrLine, 1, InStr(".", StrLine).ToString.Length)
                 ReDim strArr(ppline + dset.Tables(0).Rows.Count + (CInt(StrNo) + 1) * 5)

@@ -116,7 +116,7 @@ Partial Public Class Frm_PurchaseOrder
             If dset.Tables(0).Rows.Count = 0 Then
                 MsgBox("No Data Found.")
             Else
-                temp = (CStr(dset.Tables(0).Rows.Count() + Dn) / MaxLine)
+                temp = (dset.Tables(0).Rows.Count() + Dn) / MaxLine
                 If temp > 1 Then
                     Lb = Mid(temp, 1, (InStr(".", temp)).ToString.Length)
                     ' This adds five slots per page-break block, matching the five header lines
