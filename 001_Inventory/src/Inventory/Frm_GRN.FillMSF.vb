@@ -74,8 +74,7 @@ Partial Public Class Frm_GRN
 
                     ' The item text is split on a single space. A text without a space makes t1(1)
                     ' throw.
-                    Dim s As String = t1(1)
-                    abc003 = s
+                    abc003 = t1(1)
 
                     If hfqry1 = "" Then
                         ' Single quotes are doubled because the item text goes straight into the

@@ -89,9 +89,7 @@ Partial Public Class Frm_GRN
                         ' is the series and b(1) the number. An item text with no space makes b(1)
                         ' throw, and the print ends in the Catch message.
                         Dim b() As String = str.Split(" ")
-                        Dim tpbno1 As String = b(1)
-
-                        fil = tpbno1
+                        fil = b(1)
                         If hfqry1 = "" Then
                             ' Placeholder names use the list index, so they stay unique and match
                             ' the parameters added to icParams. For example, checking items 0 and
@@ -126,9 +124,7 @@ Partial Public Class Frm_GRN
                     If CheckedListBox1.GetItemChecked(v1) = True Then
                         str = CheckedListBox1.Items(v1).ToString
                         Dim b() As String = str.Split(" ")
-                        Dim tpbser As String = b(0)
-
-                        fil = tpbser
+                        fil = b(0)
                         If hfqry1 = "" Then
                             filstr = filstr & "@ser" & v1 & ","
                         Else
