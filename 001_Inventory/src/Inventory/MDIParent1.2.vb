@@ -1,6 +1,0 @@
-Namespace Inventory
-Partial Public Class MDIParent1
-    Inherits System.Windows.Forms.Form
-
-End Class
-End Namespace
