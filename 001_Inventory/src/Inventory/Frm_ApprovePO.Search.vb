@@ -316,7 +316,7 @@ Partial Public Class Frm_ApprovePO
 		End If
 	End Sub
 	Sub findrecords()
-		Dim rowerowe1 As Double = 0
+		Dim poAmount As Double = 0
 		Dim rowamt As Double = 0
 		Dim col As Integer
 		Dim rowno As Integer
@@ -364,10 +364,10 @@ Partial Public Class Frm_ApprovePO
 			If Convert.ToString(dr.GetValue(4)) <> " " And Not dr.IsDBNull(4) Then
 				' GetDouble and GetInt64 need the SUM to come back as float and the codes as
 				' bigint; other types throw here.
-				rowerowe1 = dr.GetDouble(4)
-				DGV.Rows(rowno).Cells(col).Value = rowerowe1
+				poAmount = dr.GetDouble(4)
+				DGV.Rows(rowno).Cells(col).Value = poAmount
 				' The running sum of the listed amounts becomes the grand total in lblfinalamt.
-				rowamt = rowamt + rowerowe1
+				rowamt = rowamt + poAmount
 
 			Else
                 DGV.Rows(rowno).Cells(col).Value = ""

@@ -8,15 +8,15 @@ Namespace Inventory
 Partial Public Class Frm_GetPassReturn
     Inherits System.Windows.Forms.Form
 
-    Public Sub printpreview(ByVal ABc1 As Integer)
+    Public Sub printpreview(ByVal layout As Integer)
         Try
             Call ServerDate()
             Dim Str() As String
             Dim BItem As Integer = 0
             Dim MLine As Integer
-            If ABc1 = 0 Then
+            If layout = 0 Then
                 MLine = MaxLine
-            ElseIf ABc1 = 1 Then
+            ElseIf layout = 1 Then
                 MLine = 80
             End If
             ReDim Str(MLine)

@@ -7,9 +7,9 @@ Partial Public Class Frm_GetPassReturn
 
     ''' <summary>
     ''' Writes the return slip for txtgatecode to a fixed HTML file and opens it in the browser
-    ''' form. ABc1 chooses between the signed layout (0) and the plain layout.
+    ''' form. layout chooses between the signed layout (0) and the plain layout.
     ''' </summary>
-    Public Sub PrintPreviewHtml(ByVal ABc1 As Integer)
+    Public Sub PrintPreviewHtml(ByVal layout As Integer)
         Try
 
             Dim sr As StreamWriter, i As Integer, C As Integer, D As Integer, Str() As String, j As Integer, K As Integer
@@ -134,10 +134,10 @@ Partial Public Class Frm_GetPassReturn
             sr.WriteLine(" <tr> <td class =""lblHead"" style=""width: 635px"" align=""CENTER"">" + dsCname.Tables(0).Rows(0).ItemArray(2) + "</td> </tr>")
             i += 1 : Pline += 1
 
-            ' ABc1 = 0 adds the print timestamp here, and the receiver, prepared-by and gate
+            ' layout = 0 adds the print timestamp here, and the receiver, prepared-by and gate
             ' keeper lines in the footer. Any other value prints blank rows and a single combined
             ' signature line.
-            If ABc1 = 0 Then
+            If layout = 0 Then
                 sr.WriteLine(" <tr> <td class =""lblHead"" style=""width: 635px"" align=""Left"">Print-Out Date Time : " & ServerDateTime & "</td> </tr>")
                 i += 1 : Pline += 1
             End If
@@ -278,7 +278,7 @@ Partial Public Class Frm_GetPassReturn
             sr.WriteLine("</tr>")
 
             sr.WriteLine(" <tr>")
-            If ABc1 = 0 Then
+            If layout = 0 Then
                 sr.WriteLine(" <td class =""lblHead"" style=""width: 365px"" align=""left"" >")
                 sr.WriteLine(" <b>Receiver Name&nbsp;: </b>_________________")
                 sr.WriteLine(" </td>")

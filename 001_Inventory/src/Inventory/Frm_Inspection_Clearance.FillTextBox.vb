@@ -67,22 +67,22 @@ Partial Public Class Frm_Inspection_Clearance
 
             End If
 
-            Dim view2 As String
+            Dim irSeries As String
             If Convert.ToString(dr.GetValue(4)) <> " " And Not dr.IsDBNull(4) Then
-                view2 = dr.GetString(4)
+                irSeries = dr.GetString(4)
             Else
-                view2 = ""
+                irSeries = ""
 
             End If
-            Dim viiew3 As String
+            Dim irNo As String
             If Convert.ToString(dr.GetValue(5)) <> " " And Not dr.IsDBNull(5) Then
-                viiew3 = dr.GetInt64(5)
+                irNo = dr.GetInt64(5)
             Else
-                viiew3 = ""
+                irNo = ""
 
             End If
             ' This uses the same series-number form as the line grid, for example "A-12".
-            gridtxtirno.TextBox1.Text = view2 & "-" & LTrim(Str(viiew3))
+            gridtxtirno.TextBox1.Text = irSeries & "-" & LTrim(Str(irNo))
             gridtxtirno.gridvis()
             If Convert.ToString(dr.GetValue(6)) <> " " And Not dr.IsDBNull(6) Then
                 txtmindate.Text = VB6.Format(dr.GetDateTime(6).Date, "dd/mm/yyyy")
@@ -285,21 +285,21 @@ Partial Public Class Frm_Inspection_Clearance
                 view1 = ""
 
             End If
-            Dim view As String
-            Dim viiew1 As String
+            Dim irSeries As String
+            Dim irNo As String
             If Convert.ToString(dr.GetValue(10)) <> " " And Not dr.IsDBNull(10) Then
-                view = dr.GetString(10)
+                irSeries = dr.GetString(10)
 
             Else
-                view = ""
+                irSeries = ""
 
             End If
 
             If Convert.ToString(dr.GetValue(11)) <> " " And Not dr.IsDBNull(11) Then
-                viiew1 = dr.GetInt64(11)
+                irNo = dr.GetInt64(11)
 
             Else
-                viiew1 = ""
+                irNo = ""
 
             End If
             If Convert.ToString(dr.GetValue(12)) <> " " And Not dr.IsDBNull(12) Then
@@ -318,7 +318,7 @@ Partial Public Class Frm_Inspection_Clearance
             End If
             ' This is shown as series, a dash and the number, for example "A-12". LTrim removes
             ' the leading space that Str puts before a positive number.
-            MSF.set_TextMatrix(MSF.Row, 19, view & "-" & LTrim(Str(viiew1)))
+            MSF.set_TextMatrix(MSF.Row, 19, irSeries & "-" & LTrim(Str(irNo)))
             MSF.Rows = MSF.Rows + 1
             MSF.Row = MSF.Row + 1
         End While
@@ -497,7 +497,7 @@ Partial Public Class Frm_Inspection_Clearance
         End If
     End Sub
 
-    Private Sub Panel8_Paint(ByVal s85ender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel8.Paint
+    Private Sub Panel8_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel8.Paint
         GropboxRePaint(Panel8)
     End Sub
 End Class

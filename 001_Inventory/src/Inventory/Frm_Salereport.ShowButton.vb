@@ -15,7 +15,7 @@ Partial Public Class Frm_Salereport
     ''' layout in R_Set1 and exports rs11 in the format chosen in ComboBox1.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnshow.Click
-        Dim wherik As String
+        Dim genWhere As String
         Dim clbcnt, ICnt, i1 As Integer
         Dim rs12 As New ADODB.Recordset
         Dim rs11 As New ADODB.Recordset
@@ -129,16 +129,16 @@ Partial Public Class Frm_Salereport
         ' the WHERE clause decides between " where" and " and".
         If chksummary.Checked = True Then
             If hfqry = "" Then
-                wherik = " where MstGen.Name in("
+                genWhere = " where MstGen.Name in("
             Else
-                wherik = " and MstGen.Name in("
+                genWhere = " and MstGen.Name in("
             End If
         Else
 
             If hfqry = "" Then
-                wherik = " where MstGen.Name in("
+                genWhere = " where MstGen.Name in("
             Else
-                wherik = " and MstGen.Name in("
+                genWhere = " and MstGen.Name in("
             End If
 
         End If
@@ -150,9 +150,9 @@ Partial Public Class Frm_Salereport
                 If Clb.GetItemChecked(ICnt) = True Then
                     genname = Clb.Items(ICnt).ToString
                     If hfqry = "" Then
-                        wherik = wherik & "'" & Replace(Trim(genname), "'", "''") & "',"
+                        genWhere = genWhere & "'" & Replace(Trim(genname), "'", "''") & "',"
                     Else
-                        wherik = wherik & "'" & Replace(Trim(genname), "'", "''") & "',"
+                        genWhere = genWhere & "'" & Replace(Trim(genname), "'", "''") & "',"
 
                     End If
                 End If
@@ -162,9 +162,9 @@ Partial Public Class Frm_Salereport
         ' closed, so checked names A and B give " and MstGen.Name in('A','B' )". With nothing
         ' checked, no register restriction is added.
         If Clb.CheckedItems.Count > 0 Then
-            wherik = VB.Left(wherik, Len(wherik) - 1)
-            wherik = wherik & " )"
-            hfqry = hfqry & wherik
+            genWhere = VB.Left(genWhere, Len(genWhere) - 1)
+            genWhere = genWhere & " )"
+            hfqry = hfqry & genWhere
         End If
 
 

@@ -379,11 +379,11 @@ Partial Public Class frm103_LedgerMaster
     Public Sub code()
         Try
             cn.Close()
-            Dim cmSNOB As New SqlCommand("select top 1 CdLed from MstLedger where CdLed/10000=@Branch order by CdLed desc ", cn)
-            cmSNOB.Parameters.AddWithValue("@Branch", Convert.ToString(branch))
+            Dim cmdLastCode As New SqlCommand("select top 1 CdLed from MstLedger where CdLed/10000=@Branch order by CdLed desc ", cn)
+            cmdLastCode.Parameters.AddWithValue("@Branch", Convert.ToString(branch))
 
             cn.Open()
-            Dim tmpLEdCd As String = Convert.ToString(cmSNOB.ExecuteScalar())
+            Dim tmpLEdCd As String = Convert.ToString(cmdLastCode.ExecuteScalar())
             If tmpLEdCd = "" Then
                 txtledgercode.Text = Convert.ToString(branch) & "0001"
             Else
