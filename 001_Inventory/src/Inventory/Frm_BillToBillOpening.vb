@@ -45,7 +45,6 @@ Public Class Frm_BillToBillOpening
         Dim tbamt As String = ""
         Dim rtyp As String = ""
         Dim ctyp As String = ""
-        Dim pinxens As String = ""
         Dim dtt As String = ""
         Dim LedCd As String = ""
         Dim cdleda As String = ""
@@ -150,7 +149,7 @@ Public Class Frm_BillToBillOpening
                 cmd.Parameters.AddWithValue("@Amt", tbamt)
                 cn.Close()
                 cn.Open()
-                Dim myk = cmd.ExecuteNonQuery
+                cmd.ExecuteNonQuery()
             End If
             i = i + 1
         Loop

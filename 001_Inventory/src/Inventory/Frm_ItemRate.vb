@@ -153,7 +153,6 @@ Public Class Frm_ItemRate
             Exit Sub
         End If
 
-        Dim Pelrenex As Integer
         ' Val returns 0 for empty or non-numeric text, so both are rejected here as well as an
         ' explicit zero.
         If Val(txtNewMinRate.Text) = 0 Then
@@ -170,7 +169,6 @@ Public Class Frm_ItemRate
         cn.Open()
         dr = cmd.ExecuteReader
         If dr.Read Then
-            Pelrenex = dr("CdItem")
             If MsgBox("Entry Exist for Same Item Name !!! Clear It ? ", vbYesNo, MsgTitle) = vbYes Then
                 sql = "Update TrnItemRate Set Approve = 'C' Where CdItem = @CdItem and Approve='P'"
                 cmd = New SqlClient.SqlCommand(sql, cn)

@@ -526,8 +526,6 @@ Partial Public Class Frm_MINReport
             chkrate.Checked = False
             chkUnit.Checked = False
 
-            Dim checkedItems As CheckedListBox.CheckedItemCollection = Clb.CheckedItems
-            Dim isee As Boolean = checkedItems.Contains(False)
 
             chkpono.Checked = False
             chkpodate.Checked = False
@@ -743,8 +741,6 @@ Partial Public Class Frm_MINReport
             chkUnit.Checked = False
 
 
-            Dim checkedItems As CheckedListBox.CheckedItemCollection = Clb.CheckedItems
-            Dim isee As Boolean = checkedItems.Contains(False)
 
 
         End If
@@ -801,8 +797,6 @@ Partial Public Class Frm_MINReport
         chkrate.Checked = False
         chkUnit.Checked = False
 
-        Dim checkedItems As CheckedListBox.CheckedItemCollection = Clb.CheckedItems
-        Dim isee As Boolean = checkedItems.Contains(False)
     End Sub
 
     ''' <summary>
@@ -892,8 +886,6 @@ Partial Public Class Frm_MINReport
             chksuppliername.Checked = False
             chkrate.Checked = False
             chkUnit.Checked = False
-            Dim checkedItems As CheckedListBox.CheckedItemCollection = Clb.CheckedItems
-            Dim isee As Boolean = checkedItems.Contains(False)
         End If
     End Sub
 
@@ -935,8 +927,6 @@ Partial Public Class Frm_MINReport
             chksuppliername.Checked = False
             chkrate.Checked = False
             chkUnit.Checked = False
-            Dim checkedItems As CheckedListBox.CheckedItemCollection = Clb.CheckedItems
-            Dim isee As Boolean = checkedItems.Contains(False)
         End If
     End Sub
 

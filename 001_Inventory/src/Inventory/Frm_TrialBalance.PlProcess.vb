@@ -12,7 +12,6 @@ Partial Public Class Frm_TrialBalance
 
         ' The workbook must already exist on the desktop; Open fails if it does not.
         Dim Filename As String = Get_Desktop_Path() + "\Balance1.xls"
-        Dim dalravia As Boolean = False
 
 
         Dim inco, acccode, tcode, ldrCode, cldrcode, accnm As String
@@ -397,7 +396,6 @@ Partial Public Class Frm_TrialBalance
         Me.Cursor = Cursors.Default
 
         MsgBox("Balance Sheet Sucessfully Update")
-        dalravia = True
         '----------Release------------------------------------
         Try
             If Not AppExcel1 Is Nothing Then

@@ -118,7 +118,6 @@ Public Class Frm_WorkOrderClearence
         Dim kk As Integer
         kk = no
         Dim clrnm As Integer = 0
-        Dim lkn As Integer = 0
         Try
             sql = ""
             sql = "SELECT TrnTender.Entno, TrnTender.OrderNo, TrnTender.StartDt, TrnTender.EndDt, MstLedger.LedNmE, TrnTender.T1, TrnTender.T2, "

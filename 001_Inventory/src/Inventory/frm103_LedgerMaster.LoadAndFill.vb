@@ -10,7 +10,6 @@ Partial Public Class frm103_LedgerMaster
     Dim ds As New DataSet
     Dim fl As Boolean = True
     Dim sPath As String = "C:\Windows\X.ini"
-    Dim uplo As Integer = 0
     Dim CdOpn As String = ""
     Dim SMSApproval As New DataSet
     Dim SMSApprovalName As String = ""
