@@ -14,8 +14,8 @@ Public Class CompanyDetails
     Sub fill()
         Dim I As Integer = 0
         Dim j As Integer = 0
-        Dim asd As String
-        Dim asd2 As String
+        Dim fromDateText As String
+        Dim toDateText As String
 
         ' Admins list every company; other users see only companies granted through URights.
         ' DISTINCT drops duplicate rights rows.
@@ -44,25 +44,25 @@ Public Class CompanyDetails
 
             If (Convert.ToString(dr.GetValue(1)) = " " Or dr.IsDBNull(1) = True) = False Then
                 Dim date1 As Date = dr.GetDateTime(1)
-                asd = Format(date1.Date, "dd/mm/yyyy")
+                fromDateText = Format(date1.Date, "dd/mm/yyyy")
                 ' These globals are overwritten on every row, so after the loop they hold the last
                 ' row's dates, not the chosen company's.
-                AccPeriodFromDt = asd
+                AccPeriodFromDt = fromDateText
             Else
-                asd = ""
+                fromDateText = ""
             End If
 
             If (Convert.ToString(dr.GetValue(2)) = " " Or dr.IsDBNull(2) = True) = False Then
                 Dim date1 As Date = dr.GetDateTime(2)
-                asd2 = Format(date1.Date, "dd/mm/yyyy")
-                AccPeriodTodt = asd2
+                toDateText = Format(date1.Date, "dd/mm/yyyy")
+                AccPeriodTodt = toDateText
             Else
-                asd2 = ""
+                toDateText = ""
             End If
 
             ' Keep exactly five spaces here; the double-click and Enter handlers read the to date
             ' from split index 5.
-            DGV.Rows(I).Cells(j).Value = asd & "     " & asd2
+            DGV.Rows(I).Cells(j).Value = fromDateText & "     " & toDateText
             j += 1
 
             If (Convert.ToString(dr.GetValue(3)) = " " Or dr.IsDBNull(3) = True) = False Then
