@@ -96,48 +96,48 @@ Partial Public Class Frm106_Itemmaster
                 ' The same procedure serves insert and update, and @insupd tells it which one this
                 ' is.
                 CmdCommit.CommandText = "ins"  'Stored procedure name
-                CmdCommit.Parameters.AddWithValue("@code", CStr(str))
-                CmdCommit.Parameters.AddWithValue("@no", CStr(txtitemno.Text))
-                CmdCommit.Parameters.AddWithValue("@otherno", CStr(txthsncode.Text))
+                CmdCommit.Parameters.AddWithValue("@code", str)
+                CmdCommit.Parameters.AddWithValue("@no", txtitemno.Text)
+                CmdCommit.Parameters.AddWithValue("@otherno", txthsncode.Text)
 
 
-                CmdCommit.Parameters.AddWithValue("@namee", CStr(txtitemnamee.Text))
-                CmdCommit.Parameters.AddWithValue("@aliase", CStr(txtaliase.Text))
+                CmdCommit.Parameters.AddWithValue("@namee", txtitemnamee.Text)
+                CmdCommit.Parameters.AddWithValue("@aliase", txtaliase.Text)
 
-                CmdCommit.Parameters.AddWithValue("@alternativeitem", CStr(pcd(0).ToString))
-                CmdCommit.Parameters.AddWithValue("@unit", CStr(combounit.TextBox1.Text))
-                CmdCommit.Parameters.AddWithValue("@pcs", CStr(txtpcs.Text))
+                CmdCommit.Parameters.AddWithValue("@alternativeitem", pcd(0).ToString)
+                CmdCommit.Parameters.AddWithValue("@unit", combounit.TextBox1.Text)
+                CmdCommit.Parameters.AddWithValue("@pcs", txtpcs.Text)
                 Dim f As Double
                 If txtweight.Text = "" Then
                     f = 0
                 Else
                     f = CDec(txtweight.Text)
                 End If
-                CmdCommit.Parameters.AddWithValue("@weight", CDbl(f))
+                CmdCommit.Parameters.AddWithValue("@weight", f)
                 Dim g As String
                 If txtsize.Text = "" Then
                     g = ""
                 Else
-                    g = CStr(txtsize.Text)
+                    g = txtsize.Text
                 End If
-                CmdCommit.Parameters.AddWithValue("@size", CStr(g))
-                CmdCommit.Parameters.AddWithValue("@itcategory", CStr(cmbitemcategory.Text))
-                CmdCommit.Parameters.AddWithValue("@barcode", CStr(txtbarcode.Text))
-                CmdCommit.Parameters.AddWithValue("@itemgrp", CStr(cdgroup.ToString))
-                CmdCommit.Parameters.AddWithValue("@brandnm", CStr(cdbrand.ToString))
-                CmdCommit.Parameters.AddWithValue("@poqtyplusminus", CStr(cmbpoqty.Text))
+                CmdCommit.Parameters.AddWithValue("@size", g)
+                CmdCommit.Parameters.AddWithValue("@itcategory", cmbitemcategory.Text)
+                CmdCommit.Parameters.AddWithValue("@barcode", txtbarcode.Text)
+                CmdCommit.Parameters.AddWithValue("@itemgrp", cdgroup.ToString)
+                CmdCommit.Parameters.AddWithValue("@brandnm", cdbrand.ToString)
+                CmdCommit.Parameters.AddWithValue("@poqtyplusminus", cmbpoqty.Text)
 
-                CmdCommit.Parameters.AddWithValue("@poqty", CStr(txtpoqty.Text))
-                CmdCommit.Parameters.AddWithValue("@inwardqtyplusminus", CStr(cmbinwardqty.Text))
-                CmdCommit.Parameters.AddWithValue("@inwardqty", CStr(txtinwardqty.Text))
-                CmdCommit.Parameters.AddWithValue("@taxgrp", CStr(str24.ToString))
-                CmdCommit.Parameters.AddWithValue("@prodgrp", CStr(cdprodgrp.ToString))
-                CmdCommit.Parameters.AddWithValue("@loc", CStr(cdloc.ToString))
-                CmdCommit.Parameters.AddWithValue("@dept", CStr(cddept.ToString))
+                CmdCommit.Parameters.AddWithValue("@poqty", txtpoqty.Text)
+                CmdCommit.Parameters.AddWithValue("@inwardqtyplusminus", cmbinwardqty.Text)
+                CmdCommit.Parameters.AddWithValue("@inwardqty", txtinwardqty.Text)
+                CmdCommit.Parameters.AddWithValue("@taxgrp", str24.ToString)
+                CmdCommit.Parameters.AddWithValue("@prodgrp", cdprodgrp.ToString)
+                CmdCommit.Parameters.AddWithValue("@loc", cdloc.ToString)
+                CmdCommit.Parameters.AddWithValue("@dept", cddept.ToString)
 
-                CmdCommit.Parameters.AddWithValue("@minqty", CStr(txtminqty.Text))
-                CmdCommit.Parameters.AddWithValue("@maxqty", CStr(txtmaxqty.Text))
-                CmdCommit.Parameters.AddWithValue("@MaxQtyZero", CBool(chkMaxQty.Checked))
+                CmdCommit.Parameters.AddWithValue("@minqty", txtminqty.Text)
+                CmdCommit.Parameters.AddWithValue("@maxqty", txtmaxqty.Text)
+                CmdCommit.Parameters.AddWithValue("@MaxQtyZero", chkMaxQty.Checked)
                 Dim d1 As Double
                 If txtreorderlvl.Text = "" Then
                     d1 = 0
@@ -145,9 +145,9 @@ Partial Public Class Frm106_Itemmaster
                     d1 = CDec(txtreorderlvl.Text)
                 End If
                 ' The reorder level is sent as @MinRate. An empty box sends 0.
-                CmdCommit.Parameters.AddWithValue("@MinRate", CDbl(d1))
-                CmdCommit.Parameters.AddWithValue("@MaxRate", CStr(txtrate.Text))
-                CmdCommit.Parameters.AddWithValue("@drawingno", CStr(txtdrawingno.Text))
+                CmdCommit.Parameters.AddWithValue("@MinRate", d1)
+                CmdCommit.Parameters.AddWithValue("@MaxRate", txtrate.Text)
+                CmdCommit.Parameters.AddWithValue("@drawingno", txtdrawingno.Text)
                 Dim d As Double
                 ' cbdisc picks which discount field txtdisc feeds, and the other one is sent as
                 ' "0.00". An empty txtdisc is written back as 0 on the form. 12.5 becomes "12.50".
@@ -159,7 +159,7 @@ Partial Public Class Frm106_Itemmaster
                     End If
                     d = CDec(txtdisc.Text)
                 End If
-                CmdCommit.Parameters.AddWithValue("@discper", CStr(Format(d, "0.00")))
+                CmdCommit.Parameters.AddWithValue("@discper", Format(d, "0.00"))
                 Dim Disc As Double
                 ' Disc keeps its default of 0 unless "Disc Amt" is selected.
                 If cbdisc.SelectedItem <> "Disc Amt" Then
@@ -169,26 +169,26 @@ Partial Public Class Frm106_Itemmaster
                     End If
                     Disc = CDec(txtdisc.Text)
                 End If
-                CmdCommit.Parameters.AddWithValue("@discamt", CStr(Format(Disc, "0.00")))
-                CmdCommit.Parameters.AddWithValue("@maintstock", CBool(cbmaintstock.Checked))
-                CmdCommit.Parameters.AddWithValue("@actinact", CBool(chkactiveinactive.Checked))
-                CmdCommit.Parameters.AddWithValue("@stopstock", CBool(cbstopsale.Checked))
-                CmdCommit.Parameters.AddWithValue("@alldept", CBool(chkalldepartment.Checked))
-                CmdCommit.Parameters.AddWithValue("@inspec", CBool(chkinspe.Checked))
-                CmdCommit.Parameters.AddWithValue("@dailyrpt", CBool(chkdailyreport.Checked))
-                CmdCommit.Parameters.AddWithValue("@weeklyrpt", CBool(chkweeklyreport.Checked))
-                CmdCommit.Parameters.AddWithValue("@monthlyrpt", CBool(chkmonthlyreport.Checked))
-                CmdCommit.Parameters.AddWithValue("@imgfilenm", CStr(txtimgfilenm.Text))
-                CmdCommit.Parameters.AddWithValue("@desc", CStr(txtdesc.Text))
-                CmdCommit.Parameters.AddWithValue("@podesc", CStr(txtpodesc.Text))
-                CmdCommit.Parameters.AddWithValue("@purunit", CStr(cdpurchase.ToString))
-                CmdCommit.Parameters.AddWithValue("@length", CStr(txtlength.Text))
-                CmdCommit.Parameters.AddWithValue("@width", CStr(txtwidth.Text))
-                CmdCommit.Parameters.AddWithValue("@height", CStr(txtheight.Text))
+                CmdCommit.Parameters.AddWithValue("@discamt", Format(Disc, "0.00"))
+                CmdCommit.Parameters.AddWithValue("@maintstock", cbmaintstock.Checked)
+                CmdCommit.Parameters.AddWithValue("@actinact", chkactiveinactive.Checked)
+                CmdCommit.Parameters.AddWithValue("@stopstock", cbstopsale.Checked)
+                CmdCommit.Parameters.AddWithValue("@alldept", chkalldepartment.Checked)
+                CmdCommit.Parameters.AddWithValue("@inspec", chkinspe.Checked)
+                CmdCommit.Parameters.AddWithValue("@dailyrpt", chkdailyreport.Checked)
+                CmdCommit.Parameters.AddWithValue("@weeklyrpt", chkweeklyreport.Checked)
+                CmdCommit.Parameters.AddWithValue("@monthlyrpt", chkmonthlyreport.Checked)
+                CmdCommit.Parameters.AddWithValue("@imgfilenm", txtimgfilenm.Text)
+                CmdCommit.Parameters.AddWithValue("@desc", txtdesc.Text)
+                CmdCommit.Parameters.AddWithValue("@podesc", txtpodesc.Text)
+                CmdCommit.Parameters.AddWithValue("@purunit", cdpurchase.ToString)
+                CmdCommit.Parameters.AddWithValue("@length", txtlength.Text)
+                CmdCommit.Parameters.AddWithValue("@width", txtwidth.Text)
+                CmdCommit.Parameters.AddWithValue("@height", txtheight.Text)
                 CmdCommit.Parameters.AddWithValue("@cduser", CStr(UserCode))
                 CmdCommit.Parameters.AddWithValue("@userdt", CDate(ServerDateTime))
-                CmdCommit.Parameters.AddWithValue("@host", CStr(host1))
-                CmdCommit.Parameters.AddWithValue("@tabnm", CStr("ITM"))
+                CmdCommit.Parameters.AddWithValue("@host", host1)
+                CmdCommit.Parameters.AddWithValue("@tabnm", "ITM")
                 CmdCommit.Parameters.AddWithValue("@insupd", insupd)
 
 
@@ -241,7 +241,7 @@ Partial Public Class Frm106_Itemmaster
                         CmdCommit.CommandText = sql
                         CmdCommit.Parameters.AddWithValue("@cditem", txtcode.Text)
                         CmdCommit.Parameters.AddWithValue("@cdparty", cdvendor.ToString)
-                        CmdCommit.Parameters.AddWithValue("@city", CStr(MSF.TextMatrix(i, 2)))
+                        CmdCommit.Parameters.AddWithValue("@city", MSF.TextMatrix(i, 2))
                         CmdCommit.Connection = ConCommit
                         Dim ra As Integer
                         ra = CmdCommit.ExecuteNonQuery()
@@ -373,47 +373,47 @@ Partial Public Class Frm106_Itemmaster
 
                 CmdCommit.CommandText = "ins"  'Stored procedure name
                 ' Unlike the update, the new code is sent as an Integer.
-                CmdCommit.Parameters.AddWithValue("@code", CInt(CodeNo))
-                CmdCommit.Parameters.AddWithValue("@no", CStr(txtitemno.Text))
-                CmdCommit.Parameters.AddWithValue("@otherno", CStr(txthsncode.Text))
-                CmdCommit.Parameters.AddWithValue("@namee", CStr(txtitemnamee.Text))
+                CmdCommit.Parameters.AddWithValue("@code", CodeNo)
+                CmdCommit.Parameters.AddWithValue("@no", txtitemno.Text)
+                CmdCommit.Parameters.AddWithValue("@otherno", txthsncode.Text)
+                CmdCommit.Parameters.AddWithValue("@namee", txtitemnamee.Text)
 
-                CmdCommit.Parameters.AddWithValue("@aliase", CStr(txtaliase.Text))
+                CmdCommit.Parameters.AddWithValue("@aliase", txtaliase.Text)
 
-                CmdCommit.Parameters.AddWithValue("@alternativeitem", CStr(pcd(0).ToString))
-                CmdCommit.Parameters.AddWithValue("@unit", CStr(combounit.TextBox1.Text))
-                CmdCommit.Parameters.AddWithValue("@pcs", CStr(txtpcs.Text))
+                CmdCommit.Parameters.AddWithValue("@alternativeitem", pcd(0).ToString)
+                CmdCommit.Parameters.AddWithValue("@unit", combounit.TextBox1.Text)
+                CmdCommit.Parameters.AddWithValue("@pcs", txtpcs.Text)
                 Dim f As Double
                 If txtweight.Text = "" Then
                     f = 0
                 Else
                     f = CDec(txtweight.Text)
                 End If
-                CmdCommit.Parameters.AddWithValue("@weight", CDbl(f))
+                CmdCommit.Parameters.AddWithValue("@weight", f)
                 Dim g As String
                 If txtsize.Text = "" Then
                     g = ""
                 Else
-                    g = CStr(txtsize.Text)
+                    g = txtsize.Text
                 End If
-                CmdCommit.Parameters.AddWithValue("@size", CStr(g))
-                CmdCommit.Parameters.AddWithValue("@itcategory", CStr(cmbitemcategory.Text))
-                CmdCommit.Parameters.AddWithValue("@barcode", CStr(txtbarcode.Text))
-                CmdCommit.Parameters.AddWithValue("@itemgrp", CStr(cdgroup.ToString))
-                CmdCommit.Parameters.AddWithValue("@brandnm", CStr(cdbrand.ToString))
+                CmdCommit.Parameters.AddWithValue("@size", g)
+                CmdCommit.Parameters.AddWithValue("@itcategory", cmbitemcategory.Text)
+                CmdCommit.Parameters.AddWithValue("@barcode", txtbarcode.Text)
+                CmdCommit.Parameters.AddWithValue("@itemgrp", cdgroup.ToString)
+                CmdCommit.Parameters.AddWithValue("@brandnm", cdbrand.ToString)
 
-                CmdCommit.Parameters.AddWithValue("@poqtyplusminus", CStr(cmbpoqty.Text))
-                CmdCommit.Parameters.AddWithValue("@poqty", CStr(txtpoqty.Text))
-                CmdCommit.Parameters.AddWithValue("@inwardqtyplusminus", CStr(cmbinwardqty.Text))
-                CmdCommit.Parameters.AddWithValue("@inwardqty", CStr(txtinwardqty.Text))
-                CmdCommit.Parameters.AddWithValue("@taxgrp", CStr(str24.ToString))
-                CmdCommit.Parameters.AddWithValue("@prodgrp", CStr(cdprodgrp.ToString))
-                CmdCommit.Parameters.AddWithValue("@loc", CStr(cdloc.ToString))
-                CmdCommit.Parameters.AddWithValue("@dept", CStr(cddept.ToString))
+                CmdCommit.Parameters.AddWithValue("@poqtyplusminus", cmbpoqty.Text)
+                CmdCommit.Parameters.AddWithValue("@poqty", txtpoqty.Text)
+                CmdCommit.Parameters.AddWithValue("@inwardqtyplusminus", cmbinwardqty.Text)
+                CmdCommit.Parameters.AddWithValue("@inwardqty", txtinwardqty.Text)
+                CmdCommit.Parameters.AddWithValue("@taxgrp", str24.ToString)
+                CmdCommit.Parameters.AddWithValue("@prodgrp", cdprodgrp.ToString)
+                CmdCommit.Parameters.AddWithValue("@loc", cdloc.ToString)
+                CmdCommit.Parameters.AddWithValue("@dept", cddept.ToString)
 
-                CmdCommit.Parameters.AddWithValue("@minqty", CStr(txtminqty.Text))
-                CmdCommit.Parameters.AddWithValue("@maxqty", CStr(txtmaxqty.Text))
-                CmdCommit.Parameters.AddWithValue("@MaxQtyZero", CBool(chkMaxQty.Checked))
+                CmdCommit.Parameters.AddWithValue("@minqty", txtminqty.Text)
+                CmdCommit.Parameters.AddWithValue("@maxqty", txtmaxqty.Text)
+                CmdCommit.Parameters.AddWithValue("@MaxQtyZero", chkMaxQty.Checked)
 
                 Dim d1 As Decimal
                 If txtreorderlvl.Text = "" Then
@@ -421,9 +421,9 @@ Partial Public Class Frm106_Itemmaster
                 Else
                     d1 = CDec(txtreorderlvl.Text)
                 End If
-                CmdCommit.Parameters.AddWithValue("@MinRate", CDec(d1))
-                CmdCommit.Parameters.AddWithValue("@MaxRate", CStr(txtrate.Text))
-                CmdCommit.Parameters.AddWithValue("@drawingno", CStr(txtdrawingno.Text))
+                CmdCommit.Parameters.AddWithValue("@MinRate", d1)
+                CmdCommit.Parameters.AddWithValue("@MaxRate", txtrate.Text)
+                CmdCommit.Parameters.AddWithValue("@drawingno", txtdrawingno.Text)
                 Dim d As Decimal
                 ' Only the selected discount mode takes txtdisc, and the other is sent as "0.00".
                 ' An empty box is set to 0 on the form.
@@ -435,7 +435,7 @@ Partial Public Class Frm106_Itemmaster
                     End If
                     d = CDec(txtdisc.Text)
                 End If
-                CmdCommit.Parameters.AddWithValue("@discper", CStr(Format(d, "0.00")))
+                CmdCommit.Parameters.AddWithValue("@discper", Format(d, "0.00"))
                 Dim Disc As Decimal
                 If cbdisc.SelectedItem <> "Disc Amt" Then
                 Else
@@ -444,26 +444,26 @@ Partial Public Class Frm106_Itemmaster
                     End If
                     Disc = CDec(txtdisc.Text)
                 End If
-                CmdCommit.Parameters.AddWithValue("@discamt", CStr(Format(Disc, "0.00")))
-                CmdCommit.Parameters.AddWithValue("@maintstock", CBool(cbmaintstock.Checked))
-                CmdCommit.Parameters.AddWithValue("@actinact", CBool(chkactiveinactive.Checked))
-                CmdCommit.Parameters.AddWithValue("@stopstock", CBool(cbstopsale.Checked))
-                CmdCommit.Parameters.AddWithValue("@alldept", CBool(chkalldepartment.Checked))
-                CmdCommit.Parameters.AddWithValue("@inspec", CBool(chkinspe.Checked))
-                CmdCommit.Parameters.AddWithValue("@dailyrpt", CBool(chkdailyreport.Checked))
-                CmdCommit.Parameters.AddWithValue("@weeklyrpt", CBool(chkweeklyreport.Checked))
-                CmdCommit.Parameters.AddWithValue("@monthlyrpt", CBool(chkmonthlyreport.Checked))
-                CmdCommit.Parameters.AddWithValue("@imgfilenm", CStr(txtimgfilenm.Text))
-                CmdCommit.Parameters.AddWithValue("@desc", CStr(txtdesc.Text))
-                CmdCommit.Parameters.AddWithValue("@podesc", CStr(txtpodesc.Text))
-                CmdCommit.Parameters.AddWithValue("@purunit", CStr(cdpurchase.ToString))
-                CmdCommit.Parameters.AddWithValue("@length", CStr(txtlength.Text))
-                CmdCommit.Parameters.AddWithValue("@width", CStr(txtwidth.Text))
-                CmdCommit.Parameters.AddWithValue("@height", CStr(txtheight.Text))
+                CmdCommit.Parameters.AddWithValue("@discamt", Format(Disc, "0.00"))
+                CmdCommit.Parameters.AddWithValue("@maintstock", cbmaintstock.Checked)
+                CmdCommit.Parameters.AddWithValue("@actinact", chkactiveinactive.Checked)
+                CmdCommit.Parameters.AddWithValue("@stopstock", cbstopsale.Checked)
+                CmdCommit.Parameters.AddWithValue("@alldept", chkalldepartment.Checked)
+                CmdCommit.Parameters.AddWithValue("@inspec", chkinspe.Checked)
+                CmdCommit.Parameters.AddWithValue("@dailyrpt", chkdailyreport.Checked)
+                CmdCommit.Parameters.AddWithValue("@weeklyrpt", chkweeklyreport.Checked)
+                CmdCommit.Parameters.AddWithValue("@monthlyrpt", chkmonthlyreport.Checked)
+                CmdCommit.Parameters.AddWithValue("@imgfilenm", txtimgfilenm.Text)
+                CmdCommit.Parameters.AddWithValue("@desc", txtdesc.Text)
+                CmdCommit.Parameters.AddWithValue("@podesc", txtpodesc.Text)
+                CmdCommit.Parameters.AddWithValue("@purunit", cdpurchase.ToString)
+                CmdCommit.Parameters.AddWithValue("@length", txtlength.Text)
+                CmdCommit.Parameters.AddWithValue("@width", txtwidth.Text)
+                CmdCommit.Parameters.AddWithValue("@height", txtheight.Text)
                 CmdCommit.Parameters.AddWithValue("@cduser", CStr(UserCode))
                 CmdCommit.Parameters.AddWithValue("@userdt", CDate(ServerDateTime))
-                CmdCommit.Parameters.AddWithValue("@host", CStr(host1))
-                CmdCommit.Parameters.AddWithValue("@tabnm", CStr("ITM"))
+                CmdCommit.Parameters.AddWithValue("@host", host1)
+                CmdCommit.Parameters.AddWithValue("@tabnm", "ITM")
                 CmdCommit.Parameters.AddWithValue("@insupd", insupd)
 
                 If MsgBox("Are You Sure Want To Insert", MsgBoxStyle.YesNo, msgTitle) = MsgBoxResult.Yes Then
@@ -503,7 +503,7 @@ Partial Public Class Frm106_Itemmaster
                         CmdCommit.CommandText = sql
                         CmdCommit.Parameters.AddWithValue("@cditem", txtcode.Text)
                         CmdCommit.Parameters.AddWithValue("@cdparty", cdvendor.ToString)
-                        CmdCommit.Parameters.AddWithValue("@city", CStr(MSF.TextMatrix(i, 2)))
+                        CmdCommit.Parameters.AddWithValue("@city", MSF.TextMatrix(i, 2))
                         CmdCommit.Connection = ConCommit
                         ' rowaffect keeps only the last vendor insert's count, which is used in
                         ' the success test below.

@@ -324,7 +324,7 @@ Public Class Frm113_ProductGroupMaster
             End If
 
             If (Convert.ToString(dr.GetValue(8)) <> " ") And (Not dr.IsDBNull(8)) Then
-                TXTCODE.Text = CInt(dr.GetInt32(8))
+                TXTCODE.Text = dr.GetInt32(8)
             Else
                 TXTCODE.Text = ""
             End If

@@ -54,7 +54,7 @@ Partial Public Class Frm_ApprovePO
 
             End If
             value = Format(cqty * rate - costper, "0.00")
-            If (Val(MSF.TextMatrix(MSF.Row, 18)) >= CDbl(value) And MSF.Col = 18) Then
+            If (Val(MSF.TextMatrix(MSF.Row, 18)) >= value And MSF.Col = 18) Then
                 MsgBox("You Can't Enter More Than Amount", MsgBoxStyle.OkOnly, MsgTitle)
                 txtpomsf.Text = ""
                 Exit Sub

@@ -12,11 +12,11 @@ Public Class Frm_ChipDiscountReport
         ' When the server date falls between fromdate and todate, the range ends today. Otherwise
         ' the full fromdate to todate span is shown.
         If ServerDateTime >= fromdate And ServerDateTime <= todate Then
-            dtpickerfrom.Text = CDate(fromdate)
+            dtpickerfrom.Text = fromdate
             dtpickerto.Value = CDate(ServerDateTime)
         Else
-            dtpickerfrom.Text = CDate(fromdate)
-            dtpickerto.Text = CDate(todate)
+            dtpickerfrom.Text = fromdate
+            dtpickerto.Text = todate
         End If
         rt1 = ""
         ' One letter is added per granted right. For example, Add and Printing give "AP".

@@ -293,7 +293,7 @@ Partial Public Class Frm_Encloser
 
 
         ' Shown with two decimals, e.g. 1250.5 becomes "1250.50".
-        Me.txttotpassamt.Text = Format(CDbl(totamt), "0.00")
+        Me.txttotpassamt.Text = Format(totamt, "0.00")
 
     End Sub
 

@@ -10,7 +10,7 @@ Partial Public Class Frm_Encloser
     ''' </summary>
     Public Sub SetFromToDate()
         Dim server_date As String
-        server_date = CStr(VB6.Format(ServerDateTime, "dd/mm/yyyy"))
+        server_date = VB6.Format(ServerDateTime, "dd/mm/yyyy")
 
         Dim FinY() As String
         FinY = accountye.Split(" "c)

@@ -331,10 +331,10 @@ Partial Public Class Frm_GetPassReturn
         ' Splitting on single spaces turns "A     12" into "A", four empty strings and "12", so
         ' k(5) is the number. An empty series still gives index 5, but a series that contains
         ' spaces moves the number to a later index.
-        Dim k() As String = (DGV.Rows(CInt(p)).Cells(0).Value.ToString()).Split(charac)
+        Dim k() As String = (DGV.Rows(p).Cells(0).Value.ToString()).Split(charac)
         sn = k(5)
         ' Cell 5 holds EntNo, the key passed to filltextbox.
-        entnum = DGV.Rows(CInt(p)).Cells(5).Value
+        entnum = DGV.Rows(p).Cells(5).Value
         filltextbox(entnum)
         cmbdirectic.Focus()
         ' The department field is disabled once an entry is loaded, so it cannot be edited on a

@@ -42,7 +42,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
             MSFSearch.TextMatrix(k, j) = a.ToString
             j = 2
             If (Convert.ToString(dr.GetValue(2)) <> " " And Not dr.IsDBNull(2)) Then
-                Pdate = CDate(dr.GetDateTime(2))
+                Pdate = dr.GetDateTime(2)
                 a = Pdate.ToShortDateString
                 MSFSearch.TextMatrix(k, j) = a.ToString
             End If
@@ -218,7 +218,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 txtphysicaldispno.Text = dr.GetInt64(2)
             End If
             If (Convert.ToString(dr.GetValue(3)) <> " " And Not dr.IsDBNull(3)) Then
-                a = CDate(dr.GetDateTime(3))
+                a = dr.GetDateTime(3)
                 mtbphysicaldispdate.Text = a.Date
             End If
             If (Convert.ToString(dr.GetValue(4)) <> " " And Not dr.IsDBNull(4)) Then

@@ -64,9 +64,9 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 Rcnt = dset.Tables(0).Rows.Count
                 ' w is the item row count plus MaxLine, divided by 60 lines per page. For example,
                 ' 30 rows with MaxLine 90 gives 2.5.
-                w = dset.Tables(0).Rows.Count + CInt(I) : w = w / 60
+                w = dset.Tables(0).Rows.Count + I : w = w / 60
                 If w > 1 Then
-                    Dim r As String = CStr(w)
+                    Dim r As String = w
                     Dim i3 As Integer
                     Dim A As Integer
                     A = InStr(".", w)
@@ -189,8 +189,8 @@ Partial Public Class Frm_PhysicalDispatchMachine
                     Pb(J) = rrr.TxtL("Party Name : ", 53)
                     J = J + 1
                     Pline = Pline + 1
-                    Ps(J) = Space(12) & rrr.TxtL(CStr(ds.Tables(0).Rows(0).ItemArray(11).ToString), 53)
-                    Pb(J) = Space(12) & rrr.TxtL(CStr(ds.Tables(0).Rows(0).ItemArray(11).ToString), 53)
+                    Ps(J) = Space(12) & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(11).ToString, 53)
+                    Pb(J) = Space(12) & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(11).ToString, 53)
                     J = J + 1
                     Pline = Pline + 1
                 End If
@@ -200,21 +200,21 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 If ds.Tables(0).Rows(0).ItemArray(12) = "" Then
                     Ps(J) = "" : Pb(J) = "" : J = J + 1 : Pline = Pline + 1
                 Else
-                    Ps(J) = Space(12) & rrr.TxtL(CStr((ds.Tables(0).Rows(0).ItemArray(12).ToString) & ", "), 53)
-                    Pb(J) = Space(12) & rrr.TxtL(CStr((ds.Tables(0).Rows(0).ItemArray(12).ToString) & ", "), 53)
+                    Ps(J) = Space(12) & rrr.TxtL((ds.Tables(0).Rows(0).ItemArray(12).ToString) & ", ", 53)
+                    Pb(J) = Space(12) & rrr.TxtL((ds.Tables(0).Rows(0).ItemArray(12).ToString) & ", ", 53)
                     J = J + 1
                     Pline = Pline + 1
                 End If
 
                 If ds.Tables(0).Rows(0).ItemArray(13) <> "" Then
-                    Ps(J) = Space(12) & rrr.TxtL(CStr((ds.Tables(0).Rows(0).ItemArray(13).ToString) & ", "), 53)
-                    Pb(J) = Space(12) & rrr.TxtL(CStr((ds.Tables(0).Rows(0).ItemArray(13).ToString) & ", "), 53)
+                    Ps(J) = Space(12) & rrr.TxtL((ds.Tables(0).Rows(0).ItemArray(13).ToString) & ", ", 53)
+                    Pb(J) = Space(12) & rrr.TxtL((ds.Tables(0).Rows(0).ItemArray(13).ToString) & ", ", 53)
                     J = J + 1
                     Pline = Pline + 1
                 End If
                 If ds.Tables(0).Rows(0).ItemArray(14) <> "" Then
-                    Ps(J) = Space(12) & rrr.TxtL(CStr(ds.Tables(0).Rows(0).ItemArray(14).ToString), 53)
-                    Pb(J) = Space(12) & rrr.TxtL(CStr(ds.Tables(0).Rows(0).ItemArray(14).ToString), 53)
+                    Ps(J) = Space(12) & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(14).ToString, 53)
+                    Pb(J) = Space(12) & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(14).ToString, 53)
                     J = J + 1
                     Pline = Pline + 1
                 Else

@@ -80,7 +80,7 @@ Public Class Frm_SMSDetail
         cn.Close()
         cn.Open()
         cmd = New SqlCommand(sql, cn)
-        cmd.Parameters.AddWithValue("@CmpShortName", CStr(cmpshortNm))
+        cmd.Parameters.AddWithValue("@CmpShortName", cmpshortNm)
         cmd.Parameters.AddWithValue("@EntNo", txtentno.Text)
         dr = cmd.ExecuteReader
         ' The grid is cleared first so that row index i, counting from 0, is always the row just
@@ -142,7 +142,7 @@ Public Class Frm_SMSDetail
         cn.Close()
         cn.Open()
         cmd = New SqlCommand(sql, cn)
-        cmd.Parameters.AddWithValue("@CmpShortName", CStr(cmpshortNm))
+        cmd.Parameters.AddWithValue("@CmpShortName", cmpshortNm)
         cmd.Parameters.AddWithValue("@EntNo", txtentno.Text)
         dr = cmd.ExecuteReader
         DGV2.Rows.Clear()

@@ -648,10 +648,10 @@ Public Class Ledger_Report
             Select Case Lastbal
                 Case Is < 0.0
                     DRCR = "Cr"
-                    Cr = CDbl(Math.Abs(Lastbal))
+                    Cr = Math.Abs(Lastbal)
                 Case Is > 0.0
                     DRCR = "Dr"
-                    Db = CDbl(Math.Abs(Lastbal))
+                    Db = Math.Abs(Lastbal)
                 Case Else
                     DRCR = " "
             End Select
@@ -688,10 +688,10 @@ Public Class Ledger_Report
                 Select Case cls
                     Case Is < 0.0
                         DRCR = "Cr"
-                        Closing = CDbl(Math.Abs(cls))
+                        Closing = Math.Abs(cls)
                     Case Is > 0.0
                         DRCR = "Dr"
-                        Closing = CDbl(Math.Abs(cls))
+                        Closing = Math.Abs(cls)
                     Case Else
                         DRCR = " "
                         Closing = 0
