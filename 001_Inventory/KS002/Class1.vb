@@ -99,7 +99,7 @@ Namespace KS002
                 For Each raw As String In File.ReadAllLines(FileName, Ansi)
                     Dim line As String = raw.Trim()
                     If line.StartsWith("[") AndAlso line.EndsWith("]") Then
-                        inSection = String.Equals(line.Substring(1, line.Length - 2).Trim(), CStr(Section), StringComparison.OrdinalIgnoreCase)
+                        inSection = String.Equals(line.Substring(1, line.Length - 2).Trim(), Section, StringComparison.OrdinalIgnoreCase)
                     ElseIf inSection AndAlso line.Contains("=") AndAlso Not line.StartsWith(";") Then
                         Dim eq As Integer = line.IndexOf("="c)
                         If String.Equals(line.Substring(0, eq).Trim(), Key, StringComparison.OrdinalIgnoreCase) Then
@@ -121,7 +121,7 @@ Namespace KS002
                 Dim line As String = lines(i).Trim()
                 If line.StartsWith("[") AndAlso line.EndsWith("]") Then
                     If sectionStart >= 0 Then sectionEnd = i : Exit For
-                    If String.Equals(line.Substring(1, line.Length - 2).Trim(), CStr(Section), StringComparison.OrdinalIgnoreCase) Then sectionStart = i
+                    If String.Equals(line.Substring(1, line.Length - 2).Trim(), Section, StringComparison.OrdinalIgnoreCase) Then sectionStart = i
                 End If
             Next
             If sectionStart < 0 Then
