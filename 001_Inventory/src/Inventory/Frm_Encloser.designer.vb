@@ -616,7 +616,7 @@ Partial Class Frm_Encloser
         Me.gridtxtseriessearch.Location = New System.Drawing.Point(233, 2)
         Me.gridtxtseriessearch.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.gridtxtseriessearch.Name = "gridtxtseriessearch"
-        Me.gridtxtseriessearch.Size = New System.Drawing.Size(MaxLine, 23)
+        Me.gridtxtseriessearch.Size = New System.Drawing.Size(34, 23)
         Me.gridtxtseriessearch.TabIndex = 564
         Me.gridtxtseriessearch.TabNm = Nothing
         Me.gridtxtseriessearch.TxtBkCo = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(192, Byte), Integer))
