@@ -269,10 +269,10 @@ namespace Erp.ViewModels
         private bool IsTaskFinished()
         {
             if (
-                    UserTask.IdEstado == 4
-                    || UserTask.IdEstado == 5
-                    || UserTask.IdEstado == 12
-                    || UserTask.IdEstado == 13
+                    UserTask.IdEstado == (int)EstadosTarea.EJECUTANDO
+                    || UserTask.IdEstado == (int)EstadosTarea.PENDIENTE
+                    || UserTask.IdEstado == (int)EstadosTarea.SUSPENDIDA
+                    || UserTask.IdEstado == (int)EstadosTarea.RECHAZADA
                 )
             {
                 return true;
