@@ -57,7 +57,7 @@ namespace HelperLib.DAL
 
         public object Execute(string sql, Dictionary<string, object> parameters)
         {
-            return Run(sql, parameters, cmd => (object)cmd.ExecuteNonQuery());
+            return Run(sql, parameters, cmd => cmd.ExecuteNonQuery());
         }
 
         public object GetValue(string sql, Dictionary<string, object> parameters)

@@ -31,7 +31,7 @@ namespace Erp.Common
       {
         try
         {
-            if (HelperLib.Extensions.BaseExtensions.IsBlank((object)this._InstallDirectory))
+            if (HelperLib.Extensions.BaseExtensions.IsBlank(this._InstallDirectory))
             this._InstallDirectory = HttpRuntime.AppDomainAppPath;
         }
         catch
@@ -94,7 +94,7 @@ namespace Erp.Common
     private LiteTable _ltUserSetting;
     public HelperLib.Data.LiteTable DtUserSettings(ActivityContext context)
     {
-        return DtUserSettings((HelperLib.DAL.IDBConfiguration)Util.GetDbCfg(context), this.CurrentUserID);
+        return DtUserSettings(Util.GetDbCfg(context), this.CurrentUserID);
     }
 
     public HelperLib.Data.LiteTable DtUserSettings(IDBConfiguration cfg,string userId)
@@ -129,7 +129,7 @@ namespace Erp.Common
 
     public string UserRoles(ActivityContext context)
     {
-        return UserRoles((HelperLib.DAL.IDBConfiguration)Util.GetDbCfg(context));
+        return UserRoles(Util.GetDbCfg(context));
     }
 
     public string UserRoles(IDBConfiguration cfg)
@@ -154,7 +154,7 @@ namespace Erp.Common
     private LiteTable _ltAppSetting;
     public LiteTable GetAppSettings(ActivityContext context)
     {
-         return GetAppSettings((HelperLib.DAL.IDBConfiguration)Util.GetDbCfg(context));
+         return GetAppSettings(Util.GetDbCfg(context));
     }
 
     public LiteTable GetAppSettings(IDBConfiguration cfg)
@@ -180,7 +180,7 @@ namespace Erp.Common
 
     public LiteSet GetMetaData(ActivityContext context)
     {
-        return GetMetaData((HelperLib.DAL.IDBConfiguration)Util.GetDbCfg(context),Util.GetWFEntityID(context));
+        return GetMetaData(Util.GetDbCfg(context),Util.GetWFEntityID(context));
     }
 
     public LiteSet GetMetaData(IDBConfiguration cfg,string entityID)

@@ -66,8 +66,8 @@ namespace Erp.Common.Workflow.Actions.Misc
                 string subject = "";
                 string body = drLetter["LetterBody"].C2Str();
                 Dictionary<string, object> runTimeParams = new Dictionary<string, object>();
-                runTimeParams["@EID"] = (object)entity.EntityName;
-                runTimeParams["@ID"] = (object)entity.RecordID;
+                runTimeParams["@EID"] = entity.EntityName;
+                runTimeParams["@ID"] = entity.RecordID;
                 ErpModel.Core.Entity ent = new ErpModel.Core.Entity(Core.Util.GetDbCfg(context), "", ErpModel.Core.LayoutTypes.Normal, entity.EntityName, entity.RecordID, "");
                 ent.QS = Core.Util.GetQueryString(context);
                 ent.WfContext = context;
