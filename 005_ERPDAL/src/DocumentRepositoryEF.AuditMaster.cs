@@ -44,7 +44,7 @@ namespace ERP.DAL
                     DocumentoID = d.id,
                     versionfila = d.versionfila,
                     Fecha = d.fecha,
-                    PeriodoID = (int)d.periodoID,
+                    PeriodoID = d.periodoID,
                     Balanceado = d.balanceado,
                     LogFecreo = d.logfecreo,
                     Numero = d.numero,

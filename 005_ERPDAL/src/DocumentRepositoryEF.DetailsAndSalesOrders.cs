@@ -152,7 +152,7 @@ namespace ERP.DAL
 
         public virtual bool DocumentoEmitidoElectronicamente(string tipo, string numero)
         {
-            var estadosFe =  new short[] { (short)EstadoEnvio.SinEnviar, (short)EstadoEnvio.Aceptado, (short)EstadoEnvio.EnCamino, (short)EstadoEnvio.Firmado, (short) EstadoEnvio.XmlSinValidar };
+            var estadosFe =  new short[] { EstadoEnvio.SinEnviar, EstadoEnvio.Aceptado, EstadoEnvio.EnCamino, EstadoEnvio.Firmado, EstadoEnvio.XmlSinValidar };
                 
             try
             {

@@ -144,19 +144,19 @@ namespace ERP.DAL
                                             join atd in DC.attachdocument on att.attachdocumentID equals atd.id
                                             where atd.deleted == false && att.deleted == false
                                             && atd.documentoID == d.id && atd.origenmobile == false
-                                            && atd.formaarchivoID == (int)FormaArchivo.PDFTemporal && atd.filestatuscode == 200
+                                            && atd.formaarchivoID == FormaArchivo.PDFTemporal && atd.filestatuscode == 200
                                             select att).ToList(),
                                  FileXmls = (from att in DC.attachareachild
                                              join atd in DC.attachdocument on att.attachdocumentID equals atd.id
                                              where atd.deleted == false && att.deleted == false
                                              && atd.documentoID == d.id
-                                             && atd.formaarchivoID == (int)FormaArchivo.UBL21_2 && atd.NomArchivo != null
+                                             && atd.formaarchivoID == FormaArchivo.UBL21_2 && atd.NomArchivo != null
                                              select att).ToList(),
                                  FileZips = (from att in DC.attachareachild
                                              join atd in DC.attachdocument on att.attachdocumentID equals atd.id
                                              where atd.deleted == false && att.deleted == false
                                              && atd.documentoID == d.id
-                                             && atd.formaarchivoID == (int)FormaArchivo.Zip && atd.filestatuscode == 200
+                                             && atd.formaarchivoID == FormaArchivo.Zip && atd.filestatuscode == 200
                                              select att).ToList(),
                                  itDependencyFE = (from ittran in DC.ittran
                                                   join ittr in DC.ittran on new { ittran.documentoid, ittran.itemid } equals new { ittr.documentoid, itemid = ittr.hijoitemid }
@@ -168,7 +168,7 @@ namespace ERP.DAL
                                                       DocumentoID = ittran.documentoid,
                                                       ItemID = ittran.itemid,
                                                       TercDocDependenID = ittran.terceroid,
-                                                      ValorVerificador = (decimal?)ad.VALORVERIFICADOR
+                                                      ValorVerificador = ad.VALORVERIFICADOR
                                                   }).ToList(),
                                  Provider = ""
                              };
@@ -345,19 +345,19 @@ namespace ERP.DAL
                                            join atd in DC.attachdocument on att.attachdocumentID equals atd.id
                                            where atd.deleted == false && att.deleted == false
                                            && atd.documentoID == d.id && atd.origenmobile == false
-                                           && atd.formaarchivoID == (int)FormaArchivo.PDFTemporal && atd.filestatuscode == 200
+                                           && atd.formaarchivoID == FormaArchivo.PDFTemporal && atd.filestatuscode == 200
                                            select att).ToList(),
                                 FileXmls = (from att in DC.attachareachild
                                             join atd in DC.attachdocument on att.attachdocumentID equals atd.id
                                             where atd.deleted == false && att.deleted == false
                                             && atd.documentoID == d.id
-                                            && atd.formaarchivoID == (int)FormaArchivo.UBL21_2 && atd.NomArchivo != null
+                                            && atd.formaarchivoID == FormaArchivo.UBL21_2 && atd.NomArchivo != null
                                             select att).ToList(),
                                 FileZips = (from att in DC.attachareachild
                                             join atd in DC.attachdocument on att.attachdocumentID equals atd.id
                                             where atd.deleted == false && att.deleted == false
                                             && atd.documentoID == d.id
-                                            && atd.formaarchivoID == (int)FormaArchivo.Zip && atd.filestatuscode == 200
+                                            && atd.formaarchivoID == FormaArchivo.Zip && atd.filestatuscode == 200
                                             select att).ToList(),
                                 itDependencyFE = (from ittran in DC.ittran
                                                   join ittr in DC.ittran on new { ittran.documentoid, ittran.itemid } equals new { ittr.documentoid, itemid = ittr.hijoitemid }
@@ -371,7 +371,7 @@ namespace ERP.DAL
                                                       DocumentoID = ittran.documentoid,
                                                       ItemID = ittran.itemid,
                                                       TercDocDependenID = ittran.terceroid,
-                                                      ValorVerificador = (decimal?)ad.VALORVERIFICADOR
+                                                      ValorVerificador = ad.VALORVERIFICADOR
                                                   }).ToList(),
                                 Provider = ""
                             };
@@ -494,7 +494,7 @@ namespace ERP.DAL
                 itestado = itestado.Where(t => t.docnomicontratoID == documentElectronicBillingResult.DocNomiContratoId);
             }
 
-            return await itestado.Select(it => new ItEstadoFEResult { Id = it.id, DocumentId = it.documentID, EstadoFE = (EstadoDocumentoFE)it.estadofe, FechaHora = it.fechahora, Observac = it.observac }).ToListAsync();
+            return await itestado.Select(it => new ItEstadoFEResult { Id = it.id, DocumentId = it.documentID, EstadoFE = it.estadofe, FechaHora = it.fechahora, Observac = it.observac }).ToListAsync();
         }
 
         private static DateTime? GetDocumentDateTime(documento doc)
@@ -622,7 +622,7 @@ namespace ERP.DAL
                 {
                     foreach (var d in await r.docsQuincenales.ToListAsync())
                     {
-                        var promedio = DC.adm__promediosalarios(d.dct.fecha.Year, d.dnf.tercero.id, false, true)?.Average(x => (decimal?)x.Promediosalarial);
+                        var promedio = DC.adm__promediosalarios(d.dct.fecha.Year, d.dnf.tercero.id, false, true)?.Average(x => x.Promediosalarial);
                         if (d.it.valorempresa == 0)
                             continue;
 
@@ -804,7 +804,7 @@ namespace ERP.DAL
         }
         public async System.Threading.Tasks.Task<int> GetConteoProcesosPendientes()
         {
-            return await DC.proceso.Where(t => t.estado == (int)EstadoJobChildJob.SinIniciar || t.estado == (int)EstadoJobChildJob.Procesando || t.estado == (int)EstadoJobChildJob.Reintentando).CountAsync();
+            return await DC.proceso.Where(t => t.estado == EstadoJobChildJob.SinIniciar || t.estado == EstadoJobChildJob.Procesando || t.estado == EstadoJobChildJob.Reintentando).CountAsync();
         }
     }
 }

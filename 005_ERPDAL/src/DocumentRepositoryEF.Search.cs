@@ -28,10 +28,10 @@ namespace ERP.DAL
                                     string terceroID, string numexterno, bool? docSinImputar, int? numimpre, string usuarioactual,
                                     string clasedoc, bool? revisado, string areadatosID, string empresaID, string numhasta)
         {
-            DbParameter parfecha1 = new SqlParameter { ParameterName = "@fdesde", SqlDbType = SqlDbType.Date, Direction = ParameterDirection.Input, Value = (fdesde == null ? (DateTime?)null : fdesde) };
+            DbParameter parfecha1 = new SqlParameter { ParameterName = "@fdesde", SqlDbType = SqlDbType.Date, Direction = ParameterDirection.Input, Value = (fdesde == null ? null : fdesde) };
             if (fdesde == null) parfecha1.Value = DBNull.Value;
 
-            DbParameter parfecha2 = new SqlParameter { ParameterName = "@fhasta", SqlDbType = SqlDbType.Date, Direction = ParameterDirection.Input, Value = (fhasta == null ? (DateTime?)null : fhasta) };
+            DbParameter parfecha2 = new SqlParameter { ParameterName = "@fhasta", SqlDbType = SqlDbType.Date, Direction = ParameterDirection.Input, Value = (fhasta == null ? null : fhasta) };
             if (fhasta == null) parfecha2.Value = DBNull.Value;
 
             DbParameter partipo = new SqlParameter { ParameterName = "@tipo", SqlDbType = SqlDbType.NVarChar, Direction = ParameterDirection.Input, Value = tipo, Size = -1 };
@@ -46,10 +46,10 @@ namespace ERP.DAL
             DbParameter parnumexterno = new SqlParameter { ParameterName = "@numexterno", SqlDbType = SqlDbType.NVarChar, Direction = ParameterDirection.Input, Value = numexterno, Size = -1 };
             if (parnumexterno.Value == null) parnumexterno.Value = DBNull.Value;
 
-            DbParameter pardocSinImputar = new SqlParameter { ParameterName = "@docSinImputar", SqlDbType = SqlDbType.Bit, Direction = ParameterDirection.Input, Value = (docSinImputar == null ? (bool?)null : docSinImputar) };
+            DbParameter pardocSinImputar = new SqlParameter { ParameterName = "@docSinImputar", SqlDbType = SqlDbType.Bit, Direction = ParameterDirection.Input, Value = (docSinImputar == null ? null : docSinImputar) };
             if (docSinImputar == null) pardocSinImputar.Value = DBNull.Value;
 
-            DbParameter parnumimpre = new SqlParameter { ParameterName = "@numimpre", SqlDbType = SqlDbType.Int, Direction = ParameterDirection.Input, Value = (numimpre == null ? (int?)null : numimpre), Precision = 10, Scale = 0 };
+            DbParameter parnumimpre = new SqlParameter { ParameterName = "@numimpre", SqlDbType = SqlDbType.Int, Direction = ParameterDirection.Input, Value = (numimpre == null ? null : numimpre), Precision = 10, Scale = 0 };
             if (numimpre == null) parnumimpre.Value = DBNull.Value;
 
             DbParameter parusuario = new SqlParameter { ParameterName = "@usuarioactual", SqlDbType = SqlDbType.NVarChar, Direction = ParameterDirection.Input, Value = usuarioactual, Size = -1 };
@@ -58,7 +58,7 @@ namespace ERP.DAL
             DbParameter parclasedoc = new SqlParameter { ParameterName = "@clasedoc", SqlDbType = SqlDbType.NVarChar, Direction = ParameterDirection.Input, Value = clasedoc, Size = -1 };
             if (parclasedoc.Value == null) parclasedoc.Value = DBNull.Value;
 
-            DbParameter parrevisado = new SqlParameter { ParameterName = "@revisado", SqlDbType = SqlDbType.Bit, Direction = ParameterDirection.Input, Value = (revisado == null ? (bool?)null : revisado) };
+            DbParameter parrevisado = new SqlParameter { ParameterName = "@revisado", SqlDbType = SqlDbType.Bit, Direction = ParameterDirection.Input, Value = (revisado == null ? null : revisado) };
             if (revisado == null) parrevisado.Value = DBNull.Value;
 
             DbParameter pararedatosID = new SqlParameter { ParameterName = "@areadatosID", SqlDbType = SqlDbType.NVarChar, Direction = ParameterDirection.Input, Value = areadatosID, Size = -1 };

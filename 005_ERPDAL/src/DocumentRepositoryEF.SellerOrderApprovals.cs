@@ -32,7 +32,7 @@ namespace ERP.DAL
                      where !d.anulado && d.logfecreo >= fechaini && d.logfecreo <= fechafin
                      join td in DC.tipodoc on d.tipo equals td.codigo
                      where clasedocs.Contains(td.clasedoc)
-                     join docRela in DC.documento.Where(dr => !dr.anulado) on (int?)d.id equals docRela.docrela1ID into gdocrela
+                     join docRela in DC.documento.Where(dr => !dr.anulado) on d.id equals docRela.docrela1ID into gdocrela
                      from docrela in gdocrela.DefaultIfEmpty()
                      join t in DC.tercero on d.terceroID1 equals t.id
                      join v in DC.tercero on d.vendedorID equals v.id
@@ -110,7 +110,7 @@ namespace ERP.DAL
                                 (s, lp) => new ItPedidoVentaAprobaResult
                             {
                                 id = s.it.id,
-                                tipoit = (short)s.it.tipoit,
+                                tipoit = s.it.tipoit,
                                 articuloID = s.it.articuloID,
                                 articulobasevarianteID = s.it.articulobasevarianteID,
                                 nomarticulobasevariante = s.ab != null ? s.ab.nombrebusqueda : null,
@@ -119,7 +119,7 @@ namespace ERP.DAL
                                 presentacion = s.it.presentacion,
                                 articulo = s.art != null ? s.art.detalle : null,
                                 ubicacion = s.art != null ? s.art.ubica : null,
-                                peso = s.art != null ? (decimal?)s.art.peso : null,
+                                peso = s.art != null ? s.art.peso : null,
                                 vrunit = s.it.vrunit,
                                 vrprecio = s.it.vrprecio,
                                 vrtotal = s.it.vrtotal,
@@ -132,7 +132,7 @@ namespace ERP.DAL
                                 especial = s.it.especial,
                                 orden = s.it.orden,
                                 cantidadsugerida = s.it.cantidadsugerida,
-                                cajas = (int?)s.it.cajas,
+                                cajas = s.it.cajas,
                                 undsueltas = s.it.undsueltas,
                                 anexo2articulo = s.art != null ? s.art.anexo2 : null
                             }).ToList()

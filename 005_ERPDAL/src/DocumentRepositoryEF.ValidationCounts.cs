@@ -63,7 +63,7 @@ namespace ERP.DAL
                 filtrarCiudad = true;
             }
             var items = await (from i in DC.itart
-                         join d in this.DC.documento on i.documentID equals (int?)d.id
+                         join d in this.DC.documento on i.documentID equals d.id
                          join td in DC.tipodoc on d.tipo equals td.codigo
                          join ter in DC.tercero on d.terceroID equals ter.id
                          join t in DC.tercero on d.terceroSucID equals t.id

@@ -48,7 +48,7 @@ namespace ERP.DAL
                     vendedorId = c.r.vendedorID,
                     VendedorNombre = c.r.vendedorNombre,
                     correoVendedor = v.email,
-                    fechaVencimiento = (DateTime)c.r.fechaven,
+                    fechaVencimiento = c.r.fechaven,
                     Asunto = Asunto,
                     Mensaje = Mensaje,
                 }).ToList();
