@@ -172,7 +172,7 @@ namespace Binapps.Common.Serialization
     {
         public static T Clone<T>(this T source, bool clonarPK = false) where T : class => CloneHelper.Clone(source, ignorarPK: !clonarPK);
 
-        public static IEnumerable<T> Clone<T>(this ICollection<T> source, bool clonarPK = false) where T : class => CloneHelper.Clone((IEnumerable<T>)source, clonarPK);
+        public static IEnumerable<T> Clone<T>(this ICollection<T> source, bool clonarPK = false) where T : class => CloneHelper.Clone(source, clonarPK);
     }
 
     public static class XmlSerialization

@@ -672,7 +672,7 @@ namespace ERP.DAL
             var presentacionembalaje = art.presentaciones.Where(p => p.esembalaje).FirstOrDefault();
             if (presentacionembalaje != null && (decimal)presentacionembalaje.factor != 0)
             {
-                return cantidad / (decimal)presentacionembalaje.factor;
+                return cantidad / presentacionembalaje.factor;
             }
 
             return 0;

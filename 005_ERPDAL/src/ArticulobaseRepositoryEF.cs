@@ -123,7 +123,7 @@ namespace ERP.DAL
         public bool CrearArticuloSbaseVariantes(int articulobasePadreVarianteID)
         {
 
-            var articuloMaestro = this.DC.articulo.Where(a => a.articulobaseID == (long)articulobasePadreVarianteID).FirstOrDefault();
+            var articuloMaestro = this.DC.articulo.Where(a => a.articulobaseID == articulobasePadreVarianteID).FirstOrDefault();
             
             /** OPERACIONES DE TABLA **/
             var _articulobase_tablaArticuloBaseMaestro = from a in DC.articulobase
@@ -133,7 +133,7 @@ namespace ERP.DAL
             int _totalFinal = 1;
             /** OPERACIONES DE TABLA **/
             var _artvaloratributoarticulomaestro_tablaArtValorAtributoMaestro = from r in DC.artvaloratributoarticulomaestro
-                where r.articulobasemaestroID == (long)articulobasePadreVarianteID
+                where r.articulobasemaestroID == articulobasePadreVarianteID
                 select r;
 
             var atributosMaestros = _artvaloratributoarticulomaestro_tablaArtValorAtributoMaestro.ToList().Where(r => r.articulobasemaestroID == articulobasePadreVarianteID)

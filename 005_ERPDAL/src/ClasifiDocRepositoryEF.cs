@@ -55,7 +55,7 @@ namespace ERP.DAL
         {
             var incremento = 1;
 
-            var numarchivos = (DC.ExecuteDbCommandScalar<decimal?>(@"SELECT CAST(MAX(right(codigo,3)) as decimal) FROM gd.archivo WHERE clasifidocid=@p0 and isnumeric(right(codigo,3))=1 ", new object[] { clasifidocID }) ?? 0m) + (decimal)incremento;
+            var numarchivos = (DC.ExecuteDbCommandScalar<decimal?>(@"SELECT CAST(MAX(right(codigo,3)) as decimal) FROM gd.archivo WHERE clasifidocid=@p0 and isnumeric(right(codigo,3))=1 ", new object[] { clasifidocID }) ?? 0m) + incremento;
 
             var codigo = DC.clasifidoc.Where(cl => cl.id == clasifidocID).Select(cl => cl.codigo).SingleOrDefault() + numarchivos.ToString().PadLeft(3, '0');
 

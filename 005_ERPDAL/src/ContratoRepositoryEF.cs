@@ -195,7 +195,7 @@ namespace ERP.DAL
                 DiasMesLaboral = q.diasmeslaboral.Value,
                 HorasTurnoLaboral = q.horasturnolaboral.Value,
                 HorasTurnoLaboralAPagar = q.horasturnolaboralapagar.Value,
-                DiasPeriocidad = (decimal)q.diasperiocidad,
+                DiasPeriocidad = q.diasperiocidad,
                 Diasvaca = q.diasvaca.Value,
                 Diasparavaca = q.diasparavaca.Value,
                 Tipoliquidacion = q.tipoliquidacion,

@@ -126,7 +126,7 @@ namespace ERP.DAL
                                 thasta = HistoSal.fechahastahs.Value.ToString("yyyy/MM/dd");
 
                             decimal valor = HistoSal.horas.Value;
-                            decimal decVal = (decimal)HistoSal.horas.Value;
+                            decimal decVal = HistoSal.horas.Value;
                             int int1 = (int)HistoSal.horas.Value;
                             double dou1 = ((double)HistoSal.horas.Value - int1);
                             double dou2 = int1 + dou1;
@@ -305,7 +305,7 @@ namespace ERP.DAL
                                 horaslab hl = new horaslab()
                                 {
                                     contratoID = (int)Conceptonov.contratoID,
-                                    periodonomiID = (int)Conceptonov.periodonomiID
+                                    periodonomiID = Conceptonov.periodonomiID
                                 };
                                 decimal valor = 0;
                                 Add(hl);
@@ -341,7 +341,7 @@ namespace ERP.DAL
                             horaslab hl = new horaslab()
                             {
                                 contratoID = (int)Conceptonov.contratoID,
-                                periodonomiID = (int)Conceptonov.periodonomiID
+                                periodonomiID = Conceptonov.periodonomiID
                             };
                             
                             Add(hl);
@@ -403,8 +403,8 @@ namespace ERP.DAL
                                     {
                                         horaslab hl = new horaslab()
                                         {
-                                            contratoID = (int)ca.id,
-                                            periodonomiID = (int)periodonomiID
+                                            contratoID = ca.id,
+                                            periodonomiID = periodonomiID
                                         };
                                         decimal valor = 0;
 
@@ -437,8 +437,8 @@ namespace ERP.DAL
                                 {
                                     horaslab hl = new horaslab()
                                     {
-                                        contratoID = (int)ca.id,
-                                        periodonomiID = (int)periodonomiID
+                                        contratoID = ca.id,
+                                        periodonomiID = periodonomiID
                                     };
                                     hl.horaentrada = NovedadInicio;
                                     hl.horasalida = NovedadFin;

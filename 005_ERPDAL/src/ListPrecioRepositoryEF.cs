@@ -52,7 +52,7 @@ namespace ERP.DAL
             IQueryable<listprecio> listPreciosQuery = GetListPreciosQueryable(areadatosID, exclulistpreInterad, inactivo, listpreciosIncludeID);
 
             string[] datosPermitidos = null;
-            List<ks<int, string>> lsPermisos = (from p in DC.permiso where p.operacionID == ((int)AsegurableEntidadOperacion.Leer).ToString() && (p.usuarioID == DC.CurrentUserId || p.usuarioID == DC.CurrentUserRoleId) select new ks<int, string>() { usuarioID = p.usuarioID, datos = p.datos }).ToList();
+            List<ks<int, string>> lsPermisos = (from p in DC.permiso where p.operacionID == AsegurableEntidadOperacion.Leer.ToString() && (p.usuarioID == DC.CurrentUserId || p.usuarioID == DC.CurrentUserRoleId) select new ks<int, string>() { usuarioID = p.usuarioID, datos = p.datos }).ToList();
 
             if (lsPermisos.Any())
             {

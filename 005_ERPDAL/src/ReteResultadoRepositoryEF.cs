@@ -58,7 +58,7 @@ namespace ERP.DAL
                         Nombre = q.ter.nombrecompleto,
                         TerceroID = q.q.terceroID,
                         Valor = q.q.valor,
-                        Orden = (decimal)q.q.orden
+                        Orden = q.q.orden
                     })
                     .ToList()
                     .Join(claseList, q => q.ClaseRetecodigoid, cl => cl.id, (q, cl) => new { q, cl })

@@ -21,7 +21,7 @@ namespace ERP.DAL
         public async Task<List<SolicitudAutorizaOperacionResult>> GetSolicitudesAprobacionOperacionResults()
         {
             var saol = await DC.solicitudaprobacionoperacion.Join(UOW.enumeracionRepo.GetQuery().Where(t => t.tipoenum == "RequestApprovalOperationStatus"),
-                                                            i => (int)i.estado,
+                                                            i => i.estado,
                                                             e => e.idenum,
                                                             (i, e) => new SolicitudAutorizaOperacionResult()
                                                             {

@@ -223,7 +223,7 @@ namespace ERP.DAL.Repositories
             if (typeof(TResult) == typeof(TEntityOrigin))
                 return (IRepositoryBase<TResult>)InnerRepository;
 
-            return (IRepositoryBase<TResult>)new CastedRepositoryEF<TResult, TEntity>(this);
+            return new CastedRepositoryEF<TResult, TEntity>(this);
         }
 
         public ICastedRepository<TEntity, T0> AsCastedRepository<T0>()

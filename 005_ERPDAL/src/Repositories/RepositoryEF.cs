@@ -346,7 +346,7 @@ namespace ERP.DAL.Repositories
         /// </summary>
         public Task BatchDirectInsert(IEnumerable<TEntity> entities)
         {
-            return Task.Factory.StartNew((Action)(() => { UOW.DC.BulkInsert(entities, (op) => op.SqlBulkCopyOptions = (int)Microsoft.Data.SqlClient.SqlBulkCopyOptions.CheckConstraints); }));
+            return Task.Factory.StartNew(() => { UOW.DC.BulkInsert(entities, (op) => op.SqlBulkCopyOptions = (int)Microsoft.Data.SqlClient.SqlBulkCopyOptions.CheckConstraints); });
         }
 
         /// <summary>
