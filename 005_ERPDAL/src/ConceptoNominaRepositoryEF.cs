@@ -482,7 +482,7 @@ namespace ERP.DAL
                     conceptosdependientes = conceptosNominaList.Where(cn => q.conceptosdependientes.Split(new string[] { ", ", "," }, StringSplitOptions.RemoveEmptyEntries).Contains(cn.codigo)).ToList()
                 }).ToList();
 
-            var qqq = conceptosNominaList.GroupJoin
+            var query = conceptosNominaList.GroupJoin
                        (
                          pp,
                          cn => cn.codigo,
@@ -494,20 +494,20 @@ namespace ERP.DAL
 
             if (claseconcep != null)
             {
-                qqq = qqq.Where(q => claseconcep.Contains(q.cn.clase));
+                query = query.Where(q => claseconcep.Contains(q.cn.clase));
             }
 
             if (AplicaPorAusentismo.GetValueOrDefault())
             {
-                qqq = qqq.Where(q => q.cn.aplicaporausentismo);
+                query = query.Where(q => q.cn.aplicaporausentismo);
             }
 
             if (!string.IsNullOrEmpty(conceptonominaID))
             {
-                qqq = qqq.Where(q => q.cn.codigo == conceptonominaID);
+                query = query.Where(q => q.cn.codigo == conceptonominaID);
             }
 
-            return (qqq.OrderBy(q => q.cn.codigo)
+            return (query.OrderBy(q => q.cn.codigo)
                 .Select(q => new ConceptonominaResult()
                 {
                     conceptonomina = q.cn,
