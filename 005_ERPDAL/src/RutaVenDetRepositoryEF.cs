@@ -15,16 +15,16 @@ namespace ERP.DAL
         }
         public void ReOrdenarRuta(int rutaVEnID, int rutavendetmueveID, short diasemana, int ordenasignado)
         {
-            int num = Math.Abs(ordenasignado);
-            DC.rutavendet.SingleOrDefault((rutavendet rtd) => rtd.id == rutavendetmueveID).orden = num;
-            List<rutavendet> list = DC.rutavendet.Where((rutavendet rtd) => rtd.rutavenID == rutaVEnID & rtd.diasemana == diasemana & rtd.orden >= num & rtd.id != rutavendetmueveID).OrderBy((rutavendet rtd) => rtd.orden).ToList();
-            int num2 = num;
+            int ordenNuevo = Math.Abs(ordenasignado);
+            DC.rutavendet.SingleOrDefault((rutavendet rtd) => rtd.id == rutavendetmueveID).orden = ordenNuevo;
+            List<rutavendet> list = DC.rutavendet.Where((rutavendet rtd) => rtd.rutavenID == rutaVEnID & rtd.diasemana == diasemana & rtd.orden >= ordenNuevo & rtd.id != rutavendetmueveID).OrderBy((rutavendet rtd) => rtd.orden).ToList();
+            int ordenSiguiente = ordenNuevo;
             foreach (rutavendet item in list)
             {
-                num2++;
-                if (Math.Abs(num2) != item.orden)
+                ordenSiguiente++;
+                if (Math.Abs(ordenSiguiente) != item.orden)
                 {
-                    item.orden = num2;
+                    item.orden = ordenSiguiente;
                 }
             }
             try
