@@ -157,8 +157,7 @@ namespace ERP.DAL
 
                 newArtBase.codigo = Codigo;
 
-                var _articulobase_tablaArticuloBase = _articulobase_tablaArticuloBaseMaestro;
-                var artbaseencontrado = _articulobase_tablaArticuloBase.Where(f => f.codigo == Codigo).FirstOrDefault();
+                var artbaseencontrado = _articulobase_tablaArticuloBaseMaestro.Where(f => f.codigo == Codigo).FirstOrDefault();
 
                 if (artbaseencontrado == null)
                 {

@@ -32,14 +32,13 @@ namespace ERP.DAL
             var diccsubclaseretecod = ConstantsHelper.GetDiccionario<SubclaseRetecodigo>()
                              .Select(imp => new KeyValuePair<int, string>((int)imp.Key, imp.Value))
                              .ToList();
-            var conceptoId = conceptoID;
             var conceptoretecod = new List<conceptoretecod>();
             if (conceptoretecods == null)
             {
-                conceptoretecod = UOW.DC.conceptoretecod.Where(r => r.conceptonominaID == conceptoId).ToList();
+                conceptoretecod = UOW.DC.conceptoretecod.Where(r => r.conceptonominaID == conceptoID).ToList();
             }
             else {
-                conceptoretecod = conceptoretecods.Where(r => r.conceptoretecod.conceptonominaID == conceptoId).Select(r => r.conceptoretecod).ToList(); 
+                conceptoretecod = conceptoretecods.Where(r => r.conceptoretecod.conceptonominaID == conceptoID).Select(r => r.conceptoretecod).ToList(); 
             }
             foreach (var item in conceptoretecod)
             {

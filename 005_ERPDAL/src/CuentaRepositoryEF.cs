@@ -263,8 +263,7 @@ namespace ERP.DAL
         }
         public bool CuentaTipoExtranjero(string CuentaID)
         {
-            var tiposCtas = TiposCtaExtranjero;
-            return CuentaPerteneceAlTipoEspecificado(CuentaID, tiposCtas);
+            return CuentaPerteneceAlTipoEspecificado(CuentaID, TiposCtaExtranjero);
         }
         public bool EsCuentaXCP(string ctaID, bool MuestraExcep = true)
         {

@@ -82,8 +82,6 @@ namespace ERP.DAL
 
             mesesPromediar = mesesPromediar > 0 ? mesesPromediar : 6;
 
-            var bvalidarHorasMaximasxQuincenaOPeriodo = validarHorasMaximasxQuincenaOPeriodo;
-
 
             if (Reconstruir)
             {
@@ -104,7 +102,7 @@ namespace ERP.DAL
             int Mes = FechaIniPeriodo.Month;
             int conCountGrupos = 0;
             string InsertSQL = "";
-            List<Entities.Results.NomiSalarioBase_Result> listAux =  DC.GetNomiSalarioBase(Año, Mes, mesesPromediar, null, pn.id, DC.CurrentTransactionStrEnterpriseID, bvalidarHorasMaximasxQuincenaOPeriodo).ToList();
+            List<Entities.Results.NomiSalarioBase_Result> listAux =  DC.GetNomiSalarioBase(Año, Mes, mesesPromediar, null, pn.id, DC.CurrentTransactionStrEnterpriseID, validarHorasMaximasxQuincenaOPeriodo).ToList();
 
             foreach (var con in contratosTodoDTO)
             {
@@ -267,12 +265,11 @@ namespace ERP.DAL
 
         protected void FnCrearHorasLab(int mesesParaPromediarLiquidacionesPrimas, 
                                        List<Entities.DTO.Payroll.ContratoDTO> contratosTodoDTO, 
-                                       conceptonov Conceptonovp, 
+                                       conceptonov Conceptonov, 
                                        string claseaplicanovedad, 
                                        int periodonomiID, 
                                        List<Entities.DTO.Payroll.HistoSalarioDTO> histosalarioTodoDTO = null)
         {
-            var Conceptonov = Conceptonovp;
             var Año = Conceptonov.periodonomi.fechainicio.Year;
             if (!UOW.ConceptoNominaRepo.NovedadesDeHorasNoAplicanParaHorasLab.Contains(Conceptonov.conceptonomina.clase)) //No crear por estas clases
             {

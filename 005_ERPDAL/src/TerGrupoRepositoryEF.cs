@@ -232,9 +232,7 @@ namespace ERP.DAL
                 throw new ArgumentNullException("No se ha definido el tipo de documento clase 'RC' con el cual realizar los recibos de caja automáticos");
             }
 
-            var Tipodocpredetlegaliza = tipodocID;
-
-            return this.DC.tipodoc.SingleOrDefault(td => td.codigo == Tipodocpredetlegaliza);
+            return this.DC.tipodoc.SingleOrDefault(td => td.codigo == tipodocID);
         }
 
         public tipodoc GetTipodocDVLegaPlanilla(string tipodocID)
@@ -245,9 +243,7 @@ namespace ERP.DAL
                 throw new ArgumentNullException("No se ha definido el tipo de documento clase 'DV' con el cual realizar las devoluciones en venta automáticas");
             }
 
-            var TipodocpredetlegalizaDV = tipodocID;
-
-            return this.DC.tipodoc.SingleOrDefault(td => td.codigo == TipodocpredetlegalizaDV);
+            return this.DC.tipodoc.SingleOrDefault(td => td.codigo == tipodocID);
 
         }
 
