@@ -63,7 +63,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 Dim rowcount As Integer = 0
                 Rcnt = dset.Tables(0).Rows.Count
                 ' w is the item row count plus MaxLine, divided by 60 lines per page. For example,
-                ' 30 rows with MaxLine 90 gives 2.5.
+                ' 30 rows with MaxLine 60 give 1.5.
                 w = dset.Tables(0).Rows.Count + I : w = w / 60
                 If w > 1 Then
                     Dim r As String = w
