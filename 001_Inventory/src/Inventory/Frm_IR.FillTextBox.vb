@@ -110,10 +110,10 @@ Partial Public Class Frm_IR
                 minno = ""
             End If
 
-            ' Shown as series, a hyphen, then the number. Str puts a leading space before a
-            ' positive number and LTrim removes it. For example, series "A" with number 12 gives
-            ' "A-12" rather than "A- 12".
-            gridtxtminno.TextBox1.Text = minseries & "-" & LTrim(Str(minno))
+            ' Shown as series, a hyphen, then the number. The number is already text with no
+            ' leading space, and LTrim keeps it that way. For example, series "A" with number 12
+            ' gives "A-12" rather than "A- 12".
+            gridtxtminno.TextBox1.Text = minseries & "-" & LTrim(minno)
             gridtxtminno.gridvis()
 
             If Trim(Convert.ToString(dr.GetValue(6))) <> " " And dr.IsDBNull(6) = False Then
@@ -288,7 +288,7 @@ Partial Public Class Frm_IR
                     minno = ""
                 End If
 
-                gridtxtminno.TextBox1.Text = minseries & "-" & LTrim(Str(minno))
+                gridtxtminno.TextBox1.Text = minseries & "-" & LTrim(minno)
                 gridtxtminno.gridvis()
 
                 If Trim(Convert.ToString(dr.GetValue(6))) <> " " And dr.IsDBNull(6) = False Then
@@ -396,7 +396,7 @@ Partial Public Class Frm_IR
                 ' department join, so DeptName comes back as a single-space literal and the
                 ' department box shows a space rather than a name. Unlike the two queries above,
                 ' it also requires TrnMIN.ISEDITDEL = 'C'. If this query returns no row too, every
-                ' header field keeps whatever text it held before this call.
+                ' header field is cleared.
                 sql = "SELECT DISTINCT  TrnIntimation.EntNo AS EntNo, TrnIntimation.IRSeries AS IRSeries, TrnIntimation.CdIRNo AS IRNo, TrnIntimation.IRDate AS IRDate, " &
             " TrnIntimation.Minseries AS Minseries, TrnIntimation.MinNo AS MinNo, TrnMIN.MINDt AS MINDt, TrnMIN.MINType AS MINType, " &
             " ' ' AS DeptName, MstEmp.empnm AS ReceivedBy, MstLedger.LedNmE AS SupplierName, TrnMIN.BillNo AS BillNo, TrnMIN.BillDt AS BillDt, " &
@@ -463,7 +463,7 @@ Partial Public Class Frm_IR
                         minno = ""
                     End If
 
-                    gridtxtminno.TextBox1.Text = minseries & "-" & LTrim(Str(minno))
+                    gridtxtminno.TextBox1.Text = minseries & "-" & LTrim(minno)
                     gridtxtminno.gridvis()
 
                     If Trim(Convert.ToString(dr.GetValue(6))) <> " " And dr.IsDBNull(6) = False Then
@@ -565,6 +565,24 @@ Partial Public Class Frm_IR
                         gridtxtintimation.TextBox1.Text = ""
                     End If
 
+                Else
+                    txtentno.Text = ""
+                    gridtxtseries.TextBox1.Text = ""
+                    txtirno.Text = ""
+                    mtbirdate.Text = ""
+                    gridtxtminno.TextBox1.Text = ""
+                    txtmindate.Text = ""
+                    txttype.Text = ""
+                    txtdept.Text = ""
+                    txtreceiveby.Text = ""
+                    txtparty.Text = ""
+                    txtbillno.Text = ""
+                    txtbilldate.Text = ""
+                    txtchlnno.Text = ""
+                    txtchlndate.Text = ""
+                    txtrmks.Text = ""
+                    txtremark.Text = ""
+                    gridtxtintimation.TextBox1.Text = ""
                 End If
             End If
 
@@ -678,7 +696,7 @@ Partial Public Class Frm_IR
                 mno = dr.GetInt64(8)
 
             Else
-                mno = ""
+                mno = 0
             End If
 
             ' Same series-hyphen-number layout as the receipt number in the header.
