@@ -144,7 +144,7 @@ Public Class Frm101_Groupmaster
     End Sub
     Public Sub getdata()
         cn.Close() : cn.Open()
-        cmd.ExecuteReader()
+        dr = cmd.ExecuteReader()
         filldata()
         cn.Close()
     End Sub
@@ -355,11 +355,12 @@ Public Class Frm101_Groupmaster
                     ' Renamed: the new name must not already belong to another group before the
                     ' update runs.
                     cn.Close()
-                    Dim cmd2 As New SqlCommand("select GrpNme from MstGrp where GrpNme = @nme ", cn)
+                    Dim cmd2 As New SqlCommand("select GrpNme from MstGrp where GrpNme = @nme and CdGrp <> @code ", cn)
                     cmd2.Parameters.AddWithValue("@nme", txtnme.Text)
+                    cmd2.Parameters.AddWithValue("@code", Convert.ToString(txtcode.Text))
                     cn.Open() : dr = cmd2.ExecuteReader
                     If dr.Read Then
-                        If txtnme.Text = dr.GetString(0) Then
+                        If String.Compare(txtnme.Text, dr.GetString(0), True) = 0 Then
                             cn.Close()
                             MsgBox("This group name is already exists in database", , MsgTitle)
                             txtnme.Focus()
@@ -389,7 +390,7 @@ Public Class Frm101_Groupmaster
                 cmd2.Parameters.AddWithValue("@nme", txtnme.Text)
                 cn.Open() : dr = cmd2.ExecuteReader
                 If dr.Read Then
-                    If txtnme.Text = dr.GetString(0) Then
+                    If String.Compare(txtnme.Text, dr.GetString(0), True) = 0 Then
                         cn.Close()
                         MsgBox("This group name is already exists in database", , MsgTitle)
                         txtnme.Focus()
@@ -445,15 +446,19 @@ Public Class Frm101_Groupmaster
                 cmd = New SqlCommand("delete from MstGrp where GrpNme=@nme", cn)
                 ' The row is removed by the name selected in the list, not by txtcode.
                 cmd.Parameters.AddWithValue("@nme", Convert.ToString(lboxgrp.SelectedItem))
-                cn.Close() : cn.Open() : cmd.ExecuteReader()
-                MsgBox("Data Is Deleted Sucessfully", , MsgTitle)
+                cn.Close() : cn.Open()
+                If cmd.ExecuteNonQuery() > 0 Then
+                    MsgBox("Data Is Deleted Sucessfully", , MsgTitle)
+                Else
+                    MsgBox("Select The Group To Delete", , MsgTitle)
+                End If
                 cn.Close() : clear()
             Else
                 ' On No, the form returns to a blank new entry with delete disabled.
                 cn.Close() : clear() : code() : btndelete1.Enabled = False
             End If
         Catch ex As Exception
-            ex.ToString()
+            MsgBox(ex.Message, MsgBoxStyle.Critical, MsgTitle)
         End Try
         cn.Close() : fill()
     End Sub
