@@ -108,6 +108,7 @@ Public Class Frm102_Subgroup
                 cn.Close()
             End If
         End If
+        cn.Close()
         If lboxsubgroup.SelectedItem = "" Then
             lblmode.Text = "INSERT MODE"
         Else
@@ -336,6 +337,7 @@ Public Class Frm102_Subgroup
             groupid = dr.GetInt64(0)
             cn.Close()
         Else
+            cn.Close()
             MsgBox("Check The Group Name !!!", MsgBoxStyle.OkOnly, MsgTitle)
             Gridtxt1.TextBox1.Focus()
             Exit Sub
@@ -380,13 +382,15 @@ Public Class Frm102_Subgroup
                     End If
                 Else
                     ' A renamed sub-group may not take a name already used by another row.
-                    cmd = New SqlCommand("select SubNme from MstSub where SubNme=@SubNme", cn)
+                    cmd = New SqlCommand("select SubNme from MstSub where SubNme=@SubNme and CdSub<>@CdSub", cn)
                     cmd.Parameters.AddWithValue("@SubNme", txtsubgrpnm.Text)
+                    cmd.Parameters.AddWithValue("@CdSub", txtcode.Text)
                     cn.Close()
                     cn.Open()
                     dr = cmd.ExecuteReader()
                     If dr.Read Then
-                        If txtsubgrpnm.Text = dr.GetString(0) Then
+                        If String.Equals(txtsubgrpnm.Text, dr.GetString(0), StringComparison.OrdinalIgnoreCase) Then
+                            cn.Close()
                             MsgBox(txtsubgrpnm.Text & " Is Exist In The DataBase !! ", MsgBoxStyle.OkOnly, MsgTitle)
                             txtsubgrpnm.Focus()
                             Exit Sub
@@ -428,7 +432,8 @@ Public Class Frm102_Subgroup
                 cn.Open()
                 dr = cmd.ExecuteReader()
                 If dr.Read Then
-                    If txtsubgrpnm.Text = dr.GetString(0) Then
+                    If String.Equals(txtsubgrpnm.Text, dr.GetString(0), StringComparison.OrdinalIgnoreCase) Then
+                        cn.Close()
                         MsgBox(txtsubgrpnm.Text & " Is Exist In The DataBase !! ", MsgBoxStyle.OkOnly, MsgTitle)
                         txtsubgrpnm.Focus()
                         Exit Sub
@@ -510,11 +515,13 @@ Public Class Frm102_Subgroup
                 Else
                     MsgBox("Record Is Not Deleted !! ", MsgBoxStyle.OkOnly, MsgTitle)
                     lboxsubgroup.Items.Clear()
+                    Call filllbox()
                     Exit Sub
                 End If
             Else
                 ' No row with that name means nothing was selected, or the name was changed after
                 ' selecting.
+                cn.Close()
                 MsgBox("First Select The Listbox Items !! ", MsgBoxStyle.OkOnly, MsgTitle)
             End If
             btnnew1.Focus()
