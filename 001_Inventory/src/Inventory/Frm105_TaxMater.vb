@@ -219,6 +219,7 @@ Namespace Inventory
                             cn.Close() : flgmst = True
                         End If
                     Catch ex As Exception
+                        MsgBox(ex.Message, , MsgTitle)
                         flgmst = False
                     Finally
                         cn.Close()
@@ -235,7 +236,7 @@ Namespace Inventory
                         If maxno.ToString = "" Then
                             maxno = 0
                         Else
-                            maxno = maxno + 1
+                            maxno = maxno + j
                         End If
                         cn.Close()
 
@@ -318,6 +319,7 @@ Namespace Inventory
                             cn.Close() : flgmst = True
                         End If
                     Catch ex As Exception
+                        MsgBox(ex.Message, , MsgTitle)
                         flgmst = False
                     Finally
                         cn.Close()
@@ -359,7 +361,9 @@ Namespace Inventory
                                 cn.Close() : flgchd = True
                             End If
                         Catch ex As Exception
+                            MsgBox(ex.Message, , MsgTitle)
                             flgchd = False
+                            Exit For
                         Finally
                             cn.Close()
                         End Try
@@ -462,7 +466,7 @@ Namespace Inventory
         Handles txtset.KeyPress
             Dim i As Integer, flg As Boolean
             ' Column 1 is the tax rate, 2 the cess, 3 the start date and 4 the end date.
-            If msf.Col = 1 Then
+            If msf.Col = 1 Or msf.Col = 2 Then
                 e.KeyChar = Chr(onlynumber(Asc(e.KeyChar), Me.txtset))
             End If
             If msf.Col = 3 Or msf.Col = 4 Then
@@ -478,7 +482,7 @@ Namespace Inventory
                 End If
                 If msf.Col = 3 And msf.TextMatrix(msf.Row, 1) <> "" Then
                     Dim strpass() As String = txtset.Text.Split("/")
-                    If strpass(2) <= "1945" Then
+                    If strpass.Length > 2 AndAlso strpass(2) <= "1945" Then
                         MsgBox("Enter the Year After 1945", , MsgTitle)
                         txtset.Focus()
                         Exit Sub
@@ -528,7 +532,7 @@ Namespace Inventory
                             End If
                             If msf.Col = 4 And msf.TextMatrix(msf.Row, 4) <> "" Then
                                 Dim strpass() As String = txtset.Text.Split("/")
-                                If strpass(2) <= "1945" Then
+                                If strpass.Length > 2 AndAlso strpass(2) <= "1945" Then
                                     MsgBox("Enter the Year After 1945", , MsgTitle)
                                     txtset.Focus()
                                     Exit Sub
