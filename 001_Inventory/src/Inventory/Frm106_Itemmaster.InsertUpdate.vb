@@ -292,12 +292,12 @@ Partial Public Class Frm106_Itemmaster
                     End If
                 End If
             Catch ex As Exception
-                updateitem = True
+                updateitem = False
                 Try
                     ' Trans.Connection is Nothing once the transaction has committed or rolled
                     ' back. A failure after Commit, such as in the approval update, therefore
                     ' skips the rollback.
-                    If (Not Trans.Connection Is Nothing) Then
+                    If (Not Trans Is Nothing) AndAlso (Not Trans.Connection Is Nothing) Then
                         Trans.Rollback()
                     End If
                 Catch ex2 As SqlException
@@ -311,7 +311,7 @@ Partial Public Class Frm106_Itemmaster
                 ' This runs on every path, including when the user answers No.
                 CmdCommit.Dispose()
                 ConCommit.Close()
-                Trans.Dispose()
+                If Not Trans Is Nothing Then Trans.Dispose()
             End Try
         End If
     End Function
@@ -565,7 +565,7 @@ Partial Public Class Frm106_Itemmaster
                 Try
                     ' After Commit, Trans.Connection is Nothing, so errors in the approval step or
                     ' the cn1 update skip the rollback.
-                    If (Not Trans.Connection Is Nothing) Then
+                    If (Not Trans Is Nothing) AndAlso (Not Trans.Connection Is Nothing) Then
                         Trans.Rollback()
                     End If
                 Catch ex2 As SqlException
@@ -578,7 +578,7 @@ Partial Public Class Frm106_Itemmaster
             Finally
                 CmdCommit.Dispose()
                 ConCommit.Close()
-                Trans.Dispose()
+                If Not Trans Is Nothing Then Trans.Dispose()
             End Try
         End If
     End Function
