@@ -165,7 +165,7 @@ Partial Public Class Frm106_Itemmaster
         If dr.Read Then
             If (Convert.ToString(dr.GetValue(2)) <> " " And dr.IsDBNull(2) = False) Or (Convert.ToString(dr.GetValue(3)) <> " " And dr.IsDBNull(3) = False) Then
                 lblstock.ForeColor = Color.MediumVioletRed
-                lblstock.Text = "PStock :-  " & dr.GetDouble(3).ToString
+                lblstock.Text = "PStock :-  " & If(dr.IsDBNull(3), "", dr.GetDouble(3).ToString)
             Else
                 lblstock.Text = ""
             End If
@@ -228,6 +228,9 @@ Partial Public Class Frm106_Itemmaster
                 Gridtxttaxgrp.TextBox1.Text = readdata.GetString(0)
             Loop
             Gridtxttaxgrp.gridvis()
+        Else
+            Gridtxttaxgrp.TextBox1.Text = ""
+            Gridtxttaxgrp.gridvis()
         End If
         cn.Close()
 
@@ -260,6 +263,8 @@ Partial Public Class Frm106_Itemmaster
         txtreorderlvl.Text = ds.Tables(1).Rows(0).Item(19).ToString
         txtdrawingno.Text = ds.Tables(1).Rows(0).Item(20).ToString
 
+        cbdisc.SelectedIndex = 0
+        txtdisc.Text = ""
         If Not ds.Tables(1).Rows(0).Item(21).ToString = 0 Then
             cbdisc.SelectedItem = "Disc(%)"
             value3 = ds.Tables(1).Rows(0).Item(21).ToString
@@ -406,6 +411,11 @@ Partial Public Class Frm106_Itemmaster
             Exit Sub
         End If
 
+        If MenuItm.Tag = "104" Then
+            btnsave1.Enabled = IIf(URights.Edit = 0, False, True)
+            btndelete1.Enabled = IIf(URights.Del = 0, False, True)
+        End If
+
         cmd = New SqlClient.SqlCommand("SELECT dbo.MstItm.ItemNmE FROM dbo.TrnIndent INNER JOIN dbo.TrnIndentL ON dbo.TrnIndent.EntNo = dbo.TrnIndentL.EntNo INNER JOIN dbo.MstItm ON dbo.TrnIndentL.CdItem = dbo.MstItm.CdItem WHERE dbo.TrnIndent.IsEditDel = 'C' AND dbo.MstItm.Data = 'ITM' AND dbo.MstItm.ItemNmE = @ItemNmE", cn)
         cmd.Parameters.AddWithValue("@ItemNmE", txtitemnamee.Text)
         cn.Close()
@@ -440,10 +450,6 @@ Partial Public Class Frm106_Itemmaster
         End If
         cn.Close()
 
-        If MenuItm.Tag = "104" Then
-            btnsave1.Enabled = IIf(URights.Edit = 0, False, True)
-            btndelete1.Enabled = IIf(URights.Del = 0, False, True)
-        End If
         ' In edit mode, a non-admin user with enggoff = 0 cannot change the item's identity, units
         ' or flags.
         If lblmode.Text = "EDIT MODE" Then
