@@ -16,7 +16,7 @@ Partial Public Class Frm106_Itemmaster
         Dim dr As SqlDataReader
         dr = cmd.ExecuteReader()
         If dr.Read() Then
-            If Not Convert.ToString((dr.GetString(0))) = " " Or Not dr.IsDBNull(0) Then
+            If Not dr.IsDBNull(0) AndAlso (Not Convert.ToString((dr.GetString(0))) = " " Or Not dr.IsDBNull(0)) Then
                 getPartyname = dr.GetString(0)
             Else
                 getPartyname = ""
@@ -35,7 +35,7 @@ Partial Public Class Frm106_Itemmaster
         Dim dr As SqlDataReader
         dr = cmd.ExecuteReader()
         If dr.Read() Then
-            If Not Convert.ToString((dr.GetString(0))) = " " Or Not dr.IsDBNull(0) Then
+            If Not dr.IsDBNull(0) AndAlso (Not Convert.ToString((dr.GetString(0))) = " " Or Not dr.IsDBNull(0)) Then
                 getname = dr.GetString(0)
             Else
                 getname = ""
@@ -54,7 +54,7 @@ Partial Public Class Frm106_Itemmaster
         Dim dr As SqlDataReader
         dr = cmd.ExecuteReader()
         If dr.Read() Then
-            If Not Convert.ToString((dr.GetString(0))) = " " Or Not dr.IsDBNull(0) Then
+            If Not dr.IsDBNull(0) AndAlso (Not Convert.ToString((dr.GetString(0))) = " " Or Not dr.IsDBNull(0)) Then
                 getitemname = dr.GetString(0)
             Else
                 getitemname = ""
@@ -466,6 +466,7 @@ Partial Public Class Frm106_Itemmaster
                 ' parameter, so no wildcard applies.
                 If dr.Read = False Then
                     MsgBox("Enter Proper Unit", vbInformation, MsgTitle)
+                    cn.Close()
                     combounit.Focus()
                     Exit Sub
                 End If
