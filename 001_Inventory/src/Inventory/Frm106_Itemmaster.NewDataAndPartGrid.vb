@@ -334,7 +334,7 @@ Partial Public Class Frm106_Itemmaster
                     cn.Close()
                     cn.Open()
                     dr = cmd.ExecuteReader
-                    If dr.Read Then
+                    If dr.Read AndAlso Not dr.IsDBNull(0) Then
                         MSF.set_TextMatrix(MSF.Row, 2, dr.GetString(0))
                     End If
                     cn.Close()
@@ -578,6 +578,10 @@ Partial Public Class Frm106_Itemmaster
         If Not MSF.get_TextMatrix(ind, 1) = "" Then
             If MsgBox("Are You Sure Want To Delete", MsgBoxStyle.YesNo, MsgTitle) = MsgBoxResult.Yes Then
                 Dim ans As Integer
+                If MSF.get_TextMatrix(ind, 3) = "" Then
+                    MSF.RemoveItem(ind)
+                    Exit Sub
+                End If
                 sql = "delete from MstItmL where AutoNo=@AutoNo "
                 cn.Close()
                 cn.Open()
@@ -605,6 +609,7 @@ Partial Public Class Frm106_Itemmaster
     Private Sub fillgrid1()
         MSF.Rows = 1
         MSF.Rows = 2
+        MSF.Row = 1
         Dim data As String
         Dim i As Long
 
