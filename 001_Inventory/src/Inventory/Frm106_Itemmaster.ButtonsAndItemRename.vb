@@ -59,9 +59,8 @@ Namespace Inventory
                 End If
                 ' The weight is only prefilled in insert mode, so editing keeps the stored weight.
                 If lblmode.Text = "INSERT MODE" Then
-                    ' LIKE with a trailing % matches any group whose name starts with the unit,
-                    ' and the first row read supplies the weight.
-                    sql = "select Det2Eng from MstGen where MstName='PRODUCT GROUP' and name like @Name + '%'"
+                    ' Only the group whose name equals the unit supplies the weight.
+                    sql = "select Det2Eng from MstGen where MstName='PRODUCT GROUP' and name = @Name"
                     cmd = New SqlCommand(sql, cn)
                     cmd.Parameters.AddWithValue("@Name", combounit.TextBox1.Text)
                     cn.Close()
@@ -192,7 +191,7 @@ Namespace Inventory
                         Exit For
                     Next
                     MsgBox(SMS_String & vbCr & " Character : " & SMS_String.Length & vbCr & " Send To : " & SMSApprovalName & vbCr & " Mobile : " & SMSMobileNumber, MsgBoxStyle.OkOnly, MsgTitle)
-                    sql = "Delete From SMS001.DBO.SendSMS Where CmpShortName=@CmpShortName and EntNo=@EntNo and EntTyp='POA' and Status<>'Y' or Status is Null"
+                    sql = "Delete From SMS001.DBO.SendSMS Where CmpShortName=@CmpShortName and EntNo=@EntNo and EntTyp='IA' and (Status<>'Y' or Status is Null)"
                     ' The new row is stored with EntTyp 'IA' and an empty Status.
                     sql = sql & vbCr & "Insert Into SMS001.DBO.SendSMS (CmpShortName,MobileNo,EntTyp,EntNo,SMSText,Rdt,Status) Values(@CmpShortName,@MobileNo,'IA',@EntNo,@SMSText,Getdate(),'')"
                     CmdCommit.CommandText = sql
@@ -387,7 +386,8 @@ Namespace Inventory
                     CmdCommit.Connection = ConCommit
                     op4 = CmdCommit.ExecuteNonQuery()
                     ' This update runs on cn1, a separate ADO connection that is not enlisted in
-                    ' Trans, so Trans.Rollback below does not undo it. The ? placeholders are
+                    ' Trans, so it is executed only after Trans.Commit, once the transaction's
+                    ' locks are released. The ? placeholders are
                     ' positional, so the parameters must be appended in the order NewCode, PartNo,
                     ' OldCode.
                     Dim adoCmd As New ADODB.Command
@@ -396,7 +396,6 @@ Namespace Inventory
                     adoCmd.Parameters.Append(adoCmd.CreateParameter("NewCode", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 4000, txtnewitemcode.Text))
                     adoCmd.Parameters.Append(adoCmd.CreateParameter("PartNo", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 4000, Gridtxtnewitemno.TextBox1.Text))
                     adoCmd.Parameters.Append(adoCmd.CreateParameter("OldCode", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 4000, txtolditemcode.Text))
-                    adoCmd.Execute(op4)
                     'TRNFGML
                     sql = "update TrnFGML set CdItem=@NewCode where CdItem=@OldCode "
                     CmdCommit.CommandText = sql
@@ -408,6 +407,7 @@ Namespace Inventory
                     CmdCommit.Connection = ConCommit
                     op5 = CmdCommit.ExecuteNonQuery()
                     Trans.Commit()
+                    adoCmd.Execute(op4)
                     MsgBox("Data Transfer Successfully!!", MsgBoxStyle.Information, MsgTitle)
                     clearpanel1()
                 Catch ex As Exception
