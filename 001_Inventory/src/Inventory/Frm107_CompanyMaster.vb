@@ -269,7 +269,7 @@ Public Class Frm107_CompanyMaster
                     chkihide.Checked = False
                 End If
             Else
-                chkihide.Text = ""
+                chkihide.Checked = False
             End If
 
             If NullStr(dr(47)) <> "" Then
@@ -596,7 +596,12 @@ Public Class Frm107_CompanyMaster
         If lblmode.Text.ToUpper = "INSERT MODE" Then btnsave.Enabled = IIf(URights.Add = 0, False, True) Else btnsave.Enabled = IIf(URights.Edit = 0, False, True)
         If btnsave.Enabled = False Then Call clearall()
         If btnsave.Enabled = False Then Exit Sub
-        savedata()
+        Try
+            savedata()
+        Catch ex As Exception
+            cn.Close()
+            MsgBox(ex.ToString)
+        End Try
     End Sub
 
     Private Sub btnexit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnexit.Click
@@ -616,7 +621,7 @@ Public Class Frm107_CompanyMaster
             cn.Open()
             dr = cmd.ExecuteReader
             dr.Read()
-            Dim cd As Integer = Val(dr.GetString(0))
+            Dim cd As Integer = Val(NullStr(dr(0)))
 
             txtno1.Text = cd + 1
 
@@ -630,12 +635,13 @@ Public Class Frm107_CompanyMaster
             dr.Read()
 
             Dim i As Integer
-            i = dr.GetValue(0)
+            i = Val(NullStr(dr(0)))
 
             txtcode.Text = i + 1
             cn.Close()
 
         Catch ex As Exception
+            cn.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
@@ -680,7 +686,7 @@ Public Class Frm107_CompanyMaster
     Public Sub OpenInEditState()
         Try
             lblmode.Text = "EDIT MODE"
-            btndelete1.Enabled = True
+            btndelete1.Enabled = IIf(URights.Del = 0, False, True)
             DeleteID = DataGridView1.SelectedRows(0).Cells(0).Value.ToString
             cmd = New SqlCommand("SELECT * FROM dbo.MstCmp WHERE (CdCmp = @CdCmp)", cn)
             cmd.Parameters.AddWithValue("@CdCmp", DataGridView1.SelectedRows(0).Cells(2).Value.ToString)
