@@ -95,7 +95,8 @@ Partial Public Class Frm108_EmpMaster
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            txtuserid.Text = ""
+            MsgBox(ex.Message)
         End Try
         ' This second Close also runs when the query throws after Open, so the connection is not
         ' left open for the next caller.
@@ -152,9 +153,9 @@ Partial Public Class Frm108_EmpMaster
         End If
         sValue = INIRead(sPath, "CityState_Registration", "State", True)
         If sValue = "Gujarat" Then
-            txtperstate.Text = "Gujarat"
+            txtprestate.Text = "Gujarat"
         Else
-            txtperstate.Text = sValue
+            txtprestate.Text = sValue
         End If
     End Sub
     Private Sub txtusernm_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtusernm.GotFocus
