@@ -139,9 +139,9 @@ Partial Public Class Frm108_EmpMaster
             cn.Open()
             dr = cmd.ExecuteReader
             If dr.Read Then
-                ' This comparison is case-sensitive, so a stored name that differs from the
-                ' entered one only in letter case does not count as a duplicate here.
-                If dr.GetString(0) = txtusernm.Text Then
+                ' This comparison ignores case, so a stored name that differs from the entered
+                ' one only in letter case also counts as a duplicate here.
+                If dr.GetString(0).ToUpper = txtusernm.Text.ToUpper Then
                     MsgBox("Employee Name Already Exists", MsgBoxStyle.OkOnly, MsgTitle)
                     txtusernm.Focus()
                     cn.Close()
@@ -440,6 +440,10 @@ Partial Public Class Frm108_EmpMaster
                     cmd.Parameters.AddWithValue("@empid", txtuserid.Text)
                     cn.Open()
                     u = cmd.ExecuteNonQuery()
+                    ConCommit.Close()
+                    ConCommit.Open()
+                    InsertLog("Employee Master", txtusernm.Text, txtuserid.Text, 0, "E")
+                    ConCommit.Close()
                     If (u > 0) Then
                         MsgBox("Data Is Updated Sucessfully", MsgBoxStyle.OkOnly, MsgTitle)
                         flag = 0
