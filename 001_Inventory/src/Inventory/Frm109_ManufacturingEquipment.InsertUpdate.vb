@@ -176,9 +176,9 @@ Partial Public Class Frm109_ManufacturingEquipment
 
 
                 Dim startrow As Integer = 1
-                ' Row 0 is the header, and this loop stops at Rows - 2, so the last grid row is
-                ' never saved on insert. For example, with 5 rows, rows 1 to 3 are written.
-                For rows1 = startrow To MSF.Rows - 2 Step 1
+                ' Row 0 is the header, and this loop runs through Rows - 1, so the last grid row is
+                ' saved on insert. For example, with 5 rows, rows 1 to 4 are written.
+                For rows1 = startrow To MSF.Rows - 1 Step 1
 
                     ' Rows with an empty column 1 (PartNo) are skipped. Grid columns map as 1
                     ' PartNo, 3 Type, 4 Unit, 5 Qty, 6 Amount, 8 ItemCode; columns 2 and 7 are not
@@ -205,7 +205,7 @@ Partial Public Class Frm109_ManufacturingEquipment
                 Next
 
                 Dim startrow1 As Integer = 1
-                For rows2 = startrow1 To MSF1.Rows - 2 Step 1
+                For rows2 = startrow1 To MSF1.Rows - 1 Step 1
 
                     If MSF1.get_TextMatrix(rows2, 1) <> "" Then
                         sql = "insert into MstEQPL(CdItem,PartNo,Type,Unit,Qty,Amount,Data,ItemCode) Values(@CdItem,@PartNo,@Type,@Unit,@Qty,@Amount,'DI',@ItemCode) "
@@ -226,7 +226,7 @@ Partial Public Class Frm109_ManufacturingEquipment
                 Next
 
                 Dim startrow2 As Integer = 1
-                For rows3 = startrow2 To MSF2.Rows - 2 Step 1
+                For rows3 = startrow2 To MSF2.Rows - 1 Step 1
 
                     If MSF2.get_TextMatrix(rows3, 1) <> "" Then
                         sql = "insert into MstEQPL(CdItem,PartNo,Type,Unit,Qty,Amount,Data,ItemCode) Values(@CdItem,@PartNo,@Type,@Unit,@Qty,@Amount,'PAK',@ItemCode) "
@@ -329,7 +329,7 @@ Partial Public Class Frm109_ManufacturingEquipment
                 cn.Close()
 
                 Dim startrow As Integer = 1
-                ' Unlike insertitem, this loop runs through the last grid row (Rows - 1).
+                ' Like insertitem, this loop runs through the last grid row (Rows - 1).
                 For rows3 = startrow To MSF.Rows - 1 Step 1
                     If MSF.get_TextMatrix(rows3, 1) <> "" Then
                         sql = "insert into MstEQPL(CdItem,PartNo,Type,Unit,Qty,Amount,Data,ItemCode) Values(@CdItem,@PartNo,@Type,@Unit,@Qty,@Amount,'RMI',@ItemCode) "
