@@ -299,7 +299,7 @@ Partial Public Class Frm109_ManufacturingEquipment
                 If MSF1.TextMatrix(MSF1.Row, 1) <> "" Then
                     Dim dtype, partno As String
 
-                    sql = "select Name,Det1Eng from MstGen where MstName='PRODUCT GROUP' and MstId=@MstId"
+                    sql = "Select ItemNmE,isnull(Unit,'') from MstItm where CdItem=@MstId"
                     cmd = New SqlCommand(sql, cn)
                     cmd.Parameters.AddWithValue("@MstId", AtxtsetPNo1.TextBox1.Text)
                     cn.Close()
@@ -327,7 +327,7 @@ Partial Public Class Frm109_ManufacturingEquipment
             End If
 
             If MSF1.Col = 1 Then
-                MSF1.Col = 4
+                MSF1.Col = 3
             ElseIf MSF1.Col = 4 Then
                 MSF1.Col = 5
             ElseIf MSF1.Col = 5 Then
@@ -382,6 +382,7 @@ Partial Public Class Frm109_ManufacturingEquipment
                         End If
 
                     Else
+                        cn.Close()
                         MsgBox("Please Enter The Valid Item Name !!", MsgBoxStyle.OkOnly, MsgTitle)
                         MSF1.Row = MSF1.Row
 
@@ -506,9 +507,9 @@ Partial Public Class Frm109_ManufacturingEquipment
                 If MSF2.TextMatrix(MSF2.Row, 1) <> "" Then
                     Dim nam, itemtyp As String
                     ' CdItem is matched as a prefix with LIKE, and only the first row read is
-                    ' used. For example, "12" matches codes 12, 120 and 1234, and the query has no
-                    ' ORDER BY to choose among them.
-                    sql = "Select ItemNmE,Unit from MstItm where CdItem like @CdItem"
+                    ' used. For example, "12" matches codes 12, 120 and 1234, and the shortest
+                    ' code, the exact one when present, is read first.
+                    sql = "Select ItemNmE,Unit from MstItm where CdItem like @CdItem order by len(CdItem)"
                     cmd = New SqlCommand(sql, cn)
                     cmd.Parameters.AddWithValue("@CdItem", AtxtsetPNo2.TextBox1.Text & "%")
                     cn.Close()
@@ -589,6 +590,7 @@ Partial Public Class Frm109_ManufacturingEquipment
                         End If
 
                     Else
+                        cn.Close()
                         MsgBox("Please Enter The Valid Item Name !!", MsgBoxStyle.OkOnly, MsgTitle)
                         MSF2.Row = MSF2.Row
 
