@@ -32,10 +32,11 @@ Partial Public Class Frm109_ManufacturingEquipment
             cmd.Parameters.AddWithValue("@CdItem", If(CDEQ, ""))
             dr = cmd.ExecuteReader
             If dr.Read() Then
+                txtsaledesc.Text = "" : txtweight.Text = "" : txtsize.Text = "" : txtspec1.Text = "" : txtspec2.Text = "" : txtspec3.Text = "" : txtspec4.Text = "" : txtspec5.Text = ""
 
                 ' And evaluates both operands, so Convert.ToString also runs on DBNull, where it
                 ' returns an empty string. The IsDBNull test is what skips nulls. A null column
-                ' leaves the text box with whatever it held before.
+                ' leaves the text box empty.
                 If Convert.ToString(dr.GetValue(0)) <> " " And Not IsDBNull(dr.GetValue(0)) Then
                     ' GetInt64, GetString and GetDouble require the column to have exactly that
                     ' SQL type (bigint, character, float). Any other type throws
