@@ -90,7 +90,7 @@ Partial Public Class Frm109_ManufacturingEquipment
             Dim srn As Long
 
             If Convert.ToString(dr1.GetValue(0)) <> " " And dr1.IsDBNull(0) = False Then
-                temp = dr1.GetInt64(0)
+                temp = dr1.GetString(0)
                 MSF1.TextMatrix(MSF1.Row, 1) = temp.ToString
             End If
             If Convert.ToString(dr1.GetValue(1)) <> " " And dr1.IsDBNull(1) = False Then
