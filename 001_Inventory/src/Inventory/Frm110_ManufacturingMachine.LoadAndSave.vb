@@ -292,9 +292,9 @@ Partial Public Class Frm110_ManufacturingMachine
             cn.Open()
             Dim j As Integer = cmd.ExecuteNonQuery
             cn.Close()
-            ' The message and the reset happen only when both the machine row and at least one
-            ' line row were deleted. A machine with no lines is deleted without a message.
-            If i <> 0 And j <> 0 Then
+            ' The message and the reset happen when the machine row was deleted, whether or not
+            ' it had any line rows.
+            If i <> 0 Then
                 cn.Close()
                 MsgBox("Record Deleted!", , MsgTitle)
                 Call newdata()
