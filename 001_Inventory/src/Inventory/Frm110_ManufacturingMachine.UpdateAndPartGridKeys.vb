@@ -18,6 +18,7 @@ Partial Public Class Frm110_ManufacturingMachine
         cmd = New SqlCommand("select count(ItemNme) from MstItm where CdItem=@CdItem and ItemNme=@ItemNme", cn)
         cmd.Parameters.AddWithValue("@CdItem", str)
         cmd.Parameters.AddWithValue("@ItemNme", txtname.Text)
+        cn.Close()
         cn.Open()
         Dim pe As Int32 = Convert.ToInt32(cmd.ExecuteScalar())
 
@@ -57,12 +58,15 @@ Partial Public Class Frm110_ManufacturingMachine
                 ' Deletes every component row of the machine before reinserting. Grid rows removed
                 ' by the user therefore disappear from MstMACL, and unchanged rows are not
                 ' doubled.
+                Dim tr As SqlTransaction = Nothing
+                Try
                 cmd = New SqlCommand("delete from MstMACL where CdItem=@CdItem", cn)
                 cmd.Parameters.AddWithValue("@CdItem", txtcdmachine.Text)
                 cn.Close()
                 cn.Open()
+                tr = cn.BeginTransaction()
+                cmd.Transaction = tr
                 delmachinedetailequiprow = cmd.ExecuteNonQuery()
-                cn.Close()
                 ' Row 0 is the grid header, so data starts at row 1.
                 For r = 1 To MSF.Rows - 1
                     ' A row counts only if it has a part number in column 1. Rows with just a
@@ -79,10 +83,8 @@ Partial Public Class Frm110_ManufacturingMachine
                         cmd.Parameters.AddWithValue("@Unit", MSF.TextMatrix(r, 4))
                         cmd.Parameters.AddWithValue("@Qty", MSF.TextMatrix(r, 5))
                         cmd.Parameters.AddWithValue("@Amount", MSF.TextMatrix(r, 6))
-                        cn.Close()
-                        cn.Open()
+                        cmd.Transaction = tr
                         insmachinedetailerow = cmd.ExecuteNonQuery()
-                        cn.Close()
                     End If
                 Next
                 For r = 1 To MSF1.Rows - 1
@@ -95,10 +97,8 @@ Partial Public Class Frm110_ManufacturingMachine
                         cmd.Parameters.AddWithValue("@Unit", MSF1.TextMatrix(r, 4))
                         cmd.Parameters.AddWithValue("@Qty", MSF1.TextMatrix(r, 5))
                         cmd.Parameters.AddWithValue("@Amount", MSF1.TextMatrix(r, 6))
-                        cn.Close()
-                        cn.Open()
+                        cmd.Transaction = tr
                         insmachinedetailequiprow = cmd.ExecuteNonQuery()
-                        cn.Close()
                     End If
                 Next
                 For r = 1 To MSF2.Rows - 1
@@ -111,12 +111,17 @@ Partial Public Class Frm110_ManufacturingMachine
                         cmd.Parameters.AddWithValue("@Unit", MSF2.TextMatrix(r, 4))
                         cmd.Parameters.AddWithValue("@Qty", MSF2.TextMatrix(r, 5))
                         cmd.Parameters.AddWithValue("@Amount", MSF2.TextMatrix(r, 6))
-                        cn.Close()
-                        cn.Open()
+                        cmd.Transaction = tr
                         insmachinedetailotherrow = cmd.ExecuteNonQuery()
-                        cn.Close()
                     End If
                 Next
+                tr.Commit()
+                cn.Close()
+                Catch
+                If tr IsNot Nothing Then tr.Rollback()
+                cn.Close()
+                Throw
+                End Try
 
                 ' Each counter holds only the result of the last statement of its kind. The
                 ' message and form reset therefore follow if the header update or the last insert
