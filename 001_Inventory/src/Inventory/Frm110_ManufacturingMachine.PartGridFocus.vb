@@ -22,9 +22,9 @@ Partial Public Class Frm110_ManufacturingMachine
 
                 If MSF2.TextMatrix(MSF2.Row, 1) <> "" Then
                     ' This is a prefix match, so "12" also matches "120" and "1234". Only the
-                    ' first row read is used, and with no ORDER BY the server decides which row
-                    ' that is.
-                    sql = "Select ItemNmE,Unit from MstItm where CdItem like @CdItem + '%'"
+                    ' first row read is used; an exact match is read first, otherwise the server
+                    ' decides which row that is.
+                    sql = "Select ItemNmE,Unit from MstItm where CdItem like @CdItem + '%' order by case when CdItem like @CdItem then 0 else 1 end"
                     cmd = New SqlCommand(sql, cn)
                     cmd.Parameters.AddWithValue("@CdItem", AtxtsetPNo2.TextBox1.Text)
                     ' SqlConnection.Open throws if the connection is already open. Closing first
@@ -342,19 +342,18 @@ Partial Public Class Frm110_ManufacturingMachine
         dr = cmd.ExecuteReader
         If dr.Read Then
             ' A field is written only when the value is neither NULL nor a single space. Otherwise
-            ' the text box keeps what it already held, possibly a value from the previously
-            ' selected machine.
-            If Convert.ToString(dr.GetValue(0)) <> " " And Not IsDBNull(dr.GetValue(0)) Then txtcdmachine.Text = dr.GetInt64(0).ToString
-            If Convert.ToString(dr.GetValue(1)) <> " " And Not IsDBNull(dr.GetValue(1)) Then txtmachineno.Text = dr.GetString(1)
-            If Convert.ToString(dr.GetValue(2)) <> " " And Not IsDBNull(dr.GetValue(2)) Then txtname.Text = dr.GetString(2)
-            If Convert.ToString(dr.GetValue(3)) <> " " And Not IsDBNull(dr.GetValue(3)) Then txtsaledesc.Text = dr.GetString(3)
-            If Convert.ToString(dr.GetValue(4)) <> " " And Not IsDBNull(dr.GetValue(4)) Then txtweight.Text = dr.GetDouble(4)
-            If Convert.ToString(dr.GetValue(5)) <> " " And Not IsDBNull(dr.GetValue(5)) Then txtsize.Text = dr.GetString(5)
-            If Convert.ToString(dr.GetValue(6)) <> " " And Not IsDBNull(dr.GetValue(6)) Then txtspec1.Text = dr.GetString(6)
-            If Convert.ToString(dr.GetValue(7)) <> " " And Not IsDBNull(dr.GetValue(7)) Then txtspec2.Text = dr.GetString(7)
-            If Convert.ToString(dr.GetValue(8)) <> " " And Not IsDBNull(dr.GetValue(8)) Then txtspec3.Text = dr.GetString(8)
-            If Convert.ToString(dr.GetValue(9)) <> " " And Not IsDBNull(dr.GetValue(9)) Then txtspec4.Text = dr.GetString(9)
-            If Convert.ToString(dr.GetValue(10)) <> " " And Not IsDBNull(dr.GetValue(10)) Then txtspec5.Text = dr.GetString(10)
+            ' the text box is cleared.
+            If Convert.ToString(dr.GetValue(0)) <> " " And Not IsDBNull(dr.GetValue(0)) Then txtcdmachine.Text = dr.GetInt64(0).ToString Else txtcdmachine.Text = ""
+            If Convert.ToString(dr.GetValue(1)) <> " " And Not IsDBNull(dr.GetValue(1)) Then txtmachineno.Text = dr.GetString(1) Else txtmachineno.Text = ""
+            If Convert.ToString(dr.GetValue(2)) <> " " And Not IsDBNull(dr.GetValue(2)) Then txtname.Text = dr.GetString(2) Else txtname.Text = ""
+            If Convert.ToString(dr.GetValue(3)) <> " " And Not IsDBNull(dr.GetValue(3)) Then txtsaledesc.Text = dr.GetString(3) Else txtsaledesc.Text = ""
+            If Convert.ToString(dr.GetValue(4)) <> " " And Not IsDBNull(dr.GetValue(4)) Then txtweight.Text = dr.GetDouble(4) Else txtweight.Text = ""
+            If Convert.ToString(dr.GetValue(5)) <> " " And Not IsDBNull(dr.GetValue(5)) Then txtsize.Text = dr.GetString(5) Else txtsize.Text = ""
+            If Convert.ToString(dr.GetValue(6)) <> " " And Not IsDBNull(dr.GetValue(6)) Then txtspec1.Text = dr.GetString(6) Else txtspec1.Text = ""
+            If Convert.ToString(dr.GetValue(7)) <> " " And Not IsDBNull(dr.GetValue(7)) Then txtspec2.Text = dr.GetString(7) Else txtspec2.Text = ""
+            If Convert.ToString(dr.GetValue(8)) <> " " And Not IsDBNull(dr.GetValue(8)) Then txtspec3.Text = dr.GetString(8) Else txtspec3.Text = ""
+            If Convert.ToString(dr.GetValue(9)) <> " " And Not IsDBNull(dr.GetValue(9)) Then txtspec4.Text = dr.GetString(9) Else txtspec4.Text = ""
+            If Convert.ToString(dr.GetValue(10)) <> " " And Not IsDBNull(dr.GetValue(10)) Then txtspec5.Text = dr.GetString(10) Else txtspec5.Text = ""
 
 
         End If
@@ -366,8 +365,9 @@ Partial Public Class Frm110_ManufacturingMachine
         ' Packing lines take their names from MstGen entries under 'PRODUCT GROUP'. Equipment and
         ' other consumable lines join MstItm directly. A line with no matching row in the joined
         ' table is not shown.
-        sql = "SELECT MstMACL.PartNo, MstGen.Name, MstMACL.Type, MstGen.Det1Eng, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstGen ON MstMACL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstMACL.CdItem = MstItm.CdItem where MstMACL.Data = 'PAK' AND MstGen.MstName = 'PRODUCT GROUP'"
+        sql = "SELECT MstMACL.PartNo, MstGen.Name, MstMACL.Type, MstGen.Det1Eng, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstGen ON MstMACL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstMACL.CdItem = MstItm.CdItem where MstMACL.Data = 'PAK' AND MstGen.MstName = 'PRODUCT GROUP' AND MstMACL.CdItem = @CdItem"
         cmd = New SqlCommand(sql, cn)
+        cmd.Parameters.AddWithValue("@CdItem", id)
         cn.Close()
         cn.Open()
         dr1 = cmd.ExecuteReader
@@ -416,8 +416,9 @@ Partial Public Class Frm110_ManufacturingMachine
 
         MSF1.Rows = 1
         MSF1.Rows = 2
-        sql = "SELECT MstMACL.PartNo, MstItm.ItemNmE, MstMACL.Type, MstMACL.Unit, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstItm ON MstMACL.PartNo = MstItm.CdItem where MstMACL.Data = 'EQP'"
+        sql = "SELECT MstMACL.PartNo, MstItm.ItemNmE, MstMACL.Type, MstMACL.Unit, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstItm ON MstMACL.PartNo = MstItm.CdItem where MstMACL.Data = 'EQP' AND MstMACL.CdItem = @CdItem"
         cmd = New SqlCommand(sql, cn)
+        cmd.Parameters.AddWithValue("@CdItem", id)
         cn.Close()
         cn.Open()
         dr1 = cmd.ExecuteReader
@@ -459,8 +460,9 @@ Partial Public Class Frm110_ManufacturingMachine
 
         MSF2.Rows = 1
         MSF2.Rows = 2
-        sql = "SELECT MstMACL.PartNo, MstItm.ItemNmE, MstMACL.Type, MstMACL.Unit, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstItm ON MstMACL.PartNo = MstItm.CdItem where MstMACL.Data = 'OTH'"
+        sql = "SELECT MstMACL.PartNo, MstItm.ItemNmE, MstMACL.Type, MstMACL.Unit, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstItm ON MstMACL.PartNo = MstItm.CdItem where MstMACL.Data = 'OTH' AND MstMACL.CdItem = @CdItem"
         cmd = New SqlCommand(sql, cn)
+        cmd.Parameters.AddWithValue("@CdItem", id)
         cn.Close()
         cn.Open()
         dr1 = cmd.ExecuteReader
@@ -499,6 +501,8 @@ Partial Public Class Frm110_ManufacturingMachine
             MSF2.Rows = MSF2.Rows + 1
             MSF2.Row = MSF2.Row + 1
         End While
+        dr1.Close()
+        cn.Close()
         ' Save and delete are enabled only when the user's Edit or Del right is nonzero. They are
         ' set after loading, so the buttons match the user's rights on every machine opened.
         btnsave1.Enabled = IIf(URights.Edit = 0, False, True)
