@@ -61,12 +61,14 @@ Public Class Frm111_PropertyMst
 
         dr = cmd.ExecuteReader
         Ts1.TabPages.Clear()
+        CmbGrp.Items.Clear()
         i = 0
         While dr.Read()
 
             CmbGrp.Items.Add(dr.GetString(0))
             Ts1.TabPages.Add(dr.GetString(0))
             Ts1.TabPages(i).Tag = dr.GetString(0)
+            i = i + 1
 
         End While
 
@@ -203,6 +205,7 @@ Public Class Frm111_PropertyMst
     End Sub
 
     Private Sub Tsff1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Tsff1.Click
+        Dim i As Integer = Ts1.SelectedIndex
         text1.Top = Ts1.TabPages(i).Top
         text1.Left = Ts1.TabPages(i).Left
         text1.Width = Ts1.TabPages(i).Width
@@ -352,7 +355,7 @@ Public Class Frm111_PropertyMst
             ReDim Preserve updatequery(j)
 
             If MSF.Row = MSF.Rows - 1 Then
-                btnexit1.Focus()
+                btnsave1.Focus()
             Else
                 MSF.Row = MSF.Row + 1
                 If MSF.TextMatrix(MSF.Row, 2).ToString.Substring(0, 1) = "C" Then
@@ -391,6 +394,7 @@ Public Class Frm111_PropertyMst
                 cn.Close()
             End If
         Next
+        j = 0
     End Sub
 
     ''' <summary>
