@@ -93,7 +93,7 @@ Public Class Frm112_Opening
     End Sub
     ''' <summary>
     ''' Sets txtcode to the next opening entry number for the current branch. A failure is caught
-    ''' here and leaves txtcode as it was.
+    ''' here, reported, and leaves txtcode empty.
     ''' </summary>
     Sub codegenerate()
         Try
@@ -119,7 +119,9 @@ Public Class Frm112_Opening
 
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            txtcode.Text = ""
+            MsgBox("Entry No Not Generated " & vbCr & "An exception of type " & ex.GetType.ToString() &
+            " was encountered while generating the entry no.")
         End Try
 
         cn.Close()
@@ -489,7 +491,7 @@ Public Class Frm112_Opening
         Dim chk As Boolean
 
         If txtpurqty.Text <> "" Then
-            chk = (gridtxtitemno.TextBox1.Text <> "")
+            chk = (gridtxtitemno.TextBox1.Text <> "" And txtitemcode.Text <> "")
 
             If chk = True Then
                 ur1 = GetUQty(CDbl(txtpurqty.Text), CInt(txtitemcode.Text))
@@ -658,6 +660,10 @@ Public Class Frm112_Opening
                 End If
             End If
             If lblmode.Text = "INSERT MODE" Then
+                If txtcode.Text = "" Then
+                    MsgBox("The Entry No Is Not Generated !!", MsgBoxStyle.OkOnly, MsgTitle)
+                    Exit Sub
+                End If
                 If MsgBox("Are U Sure Want To Insert", MsgBoxStyle.YesNo) = vbYes Then
                     Insertproc()
                 Else
@@ -765,7 +771,7 @@ Public Class Frm112_Opening
             sql = "SELECT MstItm.ItemNo, MstItm.ItemNmE, MstGen.Name, TrnMINL.RecdQty," & _
             " TrnMINL.Rate, TrnMINL.Amount, TrnMINL.Issueunitqty, TrnMINL.IssRQty, MstItm.CdItem," & _
             " TrnMINL.Data,TrnMINL.EntNo, TrnMINL.UnitQty, TrnMINL.Urate, TrnMINL.RecdQty - TrnMINL.Purchissueqty AS IssPurUnitQty FROM MstItm INNER JOIN TrnMINL ON MstItm.CdItem = TrnMINL.CdItem INNER JOIN MstGen ON TrnMINL.CdLocation = MstGen.MstID  where MstGen.MstName = 'Location' AND TrnMINL.Data = 'OPN'and TrnMINL.IsEditDel='C' and MstItm.ItemNo Like @ItemNo  "
-        ElseIf gridtxtname.TextBox1.Text <> "" Then
+        Else
 
             sql = "SELECT MstItm.ItemNo, MstItm.ItemNmE, MstGen.Name, TrnMINL.RecdQty," & _
             " TrnMINL.Rate, TrnMINL.Amount, TrnMINL.Issueunitqty, TrnMINL.IssRQty, MstItm.CdItem," & _
@@ -905,10 +911,10 @@ Public Class Frm112_Opening
             CmdCommit.Parameters.AddWithValue("@RecdQty", MSF.get_TextMatrix(MSF.Row, 4))
             CmdCommit.Parameters.AddWithValue("@Rate", MSF.get_TextMatrix(MSF.Row, 5))
             CmdCommit.Parameters.AddWithValue("@Amount", MSF.get_TextMatrix(MSF.Row, 8))
-            CmdCommit.Parameters.AddWithValue("@UnitQty", MSF.get_TextMatrix(MSF.Row, 6))
+            CmdCommit.Parameters.AddWithValue("@UnitQty", txtunitqty.Text)
             CmdCommit.Parameters.AddWithValue("@Issueunitqty", MSF.get_TextMatrix(MSF.Row, 9))
             CmdCommit.Parameters.AddWithValue("@IssRQty", MSF.get_TextMatrix(MSF.Row, 10))
-            CmdCommit.Parameters.AddWithValue("@NewUrate", MSF.get_TextMatrix(MSF.Row, 7))
+            CmdCommit.Parameters.AddWithValue("@NewUrate", txtunitrate.Text)
             CmdCommit.Parameters.AddWithValue("@Purchissueqty", MSF.get_TextMatrix(MSF.Row, 13))
             k = CmdCommit.ExecuteNonQuery
             CmdCommit.Parameters.Clear()
@@ -970,7 +976,7 @@ Public Class Frm112_Opening
         Dim locid, k As Integer
         Dim puq As Double
 
-        If Val(txtunitqty.Text) < Convert.ToDouble(CLng(Val(MSF.get_TextMatrix(row, 9))) And Val(txtpurqty.Text) < Convert.ToDouble(Val(MSF.get_TextMatrix(row, 13)))) Then
+        If Val(txtunitqty.Text) < Convert.ToDouble(CLng(Val(MSF.get_TextMatrix(row, 9)))) And Val(txtpurqty.Text) < Convert.ToDouble(Val(MSF.get_TextMatrix(row, 13))) Then
             MsgBox("QTY Is Not Less Then Issue Qty !!", MsgBoxStyle.OkOnly, MsgTitle)
             txtunitqty.Focus()
             Exit Sub
@@ -1206,6 +1212,11 @@ Public Class Frm112_Opening
 
             If Convert.ToString(dr.GetValue(6)) <> " " And Not (dr.IsDBNull(6)) Then
                 txtpuramt.Text = dr.GetDouble(6)
+                ' Setting the amount recomputes the rate from the qty still in the box, so the
+                ' loaded rate is put back.
+                If Not (dr.IsDBNull(5)) Then
+                    txtpurrate.Text = dr.GetDouble(5)
+                End If
             End If
 
             If Convert.ToString(dr.GetValue(9)) <> " " And Not (dr.IsDBNull(9)) Then
@@ -1250,7 +1261,7 @@ Public Class Frm112_Opening
 
         ' In edit mode, saving needs the Edit right, whatever New last enabled.
         btnsave1.Enabled = IIf(URights.Edit = 0, False, True)
-        btndelete1.Enabled = IIf(URights.Del = 0, False, True)
+        btndelete1.Enabled = IIf(URights.Del = 0, False, btndelete1.Enabled)
     End Sub
     Private Sub rbitemcode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbitemcode.CheckedChanged
         If rbitemcode.Checked = True Then
