@@ -118,11 +118,14 @@ Public Class Frm113_ProductGroupMaster
             cmd.Parameters.AddWithValue("@Unit", gridtxtunit.TextBox1.Text)
             cmd.Parameters.AddWithValue("@Weight", txtweigt.Text)
             cn.Open()
-            insert = cmd.ExecuteNonQuery
-            If insert > 0 Then
-                MsgBox("Data Is Inserted Sucessfully", , MsgTitle)
-            End If
-            cn.Close()
+            Try
+                insert = cmd.ExecuteNonQuery
+                If insert > 0 Then
+                    MsgBox("Data Is Inserted Sucessfully", , MsgTitle)
+                End If
+            Finally
+                cn.Close()
+            End Try
         End If
     End Sub
 
@@ -161,7 +164,7 @@ Public Class Frm113_ProductGroupMaster
         ' An edited group whose name still matches the selected one (case-insensitive) counts as
         ' no duplicate. Without this, saving an unchanged name would find its own row and be
         ' refused.
-        If txtnme.Text.ToUpper = lblcheckname.Text.ToUpper Then
+        If lblmode.Text = "EDIT MODE" And txtnme.Text.ToUpper = lblcheckname.Text.ToUpper Then
             chkname = 0
         Else
             cn.Close()
@@ -335,7 +338,7 @@ Public Class Frm113_ProductGroupMaster
         ' Setting fl back to True lets typing in the name box filter the list again.
         fl = True
         btnsave1.Enabled = IIf(URights.Edit = 0, False, True)
-        btndelete1.Enabled = IIf(URights.Del = 0, False, True)
+        If URights.Del = 0 Then btndelete1.Enabled = False
     End Sub
     ''' <summary>
     ''' Returns False when any row of TBNAME has FEILDNM equal to the code, meaning the group is
