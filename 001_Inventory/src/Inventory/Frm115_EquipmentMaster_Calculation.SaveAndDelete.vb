@@ -202,9 +202,9 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
             cmd.Parameters.AddWithValue("@cditem", txtcdequipment.Text)
             cn.Open()
             i2 = cmd.ExecuteNonQuery()
-            ' The message and reset need both deletes to hit rows. Equipment saved without
-            ' component lines is removed from MstItm, but the form stays as it was.
-            If i1 <> 0 And i2 <> 0 Then
+            ' The message and reset need only the MstItm delete to hit a row. Equipment saved
+            ' without component lines is removed and the form is reset as well.
+            If i1 <> 0 Then
                 cn.Close()
                 MsgBox("Record Deleted!", MsgBoxStyle.OkOnly, MsgTitle)
                 newdata()
