@@ -291,6 +291,7 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                         End If
 
                     Else
+                        cn.Close()
                         MsgBox("Please Enter Valid Item Name !!", MsgBoxStyle.OkOnly, MsgTitle)
                         MSF1.Row = MSF1.Row
                         MSF1.Col = 2
@@ -528,6 +529,7 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                         End If
 
                     Else
+                        cn.Close()
                         MsgBox("Please Enter Valid Item Name !!", MsgBoxStyle.OkOnly, MsgTitle)
                         MSF2.Row = MSF2.Row
                         MSF2.Col = 2
