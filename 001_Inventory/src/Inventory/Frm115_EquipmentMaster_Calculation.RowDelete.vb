@@ -159,7 +159,9 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                     End If
                 End If
             Case Keys.Delete
-                SelectRecordDelete(intRowIndex, "MSF")
+                If URights.Del <> 0 AndAlso chkdelete.Checked Then
+                    SelectRecordDelete(intRowIndex, "MSF")
+                End If
         End Select
 
     End Sub
@@ -187,7 +189,9 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                     End If
                 End If
             Case Keys.Delete
-                SelectRecordDelete(intRowIndex, "MSF1")
+                If URights.Del <> 0 AndAlso chkdelete.Checked Then
+                    SelectRecordDelete(intRowIndex, "MSF1")
+                End If
         End Select
     End Sub
 
@@ -215,8 +219,9 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                     End If
                 End If
             Case Keys.Delete
-
-                SelectRecordDelete(intRowIndex, "MSF2")
+                If URights.Del <> 0 AndAlso chkdelete.Checked Then
+                    SelectRecordDelete(intRowIndex, "MSF2")
+                End If
         End Select
 
     End Sub
