@@ -318,10 +318,9 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
             MSFCAL.rows = MSFCAL.rows + 1
             MSFCAL.Row = MSFCAL.Row + 1
         Loop
-        ' This query selects CalculatingString at index 2 and index 8, and only index 8 is
-        ' evaluated. Grid column 8 (Type) is not filled for PAK rows, so they are saved with an
-        ' empty Type.
-        sql = "SELECT MstEQPL.PartNo, MstItm.ItemNmE, MstEQPL.CalculatingString, MstEQPL.Unit, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo,MstEQPL.ItemCode,MstEQPL.CalculatingString " & _
+        ' This query selects Type at index 2 and CalculatingString at index 8, and only index 8 is
+        ' evaluated. Grid column 8 (Type) is filled from index 2 for PAK rows as well.
+        sql = "SELECT MstEQPL.PartNo, MstItm.ItemNmE, MstEQPL.Type, MstEQPL.Unit, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo,MstEQPL.ItemCode,MstEQPL.CalculatingString " & _
             "FROM MstEQPL INNER JOIN MstItm ON MstEQPL.PartNo = MstItm.ItemNo where MstEQPL.Data = 'PAK' and MstEQPL.CdItem=@CdItem"
         cmd = New SqlClient.SqlCommand(sql, cn)
         cmd.Parameters.AddWithValue("@CdItem", txtcdequipment.Text)
@@ -339,6 +338,10 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
             If Convert.ToString(dr1.GetValue(1)) <> " " And Not dr1.IsDBNull(1) Then
                 str4 = dr1.GetString(1)
                 MSFCAL.TextMatrix(MSFCAL.Row, 2) = str4.ToString
+            End If
+            If Convert.ToString(dr1.GetValue(2)) <> " " And Not dr1.IsDBNull(2) Then
+                str4 = dr1.GetString(2)
+                MSFCAL.TextMatrix(MSFCAL.Row, 8) = str4.ToString
             End If
             If Convert.ToString(dr1.GetValue(3)) <> " " And Not dr1.IsDBNull(3) Then
                 str4 = dr1.GetString(3)
