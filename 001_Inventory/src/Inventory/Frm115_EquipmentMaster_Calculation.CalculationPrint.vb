@@ -64,8 +64,8 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
         If btnprint.Enabled = False Then Exit Sub
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        t1 = rs.Fields("CmpNme").Value
         If rs.EOF Then MsgBox(" Record Not Found ", MsgBoxStyle.Critical) : rs.Close() : Exit Sub
+        t1 = rs.Fields("CmpNme").Value
         rs.Close()
         t5 = lblEqpName.Text & " Material List"
         hfqry = ""
