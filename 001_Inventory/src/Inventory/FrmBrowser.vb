@@ -41,7 +41,7 @@ Public Class FrmBrowser
         Panel1.Left = Me.Width - Panel1.Width
         Wb1.Left = 1
         Wb1.Top = Panel1.Top + Panel1.Height + 3
-        Wb1.Width = Me.Width - 14
+        Wb1.Width = Me.Width - 11
         Wb1.Height = Me.Height - (Panel1.Height) - 30
     End Sub
 
