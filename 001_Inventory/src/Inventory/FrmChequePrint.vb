@@ -30,9 +30,10 @@ Public Class FrmChequePrint
         If (CheckBox5.Checked = True) Then
             e.Graphics.DrawString(lbldate.Text, lbldate.Font, Brushes.Black, lbldate.Left, lbldate.Top)
         End If
-        ' "Not Over" is drawn without checking CheckBox6. That checkbox only changes the label's
-        ' visibility on screen.
-        e.Graphics.DrawString(lblntover.Text, lblntover.Font, Brushes.Black, lblntover.Left, lblntover.Top)
+        ' CheckBox6 governs "Not Over", both here and in its CheckedChanged handler.
+        If (CheckBox6.Checked = True) Then
+            e.Graphics.DrawString(lblntover.Text, lblntover.Font, Brushes.Black, lblntover.Left, lblntover.Top)
+        End If
         ' CheckBox7 governs lblstmp1 and CheckBox8 governs lblstmp2, both here and in their
         ' CheckedChanged handlers.
         If (CheckBox7.Checked = True) Then
@@ -75,7 +76,7 @@ Public Class FrmChequePrint
 #Region "Variables"
     ''' <summary>
     ''' The selected label: 0 none, 1 lblacpay, 2 lblprtynm, 3 lblamtnum, 4 lblamtword, 5 lbldate, 6
-    ''' lblremark, 7 lblstmp1, 8 lblstmp2, 9 lblntover, 10 Label6, 11 Label7. Every handler that
+    ''' lblremark, 7 lblstmp1, 8 lblstmp2, 9 lblntover, 10 Label6, 11 Label7, 12 lbl10. Every handler that
     ''' reads x uses this numbering.
     ''' </summary>
     Dim x As Integer
@@ -156,6 +157,11 @@ Public Class FrmChequePrint
             txtX.Text = Label7.Location.X.ToString
             txtY.Text = Label7.Location.Y.ToString
         End If
+        If x = 12 Then
+            lbl10.Top = lbl10.Top + y
+            txtX.Text = lbl10.Location.X.ToString
+            txtY.Text = lbl10.Location.Y.ToString
+        End If
 
     End Sub
 
@@ -223,6 +229,11 @@ Public Class FrmChequePrint
             txtX.Text = Label7.Location.X.ToString
             txtY.Text = Label7.Location.Y.ToString
         End If
+        If x = 12 Then
+            lbl10.Top = lbl10.Top - y
+            txtX.Text = lbl10.Location.X.ToString
+            txtY.Text = lbl10.Location.Y.ToString
+        End If
 
 
     End Sub
@@ -260,10 +271,10 @@ Public Class FrmChequePrint
     ''' changes.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        ' The message does not end the handler. The assignments below still run with the empty
-        ' text.
+        ' The message ends the handler, so no label is given empty text.
         If TextBox1.Text = "" Then
             MsgBox("Please select a label")
+            Exit Sub
         End If
         If x = 1 Then
             lblacpay.Text = TextBox1.Text
@@ -299,6 +310,9 @@ Public Class FrmChequePrint
         If x = 11 Then
             Label7.Text = TextBox1.Text
         End If
+        If x = 12 Then
+            lbl10.Text = TextBox1.Text
+        End If
         
     End Sub
 
@@ -329,9 +343,9 @@ Public Class FrmChequePrint
         lblacpay.Top = Val(rrr.ReadIniValue(path & "\cheque.ini", AccCode, "lblacpay-X", 22))
         lblacpay.Left = Val(rrr.ReadIniValue(path & "\cheque.ini", AccCode, "lblacpay-Y", 53))
         Dim st As String = rrr.ReadIniValue(path & "\cheque.ini", AccCode, "lblacpayNAME", "Microsoft Sans Serif")
-        ' size is an Integer, so a fractional saved point size comes back as a whole number. Font
-        ' style is never read, so every label reloads as regular.
-        Dim size As Integer = rrr.ReadIniValue(path & "\cheque.ini", AccCode, "lblacpaySIZE", "10")
+        ' size is a Single, so a fractional saved point size is kept. Font style is never read, so
+        ' every label reloads as regular.
+        Dim size As Single = rrr.ReadIniValue(path & "\cheque.ini", AccCode, "lblacpaySIZE", "10")
         lblacpay.Font = New Font(st, size)
 
         lblprtynm.Top = Val(rrr.ReadIniValue(path & "\cheque.ini", AccCode, "lblprtynm-X", 99))
@@ -628,7 +642,7 @@ Public Class FrmChequePrint
     End Sub
 
     ''' <summary>
-    ''' Hiding lblntover here does not keep it off the printed cheque.
+    ''' Hiding lblntover here also keeps it off the printed cheque.
     ''' </summary>
     Private Sub CheckBox6_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox6.CheckedChanged
         If CheckBox6.Checked = True Then
@@ -1021,8 +1035,8 @@ Label7.MouseUp, Label6.MouseUp
     End Sub
 
     Private Sub lbl10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lbl10.Click
-        ' The move and rename handlers act on Label6 when x is 10.
-        x = 10
+        ' The move and rename handlers act on lbl10 when x is 12.
+        x = 12
         lbl10.ForeColor = Color.Blue
         txtX.Text = lbl10.Location.X.ToString
         txtY.Text = lbl10.Location.Y.ToString
@@ -1064,7 +1078,7 @@ Label7.MouseUp, Label6.MouseUp
 
     ''' <summary>
     ''' A new FontDialog opens each time, starting from its own default font rather than the
-    ''' selected label's font. Its result is assigned without checking whether the user pressed OK.
+    ''' selected label's font. Its result is assigned only when the user presses OK.
     ''' </summary>
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnfont.Click
         Dim sFont As New FontDialog
@@ -1072,36 +1086,36 @@ Label7.MouseUp, Label6.MouseUp
         ' selected.
         If x = 0 Then Exit Sub
         If x = 1 Then
-            sFont.ShowDialog()
+            If sFont.ShowDialog() <> DialogResult.OK Then Exit Sub
             lblacpay.Font = sFont.Font
 
         ElseIf x = 2 Then
-            sFont.ShowDialog()
+            If sFont.ShowDialog() <> DialogResult.OK Then Exit Sub
             lblprtynm.Font = sFont.Font
 
         ElseIf x = 3 Then
-            sFont.ShowDialog()
+            If sFont.ShowDialog() <> DialogResult.OK Then Exit Sub
             lblamtnum.Font = sFont.Font
 
         ElseIf x = 4 Then
-            sFont.ShowDialog()
+            If sFont.ShowDialog() <> DialogResult.OK Then Exit Sub
             lblamtword.Font = sFont.Font
 
         ElseIf x = 5 Then
-            sFont.ShowDialog()
+            If sFont.ShowDialog() <> DialogResult.OK Then Exit Sub
             lbldate.Font = sFont.Font
 
         ElseIf x = 6 Then
-            sFont.ShowDialog()
+            If sFont.ShowDialog() <> DialogResult.OK Then Exit Sub
             lblremark.Font = sFont.Font
         ElseIf x = 7 Then
-            sFont.ShowDialog()
+            If sFont.ShowDialog() <> DialogResult.OK Then Exit Sub
             lblstmp1.Font = sFont.Font
         ElseIf x = 8 Then
-            sFont.ShowDialog()
+            If sFont.ShowDialog() <> DialogResult.OK Then Exit Sub
             lblstmp2.Font = sFont.Font
         ElseIf x = 9 Then
-            sFont.ShowDialog()
+            If sFont.ShowDialog() <> DialogResult.OK Then Exit Sub
             lblntover.Font = sFont.Font
         End If
 
@@ -1168,6 +1182,11 @@ Label7.MouseUp, Label6.MouseUp
             txtX.Text = Label7.Location.X.ToString
             txtY.Text = Label7.Location.Y.ToString
         End If
+        If x = 12 Then
+            lbl10.Left = lbl10.Left - y
+            txtX.Text = lbl10.Location.X.ToString
+            txtY.Text = lbl10.Location.Y.ToString
+        End If
     End Sub
 
     ''' <summary>
@@ -1232,6 +1251,11 @@ Label7.MouseUp, Label6.MouseUp
             Label7.Left = Label7.Left + y
             txtX.Text = Label7.Location.X.ToString
             txtY.Text = Label7.Location.Y.ToString
+        End If
+        If x = 12 Then
+            lbl10.Left = lbl10.Left + y
+            txtX.Text = lbl10.Location.X.ToString
+            txtY.Text = lbl10.Location.Y.ToString
         End If
 
     End Sub
