@@ -28,13 +28,13 @@ Public Class Frm_AddUser
         codegenerate()
         filllbox()
 
-        sValue = INIRead(sPath, "CityState_Registration", "City", True)
+        sValue = INIRead(sPath, "CityState_Registration", "City", "Surat")
         If sValue = "Surat" Then
             txtcity.Text = "Surat"
         Else
             txtcity.Text = sValue
         End If
-        sValue = INIRead(sPath, "CityState_Registration", "State", True)
+        sValue = INIRead(sPath, "CityState_Registration", "State", "Gujarat")
         If sValue = "Gujarat" Then
             txtstate.Text = "Gujarat"
         Else
@@ -80,6 +80,7 @@ Public Class Frm_AddUser
             '================================================================================
             Dim cmdautoid As New SqlClient.SqlCommand("select top 1 CdUser from MstAddUser where CdUser/10000=@branch order by CdUser desc ", cn)
             cmdautoid.Parameters.AddWithValue("@branch", Convert.ToString(branch))
+            cn.Close()
             cn.Open()
             'declare the variable
             '================================================================================
@@ -92,7 +93,8 @@ Public Class Frm_AddUser
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            txtuserid.Text = ""
+            MsgBox(ex.Message, , MsgTitle)
         End Try
         cn.Close()
     End Sub
@@ -288,6 +290,7 @@ Public Class Frm_AddUser
             End If
         End If
         dr.Close()
+        cn.Close()
         If lboxregistration.SelectedItem = "" Then
             lblmode.Text = "INSERT MODE"
         Else
@@ -395,13 +398,13 @@ Public Class Frm_AddUser
         cmbusertype.Text = "User"
         lblmode.Text = "INSERT MODE"
 
-        sValue = INIRead(sPath, "CityState_Registration", "City", True)
+        sValue = INIRead(sPath, "CityState_Registration", "City", "Surat")
         If sValue = "Surat" Then
             txtcity.Text = "Surat"
         Else
             txtcity.Text = sValue
         End If
-        sValue = INIRead(sPath, "CityState_Registration", "State", True)
+        sValue = INIRead(sPath, "CityState_Registration", "State", "Gujarat")
         If sValue = "Gujarat" Then
             txtstate.Text = "Gujarat"
         Else
@@ -489,6 +492,8 @@ Public Class Frm_AddUser
                             txtuserid.Focus()
                         Else
                         End If
+                        dr.Close()
+                        cn.Close()
                     Else
                         cn.Close()
                         If txtpassword.Text = txtconfirm.Text Then
@@ -527,6 +532,8 @@ Public Class Frm_AddUser
                         txtuserid.Focus()
                     Else
                     End If
+                    dr.Close()
+                    cn.Close()
                 Else
                     cn.Close()
                     If txtpassword.Text = txtconfirm.Text Then
@@ -539,6 +546,7 @@ Public Class Frm_AddUser
                         cn.Open()
                         Dim x As Integer
                         x = cmd.ExecuteNonQuery
+                        cn.Close()
                         If x > 0 Then
                             MsgBox("Record Is Successfully Inserted !! ", , MsgTitle)
                             lboxregistration.Items.Clear()
