@@ -184,7 +184,7 @@ Partial Public Class Frm_ApprovePO
         Dim FYearDivide1 As String() = accountye.Split(" "c)
         ' If the server date falls inside the financial year, the range runs from the first of
         ' sermon/seryear up to today. Otherwise it covers the whole financial year.
-        If Format(dtto, "dd/MMM/yyyy") >= Format(FYearDivide1(0), "dd/MMM/yyyy") AndAlso Format(dtto, "dd/MMM/yyyy") <= Format(FYearDivide1(5), "dd/MMM/yyyy") Then
+        If CDate(dtto) >= CDate(FYearDivide1(0)) AndAlso CDate(dtto) <= CDate(FYearDivide1(5)) Then
             dtprickerfrom.Text = "01/" + sermon + "/" + seryear
             dtpickerto.Text = dtto
         Else
@@ -203,6 +203,8 @@ Partial Public Class Frm_ApprovePO
         LBLEFTINFO.Text = MSF.TextMatrix(MSF.Row, 2) & "-" & MSF.TextMatrix(MSF.Row, 4)
         Call SetTextBox()
     End Sub
+    ''' <summary>The row's rate when the rate box opened; a refused rate is put back to it.</summary>
+    Dim rateBefore As String = ""
     Private Sub SetTextBox()
         ' MSFlexGrid cell positions are in twips. Dividing by 15 gives pixels at 15 twips per
         ' pixel.
@@ -245,6 +247,7 @@ Partial Public Class Frm_ApprovePO
 
         txtpomsf.Visible = True
         If MSF.Col = 16 Then  'rate field 
+            rateBefore = MSF.Text
             txtpomsf.Text = porate
         ElseIf MSF.Col = 18 Then  'per field 
             txtpomsf.Text = MSF.TextMatrix(MSF.Row, 18)
@@ -373,15 +376,18 @@ Partial Public Class Frm_ApprovePO
                                     Convert.ToString(dr.GetValue(1)) <> " " And Not dr.IsDBNull(1) Then
 
                                     ' When both limits are zero the rate is refused until the item
-                                    ' master is filled in. The rate stays in the cell because it
-                                    ' was written above.
+                                    ' master is filled in. The cell then gets its previous rate back.
                                     If Convert.ToInt64(dr.GetDouble(0)) = 0 And Convert.ToInt64(dr.GetDouble(1)) = 0 Then
                                         MsgBox("Please Enter the MinRate & MaxRate In Item Master !!", MsgBoxStyle.Information, MsgTitle)
+                                        txtpomsf.Text = rateBefore : MSF.Text = rateBefore
+                                        cn.Close()
                                         Exit Sub
                                     ElseIf (Val(MSF.TextMatrix(MSF.Row, 16)) >= dr.GetDouble(0)) And (Val(MSF.TextMatrix(MSF.Row, 16)) <= dr.GetDouble(1)) Then
                                         ' check ok
                                     Else
                                         MsgBox("Rate Must Be Between Than " & dr.GetDouble(0).ToString & " And " & dr.GetDouble(1).ToString & " Or Equal To " & dr.GetDouble(0).ToString & " Or " & dr.GetDouble(1).ToString & "", MsgBoxStyle.Information, MsgTitle)
+                                        txtpomsf.Text = rateBefore : MSF.Text = rateBefore
+                                        cn.Close()
                                         Exit Sub
                                     End If
 
@@ -393,6 +399,7 @@ Partial Public Class Frm_ApprovePO
                         End If
                     End If
                 End If
+                cn.Close()
                 ' ----- Over -----
 
                 MSF.Col = 18
@@ -463,7 +470,7 @@ Partial Public Class Frm_ApprovePO
         PrimamtWithout = Val(MSF.TextMatrix(MSF.Row, 27))
         Dim per1 As Double = 0
         If MSFPrice = 0 Then
-            If PrimamtWithout <> 0 Then
+            If PrimamtWithout <> 0 AndAlso price <> 0 Then
                 per1 = (PrimamtWithout * 100) / (poqty / price)
                 MSF.TextMatrix(MSF.Row, 18) = per1.ToString
             End If
