@@ -280,6 +280,7 @@ Partial Public Class Frm_ApprovePO
             ' Until the order is approved, POQty goes to column 14 and also seeds apprqty and
             ' strapprovedqty. Once approved, POQty fills columns 14 and 15 and strapprovedqty
             ' stays 0, so column 25 is left empty.
+            apprqty = 0
             If Not strapprovestatus = "A" Then
                 If Not System.Convert.ToString(dr.GetValue(5)) = " " And Not IsDBNull(dr.GetValue(5)) Then
                     result = dr.GetDouble(5)
@@ -291,6 +292,7 @@ Partial Public Class Frm_ApprovePO
                 End If
             Else
                 If System.Convert.ToString(dr(5)).Trim.Length > 0 And Not IsDBNull(dr.GetValue(5)) Then
+                    apprqty = dr.GetDouble(5)
                     MSF.set_TextMatrix(MSF.Row, 14, dr(5))
                     MSF.set_TextMatrix(MSF.Row, 15, dr(5))
                 Else
