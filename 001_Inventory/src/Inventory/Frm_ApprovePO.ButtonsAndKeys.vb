@@ -145,7 +145,7 @@ Partial Public Class Frm_ApprovePO
             End If
             ' The approval date must lie within stdate to enddate. Both ends count as inside the
             ' period.
-            Dim updatedate As Date = mktextboxdt.Text
+            Dim updatedate As Date = dtpickerapproveddt.Text
             If updatedate < stdate Then
                 MsgBox("Approval Date is Out of Account Period", MsgBoxStyle.Information, MsgTitle)
                 mktextboxdt.Focus()
@@ -218,7 +218,7 @@ Partial Public Class Frm_ApprovePO
                     If Convert.ToString(dr.GetValue(0)) <> " " And Not dr.IsDBNull(0) Then
                         ApprovedBy = dr.GetInt64(0)
                     Else
-                        ApprovedBy = ""
+                        ApprovedBy = 0
                     End If
                 End If
                 cn.Close()
@@ -256,6 +256,7 @@ Partial Public Class Frm_ApprovePO
                 j = MSF.Rows
                 j = j - 2
                 Dim k As Integer = 1
+                u = 0
                 ' One update per line, for the same rows 1 to Rows-2 that were checked above. A
                 ' line is matched by order number and by the item code in column 24.
                 Do While j > 0
@@ -271,15 +272,15 @@ Partial Public Class Frm_ApprovePO
                     CmdCommit.Parameters.AddWithValue("@EntNo", txtpocode.Text)
                     CmdCommit.Parameters.AddWithValue("@CdItem", MSF.TextMatrix(k, 24))
                     CmdCommit.Connection = ConCommit
-                    ' u keeps only the count from the last line's update.
-                    u = CmdCommit.ExecuteNonQuery
+                    ' u adds up the counts from every line's update.
+                    u = u + CmdCommit.ExecuteNonQuery
 
                     j = j - 1
                     k = k + 1
                 Loop
                 Trans.Commit()
-                ' The success message and the refresh depend only on whether the last line's
-                ' update touched a row.
+                ' The success message and the refresh depend on whether any line's update
+                ' touched a row.
                 If u > 0 Then
                     MsgBox("PO Is Approve Sucessfully", MsgBoxStyle.OkOnly, MsgTitle)
                     panelsearch.Show()
@@ -340,7 +341,7 @@ Partial Public Class Frm_ApprovePO
                     If Convert.ToString(dr.GetValue(0)) <> " " And Not dr.IsDBNull(0) Then
                         ApprovedBy = dr.GetInt64(0)
                     Else
-                        ApprovedBy = ""
+                        ApprovedBy = 0
                     End If
                 End If
                 cn.Close()
@@ -361,6 +362,7 @@ Partial Public Class Frm_ApprovePO
                 j = MSF.Rows
                 j = j - 2
                 Dim k As Integer = 1
+                u = 0
                 Do While j > 0
                     ' The pre-approval values are read on cn with read-uncommitted isolation,
                     ' outside the transaction, once per line.
@@ -396,14 +398,14 @@ Partial Public Class Frm_ApprovePO
                     CmdCommit.Parameters.AddWithValue("@EntNo", txtpocode.Text)
                     CmdCommit.Parameters.AddWithValue("@CdItem", MSF.TextMatrix(k, 24))
                     CmdCommit.Connection = ConCommit
-                    u = CmdCommit.ExecuteNonQuery
+                    u = u + CmdCommit.ExecuteNonQuery
 
                     j = j - 1
                     k = k + 1
                 Loop
                 Trans.Commit()
-                ' As with the approval, only the last line's update count decides whether the
-                ' message and the refresh appear.
+                ' As with the approval, the message and the refresh appear when any line's update
+                ' touched a row.
                 If u > 0 Then
                     MsgBox("Approve PO Is Delete Sucessfully", MsgBoxStyle.OkOnly, MsgTitle)
                     panelsearch.Show()
