@@ -176,6 +176,8 @@ Public Class Frm_BankReconciliation
         Else
             MsgBox("Enter Proper Bank Name ! ! !", , MsgTitle)
             GridtxtBankName.Focus()
+            dr.Close()
+            cn.Close()
             Exit Sub
         End If
 
@@ -193,13 +195,13 @@ Public Class Frm_BankReconciliation
         sql = "SELECT CmpNme,Add1,add2,city,phone,mobile FROM MstCmp "
 
         rs1.Open(sql, cn1, 1, 1)
-        t1 = rs1.Fields("CmpNme").Value ' For Company Name
 
         If rs1.EOF Then
             MsgBox(" Record Not Found ", 16)
             rs1.Close()
             Exit Sub
         End If
+        t1 = rs1.Fields("CmpNme").Value ' For Company Name
 
         cn.Close()
         rs1.Close()
@@ -212,7 +214,8 @@ Public Class Frm_BankReconciliation
         d = cmd.ExecuteNonQuery
         cn.Close()
 
-        ' Statement opening takes entries dated and cleared on or before the "from" date, plus
+        ' Statement opening takes entries marked cleared, dated on or before the "from" date and
+        ' cleared before it, plus
         ' every Opn entry whatever its dates. The reconciliation figure instead takes all book
         ' entries up to the "to" date. The Bor, Bop, Bdr and Bcr types are left out of it because
         ' they exist only to reconcile.
@@ -220,7 +223,7 @@ Public Class Frm_BankReconciliation
             sql = "Select Sum(TrnLedger.DrAmt-TrnLedger.CrAmt) From TrnLedger,MstLedger " & _
             "Where TrnLedger.CdAcc = MstLedger.CdLed And TrnLedger.Etyp In ('Opn','Pay','Rec','Bor','Bop','Bdr','Bcr') " & _
             "And MstLedger.LedNme = @LedNme " & _
-            "And ((TrnLedger.LedDt <= '" & Format(dtpickerfrom.Value, "MM/dd/yyyy") & "' And TrnLedger.ClearingDt <= '" & Format(dtpickerfrom.Value, "MM/dd/yyyy") & "') or Etyp ='Opn')"
+            "And ((TrnLedger.LedDt <= '" & Format(dtpickerfrom.Value, "MM/dd/yyyy") & "' And TrnLedger.ClearingDt < '" & Format(dtpickerfrom.Value, "MM/dd/yyyy") & "' And IsNull(TrnLedger.Status,0)='1') or Etyp ='Opn')"
         Else
             sql = "Select Sum(TrnLedger.DrAmt-TrnLedger.CrAmt) From TrnLedger,MstLedger " & _
             "Where TrnLedger.CdAcc = MstLedger.CdLed And TrnLedger.Etyp Not In ('Bor','Bop','Bdr','Bcr') " & _
@@ -393,6 +396,7 @@ Public Class Frm_BankReconciliation
             t3 = "Bank Statement "
 
         Else
+            t2 = ""
             t3 = "Bank Reconciliation As On Date " & todate
         End If
         ServerDate()
@@ -623,6 +627,8 @@ p:
             Else
                 MsgBox("Enter Proper Bank Name ! ! !", , MsgTitle)
                 GridtxtBankName.Focus()
+                dr.Close()
+                cn.Close()
                 Exit Sub
 
 
@@ -664,9 +670,11 @@ p:
                 sql = sql & " And TrnLedger.Etyp in ('Rec','Pay','Bop','Bor','Bdr','Bcr')" & _
                 " And LedDt <= '" & Format(dtpickerto.Value, "MM/dd/yyyy") & "'"
             ElseIf rbtPayment.Checked = True Then
-                sql = sql & " And TrnLedger.Etyp in ('Pay','Bop','Bcr') "
+                sql = sql & " And TrnLedger.Etyp in ('Pay','Bop','Bcr') " & _
+                " And LedDt <= '" & Format(dtpickerto.Value, "MM/dd/yyyy") & "'"
             ElseIf rbtReceipt.Checked = True Then
-                sql = sql & " And TrnLedger.Etyp in ('Rec','Bor','Bdr') "
+                sql = sql & " And TrnLedger.Etyp in ('Rec','Bor','Bdr') " & _
+                " And LedDt <= '" & Format(dtpickerto.Value, "MM/dd/yyyy") & "'"
             End If
 
             If rbtAll.Checked = True Then
@@ -694,9 +702,9 @@ p:
             Dtv.Table = Dts.Tables("Reco")
 
             dgvReco.DataSource = Dts.Tables("Reco")
-            ' The new-row placeholder still counts here. With no real rows RowCount is 1, so the
-            ' message shows; one real row gives 2.
-            If dgvReco.RowCount - 1 > 0 Then
+            ' The loaded table's rows are counted here, so the new-row placeholder does not
+            ' affect the check.
+            If Dts.Tables("Reco").Rows.Count > 0 Then
             Else
                 MsgBox("Record Not Found !!!", , MsgTitle)
                 GridtxtBankName.Focus()
@@ -896,6 +904,8 @@ p:
         Else
             MsgBox("Enter Proper Bank Name ! ! !", , MsgTitle)
             GridtxtBankName.Focus()
+            dr.Close()
+            cn.Close()
             Exit Sub
 
 
@@ -1083,9 +1093,9 @@ p:
         ' The next click resumes one row after the match. For example, a hit on row 3 makes the
         ' next search start at row 4.
         Search = first + 1
-        ' Once the start row reaches the last row index, the button reads End and further clicks
+        ' Once the start row passes the last row index, the button reads End and further clicks
         ' do nothing.
-        If Search >= dgvReco.RowCount - 1 Then
+        If Search > dgvReco.RowCount - 1 Then
             btnSearch.Text = "End"
         End If
     End Sub
