@@ -86,7 +86,7 @@ Public Class Frm_BilToBilReport
                 If gridtxtmacnm.TextBox1.Text <> "" Then
                     ' Single quotes are doubled so a party name containing an apostrophe stays
                     ' inside the SQL literal.
-                    sql = sql & " and L.LednmE = '" & Replace(gridtxtmacnm.TextBox1.Text, "'", "''") & "'"
+                    sqlst3 = sqlst3 & " and L.LednmE = '" & Replace(gridtxtmacnm.TextBox1.Text, "'", "''") & "'"
                 End If
             End If
             sqlst3 = sqlst3 & " Group by I.Entno Order by I.Entno "
@@ -114,7 +114,7 @@ Public Class Frm_BilToBilReport
                 sqlst3 = sqlst3 & " and T.ETyp = 'Pay' AND T.ISEDITDEL = 'C' "
                 If CheckParty.Checked = True Then
                     If gridtxtmacnm.TextBox1.Text <> "" Then
-                        sql = sql & " and L.LednmE = '" & Replace(gridtxtmacnm.TextBox1.Text, "'", "''") & "'"
+                        sqlst3 = sqlst3 & " and L.LednmE = '" & Replace(gridtxtmacnm.TextBox1.Text, "'", "''") & "'"
                     End If
                 End If
                 sqlst3 = sqlst3 & " Group by I.Entno Order by I.Entno "
@@ -139,8 +139,6 @@ Public Class Frm_BilToBilReport
 
         tblnm = "SELECT CmpNme,Add1,add2,city,phone,mobile FROM MstCmp "
         rs.Open(tblnm, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        ' Only the first MstCmp row supplies the company name for the heading.
-        t1 = rs("CmpNme").Value
         t2 = "DATE : " & dt1 & " TO " & dt2 & ""
 
 
@@ -149,6 +147,8 @@ Public Class Frm_BilToBilReport
             rs.Close()
             Exit Sub
         Else
+            ' Only the first MstCmp row supplies the company name for the heading.
+            t1 = rs("CmpNme").Value
             rs.Close()
             ' Daily collection reads TrnBilToBil directly and does not need Tm_RecAmt, so the
             ' recompute is skipped for it.
@@ -346,6 +346,8 @@ Public Class Frm_BilToBilReport
                     t5 = "Party Wise Daily Collection Report"
                 ElseIf RbOutDetail.Checked = True Then
                     t5 = "Party Wise Outstanding Report"
+                ElseIf RbReceiveDetail.Checked = True Then
+                    t5 = "Party Wise Receive Detail Report"
                 ElseIf RbOutSammary.Checked = True Then
                     t5 = "Party Wise Outstanding Summary Report"
                 ElseIf RbReceiveSummary.Checked = True Then
