@@ -102,6 +102,7 @@ Public Class Frm_BillToBillOpening
             Else
                 Me.Cursor = Cursors.Default
                 MsgBox("Excel is OK")
+                xlapp.Quit()
                 Button1.Text = "Import Data"
                 TextBox1.ReadOnly = True
                 Button1.Enabled = True
@@ -160,7 +161,7 @@ Public Class Frm_BillToBillOpening
         sql = sql + " delete from trnledger where LedDesc ='Opn..' and etyp='opn' and entno='0000000'"
         sql = sql + " declare @Cdopn int "
         sql = sql + " declare @CdLEd int "
-        sql = sql + " declare @Amt int "
+        sql = sql + " declare @Amt float "
         sql = sql + " set @Cdopn =100011 "
         sql = sql + " DECLARE Entno_C CURSOR FOR "
         ' This writes one credit per ledger code. For example, bills of 500 and 300 for one party
@@ -183,6 +184,8 @@ Public Class Frm_BillToBillOpening
         cmd.ExecuteNonQuery()
 
         cn.Close()
+        xlBook.Close(False)
+        xlapp.Quit()
         Me.Cursor = Cursors.Default
         MsgBox("Data Inserted Successfully.....")
         Button1.Text = "Check Excel"
