@@ -136,6 +136,8 @@ Public Class Frm_ChangePassword
         Else
 
         End If
+        dr.Close()
+        cn.Close()
 
     End Sub
 #End Region
