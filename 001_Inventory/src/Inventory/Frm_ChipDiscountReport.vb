@@ -61,7 +61,7 @@ Public Class Frm_ChipDiscountReport
 
         t4 = ""
         t5 = ""
-        If chkitmnm.Checked = False Then
+        If chkitmnm.Checked = True Then
             If Gridtxtitmnm.TextBox1.Text = "" Then
                 MsgBox("Please Enter The Item Name !", MsgBoxStyle.OkOnly, MsgTitle)
                 Gridtxtitmnm.TextBox1.Focus()
@@ -70,13 +70,13 @@ Public Class Frm_ChipDiscountReport
         End If
         selStr = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rsTmp1.Open(selStr, cn1, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        t1 = rsTmp1("CmpNme").Value
         t2 = "DATE : " + fdate + " TO " + tdate + ""
         If rsTmp1.EOF Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rsTmp1.Close()
             Exit Sub
         End If
+        t1 = rsTmp1("CmpNme").Value
         rsTmp1.Close()
         If chkitmnm.Checked = True Then
             If Gridtxtitmnm.TextBox1.Text.Trim <> "" Then
