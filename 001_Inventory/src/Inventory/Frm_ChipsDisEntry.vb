@@ -73,7 +73,8 @@ Partial Public Class Frm_ChipsDisEntry
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            btnsave1.Enabled = False
+            MsgBox("Entry number could not be generated" & vbCr & ex.Message, MsgBoxStyle.Critical, devlop)
         End Try
 
         cn.Close()
@@ -524,6 +525,7 @@ Partial Public Class Frm_ChipsDisEntry
         Dim itmstr As String
         Dim Chips_Disc As String = ""
 
+        If lblmode.Text <> "EDIT MODE" Then Exit Sub
         If ConCommit.State = ConnectionState.Closed Then ConCommit.Open()
         Trans = ConCommit.BeginTransaction
         CmdCommit.Transaction = Trans
