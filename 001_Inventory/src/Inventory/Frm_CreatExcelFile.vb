@@ -33,8 +33,9 @@ Public Class Frm_CreatExcelFile
         i = 1
         ' Always scans rows 1 to 100; blank rows do not end the loop.
         Do
+            spilt2 = Nothing
             ledName = sheet.Cells(i, 2).value
-            If ledName = "" Then
+            If ledName = "" OrElse ledName.Length < 3 Then
             Else
                 ' GetChar is 1-based, so this tests the third character: "12) Cash" splits into
                 ' "12" and "Cash".
@@ -47,9 +48,10 @@ Public Class Frm_CreatExcelFile
                 End If
             End If
 
+            If spilt2 IsNot Nothing Then
             sql = "SELECT DISTINCT CdLed, LedNmE, OpeBal,CrDr FROM  MstLedger where ledcode=@ledcode"
             cmd = New SqlClient.SqlCommand(sql, cn)
-            ' spilt2 is a class field, so a blank or unsplit row reuses the previous row's value.
+            ' spilt2 is cleared for each row, so a blank or unsplit row is skipped.
             cmd.Parameters.AddWithValue("@ledcode", spilt2.ToString)
             ' Closing first lets Open succeed while the previous row's reader still holds the
             ' connection.
@@ -63,8 +65,12 @@ Public Class Frm_CreatExcelFile
                 Else
                 End If
             End If
+            End If
             i = i + 1
         Loop While i <= 100
+        book.Save()
+        book.Close(False)
+        app.Quit()
     End Sub
 
 
