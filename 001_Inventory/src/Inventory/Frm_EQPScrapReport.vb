@@ -140,7 +140,6 @@ Public Class Frm_EQPScrapReport
         '  comp Select **********************
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs.Open(sql, cn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-        t1 = rs.Fields("CmpNme").Value
         t2 = "DATE : " & fromdt & " TO " & todt & ""
 
         If rs.EOF = True Then
@@ -148,6 +147,7 @@ Public Class Frm_EQPScrapReport
             rs.Close()
             Exit Sub
         End If
+        t1 = rs.Fields("CmpNme").Value
 
         rs.Close()
         ' An empty equipment box gives the summary for every completed scrap row in the branch
@@ -163,8 +163,8 @@ Public Class Frm_EQPScrapReport
              "INNER JOIN MstEmp MstEmp_1 ON TrnScrapReturn.EntryBy = MstEmp_1.empid " & hfqry & _
               " and TrnScrapReturn.IsEditDel = 'C' AND TrnScrapReturn.BranchNo = '" & branchno.ToString & "'"
         Else
-            ' This query does not use hfqry, so it has no date condition; it matches by item name,
-            ' so every equipment item with the same name is included.
+            ' This query does not use hfqry; it applies the same date range itself and matches by
+            ' item name, so every equipment item with the same name is included.
             t5 = "Equipment Scrap Report"
             sql = "SELECT TrnScrapReturn.Series + '-' + LTRIM(STR(TrnScrapReturn.ScrapReturnNo)) " & _
                 "AS ScrapNo, TrnScrapReturn.ScrapReturnDt As ScrapDt, MstItm.ItemNo, " & _
@@ -173,7 +173,8 @@ Public Class Frm_EQPScrapReport
                 "FROM TrnScrapReturn INNER JOIN MstItm ON TrnScrapReturn.EQPCode = MstItm.CdItem " & _
                 "INNER JOIN MstEmp ON TrnScrapReturn.ReceivedBy = MstEmp.empid " & _
                 "INNER JOIN MstEmp MstEmp_1 ON TrnScrapReturn.EntryBy = MstEmp_1.empid WHERE TrnScrapReturn.IsEditDel = 'C' AND TrnScrapReturn.BranchNo = '" & branchno.ToString & "'" & _
-                " AND MstItm.ItemNmE='" & Replace(EQPName, "'", "''") & "'"
+                " AND MstItm.ItemNmE='" & Replace(EQPName, "'", "''") & "'" & _
+                " AND TrnScrapReturn.ScrapReturnDt between '" & fromdt & "' and '" & todt & "'"
         End If
 
         rs.Open(sql, cn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
@@ -190,8 +191,8 @@ Public Class Frm_EQPScrapReport
             Inst_RSet1("EQPNo", "Machine No", 13, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "ESCR", "N", "")
             Inst_RSet1("ItemNo", "Item No", 12, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "ESCR", "N", "")
             ' The item name column width comes from ItmSZ, which allows two digits, so at most 99.
-            ' An empty box makes Convert.ToInt64 throw.
-            Inst_RSet1("ItemNmE", "Item Name", Convert.ToInt64(ItmSZ.Text), 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "ESCR", "N", "")
+            ' An empty box uses 25.
+            Inst_RSet1("ItemNmE", "Item Name", If(ItmSZ.Text = "", 25L, Convert.ToInt64(ItmSZ.Text)), 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "ESCR", "N", "")
             Inst_RSet1("KG", "Weight(KGS)", 12, 2, "N", "R", 1, "0.00", "", "", "", "", "Y", "", "", "ESCR", "N", "")
             Inst_RSet1("ReceivedBy", "Received By", 15, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "ESCR", "N", "")
             Inst_RSet1("EntryBy", "Entry By", 15, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "ESCR", "N", "")
