@@ -28,8 +28,10 @@ Partial Public Class Frm_Encloser
             End If
             cn.Close()
         Catch ex As Exception
-            ' Any failure is ignored and txtcode keeps whatever text it already had.
+            ' Any failure is reported and txtcode is cleared so no earlier number is kept.
             ex.ToString()
+            txtcode.Text = ""
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, MsgTitle)
         End Try
         cn.Close()
     End Sub
@@ -86,11 +88,12 @@ Partial Public Class Frm_Encloser
             ' only matches 0, also lists them.
             sql = "update TrnGRN set GRNEncloseStatus=0 where GRNEncloseStatus is NULL"
             cn1.Execute(sql)
-            ' Lists only receipts not yet enclosed, in committed state ('C') and dated on or
-            ' before the enclosure date, in GRN number order.
-            sql = "SELECT TrnGRN.Series, TrnGRN.CdGRNNo, TrnGRN.GRNDt,MstLedger.LedNmE AS PartyName FROM TrnGRN INNER JOIN MstLedger ON TrnGRN.CdSupplier = MstLedger.CdLed WHERE TrnGRN.GRNEncloseStatus = 0 AND TrnGRN.IsEditDel = 'C' and TrnGrn.GRNDt<=@encdate ORDER BY TrnGRN.CdGRNNo"
+            ' Lists only this branch's receipts not yet enclosed, in committed state ('C') and
+            ' dated on or before the enclosure date, in GRN number order.
+            sql = "SELECT TrnGRN.Series, TrnGRN.CdGRNNo, TrnGRN.GRNDt,MstLedger.LedNmE AS PartyName FROM TrnGRN INNER JOIN MstLedger ON TrnGRN.CdSupplier = MstLedger.CdLed WHERE TrnGRN.GRNEncloseStatus = 0 AND TrnGRN.IsEditDel = 'C' and TrnGrn.GRNDt<=@encdate AND TrnGRN.Branchno = @branchno ORDER BY TrnGRN.CdGRNNo"
             cmd = New SqlCommand(sql, cn)
             cmd.Parameters.AddWithValue("@encdate", VB6.Format(mtbencdate.Text, "dd/mmm/yyyy"))
+            cmd.Parameters.AddWithValue("@branchno", branchno.ToString)
             cn.Close()
             cn.Open()
             dr = cmd.ExecuteReader
@@ -141,6 +144,7 @@ Partial Public Class Frm_Encloser
     ''' </summary>
     Private Sub CheckedListBox1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CheckedListBox1.MouseClick
         Dim wk As Integer = CheckedListBox1.SelectedIndex
+        If wk < 0 Then Exit Sub
         If CheckedListBox1.GetItemChecked(wk) = True Then
             CheckedListBox1.SetItemChecked(wk, False)
         Else
@@ -266,7 +270,11 @@ Partial Public Class Frm_Encloser
         End If
 
         ' Results are further limited to the current branch and committed receipts.
-        sql = " select * from TrnGRN " & hfqry1 & "  AND dbo.TrnGRN.Branchno = @branchno AND dbo.TrnGRN.IsEditDel = 'C'"
+        Dim pairqry As String = ""
+        For i = 0 To grnvals.Count - 1
+            pairqry = pairqry & If(i = 0, "  where (", " OR ") & "(dbo.TrnGRN.CdGRNNo = @grn" & i & " AND dbo.TrnGRN.Series = @ser" & i & ")"
+        Next
+        sql = " select * from TrnGRN " & pairqry & ")  AND dbo.TrnGRN.Branchno = @branchno AND dbo.TrnGRN.IsEditDel = 'C'"
 
         cmd = New SqlCommand(sql, cn)
         cmd.Parameters.AddWithValue("@branchno", branchno.ToString)
@@ -348,8 +356,13 @@ Partial Public Class Frm_Encloser
     End Sub
 
     Private Sub btnsave1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave1.Click
-        ' Checks run in this order: closed month, account period bounds, then the user's right for
-        ' the current mode.
+        ' Checks run in this order: blank date, closed month, account period bounds, then the
+        ' user's right for the current mode.
+        If Me.mtbencdate.Text.Trim = "/  /" Then
+            MsgBox("Enter the GRNENC Date !!!")
+            mtbencdate.Focus()
+            Exit Sub
+        End If
         If ChkMonthEnd("GRN Encloser", mtbencdate.Text) Then
             MsgBox("This Month Already Close, You Can Not Insert/Update/Delete Data For This Month", MsgBoxStyle.Critical, devlop)
             Exit Sub
@@ -427,6 +440,8 @@ Partial Public Class Frm_Encloser
         ' When no ledger has that name the copy is skipped without a message.
         If dr.Read Then
         Else
+            cn.Close()
+            cnpur.Close()
             Exit Sub
         End If
         cmd = New SqlCommand("sp_mstled", cnpur)
@@ -494,7 +509,9 @@ Partial Public Class Frm_Encloser
         cnpur.Open()
         Dim i1 As Integer = 0
         i1 = cmd.ExecuteNonQuery
-        If i1 > 0 Then
+        cn.Close()
+        cnpur.Close()
+        If i1 <= 0 Then
             MsgBox("Data Is Not INSERTED in other database", MsgBoxStyle.OkOnly, MsgTitle)
         End If
 
