@@ -150,9 +150,9 @@ Partial Public Class Frm_Encloser
         cn.Open()
         dr = cmd.ExecuteReader
         While dr.Read
-            ' The Int64 column is compared with the typed text, so txtencno must hold a number
-            ' whenever a row is read. The series is compared as typed, without trimming.
-            If dr.GetInt64(0) = txtencno.Text.Trim And dr.GetString(1) = gridtxtseries.TextBox1.Text Then
+            ' The Int64 column is compared as text with the typed ENC number. The series is
+            ' compared as typed, without trimming.
+            If dr.GetInt64(0).ToString = txtencno.Text.Trim And dr.GetString(1) = gridtxtseries.TextBox1.Text Then
                 f = 1 : Exit While
             End If
         End While
@@ -318,9 +318,10 @@ Partial Public Class Frm_Encloser
         Dim strr As String = ""
 
         f = 0
-        sql = "SELECT TrnGRNENC.CdENCNo, TrnGRNENC.Series FROM TrnGRNENC where TrnGRNENC.IsEditDel='C' And TrnGRNENC.Branch=@Branch"
+        sql = "SELECT TrnGRNENC.CdENCNo, TrnGRNENC.Series FROM TrnGRNENC where TrnGRNENC.IsEditDel='C' And TrnGRNENC.Branch=@Branch And TrnGRNENC.EntNo<>@EntNo"
         cmd = New SqlCommand(sql, cn)
         cmd.Parameters.AddWithValue("@Branch", branchno.ToString)
+        cmd.Parameters.AddWithValue("@EntNo", If(oldcode, ""))
         cn.Open()
         dr = cmd.ExecuteReader
         While dr.Read
