@@ -245,11 +245,11 @@ Partial Public Class Frm_Encloser
             Passtotal = 0
             For rowctr As Integer = 0 To ds.Tables(0).Rows.Count - 1
                 ' A row needs special handling when it is the last row or when the page is nearly
-                ' full (Pline of 29 or more). With a single page, the last row jumps straight to
-                ' the blank padding. Otherwise a continuation footer and a repeated header are
-                ' written.
+                ' full (Pline of 29 or more). With a single page, or when the page still has room,
+                ' the last row jumps straight to the blank padding. Otherwise a continuation footer
+                ' and a repeated header are written.
                 If maxcount = rowctr + 1 Or (Pline >= 29) Then
-                    If CInt(kcnt) + 1 = 1 Then
+                    If CInt(kcnt) + 1 = 1 Or (maxcount = rowctr + 1 And Pline < 29) Then
                         stritems(i) = rrr.TxtL(rowctr + 1, 3) + " " + rrr.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(2), 7) + " " + rrr.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(3), 40) + " " + rrr.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(4).ToString, "0.00"), 10) + " " + rrr.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(5).ToString, "0.00"), 11)
                         i = i + 1
                         Pline = Pline + 1
