@@ -145,10 +145,9 @@ Partial Public Class Frm_Encloser
             gt = 0
             gtb = 0
             For n As Integer = 0 To ds.Tables(0).Rows.Count - 1
-                ' The page break is tested only before the last receipt. When Pline has reached 45
-                ' by then, the last row and the totals move to a new page. Earlier rows never
-                ' trigger a break, whatever Pline is.
-                If RowCount = n + 1 And Pline >= 45 Then
+                ' The page break is tested before each receipt. When Pline has reached 45, this
+                ' row and the ones after it move to a new page.
+                If Pline >= 45 Then
                     iFile.WriteLine("</table>")
                     ' Closes the receipt table, writes the page number with "Contd..." and forces
                     ' a printer page break through CSS.
@@ -262,6 +261,10 @@ Partial Public Class Frm_Encloser
             FrmBrowser.Show()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If iFile IsNot Nothing Then
+                iFile.Close()
+            End If
         End Try
     End Sub
 
@@ -343,7 +346,7 @@ Partial Public Class Frm_Encloser
         MSF1.Rows = 2
         Dim s As String = ""
         While dr.Read
-            MSF1.set_TextMatrix(k, 0, MSF1.Row)
+            MSF1.set_TextMatrix(k, 0, k.ToString)
             j = 1
             MSF1.Rows = MSF1.Rows + 1
 
