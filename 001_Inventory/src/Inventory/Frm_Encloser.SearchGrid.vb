@@ -18,7 +18,7 @@ Partial Public Class Frm_Encloser
         ' Element 0 and element 5 of accountye, split on spaces, are used as the start and end of
         ' the financial year. Inside that year the range runs from the first of sermon/seryear to
         ' today. Otherwise it covers the whole year.
-        If (Format(server_date, "dd/MMM/yyyy") >= Format(FinY(0), "dd/MMM/yyyy")) AndAlso (Format(server_date, "dd/MMM/yyyy") <= Format(FinY(5), "dd/MMM/yyyy")) Then
+        If (CDate(server_date) >= CDate(FinY(0))) AndAlso (CDate(server_date) <= CDate(FinY(5))) Then
             dtpfrom.Text = "01" & "/" & sermon & "/" & seryear
             dtpto.Text = server_date
 
