@@ -140,13 +140,15 @@ Public Class Frm_EquipmentFinishGoodsRawMaterialReport
         cn.Close()
     End Function
     Private Sub GridtxtEqpName_TKeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles GridtxtEqpName.TKeyPress
-        sql = "SELECT TrnEQP.Qty, TrnEQP.EQPNo, TrnEQP.Series,TrnEQP.DocNo,MstItm.ItemNmE FROM TrnEQP INNER JOIN MstItm ON TrnEQP.EQPNm = MstItm.CdItem WHERE MstItm.ItemNmE = @itemname"
+        sql = "SELECT TrnEQP.Qty, TrnEQP.EQPNo, TrnEQP.Series,TrnEQP.DocNo,MstItm.ItemNmE FROM TrnEQP INNER JOIN MstItm ON TrnEQP.EQPNm = MstItm.CdItem WHERE MstItm.ItemNmE = @itemname AND TrnEQP.Branchno = @branchno AND TrnEQP.IsEditDel = 'C'"
         cn.Close()
         cn.Open()
         cmd = New SqlClient.SqlCommand(sql, cn)
         cmd.Parameters.AddWithValue("@itemname", GridtxtEqpName.TextBox1.Text)
+        cmd.Parameters.AddWithValue("@branchno", branchno.ToString)
         dr = cmd.ExecuteReader()
 
+        lbleqpcd.Text = ""
         Dim i As Integer
         While dr.Read()
             ' DocNo is read as a 64-bit integer, and a column of another type throws here. Text is
@@ -310,7 +312,6 @@ Public Class Frm_EquipmentFinishGoodsRawMaterialReport
 
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         rs.Open(sql, cn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-        t1 = rs.Fields("CmpNme").Value
         t2 = "DATE : " & Fdate & " TO " & Tdate & ""
         ' GetMachineCode runs its own queries and changes sql before fillitemlist1 sets it again.
         t4 = "EQP Name :- " & gridtxtmacnm.TextBox1.Text & " : " + GetMachineCode(gridtxtmacnm.TextBox1.Text)
@@ -319,6 +320,7 @@ Public Class Frm_EquipmentFinishGoodsRawMaterialReport
             rs.Close()
             Exit Sub
         Else
+            t1 = rs.Fields("CmpNme").Value
             rs.Close()
             t5 = "EQUIPMENT WISE FINISH GOODS RAW MATERIAL ITEM REPORT"
             fillitemlist1()
