@@ -70,7 +70,7 @@ Public Class Frm_EquipmentOpening
 
       cn.Close()
     Catch ex As Exception
-      ex.ToString()
+      MsgBox(ex.Message, 0, MsgTitle)
     End Try
     cn.Close()
   End Sub
@@ -111,6 +111,8 @@ Public Class Frm_EquipmentOpening
       MSF.Rows = MSF.Rows + 1
       MSF.Row = MSF.Row + 1
     End While
+    dr.Close()
+    cn.Close()
   End Sub
 
   Private Sub Frm_EquipmentOpening_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
@@ -207,7 +209,7 @@ Public Class Frm_EquipmentOpening
   ''' row, not the text boxes, so Enter must be pressed in the amount box before saving.
   ''' </summary>
   Private Sub txtamt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtamt.KeyPress
-    e.KeyChar = Chr(onlynumber(Asc(e.KeyChar), txtqty))
+    e.KeyChar = Chr(onlynumber(Asc(e.KeyChar), txtamt))
     If Asc(e.KeyChar) = 13 Then
       MSF.set_TextMatrix(MSF.Row, 0, MSF.Row)
       MSF.set_TextMatrix(MSF.Row, 1, Me.gridtxtitemno.TextBox1.Text)
@@ -415,6 +417,8 @@ Public Class Frm_EquipmentOpening
       If Convert.ToString(dr.GetValue(5)) <> " " And Not dr.IsDBNull(5) Then txtamt.Text = dr.GetDouble(5)
 
     End If
+    dr.Close()
+    cn.Close()
     If Me.rbitemcode.Checked = True Then
       gridtxtitemno.TextBox1.Focus()
     Else
