@@ -199,8 +199,8 @@ Public Class Frm_EquipmentRawMaterialRequirementReport
     Private Sub fillitemlist1()
         Dim noskuitem As Integer = 0
         Dim QtyArr() As Double
-        ' Before the ReDim, itemnm and autonoarr take indexes 1 to 100, so a 101st equipment row
-        ' would be out of range.
+        ' Before the ReDim, autonoarr takes indexes 1 to 100. itemnm starts at 100 and is
+        ' enlarged as equipment rows are read.
         Dim itemnm(100) As String
         Dim autono1() As String
         Dim i As Integer
@@ -288,6 +288,7 @@ Public Class Frm_EquipmentRawMaterialRequirementReport
 
         dr = cmd.ExecuteReader()
         Do While dr.Read()
+            If al > UBound(itemnm) Then ReDim Preserve itemnm(al * 2)
             itemnm(al) = dr.GetString(2) & "-" & dr.GetInt64(3).ToString
             al = al + 1
         Loop
