@@ -121,7 +121,6 @@ Public Class Frm_EquipmentStockReport
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs.Open(sql, cn1, 1, 1)
 
-        t1 = rs.Fields("CmpNme").Value
         t2 = "DATE : " & rptdatefrom & " TO " & rptstrdate & ""
 
 
@@ -132,6 +131,7 @@ Public Class Frm_EquipmentStockReport
             Exit Sub
         Else
 
+            t1 = rs.Fields("CmpNme").Value
             rs.Close()
 
             sql = "select cditem from MStItm where ItemNmE=@ItemNmE and data='EQP' "
@@ -246,8 +246,8 @@ Public Class Frm_EquipmentStockReport
 
 
                 Inst_RSet1("ItemNo", "Item No", 12, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
-                ' ItmSZ must hold digits here; an empty box makes Convert.ToInt64 throw.
-                Inst_RSet1("ItemNmE", "Item Name", Convert.ToInt64(ItmSZ.Text), 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
+                ' An empty width box falls back to the default width of 25.
+                Inst_RSet1("ItemNmE", "Item Name", Convert.ToInt64(IIf(ItmSZ.Text = "", "25", ItmSZ.Text)), 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
                 Inst_RSet1("Unit", "Unit", 5, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
                 Inst_RSet1("OpnQty", "OPN QTY", 8, 2, "N", "R", 1, "0.00", "", "", "", "", "Y", "", "", "FGISR", "N", "")
                 Inst_RSet1("MenuQty", "MENU. QTY", 9, 4, "N", "R", 1, "0.00", "", "", "", "", "Y", "", "", "FGISR", "N", "")
