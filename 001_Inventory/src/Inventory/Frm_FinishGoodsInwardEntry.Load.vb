@@ -270,6 +270,7 @@ Partial Public Class Frm_FinishGoodsInwardEntry
             ' fills the current row and adds another, so the grid always ends with one empty row.
             MSF.Rows = 1
             MSF.Rows = 2
+            MSF.Row = 1
             found = False
             While dr.Read()
                 ' Only parts with a non-zero pending quantity are listed, and a negative pending
