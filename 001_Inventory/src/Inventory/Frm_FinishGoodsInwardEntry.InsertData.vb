@@ -64,13 +64,16 @@ Partial Public Class Frm_FinishGoodsInwardEntry
         cn.Close()
         cn.Open()
 
-        ' These arrays hold indexes 0 to 50, so at most 51 staged rows fit.
+        ' These arrays start with indexes 0 to 50 and grow when more staged rows are read.
         SimpStr = New String(50) {}
         SimpQty = New Double(50) {}
         ReqQty = New Double(50) {}
         cmd = New SqlClient.SqlCommand(sql, cn)
         dr = cmd.ExecuteReader
         Do While dr.Read
+            If k > UBound(SimpStr) Then
+                ReDim Preserve SimpStr(k) : ReDim Preserve SimpQty(k) : ReDim Preserve ReqQty(k) : ReDim Preserve YesNo(k)
+            End If
             SimpStr(k) = dr.GetString(2)  'Product Array Set Here
             SimpQty(k) = dr.GetDouble(3)  'Production Quantity .....Also Array Set here for Product
             ' The required quantity is column 5 plus column 7 of the staged row, e.g. 4 and 1 give
@@ -271,6 +274,11 @@ Partial Public Class Frm_FinishGoodsInwardEntry
                     GridtxtInwBy.gridvis()
                     Exit Sub
                 End If
+            Else
+                MsgBox("IndBy Name Is Not In The DataBase, So Correct IndBy Name Enter", MsgBoxStyle.Information, MsgTitle)
+                GridtxtInwBy.TextBox1.Focus()
+                GridtxtInwBy.gridvis()
+                Exit Sub
             End If
 
             cmd = New SqlClient.SqlCommand("select EntNo from TrnFGIInward where EntNo=@EntNo", cn)
@@ -331,7 +339,11 @@ Partial Public Class Frm_FinishGoodsInwardEntry
                     y = CmdCommit.ExecuteNonQuery
                 End If
             Next
-            Trans.Commit()
+            If y > 0 Then
+                Trans.Commit()
+            Else
+                Trans.Rollback()
+            End If
         Catch ex As Exception
             Try
                 ' After a failed or finished SqlTransaction, Connection is Nothing, and this check
