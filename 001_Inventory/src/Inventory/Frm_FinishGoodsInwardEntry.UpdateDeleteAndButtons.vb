@@ -54,6 +54,11 @@ Partial Public Class Frm_FinishGoodsInwardEntry
                     ' without a commit.
                     Exit Sub
                 End If
+            Else
+                MsgBox("Equipment No Is Not In The DataBase, So Enter Correct Equipment No", MsgBoxStyle.Information, MsgTitle)
+                gridtxtFGNo.TextBox1.Focus()
+                gridtxtFGNo.gridvis()
+                Exit Sub
             End If
 
             sql = "SELECT empid FROM MstEmp where Status='Y' and EmpNm=@EmpNm"
@@ -74,6 +79,12 @@ Partial Public Class Frm_FinishGoodsInwardEntry
                     GridtxtInwBy.gridvis()
                     Exit Sub
                 End If
+            Else
+                IndBy = ""
+                MsgBox("IndBy Name Is Not In The DataBase, So Correct IndBy Name Enter", MsgBoxStyle.Information, MsgTitle)
+                GridtxtInwBy.TextBox1.Focus()
+                GridtxtInwBy.gridvis()
+                Exit Sub
             End If
 
             CmdCommit.CommandText = "Update TrnFGIInward set IsEditDel='E' ,DelCdUser=@DelCdUser,DelUserDt=GetDate(),DelHost=@DelHost where EntNo=@EntNo"
@@ -209,9 +220,9 @@ Partial Public Class Frm_FinishGoodsInwardEntry
             Trans.Dispose()
         End Try
 
-        ' xin keeps the count from the last line insert that ran. It stays 0 when no grid row had
-        ' a nonzero inward quantity.
-        If idr > 0 And xin > 0 Then
+        ' Reaching here means the edit was committed, also when no grid row had a nonzero inward
+        ' quantity, so xin is not checked.
+        If idr > 0 Then
             MsgBox("Record Is Successfully Updated !!", MsgBoxStyle.OkOnly, MsgTitle)
             NewData()
         Else
