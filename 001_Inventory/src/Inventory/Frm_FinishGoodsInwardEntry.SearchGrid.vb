@@ -32,7 +32,7 @@ Partial Public Class Frm_FinishGoodsInwardEntry
         servdate = VB6.Format(ServerDateTime, formatdate)
         ystdates = accountye
         Dim varrys() As String = ystdates.Split(" ")
-        If Not (Format(servdate, "dd/MMM/yyyy") < Format(varrys(0), "dd/MMM/yyyy") OrElse Format(servdate, "dd/MMM/yyyy") > Format(varrys(5), "dd/MMM/yyyy")) Then
+        If Not (CDate(servdate) < CDate(varrys(0)) OrElse CDate(servdate) > CDate(varrys(5))) Then
             dtpfrom.Text = "01" & "/" & sermon & "/" & seryear
             dtpto.Text = servdate
 
@@ -99,6 +99,7 @@ Partial Public Class Frm_FinishGoodsInwardEntry
     Private Sub MSF2_KeyPressEvent(ByVal sender As Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_KeyPressEvent) Handles MSF2.KeyPressEvent
         If e.keyAscii = 13 Then
             oldcode = MSF2.TextMatrix(MSF2.Row, 8)
+            If MSF2.TextMatrix(MSF2.Row, 6) = "" Then qty = 0 Else qty = MSF2.TextMatrix(MSF2.Row, 6)
             If MSF2.TextMatrix(MSF2.Row, 8) <> "" Then
                 builddata(MSF2.TextMatrix(MSF2.Row, 8))
             Else
@@ -236,8 +237,8 @@ Partial Public Class Frm_FinishGoodsInwardEntry
         dr = cmd.ExecuteReader
 
         While dr.Read
-            sql = "Update Tempdb.dbo.FGInward set YesorNo = (select YesOrNo from Tempdb.dbo.FGInward where FGNM=? and Data='PAK')"
-            ExecuteCn1(sql, dr.GetString(2))
+            sql = "Update Tempdb.dbo.FGInward set YesorNo = (select YesOrNo from Tempdb.dbo.FGInward where FGNM=? and Data='PAK') where FGNM=?"
+            ExecuteCn1(sql, dr.GetString(2), dr.GetString(2))
         End While
 
 
