@@ -87,13 +87,13 @@ Public Class Frm_FinishGoodsInwardEntryReport
         cFDate = VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         AcRSet.Open(sql, cn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-        t1 = AcRSet.Fields("CmpNme").Value
         t2 = "DATE : " & cFDate & " TO " & cTDate & ""
         If AcRSet.EOF Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             AcRSet.Close()
             Exit Sub
         End If
+        t1 = AcRSet.Fields("CmpNme").Value
         AcRSet.Close()
         ' The main query adds " AND ..." straight after hfqry, so hfqry has to supply the WHERE.
         ' It was just reset, so the first branch builds it.
@@ -105,14 +105,14 @@ Public Class Frm_FinishGoodsInwardEntryReport
                 hfqry = hfqry & " and TrnFGIInward.InwDate between '" & cFDate & "' and '" & cTDate & "'"
             End If
         End If
-        ' Total is weight times quantity, for example 2.5 x 40 = 100. GROUP BY lists every
-        ' selected column except Total, so lines matching in all of them appear once.
-        sql = "SELECT  TrnFGIInward.EQPNo, TrnFGIInward.InwDate, MstItm.ItemNmE, MstItm.ItWeight, TrnFGIInwardL.InwQty,  MstItm.ItWeight * TrnFGIInwardL.InwQty AS Total,TrnEQP.Series,TrnEQP.DocNo " & _
+        ' Total is weight times quantity, for example 2.5 x 40 = 100. Lines for the same machine,
+        ' date and item appear once, with their quantities added together.
+        sql = "SELECT  TrnFGIInward.EQPNo, TrnFGIInward.InwDate, MstItm.ItemNmE, MstItm.ItWeight, SUM(TrnFGIInwardL.InwQty) AS InwQty,  MstItm.ItWeight * SUM(TrnFGIInwardL.InwQty) AS Total,TrnEQP.Series,TrnEQP.DocNo " & _
         "FROM TrnFGIInward INNER JOIN TrnFGIInwardL ON TrnFGIInward.Entno = TrnFGIInwardL.EntNo " & _
         "INNER JOIN TrnEQP ON TrnFGIInward.EQPNo = LTRIM(RTRIM(TrnEQP.Series)) + '-' + LTRIM(RTRIM(TrnEQP.DocNo)) " & _
         "Inner Join MstItm ON TrnFGIInwardL.CdItem = MstItm.CdItem  " & hfqry & _
         " AND TrnFGIInward.IsEditDel = 'C'  AND (TrnFGIInward.EQPNo IN (SELECT Series + '-' + LTRIM(STR(DocNo)) AS MacNo FROM TrnEQP  WHERE  (Series IS NOT NULL) AND (DocNo IS NOT NULL))) " & _
-        "GROUP BY TrnEQP.Series,TrnEQP.DocNo,TrnFGIInward.EQPNo, MstItm.ItemNmE, TrnFGIInwardL.InwQty, MstItm.ItWeight, TrnFGIInward.InwDate ORDER BY TrnEQP.Series,TrnEQP.DocNo,TrnFGIInward.InwDate"
+        "GROUP BY TrnEQP.Series,TrnEQP.DocNo,TrnFGIInward.EQPNo, MstItm.ItemNmE, MstItm.ItWeight, TrnFGIInward.InwDate ORDER BY TrnEQP.Series,TrnEQP.DocNo,TrnFGIInward.InwDate"
 
         AcRSet.Open(sql, cn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
