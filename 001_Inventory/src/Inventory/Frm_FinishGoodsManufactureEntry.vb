@@ -230,7 +230,7 @@ Public Class Frm_FinishGoodsManufactureEntry
                     MSF.Row = MSF.Row + 1
                 End While
                 cn.Close()
-                MSF.Rows = MSF.Rows - 1
+                If MSF.Rows > 2 Then MSF.Rows = MSF.Rows - 1
                 MSF.Row = 1
                 MSF.Col = 5
                 SetTextBox()
@@ -330,6 +330,7 @@ Public Class Frm_FinishGoodsManufactureEntry
     End Sub
 
     Public Sub NewData()
+        lblmode.Text = "INSERT MODE"
         codegenerate()
         filldefaultseries()
         mtbfgmdate.Text = ServerDateTime
@@ -377,6 +378,15 @@ Public Class Frm_FinishGoodsManufactureEntry
 
     Public Sub insertproc()
         Dim CdItemPartym As Integer
+        For k As Integer = 1 To MSF.Rows - 1
+            If Val(MSF.TextMatrix(k, 6)) = 0 Then
+                MsgBox("Item No is Not Match With DataBase, So Enter Correct Item No !!", MsgBoxStyle.OkOnly, MsgTitle)
+                MSF.Row = k
+                MSF.Col = 1
+                SetTextBox()
+                Exit Sub
+            End If
+        Next
         Dim dt As String = VB6.Format(mtbfgmdate.Text, "dd/MMM/yyyy")
         If Not gridtxtfgino.TextBox1.Text = "" Then
             sql = "select CdItem from MstItm where ItemNo = @ItemNo"
@@ -675,7 +685,7 @@ Public Class Frm_FinishGoodsManufactureEntry
 
         sql = "SELECT TrnMIN.Series + '-' + LTRIM(STR(TrnMIN.CdMINNo)) AS FGMNo, TrnMIN.MINDt, MstItm.ItemNo, MstItm.ItemNmE, TrnMINL.RecdQty, " & _
               "TrnMIN.EntNo FROM TrnMIN INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem " & _
-              "WHERE TrnMIN.Data = 'FGM' AND TrnMIN.IsEditDel = 'C'"
+              "WHERE TrnMIN.Data = 'FGM' AND TrnMIN.IsEditDel = 'C' AND TrnMIN.Branchno=@Branchno"
 
         If chkfgmdt.Checked = True Then
             If dtpfrom.Text = "" And dtpto.Text = "" Then
@@ -687,6 +697,7 @@ Public Class Frm_FinishGoodsManufactureEntry
         Dim arr() As String = Gridtxtsrchfgmno.TextBox1.Text.Split("-")
         If Not Gridtxtsrchfgmno.TextBox1.Text = "" Then
             sql = sql & " And TrnMIN.CdMINNo = @FGMNo"
+            If arr.Length > 1 Then sql = sql & " And TrnMIN.Series = @Series"
         End If
         sql = sql & " Order By "
         If rbfgmno.Checked = True Then
@@ -699,8 +710,10 @@ Public Class Frm_FinishGoodsManufactureEntry
         End If
 
         cmd = New SqlCommand(sql, cn)
+        cmd.Parameters.AddWithValue("@Branchno", branchno.ToString())
         If Not Gridtxtsrchfgmno.TextBox1.Text = "" Then
-            cmd.Parameters.AddWithValue("@FGMNo", arr(1))
+            cmd.Parameters.AddWithValue("@FGMNo", arr(arr.Length - 1))
+            If arr.Length > 1 Then cmd.Parameters.AddWithValue("@Series", Gridtxtsrchfgmno.TextBox1.Text.Substring(0, Gridtxtsrchfgmno.TextBox1.Text.LastIndexOf("-")))
         End If
         findrecords()
     End Sub
@@ -886,7 +899,7 @@ Public Class Frm_FinishGoodsManufactureEntry
         Dim ret As Integer
         'month format Is dd/MMM/yyyy...
         'Convert Into Particular Date Format To Check compare Functionality...
-        If (Format(Servdt, "dd/MMM/yyyy") < Format(arr(0), "dd/MMM/yyyy")) OrElse (Format(Servdt, "dd/MMM/yyyy") > Format(arr(5), "dd/MMM/yyyy")) Then
+        If (CDate(VB6.Format(ServerDateTime, "dd/mmm/yyyy")) < CDate(arr(0))) OrElse (CDate(VB6.Format(ServerDateTime, "dd/mmm/yyyy")) > CDate(arr(5))) Then
             ret = 0
         Else
             ret = 1
