@@ -252,7 +252,7 @@ Public Class Frm_FinishGoodsOpening
 
 
     Private Sub txtamt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtamt.KeyPress
-        e.KeyChar = Chr(Onlynumber(Asc(e.KeyChar), Me.txtqty))
+        e.KeyChar = Chr(Onlynumber(Asc(e.KeyChar), Me.txtamt))
         If Asc(e.KeyChar) = 13 Then
             MSF.set_TextMatrix(MSF.Row, 0, MSF.Row)
             MSF.set_TextMatrix(MSF.Row, 1, gridtxtitemno.TextBox1.Text)
@@ -433,6 +433,8 @@ Public Class Frm_FinishGoodsOpening
             sql = "SELECT MstItm.ItemNo, MstItm.ItemNmE, TrnMINL.Approvedqty AS Qty, MstItm.CdItem, TrnMINL.Data, TrnMINL.EntNo FROM TrnMINL INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem WHERE TrnMINL.Data = 'FGO' and TrnMINL.IsEditDel='C' and MstItm.ItemNo Like @itemno + '%'  "
         ElseIf gridtxtitemname.TextBox1.Text <> "" Then
             sql = "SELECT MstItm.ItemNo, MstItm.ItemNmE, TrnMINL.Approvedqty AS Qty, MstItm.CdItem, TrnMINL.Data, TrnMINL.EntNo FROM TrnMINL INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem WHERE TrnMINL.Data = 'FGO' and TrnMINL.IsEditDel='C' and MstItm.ItemNmE Like @itemname + '%'"
+        Else
+            Exit Sub
         End If
         cmd = New SqlClient.SqlCommand(sql, cn)
         ' Both parameters are always added, so whichever query text was chosen finds its own.
