@@ -138,8 +138,6 @@ Public Class Frm_FinishedGoodsStockReport
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         sTmp.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
-        t1 = sTmp.Fields("CmpNme").Value
-
         ' t2 is a field and is set only on this path, so the other path keeps whatever an earlier
         ' run left in it.
         If chkfinishinwstorestock.Checked Then
@@ -151,6 +149,7 @@ Public Class Frm_FinishedGoodsStockReport
             sTmp.Close()
             Exit Sub
         Else
+            t1 = sTmp.Fields("CmpNme").Value
             sTmp.Close()
         End If
 
@@ -354,7 +353,7 @@ Public Class Frm_FinishedGoodsStockReport
                 Inst_RSet1("ItemNo", "Item No", 12, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
                 ' The item name column width comes from ItmSZ, which allows at most two digits and
                 ' defaults to 25.
-                Inst_RSet1("ItemNmE", "Item Name", Convert.ToInt64(ItmSZ.Text), 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
+                Inst_RSet1("ItemNmE", "Item Name", If(ItmSZ.Text = "", 25, Convert.ToInt64(ItmSZ.Text)), 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
                 Inst_RSet1("Unit", "Unit", 8, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
                 Inst_RSet1("MenuQty", "Mfg.Qty", 12, 4, "N", "R", 1, "0.00", "", "", "", "", "", "", "", "FGISR", "N", "")
                 Inst_RSet1("SaleQty", "Issue Qty", 12, 4, "N", "R", 1, "0.00", "", "", "", "", "", "", "", "FGISR", "N", "")
@@ -364,7 +363,7 @@ Public Class Frm_FinishedGoodsStockReport
 
         ElseIf chkfinishinwstorestock.Checked = True Then
             Inst_RSet1("ItemNo", "Item No", 12, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
-            Inst_RSet1("ItemNmE", "Item Name", Convert.ToInt64(ItmSZ.Text), 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
+            Inst_RSet1("ItemNmE", "Item Name", If(ItmSZ.Text = "", 25, Convert.ToInt64(ItmSZ.Text)), 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
             Inst_RSet1("Unit", "Unit", 5, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "FGISR", "N", "")
             Inst_RSet1("MenuQty", "Mfg/Iss.Qty", 9, 4, "N", "R", 1, "0.00", "", "", "", "", "", "", "", "FGISR", "N", "")
             Inst_RSet1("ClosingQty", "Store", 8, 6, "N", "R", 1, "0.00", "", "", "", "", "", "", "", "FGISR", "N", "")
