@@ -65,7 +65,7 @@ Public Class Frm_GPClearance
         ' If the server date falls inside the accounting year, the range is the 1st of this month
         ' to today. Otherwise it is the whole year, from the first token to the sixth token of
         ' accountye.
-        If Format(dt, "dd/MMM/yyyy") >= Format(w(0), "dd/MMM/yyyy") AndAlso Format(dt, "dd/MMM/yyyy") <= Format(w(5), "dd/MMM/yyyy") Then
+        If CDate(dt) >= CDate(w(0)) AndAlso CDate(dt) <= CDate(w(5)) Then
             dtpickerfrom.Text = "01/" + sermon + "/" + seryear
             dtpickerto.Text = dt
         Else
@@ -249,8 +249,13 @@ Public Class Frm_GPClearance
             Else
                 ClearanceStatus = "NO"
             End If
-            S = "update trngprl set pndstus='" + ClearanceStatus + "' where entno=" + MSF.get_TextMatrix(i, 5) + ""
-            commexe(S, "")
+            ' Only the lines of this row's pending quantity, as PendGP listed them, are updated.
+            cmd = New SqlCommand("update trngprl set pndstus='" + ClearanceStatus + "' where entno=" + MSF.get_TextMatrix(i, 5) + " and round(Qty - RtnQty, 3) = round(@PndQty, 3)", cn)
+            cmd.Parameters.AddWithValue("@PndQty", CDbl(MSF.get_TextMatrix(i, 6)))
+            cn.Close()
+            cn.Open()
+            cmd.ExecuteNonQuery()
+            cn.Close()
         Next
         MsgBox("Data Is Updated Sucessfully", MsgBoxStyle.Information, MsgTitle)
         MSF.Rows = 1
