@@ -19,6 +19,7 @@ Partial Public Class Frm_GRN
         k = 1
 
         dr = cmd.ExecuteReader
+        Try
         ' Resets MSF1 to its header plus one blank row; each record then adds one more row.
         MSF1.Rows = 1
         MSF1.Rows = 2
@@ -28,13 +29,15 @@ Partial Public Class Frm_GRN
         Do While dr.Read
             DGV.Rows.Add()
             ic = 0
+            tmp = ""
+            tmpint = 0
             j = 2
 
 
             MSF1.Rows = MSF1.Rows + 1
 
             ' And evaluates both sides. A null column fails the IsDBNull test and leaves tmp
-            ' holding the value from the earlier column or row.
+            ' empty for this row.
             If Convert.ToString(dr.GetValue(0)) <> " " And dr.IsDBNull(0) = False Then
                 tmp = dr.GetString(0)
             End If
@@ -97,6 +100,10 @@ Partial Public Class Frm_GRN
 
             k = k + 1
         Loop
+        Finally
+            dr.Close()
+            cn.Close()
+        End Try
 
         tamount = totalamount
 
@@ -209,7 +216,7 @@ Partial Public Class Frm_GRN
                         MSF.TextMatrix(j, 24) = avat
                         ' Stops at the first row above the order rate, so that row and later rows
                         ' get no new column 38.
-                        Exit For
+                        Return checkrate
                     End If
 
                     MSF.TextMatrix(j, 38) = Format(amt, "0.00")
