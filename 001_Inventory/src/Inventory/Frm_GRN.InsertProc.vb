@@ -136,7 +136,7 @@ Partial Public Class Frm_GRN
 
         While dr.Read
 
-            If dr.GetInt64(0) = txtgrnno.Text.Trim And dr.GetString(1) = gridtxtseries.TextBox1.Text Then
+            If txtgrnno.Text.Trim <> "" AndAlso dr.GetInt64(0) = txtgrnno.Text.Trim And dr.GetString(1) = gridtxtseries.TextBox1.Text Then
                 f = 1
                 Exit While
             End If
@@ -248,7 +248,7 @@ Partial Public Class Frm_GRN
                         cn.Close()
                     Catch ex As Exception
 
-                        ex.ToString()
+                        Throw
                     End Try
 
                     cn.Close()
@@ -593,6 +593,9 @@ Partial Public Class Frm_GRN
         Else
             MsgBox("GRN No Is Already Exist !!!", , MsgTitle)
             cn.Close()
+            Trans.Rollback()
+            Trans.Dispose()
+            ConCommit.Close()
             gridtxtseries.TextBox1.Focus()
 
         End If
