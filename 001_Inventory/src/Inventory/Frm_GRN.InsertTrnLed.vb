@@ -48,6 +48,7 @@ Partial Public Class Frm_GRN
                 CmdCommit.Connection = ConCommit
                 CmdCommit.ExecuteNonQuery()
             Else
+                Pamount = Val(txtpassingamount.Text) - Val(TxtBillAmt.Text)
                 '''Credit side of perticular head
                 CmdCommit.CommandText = "insert into TrnLedger(Entno,ETyp,Serial,BillNo,LedDt,CdAcc,CdRef,DrAmt,CrAmt,SlipNo,ChqNo,ClearingDt,CdBank,LedDesc,DATA)" + _
         " values('" + Replace(txtcode.Text, "'", "''") + "','" + ("Pcr") + "','3','" + Replace(txtbillno.Text, "'", "''") + "',"
