@@ -28,9 +28,10 @@ Partial Public Class Frm_GRN
 		Dim mvl As Integer
 		Dim mstgen As Integer
 
-		If ConCommit.State = ConnectionState.Closed Then
-			ConCommit.Open()
+		If ConCommit.State <> ConnectionState.Closed Then
+			ConCommit.Close()
 		End If
+		ConCommit.Open()
 		Trans = ConCommit.BeginTransaction
 		CmdCommit.Transaction = Trans
 		[cdate] = VB6.Format(mtbbilldate.Text, "dd/MMM/yyyy")
@@ -389,8 +390,8 @@ jvup:
 
 								inspectdetails = CheckedListBox1.Items(CntRow).ToString
 								tempdetail = inspectdetails.Split(" ")
-								CmdCommit.CommandText = "insert into TrnGRNL(EntNo,ICNo,IsEditDel,Data,CdOldEnt,ICENTNo) values(@p0,@p1,'C','GRN',@p2,@p3)"
-								SetCommitParameters(txtcode.Text, CheckedListBox1.Items(CntRow).ToString, oldcode.ToString, dr.GetInt64(0).ToString)
+								CmdCommit.CommandText = "update TrnInspection set GRNStatus='1' where ICSeries=@p0 and CdICNo=@p1 and IsEditDel='C' and TrnInspection.Branch=@p2"
+								SetCommitParameters(tempdetail(0), tempdetail(1), branchno.ToString)
 								CmdCommit.Connection = ConCommit
 								s = CmdCommit.ExecuteNonQuery()
 
@@ -464,6 +465,8 @@ jvup:
 		Else
 			MsgBox("GRN No Is Already Exist !!!", 0 + 0, MsgTitle)
 			cn.Close()
+			ConCommit.Close()
+			Trans.Dispose()
 			gridtxtseries.TextBox1.Focus()
 		End If
 	End Sub
