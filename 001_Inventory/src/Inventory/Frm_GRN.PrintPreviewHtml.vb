@@ -13,6 +13,7 @@ Partial Public Class Frm_GRN
     ''' is not found, or when no item rows match. Any exception is shown as a message box.
     ''' </summary>
     Sub PrintPreviewHtml()
+        Dim objWriter As System.IO.StreamWriter = Nothing
         Try
             Dim q As Integer
             Dim y As Integer
@@ -30,7 +31,7 @@ Partial Public Class Frm_GRN
             ' Creating the writer creates or truncates the file at once, so any exit below leaves
             ' it without a report. A missing C:\Temp1 folder throws here and ends in the Catch
             ' message.
-            Dim objWriter As New System.IO.StreamWriter("C:\Temp1\GRN1.html")
+            objWriter = New System.IO.StreamWriter("C:\Temp1\GRN1.html")
 
             adp = New SqlDataAdapter("SELECT CmpNme, Add1, add2, city, Phone, Mobile, Email, Per1, Per2 FROM MstCmp where CmpNo=@CmpNo", cn)
             adp.SelectCommand.Parameters.AddWithValue("@CmpNo", branchno)
@@ -92,11 +93,11 @@ Partial Public Class Frm_GRN
                         fil = b(1)
                         If hfqry1 = "" Then
                             ' Placeholder names use the list index, so they stay unique and match
-                            ' the parameters added to icParams. For example, checking items 0 and
-                            ' 3 builds "in(@ic0,@ic3,".
-                            filstr = filstr & "@ic" & v & ","
+                            ' the parameters added to icParams. Each number is tied to its own
+                            ' series, whose @ser parameter the series loop below adds.
+                            filstr = filstr & "CASE WHEN dbo.TrnInspection.ICSeries = @ser" & v & " THEN @ic" & v & " END,"
                         Else
-                            filstr = filstr & "@ic" & v & ","
+                            filstr = filstr & "CASE WHEN dbo.TrnInspection.ICSeries = @ser" & v & " THEN @ic" & v & " END,"
                         End If
                         icParams.Add(New SqlParameter("@ic" & v, Trim(fil)))
                     End If
@@ -104,7 +105,7 @@ Partial Public Class Frm_GRN
             Next
 
             If CheckedListBox1.CheckedItems.Count > 0 Then
-                ' Drops the trailing comma, so "in(@ic0,@ic3," becomes "in(@ic0,@ic3 )". The count
+                ' Drops the trailing comma and closes the list with " )". The count
                 ' check above ensures at least one placeholder exists, so there is always a comma
                 ' to drop.
                 filstr = Microsoft.VisualBasic.Left(filstr, Microsoft.VisualBasic.Len(filstr) - 1)
@@ -113,7 +114,7 @@ Partial Public Class Frm_GRN
             End If
 
             ' hfqry1 now holds the CdICNo clause, so the series list is joined with AND. The two
-            ' lists are matched separately, so any checked series pairs with any checked number.
+            ' lists share the list index, and each number above is already tied to its own series.
             If hfqry1 = "" Then
                 filstr = "  where dbo.TrnInspection.ICSeries in("
             Else
@@ -183,7 +184,7 @@ Partial Public Class Frm_GRN
             ' method leaves silently, and GetInt32 needs an int column.
             If dr.Read Then
                 CDC1 = dr.GetInt32(0)
-            Else : Exit Sub
+            Else : dr.Close() : cn.Close() : Exit Sub
             End If
             ' Closing cn also ends the reader's use of it. The tax query below relies on Fill to
             ' open the connection again.
@@ -220,7 +221,7 @@ Partial Public Class Frm_GRN
             ' (counting from 0) lands in Tax(2k) and Tax(2k+1). Reordering these columns changes
             ' which tax line shows which figures.
             adp = New SqlDataAdapter("SELECT Tp1, Ta1, Tp2, Ta2, Tp3, Ta3, Tp4, Ta4, Tp5, Ta5, Tp6, Ta6," & _
-                                     "Tp7, Ta7, Tp8, Ta8, Tp9, Ta9, Tp10, Ta10, Tp11, Ta11, Tp12, Ta12, Ta13, Tp13, Tp14, Ta14 FROM dbo.TrnGRN A" & _
+                                     "Tp7, Ta7, Tp8, Ta8, Tp9, Ta9, Tp10, Ta10, Tp11, Ta11, Tp12, Ta12, Tp13, Ta13, Tp14, Ta14 FROM dbo.TrnGRN A" & _
                                      " WHERE (EntNo = @EntNo) AND (Branchno = @Branchno) AND  (IsEditDel = 'C')", cn)
             adp.SelectCommand.Parameters.AddWithValue("@EntNo", txtcode.Text)
             adp.SelectCommand.Parameters.AddWithValue("@Branchno", branchno)
@@ -330,7 +331,7 @@ Partial Public Class Frm_GRN
 
                 ' The bill row is left out only when both the bill date and the bill number are
                 ' blank.
-                If billdt = "" And ds.Tables(0).Rows(0).ItemArray(3) = "" Then
+                If billdt = "" And ds.Tables(0).Rows(0).ItemArray(3).ToString() = "" Then
                 Else
                     objWriter.WriteLine(" <tr>")
                     objWriter.WriteLine(" <td class =""lblHead"" align=""left"" style=""width: 435px"">")
@@ -383,7 +384,7 @@ Partial Public Class Frm_GRN
                     billdt = Format(ds.Tables(0).Rows(0).ItemArray(14), "dd/MM/yyyy")
                 End If
 
-                If billdt = "" And ds.Tables(0).Rows(0).ItemArray(13) = "" Then
+                If billdt = "" And ds.Tables(0).Rows(0).ItemArray(13).ToString() = "" Then
                 Else
                     objWriter.WriteLine(" <tr>")
                     objWriter.WriteLine(" <td class =""lblHead"" align=""left"" style=""width: 435px"">")
@@ -908,6 +909,8 @@ Partial Public Class Frm_GRN
             ' Shows the full exception text, including failures from a bad item format, null
             ' values or a missing folder.
             MsgBox(ex.ToString)
+        Finally
+            If objWriter IsNot Nothing Then objWriter.Close()
         End Try
     End Sub
 End Class
