@@ -67,12 +67,13 @@ Partial Public Class Frm_GRN
                 cn.Open()
                 cmd = New SqlClient.SqlCommand(sql, cn)
                 dr = cmd.ExecuteReader
+                urate = Val(MSF.TextMatrix(j, 38))
                 If dr.Read Then
-                    If Convert.ToDouble(dr.GetString(2)) <> 0 Then
+                    If Val(dr.GetString(2)) <> 0 Then
                         ' The grid rate is divided by Det2Eng of the product group. For example,
                         ' 500 with Det2Eng "25" gives a unit rate of 20. When Det2Eng is 0 the
                         ' grid rate is used unchanged.
-                        urate = Val(MSF.TextMatrix(j, 38)) / Convert.ToDouble(dr.GetString(2))
+                        urate = Val(MSF.TextMatrix(j, 38)) / Val(dr.GetString(2))
                     Else
                         urate = Val(msf.textmatrix(j, 38))
                     End If
