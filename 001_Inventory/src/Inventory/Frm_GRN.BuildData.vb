@@ -326,7 +326,7 @@ Partial Public Class Frm_GRN
 
         End If
         sql = "SELECT Tp1, Ta1, Tp2, Ta2, Tp3, Ta3, Tp4, Ta4, Tp5, Ta5, Tp6, Ta6, Tp7, Ta7, Tp8, Ta8," & _
-           " Tp9, Ta9, Tp10, Ta10, Tp11, Ta11, Tp12, Ta12, Tp13, Ta13, Tp14, Ta14 FROM TrnGrnJv where Grn_EntNo = '" & entno1 & "'"
+           " Tp9, Ta9, Tp10, Ta10, Tp11, Ta11, Tp12, Ta12, Tp13, Ta13, Tp14, Ta14 FROM TrnGrnJv where Grn_EntNo = '" & entno1 & "' and iseditdel='C'"
         fillreder(sql, "")
         mcnt = 1
         secondcolFill = 0       'here we pass tax column number of grid filled.
@@ -465,11 +465,11 @@ Partial Public Class Frm_GRN
                     sql1 = sql1 + sql2
                 End If
                 sql = "SELECT     TrnTender.OrderNo, TrnTenderL.NmOWork, TrnTenderL.Unit, TrnTenderL.Qty, TrnTenderL.Rate, TrnTenderL.Amount"
-                sql = sql + " FROM TrnGRN INNER JOIN"
-                sql = sql + " TrnGRNL ON TrnGRN.EntNo = TrnGRNL.EntNo INNER JOIN"
-                sql = sql + " TrnTenderL INNER JOIN"
-                sql = sql + " TrnTender ON TrnTenderL.Entno = TrnTender.Entno ON TrnGRNL.ICNO = CONVERT(varchar, TrnTender.OrderNo)"
-                sql = sql + " WHERE (TrnTender.IsEditDel = 'c') AND (TrnGRN.IsEditDel = 'c') " & sql1.ToString
+                sql = sql + " FROM TrnTenderL INNER JOIN"
+                sql = sql + " TrnTender ON TrnTenderL.Entno = TrnTender.Entno"
+                sql = sql + " WHERE (TrnTender.IsEditDel = 'c') AND EXISTS (SELECT 1 FROM TrnGRN INNER JOIN TrnGRNL ON TrnGRN.EntNo = TrnGRNL.EntNo"
+                sql = sql + " WHERE TrnGRNL.ICNO = CONVERT(varchar, TrnTender.OrderNo) AND (TrnGRN.IsEditDel = 'c') AND TrnGRN.EntNo = '" & entno1.ToString & "')"
+                sql = sql + " " & sql1.ToString
                 ' sql holds the work-order line query at this call.
                 BildMSf_Wo()
             Else
@@ -477,15 +477,15 @@ Partial Public Class Frm_GRN
                 Dim sql40 As String = ""
                 Dim PEntNo As Integer = 0
                 Dim ICNo As String, ICSeries As String
-                ' Numbers and series are filtered as two separate IN lists, so a certificate
-                ' passes when its number is among the checked numbers and its series is among the
-                ' checked series. Checking "A 1" and "B 2" builds "where CdICNo in('1','2' ) AND
-                ' ICSeries in('A','B' )".
+                ' Each checked certificate adds its own series and number pair, joined with OR,
+                ' so a certificate passes only when both match one checked entry. Checking "A 1"
+                ' and "B 2" builds "where ((ICSeries = 'A' AND CdICNo = '1') OR (ICSeries = 'B'
+                ' AND CdICNo = '2') ) AND ICSeries in('A','B' )".
                 hfqry1 = ""
                 If hfqry1 = "" Then
-                    ICqry = "  where dbo.TrnInspection.CdICNo in("
+                    ICqry = "  where ("
                 Else
-                    ICqry = "  where dbo.TrnInspection.CdICNo in("
+                    ICqry = "  where ("
                 End If
                 For camt = 0 To cnt - 1
                     If camt <= cnt Then
@@ -500,19 +500,19 @@ Partial Public Class Frm_GRN
                             tempICNo = temp(1)
                             ICNo = tempICNo
                             If hfqry1 = "" Then
-                                ICqry = ICqry + "'" + Trim(ICNo).Replace("'", "''") + "',"
+                                ICqry = ICqry + "(dbo.TrnInspection.ICSeries = '" + Trim(temp(0)).Replace("'", "''") + "' AND dbo.TrnInspection.CdICNo = '" + Trim(ICNo).Replace("'", "''") + "') OR "
                             Else
-                                ICqry = ICqry + "'" + Trim(ICNo).Replace("'", "''") + "',"
+                                ICqry = ICqry + "(dbo.TrnInspection.ICSeries = '" + Trim(temp(0)).Replace("'", "''") + "' AND dbo.TrnInspection.CdICNo = '" + Trim(ICNo).Replace("'", "''") + "') OR "
                             End If
                         End If
                     End If
                 Next
                 If CheckedListBox1.CheckedItems.Count > 0 Then
-                    ICqry = Microsoft.VisualBasic.Left(ICqry, Len(ICqry) - 1)
+                    ICqry = Microsoft.VisualBasic.Left(ICqry, Len(ICqry) - 4)
                     ICqry = ICqry + " )"
                     hfqry1 = hfqry1 + ICqry
                 End If
-                ' Once the number list is in hfqry1, the series list is joined to it with AND.
+                ' Once the pair list is in hfqry1, the series list is joined to it with AND.
                 ' This branch is only reached with at least one entry checked, so hfqry1 is never
                 ' empty here.
                 If hfqry1 = "" Then
