@@ -90,6 +90,7 @@ Partial Public Class Frm_GRN
         Dim Rows As Integer
         Dim str As Boolean
         Rows = CheckedListBox1.SelectedIndex
+        If Rows < 0 Then Exit Sub
         str = CheckedListBox1.GetItemChecked(Rows)
 
         ' The check state is toggled by hand on every click, and then the grid is rebuilt from the
@@ -137,7 +138,7 @@ Partial Public Class Frm_GRN
         ' accountye is split on spaces. Token 0 is taken as the year start and token 5 as the year
         ' end, so it needs at least six tokens.
         Dim words As String() = s.Split(New Char() {" "c})
-        If Format(sdate, "dd/MMM/yyyy") < Format(words(0), "dd/MMM/yyyy") OrElse Format(sdate, "dd/MMM/yyyy") > Format(words(5), "dd/MMM/yyyy") Then
+        If CDate(sdate) < CDate(words(0)) OrElse CDate(sdate) > CDate(words(5)) Then
             valid = False
         Else
             valid = True
@@ -171,12 +172,12 @@ Partial Public Class Frm_GRN
 
     Private Sub Pri1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pri1.Click
 
-        Dim re(50) As Integer
+        Dim re(DGV.SelectedRows.Count) As Integer
         Dim ii, j, k As Integer
 
-        Dim Stemrate(50) As Integer
-        Dim Svoucherno(50) As String
-        Dim Sitemcode(50) As String
+        Dim Stemrate(DGV.SelectedRows.Count) As Integer
+        Dim Svoucherno(DGV.SelectedRows.Count) As String
+        Dim Sitemcode(DGV.SelectedRows.Count) As String
         j = 1
 
         For i = 0 To DGV.SelectedRows.Count - 1
