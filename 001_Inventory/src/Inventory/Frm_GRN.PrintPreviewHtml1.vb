@@ -133,7 +133,7 @@ Partial Public Class Frm_GRN
             cn.Close()
             cn.Open()
             dr = cmd.ExecuteReader()
-            i = 0
+            i = j
             While dr.Read()
                 CheckedListBox1.Items.Add(dr.GetString(0).ToString + " " + dr.GetInt64(1).ToString)
 
@@ -152,7 +152,7 @@ Partial Public Class Frm_GRN
             While dr.Read()
 
                 CheckedListBox1.SetItemChecked(chkIdx, True)
-                j = j + 1
+                chkIdx = chkIdx + 1
             End While
             cn.Close()
 
@@ -199,16 +199,16 @@ Partial Public Class Frm_GRN
                             ' Suffixing the list index keeps each parameter name unique in the
                             ' command. Numbers and series use different prefixes, so the two lists
                             ' never collide.
-                            whr = whr & "@IcNo" & I3 & ","
+                            whr = whr & "CASE WHEN dbo.TrnInspection.ICSeries = @IcSeries" & I3 & " THEN @IcNo" & I3 & " END,"
                         Else
-                            whr = whr & "@IcNo" & I3 & ","
+                            whr = whr & "CASE WHEN dbo.TrnInspection.ICSeries = @IcSeries" & I3 & " THEN @IcNo" & I3 & " END,"
                         End If
                         icParams.Add(New SqlParameter("@IcNo" & I3, CObj(Trim(j1))))
                     End If
                 End If
             Next
             If CheckedListBox1.CheckedItems.Count > 0 Then
-                ' Drops the trailing comma, e.g. "in(@IcNo0,@IcNo2," becomes "in(@IcNo0,@IcNo2 )".
+                ' Drops the trailing comma, e.g. "in(x,y," becomes "in(x,y )".
                 ' Cutting one character relies on at least one entry having been appended, which
                 ' the count check above ensures.
                 whr = Strings.Left(whr, Len(whr) - 1)
@@ -218,9 +218,9 @@ Partial Public Class Frm_GRN
             End If
 
             ' By now hfqry1 already holds the number list, because the check above guarantees at
-            ' least one checked entry. So this list always joins with AND. The two IN lists are
-            ' matched separately: a row qualifies when its number is in the first list and its
-            ' series is in the second, not only as the exact pairs that were checked.
+            ' least one checked entry. So this list always joins with AND. Each number in the
+            ' first list only matches together with its own entry's series, so a row qualifies
+            ' only as one of the exact pairs that were checked.
             If hfqry1 = "" Then
                 whr = "  where dbo.TrnInspection.ICSeries in("
             Else
