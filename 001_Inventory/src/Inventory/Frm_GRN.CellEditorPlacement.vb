@@ -52,8 +52,8 @@ Partial Public Class Frm_GRN
         sdap.SelectCommand.Parameters.AddWithValue("@lednme", gridtxtpartynm.TextBox1.Text)
         sdap.Fill(sdsr)
         ' With no matching ledger, PStx stays empty, so no charge is zeroed.
-        If sdsr.Tables(0).Rows.Count > 0 Then PStx = sdsr.Tables(0).Rows(0).Item(0)
-        If PStx.Trim.Length > 1 Then PartySTX = PStx.Substring(0, 2).Trim
+        If sdsr.Tables(0).Rows.Count > 0 Then PStx = sdsr.Tables(0).Rows(0).Item(0).ToString
+        If PStx.Trim.Length > 1 Then PartySTX = PStx.Trim.Substring(0, 2).Trim
 
         ' If either code is missing, nothing is zeroed and the function returns True.
         If stx = "" OrElse PartySTX = "" Then
