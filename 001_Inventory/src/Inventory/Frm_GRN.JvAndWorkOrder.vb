@@ -169,8 +169,8 @@ Partial Public Class Frm_GRN
     End Sub
 
     Private Sub TxtBillAmtRmk_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtBillAmtRmk.KeyPress
-        ' Enter, or the character '9' (code 57), moves focus to Save.
-        If Asc(e.KeyChar) = 13 Or Asc(e.KeyChar) = 57 Then
+        ' Enter, or Tab (code 9), moves focus to Save.
+        If Asc(e.KeyChar) = 13 Or Asc(e.KeyChar) = 9 Then
             btnsave1.Focus()
         End If
     End Sub
@@ -284,9 +284,9 @@ Partial Public Class Frm_GRN
                     MSF001.Col = 4
                     Call SetTextBox2()
                 ElseIf MSF001.Col = 4 Then
-                    ' rowno is the row to test next. On row 1 it stays 1, and on row 5 it is 6.
+                    ' rowno is the row to test next. On row 1 it is 2, and on row 5 it is 6.
                     If MSF001.Row = 1 Then
-                        rowno = 0
+                        rowno = 1
                         rowno = rowno + 1
                     Else
                         rowno = MSF001.Row + 1
@@ -463,7 +463,7 @@ Partial Public Class Frm_GRN
                     ' replaced by the total query below.
                     Call BildMSf_Wo()
                     coks1 = cn
-                    sql = "SELECT     TrnTender.OrderNo, TrnTender.Totamt"
+                    sql = "SELECT DISTINCT    TrnTender.OrderNo, TrnTender.Totamt"
 
                     sql = sql & " FROM         TrnTenderL INNER JOIN"
                     sql = sql & "  TrnTender ON TrnTenderL.Entno = TrnTender.Entno INNER JOIN  MstLedger ON TrnTender.CdLed = MstLedger.CdLed"
@@ -474,16 +474,24 @@ Partial Public Class Frm_GRN
                     coks1.Close()
                     coks1.Open()
                     dr = cmd.ExecuteReader()
-                    ' Only the first returned row's Totamt is used for the amount and the
+                    ' The Totamt of every returned order is added up for the amount and the
                     ' assessable value.
-                    If dr.Read Then
+                    Dim sumtot As Double
+                    Dim hastot As Boolean
+                    sumtot = 0
+                    hastot = False
+                    While dr.Read
                         ' Convert.ToString turns DBNull into "", so the empty test also excludes
                         ' nulls.
                         If Convert.ToString(dr(1)) <> "" And Not IsDBNull(dr(1)) Then
-                            txtamount.Text = dr(1).ToString
-                            txtassval.Text = dr(1).ToString
-                            Call Tot_Amt(Val(txtassval.Text))
+                            sumtot = sumtot + Val(dr(1).ToString)
+                            hastot = True
                         End If
+                    End While
+                    If hastot Then
+                        txtamount.Text = sumtot.ToString
+                        txtassval.Text = sumtot.ToString
+                        Call Tot_Amt(Val(txtassval.Text))
                     End If
                     Call Flex_Data()
                     Call Flex_Data_1()
