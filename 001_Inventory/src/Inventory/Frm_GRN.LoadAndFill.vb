@@ -114,7 +114,7 @@ Partial Public Class Frm_GRN
 
         ' The comparison runs before Convert.ToInt32, so this tests whether the stored Check_Rate
         ' value equals 1.
-        If Convert.ToInt32(changecheck("Check_Rate") = 1) Then
+        If Convert.ToInt32(Val(changecheck("Check_Rate")) = 1) Then
             chkrate.Checked = True
         Else
             chkrate.Checked = False
@@ -540,25 +540,25 @@ Partial Public Class Frm_GRN
             ' so it gets 1.
             sValue = MSFTax.Rows - 1
             MSFTax.TextMatrix(MSFTax.Row, 0) = sValue.ToString
-            sValue = IIf(dr.IsDBNull(10) = True, "", dr.GetString(10))
+            sValue = If(dr.IsDBNull(10) = True, "", dr.GetString(10))
             MSFTax.TextMatrix(MSFTax.Row, 1) = sValue.ToString 'tax name display
-            sValue = IIf(dr.IsDBNull(3) = True, "+", dr.GetString(3)) 'add substract 
+            sValue = If(dr.IsDBNull(3) = True, "+", dr.GetString(3)) 'add substract 
             MSFTax.TextMatrix(MSFTax.Row, 2) = sValue.ToString
-            cValue = IIf(dr.IsDBNull(4) = True, "0.00", Format(dr.GetDouble(4), "0.00")) 'tax rate in % 
+            cValue = If(dr.IsDBNull(4) = True, "0.00", Format(dr.GetDouble(4), "0.00")) 'tax rate in % 
             MSFTax.TextMatrix(MSFTax.Row, 3) = cValue.ToString 'tax rate
             cValue = 0
             MSFTax.TextMatrix(MSFTax.Row, 4) = cValue.ToString
-            sValue = IIf(dr.IsDBNull(5) = True, "", dr.GetString(5)) ''basic calculation  code from actual CALC master 
+            sValue = If(dr.IsDBNull(5) = True, "", dr.GetString(5)) ''basic calculation  code from actual CALC master 
             MSFTax.TextMatrix(MSFTax.Row, 5) = sValue.ToString
             ' These three byte columns hold the sequence, the tax order and the excise flag.
-            bValue = IIf(dr.IsDBNull(7) = True, "", dr.GetByte(7)) 'seq
+            bValue = If(dr.IsDBNull(7) = True, CByte(0), dr.GetByte(7)) 'seq
             MSFTax.TextMatrix(MSFTax.Row, 6) = bValue.ToString
-            bValue = IIf(dr.IsDBNull(6) = True, "", dr.GetByte(6)) 'tax order
+            bValue = If(dr.IsDBNull(6) = True, CByte(0), dr.GetByte(6)) 'tax order
             MSFTax.TextMatrix(MSFTax.Row, 7) = bValue.ToString
-            bValue = IIf(dr.IsDBNull(9) = True, "", dr.GetByte(9)) 'excise checking yes =1 no =2
+            bValue = If(dr.IsDBNull(9) = True, CByte(0), dr.GetByte(9)) 'excise checking yes =1 no =2
             MSFTax.TextMatrix(MSFTax.Row, 8) = bValue.ToString
 
-            sValue = IIf(dr.IsDBNull(12) = True, "", dr.GetString(12)) 'tax category  code
+            sValue = If(dr.IsDBNull(12) = True, "", dr.GetString(12)) 'tax category  code
             MSFTax.TextMatrix(MSFTax.Row, 9) = sValue.ToString
 
             GSTEnabled(MSFTax.Row)
@@ -588,7 +588,7 @@ Partial Public Class Frm_GRN
         Loop
         Dim h As String
 
-        h = MSFTax.TextMatrix(2, 4)
+        If MSFTax.Rows > 2 Then h = MSFTax.TextMatrix(2, 4)
         cn.Close()
 
         ' This drops the blank row added after the last line. When no tax lines were read, only
