@@ -38,8 +38,8 @@ Partial Public Class Frm_GRN
                         MSFTax.TextMatrix(i, 4) = str.ToString
                         For j = 1 To MSF.Rows - 1
                             c = Val(MSFTax.TextMatrix(i, 4)) + Val(MSF.TextMatrix(j, 22))
-                            SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
                             MSFTax.TextMatrix(i, 4) = c.ToString
+                            SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
                         Next
                     Else
                         ' A zero-width column 22 makes both the code 7 and code 8 rows 0.
@@ -52,7 +52,7 @@ Partial Public Class Frm_GRN
                                 End If
                                 If MSFTax.TextMatrix(j, 7) = "8" Then
                                     MSFTax.TextMatrix(j, 4) = g.ToString
-                                    SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
+                                    SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(j, 7) & " = " & Val(MSFTax.TextMatrix(j, 4)).ToString)
                                 End If
                             Next
                         End If
@@ -63,8 +63,8 @@ Partial Public Class Frm_GRN
                         MSFTax.TextMatrix(i, 4) = str.ToString
                         For j = 1 To MSF.Rows - 1
                             c = Val(MSFTax.TextMatrix(i, 4)) + Val(MSF.TextMatrix(j, 24))
-                            SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
                             MSFTax.TextMatrix(i, 4) = c.ToString
+                            SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
                         Next
                     Else
                         If MSF.ColWidth(24) = 0 Then
@@ -72,7 +72,7 @@ Partial Public Class Frm_GRN
                             For j = 1 To MSFTax.Rows - 1
                                 If MSFTax.TextMatrix(j, 7) = "7" Then
                                     MSFTax.TextMatrix(j, 4) = g.ToString
-                                    SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
+                                    SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(j, 7) & " = " & Val(MSFTax.TextMatrix(j, 4)).ToString)
                                 End If
                                 If MSFTax.TextMatrix(j, 7) = "8" Then
                                     MSFTax.TextMatrix(j, 4) = g.ToString
@@ -222,25 +222,25 @@ Partial Public Class Frm_GRN
             MSF001.Row = MSF001.Rows - 1
             str = MSF001.Rows - 1
             MSF001.TextMatrix(MSF001.Row, 0) = str.ToString
-            str = IIf(dr.IsDBNull(10), "", dr.GetString(10))
+            str = If(dr.IsDBNull(10), "", dr.GetString(10))
             MSF001.TextMatrix(MSF001.Row, 1) = str.ToString
             ' With no sign, the row is taken as "+".
-            str = IIf(dr.IsDBNull(3), "+", dr.GetString(3))
+            str = If(dr.IsDBNull(3), "+", dr.GetString(3))
             MSF001.TextMatrix(MSF001.Row, 2) = str.ToString
-            qty = IIf(dr.IsDBNull(4), "0.00", Format(dr.GetDouble(4), "0.00"))
+            qty = If(dr.IsDBNull(4), "0.00", Format(dr.GetDouble(4), "0.00"))
             MSF001.TextMatrix(MSF001.Row, 3) = qty.ToString
             qty = 0.0
             ' Column 4 holds the computed amount and starts at 0 until Tax_Calc runs.
             MSF001.TextMatrix(MSF001.Row, 4) = qty.ToString
-            str = IIf(dr.IsDBNull(5), "", dr.GetString(5))
+            str = If(dr.IsDBNull(5), "", dr.GetString(5))
             MSF001.TextMatrix(MSF001.Row, 5) = str.ToString
-            i1 = IIf(dr.IsDBNull(7), "", dr.GetByte(7))
+            i1 = If(dr.IsDBNull(7), CByte(0), dr.GetByte(7))
             MSF001.TextMatrix(MSF001.Row, 6) = i1.ToString
-            i1 = IIf(dr.IsDBNull(6), "", dr.GetByte(6))
+            i1 = If(dr.IsDBNull(6), CByte(0), dr.GetByte(6))
             MSF001.TextMatrix(MSF001.Row, 7) = i1.ToString
-            i1 = IIf(dr.IsDBNull(9), "", dr.GetByte(9))
+            i1 = If(dr.IsDBNull(9), CByte(0), dr.GetByte(9))
             MSF001.TextMatrix(MSF001.Row, 8) = i1.ToString
-            str = IIf(dr.IsDBNull(12), "", dr.GetString(12))
+            str = If(dr.IsDBNull(12), "", dr.GetString(12))
             MSF001.TextMatrix(MSF001.Row, 9) = str.ToString
             ' The row number is kept as a string. If several rows share a category, the last one
             ' wins.
