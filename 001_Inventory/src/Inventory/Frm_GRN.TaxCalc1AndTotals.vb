@@ -21,6 +21,7 @@ Partial Public Class Frm_GRN
         ' Pass 0 runs the tax rows on a base of 100 to find the bill-to-base ratio; pass 1 reruns
         ' them on the base scaled to the JV difference.
         For x = 0 To 1
+            cshamt = 0
             For j = 1 To MSF001.Rows - 1
                 If x = 0 Then
                     Amt001 = 100
@@ -39,8 +40,8 @@ Partial Public Class Frm_GRN
                         MSF001.TextMatrix(j, 4) = cal.ToString
                         For k = 1 To MSF.Rows - 1
                             c = Val(MSF001.TextMatrix(j, 4)) + Val(MSF.TextMatrix(k, 18))
-                            SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(j, 7) & " = " & Val(MSF001.TextMatrix(j, 4)).ToString())
                             MSF001.TextMatrix(j, 4) = c.ToString
+                            SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(j, 7) & " = " & Val(MSF001.TextMatrix(j, 4)).ToString())
 
                         Next
                     ElseIf MSF001.TextMatrix(j, 7) = "7" Then
@@ -49,8 +50,8 @@ Partial Public Class Frm_GRN
                             MSF001.TextMatrix(j, 4) = cal.ToString
                             For k = 1 To MSF.Rows - 1
                                 c = Val(MSF001.TextMatrix(j, 4)) + Val(MSF.TextMatrix(k, 22))
-                                SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(j, 7) & " = " & Val(MSF001.TextMatrix(j, 4)).ToString())
                                 MSF001.TextMatrix(j, 4) = c.ToString
+                                SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(j, 7) & " = " & Val(MSF001.TextMatrix(j, 4)).ToString())
                             Next
                         ElseIf MSF.ColWidth(22) = 0 Then
                             Dim orderTaxtp As Double = 0
@@ -58,11 +59,11 @@ Partial Public Class Frm_GRN
                                 If MSF001.TextMatrix(i1, 7) = "7" Then
                                     MSF001.TextMatrix(i1, 4) = orderTaxtp.ToString
 
-                                    SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(j, 7) & " = " & Val(MSF001.TextMatrix(j, 4)).ToString())
+                                    SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(i1, 7) & " = " & Val(MSF001.TextMatrix(i1, 4)).ToString())
                                 End If
                                 If MSF001.TextMatrix(i1, 7) = "8" Then
                                     MSF001.TextMatrix(i1, 4) = orderTaxtp.ToString
-                                    SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(j, 7) & " = " & Val(MSF001.TextMatrix(j, 4)).ToString())
+                                    SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(i1, 7) & " = " & Val(MSF001.TextMatrix(i1, 4)).ToString())
                                 End If
                             Next
                         End If
@@ -70,19 +71,22 @@ Partial Public Class Frm_GRN
                         If MSF.Col = 24 Then
                             cal = "0"
                             MSF001.TextMatrix(j, 4) = cal.ToString
-                            tval = Val(Amt001)
-                            SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(j, 7) & " = " & Val(MSF001.TextMatrix(j, 4)).ToString())
+                            tval = 0
+                            For k = 1 To MSF.Rows - 1
+                                tval = tval + Val(MSF.TextMatrix(k, 24))
+                            Next
                             MSF001.TextMatrix(j, 4) = tval.ToString
+                            SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(j, 7) & " = " & Val(MSF001.TextMatrix(j, 4)).ToString())
                         ElseIf MSF.ColWidth(24) = 0 Then
                             Dim orderTaxtp As Double = 0
                             For i1 = 1 To MSF001.Rows - 1
                                 If MSF001.TextMatrix(i1, 7) = "7" Then
                                     MSF001.TextMatrix(i1, 4) = orderTaxtp.ToString
-                                    SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(j, 7) & " = " & Val(MSF001.TextMatrix(j, 4)).ToString())
+                                    SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(i1, 7) & " = " & Val(MSF001.TextMatrix(i1, 4)).ToString())
                                 End If
                                 If MSF001.TextMatrix(i1, 7) = "8" Then
                                     MSF001.TextMatrix(i1, 4) = orderTaxtp.ToString
-                                    SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(j, 7) & " = " & Val(MSF001.TextMatrix(j, 4)).ToString())
+                                    SC1.ExecuteStatement("Ta" & MSF001.TextMatrix(i1, 7) & " = " & Val(MSF001.TextMatrix(i1, 4)).ToString())
                                 End If
                             Next
                         End If
@@ -123,8 +127,8 @@ Partial Public Class Frm_GRN
                     SC1.ExecuteStatement("Tp" & MSF001.TextMatrix(j, 7) & " = " & Val(MSF001.TextMatrix(j, 3)).ToString())
                     If Val(MSF001.TextMatrix(j, 3)) <> 0 And j <> MSF001.Rows Then
                         ' When a code 2 amount exists, codes 7 and 8 are charged on the base minus
-                        ' that amount. cshamt is a field, so a code 2 row placed below them leaves
-                        ' the value from the previous pass or call in use.
+                        ' that amount. cshamt is cleared at the start of each pass, so a code 2 row
+                        ' placed below them is not deducted.
                         If cshamt = 0 Then
                             tval = CDbl(SC1.Eval(MSF001.TextMatrix(j, 5)) * Val(MSF001.TextMatrix(j, 2) & "1"))
                         Else
@@ -175,10 +179,15 @@ Partial Public Class Frm_GRN
                 End If
             Next
             Amnt = 0
+            ModAmt = 0
             For j = 1 To MSF001.Rows - 1
                 ' ModAmt collects only the excise, VAT, GST and service tax rows, and tpval only
                 ' the excise rows.
-                Amnt = Amnt + Val(MSF001.TextMatrix(j, 4))
+                If MSF001.TextMatrix(j, 2) = "-" Then
+                    Amnt = Amnt - Math.Abs(Val(MSF001.TextMatrix(j, 4)))
+                Else
+                    Amnt = Amnt + Val(MSF001.TextMatrix(j, 4))
+                End If
                 cal = MSF001.TextMatrix(j, 9).ToUpper
                 If cal = "EXCISE" Then
                     tpval = tpval + Val(MSF001.TextMatrix(j, 4))
@@ -203,11 +212,11 @@ Partial Public Class Frm_GRN
                 TxtJvDiffAmt.Text = CStr(Val(txtpassingamount.Text) - Val(TxtBillAmt.Text))
                 TxtJvAmt.Text = CStr(Decimal.Round(Amt001))
             ElseIf x = 1 Then
-                ' CDbl throws on a non-numeric JV difference, unlike the Val calls above. A
-                ' negative difference raises the base and any other value lowers it.
-                Amt001 = IIf(CDbl(TxtJvDiffAmt.Text) < 0, Amt001 + 0.4, Amt001 - 0.4)
-                ' Setting x back to 0 makes the loop's increment rerun pass 1 with the base moved
-                ' by 0.4, until the rounded net equals the rounded JV difference.
+                ' CDbl throws on a non-numeric JV difference, unlike the Val calls above. The base
+                ' is scaled by the ratio of the JV difference to the net, moving it toward the target.
+                Amt001 = Amt001 * CDbl(TxtJvDiffAmt.Text) / c
+                ' Setting x back to 0 makes the loop's increment rerun pass 1 with the rescaled
+                ' base, until the rounded net equals the rounded JV difference.
                 x = x - 1
             End If
 
@@ -228,8 +237,12 @@ Partial Public Class Frm_GRN
         For j = 1 To MSFTax.Rows - 1
             c = MSFTax.TextMatrix(j, 2)
 
-            ' Every MSFTax amount is added as stored. The sign in column 2 is not applied here.
-            Amnt = Amnt + Val(MSFTax.TextMatrix(j, 4))
+            ' A "-" row is subtracted, whether its amount is stored signed or as a positive figure.
+            If c = "-" Then
+                Amnt = Amnt - Math.Abs(Val(MSFTax.TextMatrix(j, 4)))
+            Else
+                Amnt = Amnt + Val(MSFTax.TextMatrix(j, 4))
+            End If
             cal = MSFTax.TextMatrix(j, 9).ToUpper
             If cal = "EXCISE" Then
                 tpval = tpval + Val(MSFTax.TextMatrix(j, 4))
@@ -359,6 +372,10 @@ Partial Public Class Frm_GRN
             ' but is still passed to GRN_date_check.
             If mtbgrndate.Text.Trim = "/  /" Then
 
+            ElseIf Not IsDate(mtbgrndate.Text) Then
+                MsgBox("Please Enter Valid Date", MsgBoxStyle.Information, MsgTitle)
+                mtbgrndate.Focus()
+                Exit Sub
             ElseIf Year(mtbgrndate.Text) < 1940 Then
                 MsgBox("Year Must Be Greater than 1940 !!", MsgBoxStyle.OkOnly, MsgTitle)
                 mtbgrndate.Focus()
