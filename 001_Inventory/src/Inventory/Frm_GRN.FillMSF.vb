@@ -196,6 +196,7 @@ Partial Public Class Frm_GRN
                         If dr.Read Then
                             For aa = 1 To MSFTax.Rows - 1
                                 cc = MSFTax.get_TextMatrix(aa, 7)
+                                If cc = 15 Then Continue For
 
                                 ' Column 7 of MSFTax holds a tax slot from 1 to 14. Slot cc reads
                                 ' reader ordinals cc*2-2 and cc*2-1, which are its Tp and Ta pair.
@@ -354,8 +355,8 @@ Partial Public Class Frm_GRN
                                 End If
                             End If
 
-                            cn.Close()
                         End If
+                        cn.Close()
                     End If
                 Next
 
@@ -447,13 +448,13 @@ Partial Public Class Frm_GRN
     End Sub
 
     Private Sub MSF_KeyPressEvent(ByVal sender As Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_KeyPressEvent) Handles MSF.KeyPressEvent
-        ' Only Enter acts here. Column 13 is not in the first test, so Enter on it shows Txtset
-        ' without calling SetTextBox.
+        ' Only Enter acts here. Columns 8, 10, 12 and 13 stay read-only, as in the click handler.
         If e.keyAscii = 13 Then
             If MSF.Row <= MSF.Rows - 2 _
                And (MSF.Col <> 8 _
                And MSF.Col <> 10 _
-               And MSF.Col <> 12) Then
+               And MSF.Col <> 12 _
+               And MSF.Col <> 13) Then
 
                 Txtset.Visible = True
                 Txtset.Enabled = True
