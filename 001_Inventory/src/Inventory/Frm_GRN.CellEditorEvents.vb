@@ -216,7 +216,7 @@ ShowEditor:
             End If
             ' Line total = gross − discount + VAT + additional VAT. For example, 255 − 25.50 +
             ' 9.18 = 238.68.
-            tot1 = netamt - Val(MSF.TextMatrix(MSF.Row, 18)) + Val((MSF.TextMatrix(MSF.Row, 22) + Val(MSF.TextMatrix(MSF.Row, 24))))
+            tot1 = netamt - Val(MSF.TextMatrix(MSF.Row, 18)) + Val(MSF.TextMatrix(MSF.Row, 22)) + Val(MSF.TextMatrix(MSF.Row, 24))
             tot1 = Format(tot1, "0.00")
             MSF.TextMatrix(MSF.Row, 26) = tot1.ToString
         ElseIf ChkVatAmt.Checked = True Then
@@ -299,7 +299,7 @@ ShowEditor:
 
             netamt = Convert.ToDecimal(txtnetamount.Text)
 
-            txtrndoff.Text = netamt - Convert.ToDecimal(txtnetamount.Text)
+            txtrndoff.Text = netamt - Val(txtamount.Text)
         Else
             ' With a commodity chosen, tax lines are recomputed only when cbimtoimvat is
             ' unchecked.
