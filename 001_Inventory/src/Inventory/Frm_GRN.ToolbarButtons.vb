@@ -132,6 +132,7 @@ Here:
                     dr.Close()
                     GoTo Here
                 End If
+                dr.Close()
                 insertproc()
             Else
                 Exit Sub
