@@ -374,9 +374,9 @@ Partial Public Class Frm_GRNReport
                 chkgrndate.Enabled = True
                 chkbillno.Enabled = True
                 chkbilldt.Enabled = True
-                Chkminno.Checked = True
-                Chkmindt.Checked = True
-                ChkIcNo.Checked = True
+                Chkminno.Enabled = True
+                Chkmindt.Enabled = True
+                ChkIcNo.Enabled = True
                 chkPreparedBy.Enabled = True
                 chkitemname.Enabled = True
                 chksuppliername.Enabled = True
@@ -440,7 +440,9 @@ Partial Public Class Frm_GRNReport
             chksuppliername.Checked = False
             chkrate.Checked = False
             chkunit.Checked = False
-            Clb.CheckedItems.Contains(False)
+            For n As Integer = 0 To Clb.Items.Count - 1
+                Clb.SetItemChecked(n, False)
+            Next
 
 
             chkgrnno.Enabled = False
