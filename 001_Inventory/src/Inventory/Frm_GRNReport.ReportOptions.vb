@@ -222,7 +222,8 @@ Partial Public Class Frm_GRNReport
         End If
     End Sub
     Private Sub chkrate_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkrate.CheckedChanged
-        If chkitemname.Checked = False Then
+        If (chksummary.Checked = False OrElse rdbtnmonthdetail.Checked = True) AndAlso chkitemname.Checked = False Then
+            chkrate.Checked = False
         End If
         If chkrate.Checked = True Then
             chkrate.Checked = True
