@@ -107,13 +107,13 @@ Public Class Frm_GatePassReport
 
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        t1 = rs.Fields("CmpNme").Value
         t2 = "DATE : " & h & " TO " & f & ""
         If rs.EOF Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rs.Close()
             Exit Sub
         Else
+            t1 = rs.Fields("CmpNme").Value
             rs.Close()
             hfqry = ""
 
@@ -284,7 +284,7 @@ Public Class Frm_GatePassReport
                             gpqty = ds5.Tables(qtty).rows(t).item("gpqty")
                             recdqty = ds5.Tables(qtty).rows(t).item("recdqty")
 
-                            qry = "select count(GpNo) as ReptGpno, count(itemno) as ReptItem from tempdb.dbo." & qtty & " where gpno='" & Replace(gplst, "'", "''") & "' group by gpno,itemno"
+                            qry = "select count(GpNo) as ReptGpno, count(itemno) as ReptItem from tempdb.dbo." & qtty & " where gpno='" & Replace(gplst, "'", "''") & "' and itemno='" & Replace(itmlst.ToString, "'", "''") & "' group by gpno,itemno"
                             fillreder(qry, "")
 
                             If dr5.HasRows = True Then
@@ -308,11 +308,12 @@ Public Class Frm_GatePassReport
 
                                         recdqty = ds5.Tables(qtty).rows(t).item("recdqty")
                                         bal = gpqty - recdqty
+                                        ds5.Tables(qtty).rows(t).item("gpqty") = gpqty
                                         ' Item name and unit are blanked on the rewritten rows so
-                                        ' they are not printed again. The update is keyed by gpno
-                                        ' and minentno, so it changes only this receipt's row.
+                                        ' they are not printed again. The update is keyed by gpno,
+                                        ' minentno and itemno, so it changes only this receipt's row.
                                         qry = "update tempdb.dbo." & qtty & " set gpqty=" & gpqty & ", Balance=" & bal & ", ItemNme = NULL, Unit=NULL" _
-                                            & " where gpno='" & Replace(gplst, "'", "''") & "' and minentno='" & Replace(minentno.ToString, "'", "''") & "'"
+                                            & " where gpno='" & Replace(gplst, "'", "''") & "' and minentno='" & Replace(minentno.ToString, "'", "''") & "' and itemno='" & Replace(itmlst.ToString, "'", "''") & "'"
                                         commexe(qry, "")
 
                                         ' The counter resets once it reaches the repeat count, so
@@ -463,6 +464,8 @@ Public Class Frm_GatePassReport
 
 
             End If
+            If dr IsNot Nothing Then dr.Close()
+            cn.Close()
            
             ' If no layout rows come back, both recordsets are closed and nothing is printed.
             rs1.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
