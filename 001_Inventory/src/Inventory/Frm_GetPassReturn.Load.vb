@@ -198,7 +198,9 @@ Partial Public Class Frm_GetPassReturn
             End If
 
             cn.Close()
-        Catch ex As Exception : ex.ToString()
+        Catch ex As Exception
+            txtgatecode.Text = ""
+            MessageBox.Show(ex.Message)
         End Try
         cn.Close()
 
@@ -252,6 +254,8 @@ Partial Public Class Frm_GetPassReturn
                 txtgetpassno.Text = "1"
             End If
         End If
+        dr.Close()
+        cn.Close()
     End Sub
 
     Public Sub fillcomboprint(ByVal check As String)
