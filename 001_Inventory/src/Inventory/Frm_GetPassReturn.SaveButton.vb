@@ -146,7 +146,7 @@ Partial Public Class Frm_GetPassReturn
 
                 ' if a gatepass is already made for this issue no, no other gatepass may be generated for it
 
-                sql = "SELECT ISSSeries, ISSNo FROM TrnGPR WHERE ISSSeries = @ISSSeries AND ISSNo = @ISSNo AND IsEditDel = 'C' AND Branchno = @Branchno"
+                sql = "SELECT ISSSeries, ISSNo FROM TrnGPR WHERE ISSSeries = @ISSSeries AND ISSNo = @ISSNo AND IsEditDel = 'C' AND Branchno = @Branchno AND EntNo <> @OldEntNo"
                 ' Closing first means Open never fails on a connection left open elsewhere.
                 cn.Close()
                 cn.Open()
@@ -154,6 +154,7 @@ Partial Public Class Frm_GetPassReturn
                 cmd.Parameters.AddWithValue("@ISSSeries", Gridtxtissseries.TextBox1.Text)
                 cmd.Parameters.AddWithValue("@ISSNo", Gridtxtissno.TextBox1.Text)
                 cmd.Parameters.AddWithValue("@Branchno", branchno.ToString)
+                cmd.Parameters.AddWithValue("@OldEntNo", If(lblmode.Text = "EDIT MODE", If(entnum1, ""), ""))
                 dr = cmd.ExecuteReader
                 If dr.Read = True Then
                     MsgBox("AlReady Gatepass Is Made This Issue No, So You Can't Made GatePass For This Issue No ", MsgBoxStyle.Information, MsgTitle)
