@@ -99,7 +99,7 @@ Partial Public Class Frm_GetPassReturn
         If cmb = "R" Then
             ClrStus01 = "N"
         Else
-            PndStatus = "YES"
+            ClrStus01 = "Y"
         End If
 
         itm = ""
@@ -239,10 +239,10 @@ Partial Public Class Frm_GetPassReturn
         ' 0.0, inside the same transaction.
         CmdCommit.CommandText = "update trngprl set RtnQty='0.0' where RtnQty is null"
         CmdCommit.Connection = ConCommit
-        ins = CmdCommit.ExecuteNonQuery()
+        CmdCommit.ExecuteNonQuery()
         Trans.Commit()
-        ' ins holds only the row count of the RtnQty update, so the success message and printing
-        ' depend on that update touching at least one row.
+        ' ins holds the row count of the last insert, so the success message and printing
+        ' depend on that insert saving a row.
         If ins > 0 Then
             MsgBox("Data Is Inserted Sucessfully", , MsgTitle)
             Try
