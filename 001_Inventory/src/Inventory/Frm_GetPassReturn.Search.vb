@@ -324,6 +324,7 @@ Partial Public Class Frm_GetPassReturn
     End Sub
 
     Private Sub DGV_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGV.DoubleClick
+        If DGV.CurrentRow Is Nothing OrElse DGV.CurrentRow.IsNewRow OrElse DGV.CurrentRow.Cells(0).Value Is Nothing Then Exit Sub
         Dim p As Integer = DGV.CurrentRow.Index
         p = Convert.ToInt16(p)
         Dim charac() As Char = {" "}
