@@ -55,7 +55,7 @@ Partial Public Class Frm_GetPassReturn
             If pl > 1 Then
                 Dim vPlCng, PL2 As String
                 vPlCng = pl
-                PL2 = Mid(vPlCng, 1, InStr(".", pl).ToString.Length)
+                PL2 = CStr(Fix(CDbl(vPlCng)))
                 strtxt = PL2
                 ' Each extra page repeats five header lines, hence the factor of 5 per page on top
                 ' of the base size and item count.
@@ -108,7 +108,7 @@ Partial Public Class Frm_GetPassReturn
             Pline = Pline + 1
 
             'ADDRESS2
-            If ds.Tables(0).Rows(0).ItemArray(5) = "" Or ds.Tables(0).Rows(0).ItemArray(4) = "" Then
+            If ds.Tables(0).Rows(0).ItemArray(5).ToString = "" Or ds.Tables(0).Rows(0).ItemArray(4).ToString = "" Then
 
             Else
                 Str(BItem) = Space(7) & rrr.TxtR(ds.Tables(0).Rows(0).ItemArray(5).ToString, ds.Tables(0).Rows(0)(5).ToString.Trim.Length)
@@ -144,6 +144,7 @@ Partial Public Class Frm_GetPassReturn
                 ' the party, address, rule, column heading and rule lines are repeated, so the
                 ' next page starts with Pline at 5.
                 If Pline >= 26 Then
+                    ReDim Preserve Str(UBound(Str) + 26 + 5)
                     Str(BItem) = (rrr.TxtL(I + 1, 4) + " " + rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(0), 10) + " " + rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(1), 42) + " " + rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 5) + " " + rrr.TxtR(VB6.Format(dset.Tables(0).Rows(I).ItemArray(3).ToString, "0.00"), 13) + ChrW(&HC))
                     BItem = BItem + 1
                     Pline = 0
