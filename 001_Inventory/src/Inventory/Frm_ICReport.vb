@@ -110,14 +110,14 @@ Public Class Frm_ICReport
         Dim Dates1 As String = VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         rs.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        ' The first MstCmp row supplies the company name for the report header.
-        t1 = rs.Fields("CmpNme").Value
         t2 = "DATE : " & Dates1 & " TO " & Dates & ""
 
         If rs.EOF Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rs.Close()
         Else
+            ' The first MstCmp row supplies the company name for the report header.
+            t1 = rs.Fields("CmpNme").Value
             rs.Close()
             ' The cleared-report query appends " and ..." after hfqry, so it needs this WHERE
             ' clause to be built.
