@@ -15,7 +15,7 @@ Partial Public Class Frm_IR
         strarray = accountye.Split(" "c)
         ' Needs accountye to have at least six space-separated parts: part 0 is the year start and
         ' part 5 the year end.
-        If (Format(strdate, "dd/MMM/yyyy") >= Format(strarray(0), "dd/MMM/yyyy")) And (Format(strdate, "dd/MMM/yyyy") <= Format(strarray(5), "dd/MMM/yyyy")) Then
+        If (CDate(ServerDateTime).Date >= CDate(strarray(0)).Date) And (CDate(ServerDateTime).Date <= CDate(strarray(5)).Date) Then
             dtpickerfrom.Text = "01/" & sermon & "/" & seryear
             dtpickerto.Text = strdate
         Else
@@ -55,7 +55,7 @@ Partial Public Class Frm_IR
                     lastdate = dr.GetDateTime(0).Date
                     ' datestate holds the comparison of the last confirmed date with the entered
                     ' date: below zero if the last is earlier, zero if equal. 2 means no check
-                    ' applies. If the property row is missing, datestate keeps its old value.
+                    ' applies, including when the property row is missing.
                     datestate = Date.Compare(irdate1, irdate2)
                     cn.Close()
                 Else
@@ -64,6 +64,8 @@ Partial Public Class Frm_IR
             Else
                 datestate = 2
             End If
+        Else
+            datestate = 2
         End If
     End Sub
 
