@@ -180,13 +180,14 @@ Partial Public Class Frm_IR
                 txtentno.Text = branch & "000001"
             Else
                 ' The next number is the highest plus one, so 12000045 becomes 12000046. Any
-                ' exception raised in the Try block is swallowed, and txtentno keeps its previous
-                ' text.
+                ' exception raised in the Try block is reported, and txtentno is cleared.
                 txtentno.Text = Convert.ToString(Convert.ToInt32(i) + 1)
             End If
             cn.Close()
         Catch ex As Exception
             ex.ToString()
+            txtentno.Text = ""
+            MessageBox.Show(ex.Message)
         End Try
         cn.Close()
 
