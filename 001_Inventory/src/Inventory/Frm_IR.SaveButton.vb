@@ -15,7 +15,7 @@ Partial Public Class Frm_IR
         Try
             '++++++++checking for month end++++++++++++++++
 
-            If ChkMonthEnd("Intimation", mtbirdate.Text) = True Then
+            If IsDate(mtbirdate.Text) AndAlso ChkMonthEnd("Intimation", mtbirdate.Text) = True Then
                 ' A closed month blocks saving whatever the user's rights are.
                 MsgBox("This Month Already Close, You Can Not Insert/Update/Delete Data For This Month", MsgBoxStyle.Critical, devlop)
                 Exit Sub
@@ -24,7 +24,7 @@ Partial Public Class Frm_IR
             '++++++++++++++++++++++++++++++++++++++++++++++
 
             'Check that the (IR) Date is Falls With In Thi Account Period
-            Dim trdate As Date = mtbirdate.Text
+            Dim trdate As Date = If(IsDate(mtbirdate.Text), CDate(mtbirdate.Text), stdate)
             ' Both bounds are inclusive: a date equal to stdate or enddate is accepted.
             If trdate < stdate Then
                 MsgBox("IR Date is Out of Account Period", MsgBoxStyle.Information, MsgTitle)
