@@ -67,7 +67,7 @@ Partial Public Class Frm_IR
             Inst = (CalCul / 34)
             If Inst > 1 Then
                 Dim pg1 As String = Inst
-                Inst2 = Mid(pg1, 1, InStr(".", Inst).ToString.Length)
+                Inst2 = Fix(CDbl(pg1)).ToString
                 ReDim desg1(ck + dset.Tables(0).Rows.Count + ((CInt(Inst2) + 1) * 5))
             Else
                 ReDim desg1(ck + dset.Tables(0).Rows.Count)
@@ -141,10 +141,11 @@ Partial Public Class Frm_IR
             tqty = 0
             Dim i As Integer = 0
             For i = 0 To dset.Tables(0).Rows.Count - 1
-                ' A page break is only tested before the last item row, and only once Pline has
-                ' reached 26. After the break the header block is repeated and that last row is
-                ' printed under it.
-                If Rcnt = i + 1 And Pline >= 26 Then
+                ' A page break is tested before every item row, once Pline has reached 26.
+                ' After the break the header block is repeated and the current row is
+                ' printed under it. Each break writes nine extra lines, so desg1 grows by nine.
+                If Pline >= 26 Then
+                    ReDim Preserve desg1(UBound(desg1) + 9)
                     desg1(d) = "------------------------------------------------------------------------------------------------------------------------------------" + Str(pg) + " Contd..." + dchr.Coff
                     d = d + 1
                     Pline = Pline + 1
@@ -166,9 +167,8 @@ Partial Public Class Frm_IR
                     desg1(d) = "Intimation Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32) & "                               " & "Challan Date     :  " + dsetM.Tables(0).Rows(0).ItemArray(4)
                     d = d + 1
                     Pline = Pline + 1
-                    ' The continuation header always takes Department from column 6, in both
-                    ' intimation types.
-                    desg1(d) = "Supplier         : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32) & "                               " & "Department       :  " + dsetM.Tables(0).Rows(0).ItemArray(6)
+                    ' The continuation header takes Department from the same column as page one.
+                    desg1(d) = "Supplier         : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32) & "                               " & "Department       :  " + dsetM.Tables(0).Rows(0).ItemArray(If(txttype.Text = "Direct", 6, 9))
                     d = d + 1
                     Pline = Pline + 1
                     desg1(d) = "------------------------------------------------------------------------------------------------------------------------------------"
