@@ -20,9 +20,9 @@ Partial Public Class Frm_IR
         Dim rowPerpageEx As Integer = 45
         Dim strArrayEx(rowPerpageEx) As String
         ' The writer is opened before any query and truncates the fixed report file on every run.
-        ' StreamWriter throws if C:\Temp1 does not exist. Each path must Close it, as the no-data
-        ' branch does.
+        ' StreamWriter throws if C:\Temp1 does not exist. The Finally closes it on every path.
         Dim Myfile As StreamWriter = New StreamWriter("C:\Temp1\Intimation1.html")
+        Try
         adp = New SqlDataAdapter("SELECT CmpNme, Add1, add2, city, Phone, Mobile, Email, Per1, Per2 FROM MstCmp where CmpNo=@branchno", cn)
         ' A Nothing branchno is sent as an empty string, so the parameter always carries a value.
         adp.SelectCommand.Parameters.AddWithValue("@branchno", If(branchno, ""))
@@ -284,7 +284,7 @@ Partial Public Class Frm_IR
                     Myfile.WriteLine(" <b>Supplier         : </b> " + dsetM.Tables(0).Rows(0).ItemArray(5) + " ")
                     Myfile.WriteLine(" </td>")
                     Myfile.WriteLine(" <td class =""lblHead"" width=""318px"" align =""left"" style=""height: 21px""  >")
-                    Myfile.WriteLine(" <b>Department : </b>" + dsetM.Tables(0).Rows(0).ItemArray(6) + "")
+                    Myfile.WriteLine(" <b>Department : </b>" + If(txttype.Text = "Direct", dsetM.Tables(0).Rows(0).ItemArray(6), dsetM.Tables(0).Rows(0).ItemArray(9)) + "")
                     Myfile.WriteLine(" </td>")
                     newpara = newpara + 1
                     Pline = Pline + 1
@@ -454,6 +454,9 @@ Partial Public Class Frm_IR
             iERepoFileName = "C:\Temp1\Intimation1.html"
             FrmBrowser.Show()
         End If
+        Finally
+            Myfile.Close()
+        End Try
     End Sub
 End Class
 End Namespace
