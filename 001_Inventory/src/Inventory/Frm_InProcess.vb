@@ -57,7 +57,7 @@ Public Class Frm_InProcess
         End If
 
         ' An empty setting falls back to WIN.
-        sValue = INIRead(sPath, "MEI_RPT_Type", "MEI RPT Type", "")
+        sValue = INIRead(sPath, "MEIP_RPT_Type", "MEIP RPT Type", "")
         If sValue = "WIN" Then
             Me.ComboBox1.Text = "WIN"
         ElseIf sValue = "" Then
@@ -299,6 +299,7 @@ Public Class Frm_InProcess
             While dr.Read()
                 ' Builds the key in the same form as Series + '-' + LTRIM(STR(DocNo)) in SQL:
                 ' Series "EQ" and DocNo 7 give "EQ-7".
+                If j > UBound(eqpno) Then ReDim Preserve eqpno(j)
                 eqpno(j) = dr.GetString(2) & "-" & dr.GetInt64(3).ToString
                 j = j + 1
             End While
@@ -401,7 +402,7 @@ Public Class Frm_InProcess
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         oRs.Open(sql, cn1, 1, 1)
 
-        t1 = oRs("CmpNme").Value
+        If Not oRs.EOF Then t1 = oRs("CmpNme").Value
 
 
         t2 = "DATE : " & fromda & " TO " & toda & ""
@@ -451,6 +452,8 @@ Public Class Frm_InProcess
                         Inst_RSet1("Diff_Qty", "Pend Qty", 10, 1, "N", "R", 1, "0.000", "EntNo", "Unit", "EntNo", "Unit", "Y", "", "", "MEIPRpt", "N", "")
 
                     End If
+                    dr.Close()
+                    cn.Close()
                 End If
 
                 If rbmeissrpt.Checked = True Then
