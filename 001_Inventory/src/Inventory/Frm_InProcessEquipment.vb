@@ -188,9 +188,10 @@ Public Class Frm_InProcessEquipment
         cmd.Parameters.AddWithValue("@ItemNmE", GridtxtEqpName.TextBox1.Text)
         dr = cmd.ExecuteReader
         Dim i As Integer
+        lbleqpcd.Text = ""
         While dr.Read
-            ' DocNo is read as a 64-bit integer. Each key press appends every document with that
-            ' name to the label.
+            ' DocNo is read as a 64-bit integer. Each key press lists every document with that
+            ' name in the label.
             lbleqpcd.Text = lbleqpcd.Text & dr.GetString(2) & "-" & dr.GetInt64(3).ToString & "   " & dr.GetString(1) & "     "
             i += 1
         End While
@@ -211,7 +212,7 @@ Public Class Frm_InProcessEquipment
     End Sub
 
     Public Sub fillitemlist1(ByVal McNo, ByVal Frm)
-        ' Documents are stored from index 1 up to 100; index 0 is not used.
+        ' Documents are stored from index 1, and the array grows as needed; index 0 is not used.
         Dim SODetail1(100) As String
         Dim rpname As String
         Dim i As Integer, k As Integer
@@ -272,6 +273,7 @@ Public Class Frm_InProcessEquipment
         End If
         dr = cmd.ExecuteReader
         While dr.Read
+            If i > SODetail1.Length - 1 Then ReDim Preserve SODetail1(i * 2)
             SODetail1(i) = dr.GetString(2) & "-" & dr.GetInt64(3).ToString
             i = i + 1
         End While
@@ -450,7 +452,7 @@ Public Class Frm_InProcessEquipment
 
         ' Clamps a negative in-process quantity to 0 for non-'SRM' rows, so over-consumption does
         ' not show as stock. Example: issued 50, used 60, returned 0 gives −10, stored as 0.
-        sql = "UPDATE TEMPDB.DBO.RPT_INPROCESS_EQP SET INPROCESSQTY= (SELECT CASE WHEN TYPE='SRM' THEN InprocessQty WHEN IssQty - InwQty - IssRetQty >0 THEN  ISSQTY-INWQTY-ISSRETQTY ELSE 0 END GROUP BY  EntNo, Type, RMINo, RMI, Unit)"
+        sql = "UPDATE TEMPDB.DBO.RPT_INPROCESS_EQP SET INPROCESSQTY= CASE WHEN TYPE='SRM' THEN InprocessQty WHEN IssQty - InwQty - IssRetQty >0 THEN  ISSQTY-INWQTY-ISSRETQTY ELSE 0 END"
         cn1.Execute(sql)
 
         ' Values in-process stock at the average issue rate. Example: IssAmt 500 over IssQty 100
