@@ -133,13 +133,15 @@ Public Class Frm_InProcessEquipmentFinishGoodsReport
         cn.Close()
     End Function
     Private Sub GridtxtEqpName_TKeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles GridtxtEqpName.TKeyPress
-        sql = "SELECT TrnEQP.Qty, TrnEQP.EQPNo, TrnEQP.Series,TrnEQP.DocNo,MstItm.ItemNmE FROM TrnEQP INNER JOIN MstItm ON TrnEQP.EQPNm = MstItm.CdItem WHERE MstItm.ItemNmE = @ItemNmE"
+        sql = "SELECT TrnEQP.Qty, TrnEQP.EQPNo, TrnEQP.Series,TrnEQP.DocNo,MstItm.ItemNmE FROM TrnEQP INNER JOIN MstItm ON TrnEQP.EQPNm = MstItm.CdItem WHERE MstItm.ItemNmE = @ItemNmE AND TrnEQP.Branchno = @Branchno AND TrnEQP.IsEditDel = 'C'"
         cn.Close()
         cn.Open()
         cmd = New SqlClient.SqlCommand(sql, cn)
         cmd.Parameters.AddWithValue("@ItemNmE", GridtxtEqpName.TextBox1.Text)
+        cmd.Parameters.AddWithValue("@Branchno", branchno.ToString)
         dr = cmd.ExecuteReader()
         Dim i As Integer
+        lbleqpcd.Text = ""
         Do While dr.Read()
             ' DocNo is read with GetInt64, so the column must come back as a 64-bit integer or the
             ' read throws. Each match adds "Series-DocNo   EQPNo     " to the label.
