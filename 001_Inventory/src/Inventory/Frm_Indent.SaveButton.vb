@@ -63,12 +63,13 @@ Partial Public Class Frm_Indent
                 End If
             End If
 
-            ' A row with a blank column 13 does not set indqty here.
+            ' A row with a blank column 13 leaves indqty at 0.
+            indqty = 0
             If IsDBNull(MSF.TextMatrix(n, 13)) = False AndAlso MSF.TextMatrix(n, 13) <> "" Then
                 indqty = MSF.TextMatrix(n, 13)
             End If
 
-            If indqty = 0 Then
+            If indqty = 0 AndAlso Not (MSF.TextMatrix(n, 2).ToString = "" AndAlso MSF.TextMatrix(n, 4).ToString = "") Then
 
                 MsgBox("Enter Indent Quantity", MsgBoxStyle.Critical)
 
