@@ -32,6 +32,7 @@ Partial Public Class Frm_Indent
                     cmd1.Parameters.AddWithValue("@CdIndNo", txtindentno.Text)
                     cmd1.Parameters.AddWithValue("@Series", gridtxtseries.TextBox1.Text)
                     cmd1.Parameters.AddWithValue("@Branchno", If(branchno, ""))
+                    cn.Close()
                     cn.Open()
                     dr = cmd1.ExecuteReader
                     If dr.Read = True Then
