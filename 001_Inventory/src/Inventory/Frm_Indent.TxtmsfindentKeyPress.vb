@@ -26,12 +26,12 @@ Partial Public Class Frm_Indent
         Dim Tmp_AmtSpent As Double
         Tmp_Sql = "SELECT isnull(TrnBudget.Amt,0) as Amt FROM TrnBudget INNER JOIN MstGen ON TrnBudget.Dept = MstGen.MstID " & _
         "WHERE TrnBudget.Type = 'IND' AND MstGen.MstName = 'DEPARTMENT' AND MstGen.Name = '" & gridtxtdepartment.TextBox1.Text.Trim().Replace("'", "''") & _
-        "' AND TrnBudget.IsEditDel = 'C' AND month(TrnBudget.[Mnth/Yr]) = " & mnth & ""
+        "' AND TrnBudget.IsEditDel = 'C' AND month(TrnBudget.[Mnth/Yr]) = " & mnth & " AND year(TrnBudget.[Mnth/Yr]) = " & CInt(VB6.Format(dtpicker.Text, "yyyy")) & ""
         Tmp_Amt = CmdExeScalar(Tmp_Sql, "")
 
         Tmp_Sql = "SELECT isnull(SUM(TrnIndentL.Amount),0) AS Amount FROM TrnIndent INNER JOIN TrnIndentL ON TrnIndent.EntNo = TrnIndentL.EntNo INNER JOIN " & _
             "MstGen ON TrnIndent.CdDept = MstGen.MstID WHERE (TrnIndent.IsEditDel = 'C') AND (MstGen.MstName = 'DEPARTMENT') AND (MstGen.Name = '" & gridtxtdepartment.TextBox1.Text.Trim().Replace("'", "''") & "') AND " & _
-            "(MONTH(TrnIndent.IndDate) = " & mnth & ") " & _
+            "(MONTH(TrnIndent.IndDate) = " & mnth & ") AND (YEAR(TrnIndent.IndDate) = " & CInt(VB6.Format(dtpicker.Text, "yyyy")) & ") " & _
             "GROUP BY TrnIndent.CdDept, MstGen.Name, MstGen.MstName"
         Tmp_AmtSpent = CmdExeScalar(Tmp_Sql, "")
 
@@ -342,11 +342,13 @@ Partial Public Class Frm_Indent
             Dim rowIndex As Integer
             ' The cell's text form is "DataGridViewTextBoxCell { ColumnIndex=0, RowIndex=N }", so
             ' the row index starts at position 50. A length of 53 means a one-digit index and 54 a
-            ' two-digit one. For any other length, rowIndex keeps its default of 0.
+            ' two-digit one. For any other length, the cell's RowIndex is used.
             If griditemcode.DataGridView1.CurrentCell.ToString.Length = 53 Then
                 rowIndex = griditemcode.DataGridView1.CurrentCell.ToString.Substring(50, 1)
             ElseIf griditemcode.DataGridView1.CurrentCell.ToString.Length = 54 Then
                 rowIndex = griditemcode.DataGridView1.CurrentCell.ToString.Substring(50, 2)
+            Else
+                rowIndex = griditemcode.DataGridView1.CurrentCell.RowIndex
             End If
             If rowIndex >= 0 Then
                 ' An empty code cell leaves LBLEFTINFO unchanged.
@@ -386,6 +388,8 @@ Partial Public Class Frm_Indent
                 rowIndex = griditemname.DataGridView1.CurrentCell.ToString.Substring(50, 1)
             ElseIf griditemname.DataGridView1.CurrentCell.ToString.Length = 54 Then
                 rowIndex = griditemname.DataGridView1.CurrentCell.ToString.Substring(50, 2)
+            Else
+                rowIndex = griditemname.DataGridView1.CurrentCell.RowIndex
             End If
             If rowIndex >= 0 Then
                 If griditemname.DataGridView1.Rows(rowIndex).Cells(0).Value.Equals(DBNull.Value) Then
