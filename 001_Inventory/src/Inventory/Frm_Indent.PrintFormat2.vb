@@ -66,16 +66,17 @@ Partial Public Class Frm_Indent
                 MsgBox("No Data Found.")
                 Exit Sub
             End If
-            ' TotalPage holds the item count, not a page count. The loop compares it with I + 1 to
-            ' find the last row.
+            ' TotalPage holds the item count, not a page count. The loop does not use it to place
+            ' page breaks.
             TotalPage = dset.Tables(0).Rows.Count
             ' The ratio is rows plus the 34-line header budget over 34. With 40 rows, 74 / 34 is
             ' about 2.18, and the branch below takes its leading "2", so the array upper bound
             ' becomes 34 + 40 + (2 + 1) * 5 = 89. Each page is given five extra slots.
             RemainPage = (dset.Tables(0).Rows.Count + TotalLines) / MaxLine
             If RemainPage > 1 Then
-                stringline = InStr(".", RemainPage)
-                savefilename = Mid(RemainPage, 1, stringline.ToString.Length)
+                stringline = InStr(RemainPage, ".")
+                If stringline = 0 Then stringline = Len(RemainPage) + 1
+                savefilename = Mid(RemainPage, 1, stringline - 1)
                 ' The array must hold every slot the loop and the footer touch, because writing
                 ' past the upper bound throws and the Catch only shows a message.
                 ReDim strIgpn(TotalLines + dset.Tables(0).Rows.Count + (CInt(savefilename) + 1) * 5)
@@ -110,8 +111,8 @@ Partial Public Class Frm_Indent
             NofpAgeNcrement = NofpAgeNcrement + 1
             Pline = Pline + 1
             ' These are ESC/P underline and emphasised on/off codes around the title. They are
-            ' counted in the width passed to TxtL and StrCenter.
-            strIgpn(NofpAgeNcrement) = rrr.StrCenter(rrr.TxtL(Chr(27) + "-1" + Chr(27) + "EIndent" + Chr(27) + "F" + Chr(27) + "-0", 80), 80)
+            ' kept out of the width used to centre the title.
+            strIgpn(NofpAgeNcrement) = Space((80 - Len("Indent")) \ 2) + Chr(27) + "-1" + Chr(27) + "EIndent" + Chr(27) + "F" + Chr(27) + "-0"
             NofpAgeNcrement = NofpAgeNcrement + 1
             Pline = Pline + 1
             strIgpn(NofpAgeNcrement) = ""
@@ -143,9 +144,10 @@ Partial Public Class Frm_Indent
             CSubTotQty = 0
             TotalQty = 0
             For I = 0 To dset.Tables(0).Rows.Count - 1
-                ' Only the last item row can start a new page, and only once Pline has reached 28.
-                ' Any earlier rows stay on the first page whatever their number.
-                If TotalPage = I + 1 And Pline >= 28 Then
+                ' A row starts a new page once Pline has reached 28. Each break writes nine extra
+                ' lines, so the array grows by nine slots first.
+                If Pline >= 28 Then
+                    ReDim Preserve strIgpn(UBound(strIgpn) + 9)
                     ' Coff comes before the form feed, so the next page starts in the default mode
                     ' until Con is sent again.
                     strIgpn(NofpAgeNcrement) = "-----------------------------------------------------------------------------------------------------------------------------------" & Str(Npage) & " Contd..." & dchr.Coff & vbFormFeed
