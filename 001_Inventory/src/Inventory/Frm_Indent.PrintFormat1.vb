@@ -24,6 +24,7 @@ Partial Public Class Frm_Indent
         ' The StreamWriter overwrites any earlier Indent1.html. The C:\Temp1 folder must already
         ' exist, or this constructor throws before any query runs.
         wrtr = New System.IO.StreamWriter("C:\Temp1\Indent1.html")
+        Try
 
         adp = New SqlClient.SqlDataAdapter("SELECT CmpNme, Add1, add2, city, Phone, Mobile, Email, Per1, Per2 FROM MstCmp where CmpNo=@CmpNo", cn)
         adp.SelectCommand.Parameters.AddWithValue("@CmpNo", branchno)
@@ -51,8 +52,8 @@ Partial Public Class Frm_Indent
         dset.Reset()
         adp.Fill(dset, "IndDet")
 
-        ' With no item lines, the writer is closed on an empty file and the viewer is not opened.
-        If dset.Tables(0).Rows.Count() = 0 Then
+        ' With no item lines or no header row, the writer is closed on an empty file and the viewer is not opened.
+        If dset.Tables(0).Rows.Count() = 0 OrElse dsetM.Tables(0).Rows.Count() = 0 Then
             MsgBox("No Data Found.")
             wrtr.Close()
         Else
@@ -337,6 +338,9 @@ Partial Public Class Frm_Indent
             iERepoFileName = "C:\Temp1\Indent1.html"
             FrmBrowser.Show()
         End If
+        Finally
+            wrtr.Close()
+        End Try
 
     End Sub
 #End Region
