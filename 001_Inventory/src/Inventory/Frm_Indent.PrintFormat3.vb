@@ -31,6 +31,7 @@ Partial Public Class Frm_Indent
         ' does not exist. The file is opened before the item check, so an indent with no items
         ' still replaces the previous report's contents.
         file = New System.IO.StreamWriter("C:\Temp1\Indent1.html")
+        Try
 
         'Add1 And Add2 From MstCmp
 
@@ -216,10 +217,10 @@ Partial Public Class Frm_Indent
         For i As Integer = 0 To (dset.Tables(0).Rows.Count - 1)
             Rate = 0
             Amount = 0
-            ' Only the last item row can start a new page. It does so when 44 or more lines are
-            ' already counted on the current page, and every earlier row goes straight into the
+            ' Any item row can start a new page. It does so when 44 or more lines are
+            ' already counted on the current page, and other rows go straight into the
             ' open table.
-            If itemRowCount = i + 1 And Pline >= 44 Then
+            If Pline >= 44 Then
                 file.WriteLine("</table>")
 
                 file.WriteLine("&nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; ")
@@ -498,7 +499,9 @@ Partial Public Class Frm_Indent
         file.WriteLine("</html>")
         ' Closing flushes the buffered HTML to disk before the path is recorded and FrmBrowser is
         ' shown.
-        file.Close()
+        Finally
+            file.Close()
+        End Try
         iERepoFileName = "C:\Temp1\Indent1.html"
         FrmBrowser.Show()
 
