@@ -67,10 +67,10 @@ Partial Public Class Frm_Indent
             ' after a page break.
             If nolstr > 1 Then
                 totala = nolstr
-                noloop = InStr(".", nolstr)
+                noloop = InStr(nolstr, ".")
                 Dim totalarr As String
 
-                totalarr = Mid(totala, 1, noloop.ToString.Length)
+                totalarr = If(noloop > 0, Mid(totala, 1, noloop - 1), totala)
 
                 ReDim printarr(lineint + dset.Tables(0).Rows.Count + (CInt(totalarr) + 1) * 5)
 
@@ -176,7 +176,8 @@ Partial Public Class Frm_Indent
                 Preq = Preq + Pamt
 
                 '' **** WHEN REACH MAX NO OF LINES
-                If recordcount = loopvariable1 + 1 And Pline >= 25 Then
+                If Pline >= 25 Then
+                    ReDim Preserve printarr(UBound(printarr) + 6)
                     printarr(slno) = "-----------------------------------------------------------------------------------------------------------------------------------" & Str(linestr) & " Contd..." & dchr.Coff & Chr(12)
                     slno = slno + 1
                     Pline = Pline + 1
@@ -358,7 +359,7 @@ Partial Public Class Frm_Indent
         strarr = aa.Split(New Char() {" "c})
 
 
-        If Format(fromdt, "dd/MMM/yyyy") < Format(strarr(0), "dd/MMM/yyyy") OrElse Format(fromdt, "dd/MMM/yyyy") > Format(strarr(5), "dd/MMM/yyyy") Then
+        If CDate(fromdt) < CDate(strarr(0)) OrElse CDate(fromdt) > CDate(strarr(5)) Then
             filterby = 0
         Else
             filterby = 1
