@@ -414,7 +414,7 @@ Namespace Inventory
                     Try
                         ' A null Trans.Connection means the transaction has already completed, so
                         ' a rollback is only tried while it is still open.
-                        If Not (Trans.Connection Is Nothing) Then
+                        If Not (Trans Is Nothing) AndAlso Not (Trans.Connection Is Nothing) Then
                             Trans.Rollback()
                         End If
                     Catch ex2 As SqlException
@@ -430,7 +430,7 @@ Namespace Inventory
                     CmdCommit.Parameters.Clear()
                     CmdCommit.Dispose()
                     ConCommit.Close()
-                    Trans.Dispose()
+                    If Not Trans Is Nothing Then Trans.Dispose()
 
                 End Try
 

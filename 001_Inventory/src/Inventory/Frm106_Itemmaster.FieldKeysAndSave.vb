@@ -656,7 +656,7 @@ Partial Public Class Frm106_Itemmaster
                 Try
                     ' After Commit or Rollback a SqlTransaction's Connection is Nothing, so no
                     ' rollback is attempted when the failure came after the commit.
-                    If Not (Trans.Connection Is Nothing) Then
+                    If Not (Trans Is Nothing) AndAlso Not (Trans.Connection Is Nothing) Then
                         Trans.Rollback()
                     End If
                 Catch exSQL As SqlException
@@ -672,7 +672,7 @@ Partial Public Class Frm106_Itemmaster
                 ' Runs on every path and leaves ConCommit closed for the next call.
                 CmdCommit.Dispose()
                 ConCommit.Close()
-                Trans.Dispose()
+                If Not Trans Is Nothing Then Trans.Dispose()
 
             End Try
 
