@@ -286,7 +286,10 @@ Public Class Frm_FinishGoodsManufactureEntry
     End Sub
 
     Private Sub btnsave1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave1.Click
-        If ChkMonthEnd("F.G.Manufacture Entry", mtbfgmdate.Text) = True Then
+        If mtbfgmdate.Text.Trim = "/  /" Then
+            MsgBox("Please Enter The Finish Goods Manufacture Date !!", MsgBoxStyle.OkOnly, MsgTitle)
+            mtbfgmdate.Focus()
+        ElseIf ChkMonthEnd("F.G.Manufacture Entry", mtbfgmdate.Text) = True Then
             MsgBox("This Month Already Close, You Can Not Insert/Update/Delete Data For This Month", MsgBoxStyle.Critical, devlop)
         Else
             If lblmode.Text.ToUpper = "INSERT MODE" Then
