@@ -73,6 +73,28 @@ Public Class DispatchTests
         Assert.Equal(11.0, CDbl(host.Scalar("select Qty from TrnFGML where CdItem = 502 and EntNo = " & entNo)))
     End Sub
     <Fact>
+    Public Sub Finish_goods_manufacture_saved_before_its_parts_are_listed_stores_nothing()
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 701")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, ItCate) values (701, 'FG701', 'GEAR BOX', 'NOS', 10001, 10001, 10001, 'ITM', 0, '1', 'FINISH GOODS')")
+            host.Exec("insert into MstFGIL (FGICode, PlusMinus, Qty, CdItem) values (701, '+', 2, 501), (701, '+', 4, 502)")
+        End If
+        Dim entNo As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_FinishGoodsManufactureEntry)(main, main.FinishGoodsManufactureToolStripMenuItem9)
+                   f.gridtxtfgino.TextBox1.Text = "FG701"
+                   KeyPress(f.gridtxtfgino.TextBox1, ChrW(13))
+                   ' The quantity is typed but Enter is not pressed, so no part is listed.
+                   f.txtqty.Text = "3"
+                   entNo = f.txtcode.Text
+                   Assert.Equal({"Are U Sure Want To Insert", "Item No is Not Match With DataBase, So Enter Correct Item No !!"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnMIN where EntNo = " & entNo)))
+        Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnMINL where EntNo = " & entNo)))
+    End Sub
+    <Fact>
     Public Sub Finish_goods_inward_takes_a_running_jobs_parts_up_to_what_is_pending()
         ' A running machine job (no EndDt) that packs four BOLT M8 and six NUT M8.
         host.Exec("delete from TrnEQP where EntNo = -902; delete from TrnEQPL where EntNo = -902")
@@ -108,6 +130,30 @@ Public Class DispatchTests
         Assert.Equal("F-902", CStr(host.Scalar("select EQPNo from TrnFGIInward where Entno = " & entNo)))
         Assert.Equal(3.0, CDbl(host.Scalar("select InwQty from TrnFGIInwardL where CdItem = 501 and EntNo = " & entNo)))
         Assert.Equal(5.0, CDbl(host.Scalar("select InwQty from TrnFGIInwardL where CdItem = 502 and EntNo = " & entNo)))
+    End Sub
+    <Fact>
+    Public Sub Finish_goods_inward_opened_for_editing_keeps_each_parts_flag_and_pending()
+        ' A running job packing four BOLT M8 (NO) and six NUT M8 (YES), with an inward of three and five saved.
+        host.Exec("delete from TrnEQP where EntNo = -905; delete from TrnEQPL where EntNo = -905; delete from TrnFGIInward where Entno = 9905; delete from TrnFGIInwardL where EntNo = 9905")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, IsEditDel, Branchno, Data) values (-905, 'F', 905, 'E905', '501', 1, getdate(), 'C', '1', 'EQP')")
+        host.Exec("insert into TrnEQPL (EntNo, PartNo, UQty, Data, YesORNo) values (-905, 'I501', 4, 'PAK', 'NO'), (-905, 'I502', 6, 'PAK', 'YES')")
+        host.Exec("insert into TrnFGIInwardL (EntNo, CdItem, ReqQty, InwQty, YesOrNo) values (9905, 501, 4, 3, 'NO'), (9905, 502, 6, 5, 'YES')")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   host.Exec("insert into TrnFGIInward (Entno, EQPNo, InwDate, ChallanNo, PackingNo, InwBy, IsEditDel, Data, Branchno) values (9905, 'F-905', @p0, 'CH-5', 'P-5', '1', 'C', 'INW', @p1)", Date.Today, branchno)
+                   Dim f = Open(Of Frm_FinishGoodsInwardEntry)(main, main.FinishGoodsInwardEntryToolStripMenuItem)
+                   f.btnsearch1.PerformClick()
+                   f.Gridtxtsrcheqpno.TextBox1.Text = "F-905"
+                   f.btnfind1.PerformClick()
+                   f.MSF2.Focus()
+                   f.MSF2.Row = 1 : f.MSF2.Col = 1
+                   Raise(f.MSF2.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty)
+                   ' Each part keeps its own flag, and pending is what was left before this entry.
+                   Assert.Equal({"NO", "YES"}, {f.MSF.TextMatrix(1, 16), f.MSF.TextMatrix(2, 16)})
+                   Assert.Equal({"4", "6"}, {f.MSF.TextMatrix(1, 10), f.MSF.TextMatrix(2, 10)})
+                   f.Close()
+                   LogOff(main)
+               End Sub)
     End Sub
     <Fact>
     Public Sub Physical_dispatch_sends_what_was_inwarded_and_marks_the_lines_sent_in_full()
