@@ -272,4 +272,40 @@ Public Class PurchaseTests
         Assert.Equal(before + 1, CInt(host.Scalar("select count(*) from TrnGRNENC")))
         Assert.Equal("1", CStr(host.Scalar("select GRNEncloseStatus from TrnGRN where EntNo = (select max(EntNo) from TrnGRN)")))
     End Sub
+    <Fact>
+    Public Sub Encloser_totals_only_the_ticked_receipts_of_each_series()
+        ' Receipts Y-951 and Z-952 are ticked; Y-952 and Z-951 share their series and numbers but are not.
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       For Each g In {({"Y", "951", "10"}), ({"Y", "952", "20"}), ({"Z", "951", "40"}), ({"Z", "952", "80"})}
+                           host.Exec("insert into TrnGRN (EntNo, series, CdGRNNo, GRNDt, CdSupplier, IsEditDel, GRNEncloseStatus, Branchno, PassingAmt) values (@p0, @p1, @p2, @p3, 8001, 'C', 0, @p4, @p5)",
+                                     9000 + CInt(g(2)), g(0), CInt(g(1)), Date.Today, branchno, CDbl(g(2)))
+                       Next
+                       Answering(Sub() main.GRNEncloserToolStripMenuItem1.PerformClick())
+                       Dim f = main.MdiChildren.OfType(Of Frm_Encloser)().First()
+                       For Each no In {"Y 951 ", "Z 952 "}
+                           f.CheckedListBox1.SelectedIndex = f.CheckedListBox1.Items.Cast(Of String)().ToList().FindIndex(Function(x) x.StartsWith(no))
+                           Raise(f.CheckedListBox1, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                       Next
+                       Assert.Equal("90.00", f.txttotpassamt.Text)
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+        Finally
+            host.Exec("delete from TrnGRN where series in ('Y', 'Z') and CdGRNNo in (951, 952)")
+        End Try
+    End Sub
+    <Fact>
+    Public Sub Encloser_save_with_an_empty_date_asks_for_the_date()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Answering(Sub() main.GRNEncloserToolStripMenuItem1.PerformClick())
+                   Dim f = main.MdiChildren.OfType(Of Frm_Encloser)().First()
+                   f.mtbencdate.Text = ""
+                   Assert.Equal({"Enter the GRNENC Date !!!"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
 End Class
