@@ -145,6 +145,27 @@ Public Class StoresTests
         Assert.Equal("Y", CStr(host.Scalar("select ClrStus from TrnGPR where EntNo = " & entry, gp)))
     End Sub
     <Fact>
+    Public Sub Gate_pass_clearance_keeps_each_lines_own_pending_status()
+        ' A returnable pass of one BOLT M8 and two NUT M8, both lines pending; only the row of the two nuts is cleared.
+        host.Exec("delete from TrnGPR where EntNo = 9951; delete from TrnGPRL where EntNo = 9951")
+        host.Exec("insert into TrnGPR (series, GPNo, GPDt, EntNo, CdPartyNm, IsEditDel, GPTyp) values ('G', 951, @p0, 9951, 8001, 'C', 'R')", Date.Today)
+        host.Exec("insert into TrnGPRL (EntNo, CdItem, PndStus, Qty, RtnQty) values (9951, 501, 'YES', 1, 0), (9951, 502, 'YES', 2, 0)")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim c = Open(Of Frm_GPClearance)(main, main.ToolStripMenuItem9)
+                   Answering(Sub() c.btnprint1.PerformClick())
+                   c.MSF.Row = Enumerable.Range(1, c.MSF.Rows - 1).Single(Function(r) c.MSF.TextMatrix(r, 1) = "G-951" AndAlso c.MSF.TextMatrix(r, 6) = "2")
+                   c.MSF.Col = 4
+                   Raise(c.MSF.Controls.OfType(Of DataGridView)().First(), "OnClick", EventArgs.Empty)
+                   c.gridtxtclearanceby.TextBox1.Text = "RAM"
+                   Assert.Equal({"Data Is Updated Sucessfully"}, Answering(Sub() c.btnsave1.PerformClick()))
+                   c.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal("YES", CStr(host.Scalar("select PndStus from TrnGPRL where EntNo = 9951 and CdItem = 501")))
+        Assert.Equal("NO", CStr(host.Scalar("select PndStus from TrnGPRL where EntNo = 9951 and CdItem = 502")))
+    End Sub
+    <Fact>
     Public Sub Purchase_stores_and_production_screens_open_from_their_menu_items()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
