@@ -93,7 +93,7 @@ Partial Public Class Frm_FinishGoodsInwardEntry
             cmd = New SqlClient.SqlCommand("Set Transaction Isolation Level Read Uncommitted select top 1 EntNo from TrnFGIInward where EntNo/1000000='" & Convert.ToString(branch) & "' order by EntNo desc ", cn)
             cn.Close()
             cn.Open()
-            ' Errors are caught below and leave txtfgicode unchanged.
+            ' Errors are reported below and leave txtfgicode unchanged.
             Dim lastNo As String = Convert.ToString(cmd.ExecuteScalar())
             If lastNo = "" Then
                 txtfgicode.Text = Convert.ToString(branch) & "000001"
@@ -102,7 +102,7 @@ Partial Public Class Frm_FinishGoodsInwardEntry
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, MsgTitle)
         End Try
         cn.Close()
     End Sub

@@ -72,7 +72,7 @@ Public Class Frm_FinishGoodsManufactureEntry
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, MsgTitle)
         End Try
         cn.Close()
     End Sub

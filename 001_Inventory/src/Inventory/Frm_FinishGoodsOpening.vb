@@ -82,7 +82,7 @@ Public Class Frm_FinishGoodsOpening
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, MsgTitle)
         End Try
         cn.Close()
     End Sub
