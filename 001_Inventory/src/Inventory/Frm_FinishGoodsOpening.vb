@@ -134,6 +134,8 @@ Public Class Frm_FinishGoodsOpening
             MSF.Rows += 1
             MSF.Row += 1
         End While
+        dr.Close()
+        cn.Close()
     End Sub
 
     Private Sub Frm_FinishGoodsOpening_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
@@ -535,6 +537,8 @@ Public Class Frm_FinishGoodsOpening
                 txtcode.Text = dr.GetInt64(4)
             End If
         End If
+        dr.Close()
+        cn.Close()
         If rbitemcode.Checked = True Then
             gridtxtitemno.TextBox1.Focus()
         Else
