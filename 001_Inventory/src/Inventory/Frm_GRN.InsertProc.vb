@@ -32,9 +32,10 @@ Partial Public Class Frm_GRN
         Dim RevCap As String
 
 
-        If ConCommit.State = ConnectionState.Closed Then
-            ConCommit.Open()
+        If ConCommit.State <> ConnectionState.Closed Then
+            ConCommit.Close()
         End If
+        ConCommit.Open()
 
         Trans = ConCommit.BeginTransaction
 
