@@ -279,7 +279,7 @@ Partial Public Class Frm_GRN
 
                 commcmbid = dr.GetInt32(0)
             Else
-                Exit Sub
+                dr.Close() : cn.Close() : Exit Sub
 
             End If
             cn.Close()
