@@ -432,7 +432,7 @@ Partial Public Class Frm_GRN
             End If
 
             ' The bill line is printed unless both the bill date and the bill number are empty.
-            If tdat = "" And ds.Tables(0).Rows(0).ItemArray(3) = "" Then
+            If tdat = "" And ds.Tables(0).Rows(0).ItemArray(3).ToString = "" Then
             Else
                 f2.WriteLine(" <tr>")
                 f2.WriteLine(" <td class =""lblHead"" align=""left"" style=""width: 435px"">")
@@ -557,7 +557,7 @@ Partial Public Class Frm_GRN
                         tdat = Format(ds.Tables(0).Rows(0).ItemArray(4), "dd/MM/yyyy")
                     End If
 
-                    If tdat = "" And ds.Tables(0).Rows(0).ItemArray(3) = "" Then
+                    If tdat = "" And ds.Tables(0).Rows(0).ItemArray(3).ToString = "" Then
                     Else
                         f2.WriteLine(" <tr>")
                         f2.WriteLine(" <td  class =""lblHead"" align=""left"" style=""width: 435px"">")
