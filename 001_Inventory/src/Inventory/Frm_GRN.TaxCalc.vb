@@ -13,6 +13,7 @@ Partial Public Class Frm_GRN
         ' 5 can refer to them. Qty is always 0 here.
         SC1.ExecuteStatement("Ass = " & Val(txtassval.Text))
         SC1.ExecuteStatement("Qty = 0")
+        cshamt = 0
         ' Rows are worked top-down. A formula can only see Tp/Ta values from rows above it, so the
         ' DOrder row order from Flex_Data_1 sets the results.
         For i = 1 To MSFTax.Rows - 1
@@ -113,9 +114,8 @@ Partial Public Class Frm_GRN
             Else
                 SC1.ExecuteStatement("Tp" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 3)).ToString)
                 If Val(MSFTax.TextMatrix(i, 3)) <> 0 And i <> MSFTax.Rows Then
-                    ' cshamt is a form field and keeps its value between calls. When it is
-                    ' nonzero, rows 7 and 8 are taken from the assessable value less cshamt, not
-                    ' from their formulas.
+                    ' cshamt is cleared at the start of each call. When it is nonzero, rows 7 and
+                    ' 8 are taken from the assessable value less cshamt, not from their formulas.
                     If cshamt = 0 Then
                         c = (SC1.Eval(MSFTax.TextMatrix(i, 5))) * Val(MSFTax.TextMatrix(i, 2) & "1")
                     Else
@@ -133,8 +133,8 @@ Partial Public Class Frm_GRN
                     End If
                     MSFTax.TextMatrix(i, 4) = c.ToString
                 End If
-                ' cshamt is set only when the code 2 row is reached. Code 7 and 8 rows above it
-                ' use the value from an earlier call.
+                ' cshamt is set only when the code 2 row is reached, so code 7 and 8 rows above
+                ' it are not reduced by it.
                 If MSFTax.TextMatrix(i, 7) = "2" Then
                     cshamt = Math.Abs(Val(MSFTax.TextMatrix(i, 4)))
                 End If
