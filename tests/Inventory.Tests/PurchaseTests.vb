@@ -158,6 +158,24 @@ Public Class PurchaseTests
         Assert.Equal(10.5, CDbl(host.Scalar("select NewRate from TrnMINL where CdItem = 501 and EntNo = (select MinEntNo from TrnInspection where EntNo = (select ICENTNo from TrnGRNL where EntNo = " & grn & "))")), 6)
     End Sub
     <Fact>
+    Public Sub GRN_posts_a_bill_below_the_passing_amount_as_a_positive_difference()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Received(main)
+                   ' A bill of 200 against the 210 passed, the difference going to IRON HOUSE.
+                   Entries.GRN(main, Sub(f)
+                                         f.TxtBillAmt.Text = "200"
+                                         f.txtrmks.Text = "SHORT BILL"
+                                         f.GridtxtAcHd.TextBox1.Text = "IRON HOUSE"
+                                     End Sub)
+                   LogOff(main)
+               End Sub)
+        Dim grn As String = "(select max(EntNo) from TrnGRN)"
+        ' IRON HOUSE is debited 10 and the supplier credited 10 more than the bill, so it is owed the 210 passed.
+        Assert.Equal(10.0, CDbl(host.Scalar("select DrAmt from TrnLedger where Data = 'GRN' and EntNo = " & grn & " and CdAcc = 8002")))
+        Assert.Equal(210.0, CDbl(host.Scalar("select sum(CrAmt) - sum(DrAmt) from TrnLedger where Data = 'GRN' and EntNo = " & grn & " and CdAcc = 8001")))
+    End Sub
+    <Fact>
     Public Sub Purchase_bill_saves_its_lines_taxes_and_ledger_postings()
         Dim bill As String = "PB-" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Ui.Run(Sub()
