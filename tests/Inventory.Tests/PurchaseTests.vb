@@ -176,6 +176,20 @@ Public Class PurchaseTests
         Assert.Equal(210.0, CDbl(host.Scalar("select sum(CrAmt) - sum(DrAmt) from TrnLedger where Data = 'GRN' and EntNo = " & grn & " and CdAcc = 8001")))
     End Sub
     <Fact>
+    Public Sub GRN_print_refused_for_want_of_a_ticked_inspection_can_be_pressed_again()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_GRN)(main, main.GRNToolStripMenuItem1)
+                   f.cmbprint.Text = "1"
+                   ' The second press opens the same file again, so the first must have let it go.
+                   For i = 1 To 2
+                       Assert.Equal({"Please Checked Atleast One Indent No."}, Answering(Sub() f.btnprint1.PerformClick()))
+                   Next
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
     Public Sub Purchase_bill_saves_its_lines_taxes_and_ledger_postings()
         Dim bill As String = "PB-" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Ui.Run(Sub()
