@@ -162,7 +162,7 @@ Partial Public Class Frm_GetPassReturn
             i += 1 : Pline += 1
             ' The second address line gets its own row, and counts as a line, only when it is not
             ' empty.
-            If ds.Tables(0).Rows(0).ItemArray(5) = "" Then
+            If ds.Tables(0).Rows(0).ItemArray(5).ToString = "" Then
 
             Else
                 sr.WriteLine(" <tr>")
