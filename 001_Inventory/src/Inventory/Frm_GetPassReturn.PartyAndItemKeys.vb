@@ -219,23 +219,23 @@ Partial Public Class Frm_GetPassReturn
                     Do While dr.Read
                         MSF.TextMatrix(MSF.Row, 0) = MSF.Row
 
-                        If Not Convert.ToString(dr.GetValue(0)) = " " And Not dr.IsDBNull(2) Then
+                        If Not Convert.ToString(dr.GetValue(0)) = " " And Not dr.IsDBNull(0) Then
                             MSF.TextMatrix(MSF.Row, 2) = dr.GetString(0)
                         End If
 
-                        If Not Convert.ToString(dr.GetValue(1)) = " " And Not dr.IsDBNull(0) Then
+                        If Not Convert.ToString(dr.GetValue(1)) = " " And Not dr.IsDBNull(1) Then
                             MSF.TextMatrix(MSF.Row, 4) = dr.GetInt64(1)
                         End If
 
-                        If Not Convert.ToString(dr.GetValue(2)) = " " And Not dr.IsDBNull(1) Then
+                        If Not Convert.ToString(dr.GetValue(2)) = " " And Not dr.IsDBNull(2) Then
                             MSF.TextMatrix(MSF.Row, 6) = dr.GetString(2)
                         End If
 
-                        If Not Convert.ToString(dr.GetValue(3)) = " " And Not dr.IsDBNull(2) Then
+                        If Not Convert.ToString(dr.GetValue(3)) = " " And Not dr.IsDBNull(3) Then
                             MSF.TextMatrix(MSF.Row, 8) = dr.GetString(3)
                         End If
 
-                        If Not Convert.ToString(dr.GetValue(4)) = " " And Not dr.IsDBNull(3) Then
+                        If Not Convert.ToString(dr.GetValue(4)) = " " And Not dr.IsDBNull(4) Then
                             MSF.TextMatrix(MSF.Row, 10) = dr.GetDouble(4)
                         End If
 
