@@ -369,6 +369,7 @@ Partial Public Class Frm_GetPassReturn
             CmdCommit.Parameters.AddWithValue("@ISSNo", Gridtxtissno.TextBox1.Text)
             CmdCommit.Parameters.AddWithValue("@ICSeries", gridtxtclearanceseries.TextBox1.Text)
             CmdCommit.Parameters.AddWithValue("@ICNo", gridtxtclearanceno.TextBox1.Text)
+            If cmb = "R" Then ClrStus01 = "N" Else ClrStus01 = "Y"
             CmdCommit.Parameters.AddWithValue("@ClrStus", Convert.ToString(ClrStus01))
             CmdCommit.CommandText = sql
             CmdCommit.Connection = ConCommit
