@@ -181,11 +181,12 @@ Public Class Frm_InProcessEquipment
 
     Private Sub GridtxtEqpName_TKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
     GridtxtEqpName.TKeyPress
-        sql = "SELECT TrnEQP.Qty, TrnEQP.EQPNo, TrnEQP.Series,TrnEQP.DocNo,MstItm.ItemNmE FROM TrnEQP INNER JOIN MstItm ON TrnEQP.EQPNm = MstItm.CdItem WHERE MstItm.ItemNmE = @ItemNmE"
+        sql = "SELECT TrnEQP.Qty, TrnEQP.EQPNo, TrnEQP.Series,TrnEQP.DocNo,MstItm.ItemNmE FROM TrnEQP INNER JOIN MstItm ON TrnEQP.EQPNm = MstItm.CdItem WHERE MstItm.ItemNmE = @ItemNmE AND TrnEQP.Branchno = @Branchno AND TrnEQP.IsEditDel = 'C'"
         cn.Close()
         cn.Open()
         cmd = New SqlClient.SqlCommand(sql, cn)
         cmd.Parameters.AddWithValue("@ItemNmE", GridtxtEqpName.TextBox1.Text)
+        cmd.Parameters.AddWithValue("@Branchno", branchno.ToString)
         dr = cmd.ExecuteReader
         Dim i As Integer
         lbleqpcd.Text = ""
