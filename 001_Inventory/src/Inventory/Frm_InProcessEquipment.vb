@@ -521,7 +521,7 @@ Public Class Frm_InProcessEquipment
         fromdate = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Me.dtpickerfrom.Text, "dd/mmm/yyyy")
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         rs.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        t1 = rs.Fields("CmpNme").Value
+        If Not rs.EOF Then t1 = rs.Fields("CmpNme").Value
 
         If gridtxtmacnm.TextBox1.Text <> "" Then
             t4 = "EQP Name :- " & GetMachineName(Me.gridtxtmacnm.TextBox1.Text) & "" & Space(5) & "  EQP No. :- " & GetMacno(Me.gridtxtmacnm.TextBox1.Text)
