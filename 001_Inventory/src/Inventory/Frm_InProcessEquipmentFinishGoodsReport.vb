@@ -270,7 +270,7 @@ Public Class Frm_InProcessEquipmentFinishGoodsReport
         fromdate1 = VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         rset.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        t1 = rset.Fields("CmpNme").Value
+        If Not rset.EOF Then t1 = rset.Fields("CmpNme").Value
         t2 = "DATE : " & fromdate1 & " TO " & todate1 & ""
 
         cn.Close()
