@@ -607,6 +607,7 @@ Public Class Frm_InProcessEquipment
                     Inst_RSet1("PendingQty", "PendingQty", 10, 1, "N", "R", 1, "0.00", "DocNo", "Unit", "", "", "", "", "", "IPEERpt", "N", "")
                 End If
             End If
+            cn.Close()
 
             sql = "select * from R_Set1 where ReportName='IPEERpt' order By AutoNo"
             rs1.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
