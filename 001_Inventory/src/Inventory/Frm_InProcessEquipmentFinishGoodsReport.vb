@@ -320,6 +320,7 @@ Public Class Frm_InProcessEquipmentFinishGoodsReport
                 Call Inst_RSet1("Final", "Status", 6, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "IPEFGRpt", "N", "")
                 Call Inst_RSet1("YesORNo", "Yes/No", 6, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "IPEFGRpt", "N", "")
             End If
+            cn.Close()
             sql = "select * from R_Set1 where ReportName='IPEFGRpt' order By AutoNo"
             rset1.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If rset1.EOF Then
