@@ -166,6 +166,72 @@ Public Class StoresTests
         Assert.Equal("NO", CStr(host.Scalar("select PndStus from TrnGPRL where EntNo = 9951 and CdItem = 502")))
     End Sub
     <Fact>
+    Public Sub Non_returnable_gate_pass_is_saved_cleared_and_its_slip_printed()
+        Dim gp As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_GetPassReturn)(main, main.GetPassReturnToolStripMenuItem1)
+                   f.cmbgatepass.SelectedItem = "Non Returnable"
+                   f.cmbdirectic.SelectedItem = "Direct"
+                   KeyPress(f.cmbdirectic, ChrW(13))
+                   f.gridtxtpartyname.TextBox1.Text = "STEEL TRADERS"
+                   KeyPress(f.gridtxtpartyname.TextBox1, ChrW(13))
+                   For r = 1 To 2
+                       f.MSF.Row = r : f.MSF.Col = 6
+                       f.gridtxtitemname.TextBox1.Text = If(r = 1, "BOLT M8", "NUT M8")
+                       KeyPress(f.gridtxtitemname.TextBox1, ChrW(13))
+                       f.MSFtextbox.Text = CStr(r)
+                       KeyPress(f.MSFtextbox, ChrW(13))
+                   Next
+                   ' Saved and printed at once on the GST slip; the party has no address.
+                   f.chksaveprint.Checked = True
+                   f.cmbprint.Text = "4"
+                   If IO.File.Exists("C:\Temp1\GTPASS.txt") Then IO.File.Delete("C:\Temp1\GTPASS.txt")
+                   gp = f.gridtxtseries.TextBox1.Text & "-" & f.txtgetpassno.Text
+                   Assert.Contains("Data Is Inserted Sucessfully", Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Dim entry As String = "(select EntNo from TrnGPR where Series + '-' + ltrim(str(GPNo)) = @p0)"
+        Assert.Equal("NO", CStr(host.Scalar("select max(PndStus) from TrnGPRL where EntNo = " & entry, gp)))
+        Assert.Equal("Y", CStr(host.Scalar("select ClrStus from TrnGPR where EntNo = " & entry, gp)))
+        Assert.Contains("Party Name : STEEL TRADERS", IO.File.ReadAllText("C:\Temp1\GTPASS.txt"))
+    End Sub
+    <Fact>
+    Public Sub Issue_gate_pass_of_eleven_lines_is_found_saved_again_with_its_own_issue_and_printed()
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   ' A non-returnable pass of the issue A-77 with eleven lines, as the screen stores it.
+                   host.Exec("delete from TrnGPR where EntNo = -1000703; delete from TrnGPRL where EntNo = -1000703")
+                   host.Exec("insert into TrnGPR (EntNo, Series, GPNo, GPDt, GPTyp, CdPartyNm, IsEditDel, Branchno, DirectIC, ISSSeries, ISSNo, ClrStus) " &
+                             "values (-1000703, 'GI', 903, convert(datetime, convert(varchar(10), getdate(), 120)), 'N', 8001, 'C', @p0, 'IS', 'A', 77, 'Y')", branchno)
+                   For r = 1 To 11
+                       host.Exec("insert into TrnGPRL (EntNo, CdItem, Unit, Qty, PndStus, RtnQty, MinStus) values (-1000703, @p0, 'NOS', @p1, 'NO', 0, '0')", 501 + r Mod 2, r)
+                   Next
+                   Dim f = Open(Of Frm_GetPassReturn)(main, main.GetPassReturnToolStripMenuItem1)
+                   ' A double click on the search grid's blank line does nothing.
+                   Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                   f.chkdatewise.Checked = False
+                   f.chksrchgpno.Checked = True
+                   f.txtsrchserise.Text = "GI"
+                   f.txtsrchgpno.Text = "903"
+                   Raise(f.btnfind1, "OnClick", EventArgs.Empty)
+                   f.DGV.CurrentCell = f.DGV.Rows(0).Cells(0)
+                   Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "No", "OK"))
+                   If IO.File.Exists("C:\Temp1\GTPASS.txt") Then IO.File.Delete("C:\Temp1\GTPASS.txt")
+                   f.cmbprint.Text = "4"
+                   Answering(Sub() f.btnprint1.PerformClick(), "OK")
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        host.Exec("delete from TrnGPR where EntNo = -1000703; delete from TrnGPRL where EntNo = -1000703")
+        Assert.Equal({"Are U Sure Want To Update"}, said)
+        ' The eleventh line starts a second page.
+        Assert.Contains("11   I502", IO.File.ReadAllText("C:\Temp1\GTPASS.txt"))
+    End Sub
+    <Fact>
     Public Sub Purchase_stores_and_production_screens_open_from_their_menu_items()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
