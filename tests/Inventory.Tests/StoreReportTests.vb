@@ -23,7 +23,8 @@ Public Class StoreReportTests
                   "delete from MstGen where MstName = 'COMPANY NAME' and Name = 'ACME'; delete from TrnEQP where EntNo in (-1000001, -1000002); " &
                   "delete from TrnEQPL where EntNo = -1000001; delete from MstEQPL where CdItem = 701; delete from TrnReturn where EntNo = -1000901; " &
                   "delete from TrnReturnL where EntNo = -1000901; delete from TrnPhysicalDispatch where EntNo = -1000801; delete from TrnPhysicalDispatchL where EntNo = -1000801; " &
-                  "delete from TrnGPR where EntNo = -1000701; delete from TrnGPRL where EntNo = -1000701; delete from TrnFGIInward where EntNo = -1000601; " &
+                  "delete from TrnGPR where EntNo in (-1000701, -1000702); delete from TrnGPRL where EntNo in (-1000701, -1000702); delete from TrnMIN where EntNo between -1000713 and -1000711; " &
+                  "delete from TrnMINL where EntNo between -1000713 and -1000711; delete from TrnFGIInward where EntNo = -1000601; " &
                   "delete from TrnFGIInwardL where EntNo = -1000601; delete from TrnScrapReturn where EntNo = -1000501; delete from TrnWorkOrder where EntNo = -1000401; " &
                   "delete from TrnWorkOrderL where EntNo = -1000401; delete from TrnTender where EntNo = -1000301; delete from TrnTenderL where EntNo = -1000301; " &
                   "delete from TrnPur where InvNo in ('91', '92') and PartyNm = 'STEEL TRADERS'")
@@ -163,6 +164,25 @@ Public Class StoreReportTests
                    Assert.Contains("GENERAL", parts)
                    LogOff(main)
                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Gate_pass_return_with_receive_report_runs_each_items_balance_down_its_receipts()
+        ' A returnable pass of 10 BOLT M8 and 5 NUT M8, received in three MINs: 4 bolts, then 3 bolts with 1 nut, then 2 bolts.
+        host.Exec("insert into TrnGPR (EntNo, Series, GPNo, GPDt, GPTyp, CdPartyNm, IsEditDel, Branchno, DirectIC, ClrStus) values (-1000702, 'GR', 902, convert(datetime, convert(varchar(10), getdate(), 120)), 'R', 8001, 'C', '1', 'D', 'N')")
+        host.Exec("insert into TrnGPRL (EntNo, CdItem, Unit, Qty, PndStus, RtnQty, MinStus) values (-1000702, 501, 'NOS', 10, 'YES', 0, '0'), (-1000702, 502, 'NOS', 5, 'YES', 0, '0')")
+        host.Exec("insert into TrnMIN (EntNo, Series, CdMINNo, MINDt, IsEditDel) select -1000711 - n, 'GM', 1 + n, convert(datetime, convert(varchar(10), getdate(), 120)), 'C' from (select 0 as n union all select 1 union all select 2) k")
+        host.Exec("insert into TrnMINL (EntNo, CdItem, RecdQty, POEntNo) values (-1000711, 501, 4, -1000702), (-1000712, 501, 3, -1000702), (-1000712, 502, 1, -1000702), (-1000713, 501, 2, -1000702)")
+        Dim html As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   html = Print(main, main.GatePassReportToolStripMenuItem, Sub(f) CType(f, Frm_GatePassReport).rbtReturnWithReceive.Checked = True)
+                   LogOff(main)
+               End Sub)
+        ' The third bolt receipt runs on from the second's balance; the nut keeps its own figures and name.
+        Dim d As String = Date.Today.ToString("dd-MM-yy")
+        Assert.Contains("<td>I501</td><td></td><td></td><td>GM-3</td><td>" & d & "</td><td class=""r"">3.00</td><td class=""r"">2.00</td><td class=""r"">1.00</td>", html)
+        Assert.Contains("<td>I502</td><td>NUT M8</td><td>NOS</td><td>GM-2</td><td>" & d & "</td><td class=""r"">5.00</td><td class=""r"">1.00</td><td class=""r"">4.00</td>", html)
     End Sub
 
     <Fact>
