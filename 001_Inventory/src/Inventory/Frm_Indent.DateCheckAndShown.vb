@@ -13,8 +13,8 @@ Partial Public Class Frm_Indent
         ' earlier.
         cn.Close()
         cn.Open()
-        ' Reads the check_date property for the indent form. When no such row exists, datestate
-        ' keeps whatever value it had before.
+        ' Reads the check_date property for the indent form. When no such row exists, no check
+        ' applies and datestate is 2.
         cmd1 = New SqlCommand("SELECT ProValN FROM MstProperty WHERE (ProNm = 'check_date') AND (ProForm = 'indent')", cn)
 
         dr = cmd1.ExecuteReader()
@@ -56,6 +56,8 @@ Partial Public Class Frm_Indent
             Else
                 datestate = 2
             End If
+        Else
+            datestate = 2
         End If
 
     End Sub
