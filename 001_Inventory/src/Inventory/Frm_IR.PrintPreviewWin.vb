@@ -227,12 +227,10 @@ Partial Public Class Frm_IR
             Dim i As Integer = 0
             For i = 0 To dset.Tables(0).Rows.Count - 1
 
-                ' Only the last item row can trigger a page break. Pline is 13 when the first item
-                ' row is reached, and each row adds one, so on row i it is 13 + i. The test Pline
-                ' >= 26 then holds only when i >= 13. A list of 14 or more lines moves its final
-                ' line onto a new page with repeated headers, while shorter lists print on one
-                ' page with no break.
-                If totalrows = i + 1 And Pline >= 26 Then
+                ' Any item row can trigger a page break. Pline is 13 when the first item row is
+                ' reached, and each row adds one, so row 13 is the first to start a new page with
+                ' repeated headers; shorter lists print on one page with no break.
+                If Pline >= 26 Then
                     ' Closes the item table and the enclosing layout row and table, so the
                     ' page-break paragraph is written outside any table and the new page starts
                     ' its own tables.

@@ -172,11 +172,10 @@ Partial Public Class Frm_Indent
             Dim q As Double = 0
             Dim j As Integer = 0
             For j = j To dset.Tables(0).Rows.Count() - 1
-                ' A page break is written only before the last item, and only when 44 or more
-                ' lines are already used. Earlier items never break the page, however long the
-                ' list is. The break closes the table, prints the page number with "Contd...",
-                ' repeats the indent header and column heads, and then writes that last item.
-                If intNumberOfRows = j + 1 And Pline >= 44 Then
+                ' A page break is written before any item once 44 or more lines are already
+                ' used. The break closes the table, prints the page number with "Contd...",
+                ' repeats the indent header and column heads, and then writes that item.
+                If Pline >= 44 Then
                     wrtr.WriteLine("</table>")
                     wrtr.WriteLine("&nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; ")
                     wrtr.WriteLine("&nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; ")
