@@ -98,8 +98,9 @@ Partial Public Class Frm_IR
             d = d + 1
             Pline = Pline + 1
             ' These are ESC/P control codes. ESC "-1" and ESC "-0" turn underline on and off, and
-            ' ESC "E" and ESC "F" turn bold on and off.
-            desg1(d) = rrr.StrCenter(rrr.TxtL(Chr(27) & "-1" & Chr(27) & "EIntimation" & Chr(27) & "F" & Chr(27) & "-0", 80), 80)
+            ' ESC "E" and ESC "F" turn bold on and off. They are kept out of the width used to
+            ' centre the title.
+            desg1(d) = Space((80 - Len("Intimation")) \ 2) & Chr(27) & "-1" & Chr(27) & "EIntimation" & Chr(27) & "F" & Chr(27) & "-0"
             d = d + 1
             Pline = Pline + 1
             ' dchr.Con opens the 132-column body. It is closed by dchr.Coff after the totals rule,

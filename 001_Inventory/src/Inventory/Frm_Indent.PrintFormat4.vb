@@ -99,8 +99,9 @@ Partial Public Class Frm_Indent
             slno = slno + 1
             Pline = Pline + 1
             ' ESC/P codes switch underline and emphasis on before the title and off again after
-            ' it, so only the word "Indent" is styled.
-            printarr(slno) = rrr.StrCenter(rrr.TxtL(Chr(27) & "-1" & Chr(27) & "E" & "Indent" & Chr(27) & "F" & Chr(27) & "-0", 80), 80)
+            ' it, so only the word "Indent" is styled. They are kept out of the width used to
+            ' centre the title.
+            printarr(slno) = Space((80 - Len("Indent")) \ 2) & Chr(27) & "-1" & Chr(27) & "E" & "Indent" & Chr(27) & "F" & Chr(27) & "-0"
 
 
             slno = slno + 1
