@@ -66,9 +66,9 @@ Partial Public Class Frm_Indent
         dset.Reset()
         adp.Fill(dset, "IndDet")
 
-        ' Only the item rows are checked here. The company and header rows are later read through
-        ' Rows(0), which throws if those queries returned no row.
-        If dset.Tables(0).Rows.Count = 0 Then
+        ' The item and header rows are checked here. The company row is later read through
+        ' Rows(0), which throws if that query returned no row.
+        If dset.Tables(0).Rows.Count = 0 OrElse dsetM.Tables(0).Rows.Count = 0 Then
             MsgBox("No Data Found.")
             Exit Sub
         End If
