@@ -50,6 +50,33 @@ Public Class PurchaseTests
         Assert.Equal(15.0, CDbl(host.Scalar("select sum(l.IQty) from TrnIndentL l where l.EntNo = (select max(EntNo) from TrnIndent)")))
     End Sub
     <Fact>
+    Public Sub Indent_line_without_a_quantity_is_refused_after_one_with_a_quantity()
+        Dim before As Integer = CInt(host.Scalar("select count(*) from TrnIndent"))
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Indent)(main, main.IndentToolStripMenuItem1)
+                   f.gridtxtdepartment.TextBox1.Text = "GENERAL"
+                   KeyPress(f.gridtxtdepartment.TextBox1, ChrW(13))
+                   f.gridtxtindentby.TextBox1.Text = "RAM"
+                   KeyPress(f.gridtxtindentby.TextBox1, ChrW(13))
+                   f.MSF.Row = 1 : f.MSF.Col = 2
+                   f.griditemcode.TextBox1.Text = "I501"
+                   KeyPress(f.griditemcode.TextBox1, ChrW(13))
+                   f.txtmsfindent.Text = "5"
+                   KeyPress(f.txtmsfindent, ChrW(13))
+                   f.txtmsfindent.Text = ""
+                   KeyPress(f.txtmsfindent, ChrW(13))
+                   ' The second item is chosen but given no quantity.
+                   f.MSF.Row = 2 : f.MSF.Col = 2
+                   f.griditemcode.TextBox1.Text = "I502"
+                   KeyPress(f.griditemcode.TextBox1, ChrW(13))
+                   Assert.Equal({"Enter Indent Quantity"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal(before, CInt(host.Scalar("select count(*) from TrnIndent")))
+    End Sub
+    <Fact>
     Public Sub Approve_indent_sets_the_approved_quantities()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
@@ -136,6 +163,17 @@ Public Class PurchaseTests
         Dim min As String = "(select max(EntNo) from TrnMIN)"
         Assert.Equal(1, CInt(host.Scalar("select count(*) from TrnIntimation where MINEntNo = " & min)))
         Assert.Equal(12.0, CDbl(host.Scalar("select sum(ApprovedQty) from TrnMINL where EntNo = " & min)))
+    End Sub
+    <Fact>
+    Public Sub Intimation_saved_without_a_date_asks_for_the_date()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_IR)(main, main.IntimationToolStripMenuItem1)
+                   f.mtbirdate.Text = ""
+                   Assert.Equal({"Please Enter The Date"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
     End Sub
     <Fact>
     Public Sub GRN_takes_its_taxes_by_the_stored_formulas_and_posts_the_purchase()
