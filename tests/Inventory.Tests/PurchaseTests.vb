@@ -176,6 +176,42 @@ Public Class PurchaseTests
                End Sub)
     End Sub
     <Fact>
+    Public Sub Intimation_of_forty_lines_prints_a_page_break_every_page()
+        Dim printed As String = IO.Path.Combine(host.AppDir, "C:\Temp1\Intimation.txt")
+        Dim minEnt As Object = Nothing, lastLine As Object = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   Entries.PurchaseOrder(main)
+                   Entries.ApprovePO(main)
+                   Dim minNo As String = Entries.MIN(main)
+                   ' The MIN's two lines, received 19 times more: 40 lines.
+                   minEnt = host.Scalar("select max(EntNo) from TrnMIN")
+                   lastLine = host.Scalar("select max(AutoNo) from TrnMINL")
+                   For k = 1 To 19
+                       host.Exec("insert into TrnMINL (EntNo, CdItem, CdLocation, CdPONo, POQty, ChlnQty, RecdQty, Rate, DisAmt, Amount, POEntNo, UnitQty, AppUnitqty, IsEditDel) " &
+                                 "select EntNo, CdItem, CdLocation, CdPONo, POQty, ChlnQty, RecdQty, Rate, DisAmt, Amount, POEntNo, UnitQty, AppUnitqty, IsEditDel from TrnMINL where EntNo = @p0 and AutoNo <= @p1", minEnt, lastLine)
+                   Next
+                   IO.File.Delete(printed)
+                   Dim f = Open(Of Frm_IR)(main, main.IntimationToolStripMenuItem1)
+                   f.gridtxtminno.TextBox1.Text = minNo
+                   KeyPress(f.gridtxtminno.TextBox1, ChrW(13))
+                   f.gridtxtintimation.TextBox1.Text = "RAM"
+                   KeyPress(f.gridtxtintimation.TextBox1, ChrW(13))
+                   f.chksaveprint.Checked = True
+                   f.cmbprint.Text = "2"
+                   Assert.Contains("Data Is Inserted Sucessfully", Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        host.Exec("delete from TrnMINL where EntNo = @p0 and AutoNo > @p1", minEnt, lastLine)
+        ' 13 lines on the first page and 11 on each next one: three breaks, each repeating the header.
+        Dim text As String = IO.File.ReadAllText(printed)
+        Assert.Equal(3, text.Split({"Contd..."}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(4, text.Split({"Supplier         : "}, StringSplitOptions.None).Length - 1)
+    End Sub
+    <Fact>
     Public Sub GRN_takes_its_taxes_by_the_stored_formulas_and_posts_the_purchase()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
