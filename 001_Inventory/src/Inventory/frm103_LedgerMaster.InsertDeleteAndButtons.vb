@@ -142,15 +142,14 @@ x:
                 updateproc()
             Else
                 cn.Close()
-                cmd = New SqlCommand("select LedNme from MstLedger where LedNme = @name ", cn)
+                cmd = New SqlCommand("select LedNme from MstLedger where LedNme = @name and CdLed <> @code ", cn)
                 cmd.Parameters.AddWithValue("@name", txtlegnme.Text.Trim())
+                cmd.Parameters.AddWithValue("@code", txtledgercode.Text)
                 cn.Open()
                 dr = cmd.ExecuteReader()
                 If (dr.Read()) Then
-                    ' The message appears only when the stored name equals the typed text exactly.
-                    ' If the lookup finds a row that differs from the typed text, nothing is saved
-                    ' and no message appears.
-                    If txtlegnme.Text = dr.GetString(0) Then
+                    ' Another ledger holds the name, whatever its letter case.
+                    If String.Compare(txtlegnme.Text, dr.GetString(0), True) = 0 Then
                         MsgBox("This ledger name is already exists in database", , MsgTitle)
                         txtlegnme.Focus()
                         code()
@@ -166,7 +165,7 @@ x:
             cn.Open()
             dr = cmd.ExecuteReader()
             If (dr.Read()) Then
-                If txtlegnme.Text = dr.GetString(0) Then
+                If String.Compare(txtlegnme.Text, dr.GetString(0), True) = 0 Then
                     MsgBox("This ledger name is already exists in database", , MsgTitle)
                     txtlegnme.Focus()
                     code()
