@@ -40,7 +40,7 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             If TypeOf v Is Date Then
                 Dim d As Date = CDate(v)
                 If Style = "" Then Return d.ToString(CultureInfo.CurrentCulture)
-                If Not isDate Then Return d.ToString(CultureInfo.CurrentCulture)
+                If Not isDate Then Return d.ToOADate().ToString(Style, CultureInfo.CurrentCulture)
                 Return d.ToString(DateMask(Style), CultureInfo.CurrentCulture)
             End If
             If TypeOf v Is Boolean Then Return CStr(v)
