@@ -354,13 +354,14 @@ Again:
             Dim ChkBudget As String
             Dim IsSal As Double
             Dim m As Integer = VB6.Format(mktissuedt.Text, "mm")
+            Dim y As Integer = VB6.Format(mktissuedt.Text, "yyyy")
 
-            ' Both queries match on month number only, so the same month in any year counts.
+            ' Both queries match on the month and year of the issue date.
             ' Quotes in the department name are doubled for the SQL literal.
-            ChkBudget = "SELECT TrnBudget.Amt FROM TrnBudget INNER JOIN MstGen ON TrnBudget.Dept = MstGen.MstID WHERE TrnBudget.Type = 'ISS' AND MstGen.MstName = 'DEPARTMENT' AND MstGen.Name = '" & griddepart.TextBox1.Text.Trim.Replace("'", "''") & "' AND TrnBudget.IsEditDel = 'C' AND month(TrnBudget.[Mnth/Yr]) = " & m & ""
+            ChkBudget = "SELECT TrnBudget.Amt FROM TrnBudget INNER JOIN MstGen ON TrnBudget.Dept = MstGen.MstID WHERE TrnBudget.Type = 'ISS' AND MstGen.MstName = 'DEPARTMENT' AND MstGen.Name = '" & griddepart.TextBox1.Text.Trim.Replace("'", "''") & "' AND TrnBudget.IsEditDel = 'C' AND month(TrnBudget.[Mnth/Yr]) = " & m & " AND year(TrnBudget.[Mnth/Yr]) = " & y & ""
             Amtd = CmdExeScalar(ChkBudget, "")
 
-            ChkBudget = "SELECT ISNULL(ROUND(SUM(TrnIssue.Amount), 2),0) AS Amount FROM TrnIssue INNER JOIN MstGen ON TrnIssue.CdDept = MstGen.MstID WHERE (TrnIssue.IsEditDel = 'C') AND (MstGen.Name = '" & griddepart.TextBox1.Text.Trim.Replace("'", "''") & "') AND (MONTH(TrnIssue.IssueDt) = " & m & ") AND (MstGen.MstName = 'DEPARTMENT')"
+            ChkBudget = "SELECT ISNULL(ROUND(SUM(TrnIssue.Amount), 2),0) AS Amount FROM TrnIssue INNER JOIN MstGen ON TrnIssue.CdDept = MstGen.MstID WHERE (TrnIssue.IsEditDel = 'C') AND (MstGen.Name = '" & griddepart.TextBox1.Text.Trim.Replace("'", "''") & "') AND (MONTH(TrnIssue.IssueDt) = " & m & ") AND (YEAR(TrnIssue.IssueDt) = " & y & ") AND (MstGen.MstName = 'DEPARTMENT')"
             IsSal = CmdExeScalar(ChkBudget, "")
             If Amtd > 0 Then
                 If IsSal > Amtd Then
