@@ -26,9 +26,9 @@ Partial Public Class Frm109_ManufacturingEquipment
             cmd.Parameters.AddWithValue("@cditem", txtcdequipment.Text)
             cn.Open()
             deletecnt1 = cmd.ExecuteNonQuery
-            ' Both counts must be non-zero. Equipment that has no part rows still loses its MstItm
-            ' row, but no message is shown and the form is not cleared.
-            If deletecnt <> 0 And deletecnt1 <> 0 Then
+            ' Only the MstItm delete must hit a row, so equipment that has no part rows is also
+            ' confirmed and cleared from the form.
+            If deletecnt <> 0 Then
                 cn.Close()
                 MsgBox("Record Deleted!", , MsgTitle)
                 newdata()
