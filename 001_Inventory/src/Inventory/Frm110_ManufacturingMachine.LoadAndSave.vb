@@ -338,9 +338,9 @@ Partial Public Class Frm110_ManufacturingMachine
                 Dim i As Integer = cmd.ExecuteNonQuery
                 cn.Close()
                 Dim j As Integer
-                ' The loop stops at Rows - 2, so the last row, the blank entry row, is never
-                ' saved. A row whose column 1 is empty is skipped.
-                For j = 1 To MSF.Rows - 2
+                ' The loop runs through Rows - 1, as updateitem does, so a last row that holds
+                ' data is saved. A row whose column 1 is empty is skipped.
+                For j = 1 To MSF.Rows - 1
                     If MSF.TextMatrix(j, 1) <> "" Then
                         ' Lines from MSF are tagged PAK, from MSF1 EQP and from MSF2 OTH, all
                         ' under the machine's CdItem.
@@ -359,7 +359,7 @@ Partial Public Class Frm110_ManufacturingMachine
                     End If
                 Next
 
-                For j = 1 To MSF1.Rows - 2
+                For j = 1 To MSF1.Rows - 1
                     If MSF1.TextMatrix(j, 1) <> "" Then
                         sql = "insert into MstMACL(CdItem,PartNo,Type,Unit,Qty,Amount,Data) Values(@CdItem,@PartNo,@Type,@Unit,@Qty,@Amount,'EQP') "
                         cmd = New SqlCommand(sql, cn)
@@ -376,7 +376,7 @@ Partial Public Class Frm110_ManufacturingMachine
                     End If
                 Next
 
-                For j = 1 To MSF2.Rows - 2
+                For j = 1 To MSF2.Rows - 1
                     If MSF2.TextMatrix(j, 1) <> "" Then
                         sql = "insert into MstMACL(CdItem,PartNo,Type,Unit,Qty,Amount,Data) Values(@CdItem,@PartNo,@Type,@Unit,@Qty,@Amount,'OTH') "
                         cmd = New SqlCommand(sql, cn)
