@@ -252,9 +252,9 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                 i = cmd.ExecuteNonQuery()
                 cn.Close()
                 ' Lines are tagged by grid: RMI for MSF, DI for MSF1, PAK for MSF2. Rows without a
-                ' part number in column 1 are skipped, and Rows - 2 leaves out the trailing entry
-                ' row. Columns 2 and 7 are not stored.
-                For rw As Integer = 1 To MSF.Rows - 2
+                ' part number in column 1 are skipped, and the loops run through the last grid
+                ' row, as updateitem does. Columns 2 and 7 are not stored.
+                For rw As Integer = 1 To MSF.Rows - 1
                     If MSF.TextMatrix(rw, 1) <> "" Then
                         sql = "insert into MstEQPL(CdItem,PartNo,Type,Unit,Qty,Amount,Data,ItemCode) Values(@CdItem,@PartNo,@Type,@Unit,@Qty,@Amount,'RMI',@ItemCode) "
                         cmd = New SqlClient.SqlCommand(sql, cn)
@@ -271,7 +271,7 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                         cn.Close()
                     End If
                 Next
-                For rw As Integer = 1 To MSF1.Rows - 2
+                For rw As Integer = 1 To MSF1.Rows - 1
                     If MSF1.TextMatrix(rw, 1) <> "" Then
                         ' In MSF1, column 3 holds the calculating string and column 9 the type. In
                         ' MSF, column 3 is the type.
@@ -291,7 +291,7 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                         cn.Close()
                     End If
                 Next
-                For rw As Integer = 1 To MSF2.Rows - 2
+                For rw As Integer = 1 To MSF2.Rows - 1
                     If MSF2.TextMatrix(rw, 1) <> "" Then
                         sql = "insert into MstEQPL(CdItem,PartNo,CalculatingString,Unit,Qty,Amount,Data,ItemCode) Values(@CdItem,@PartNo,@CalculatingString,@Unit,@Qty,@Amount,'PAK',@ItemCode) "
                         cmd = New SqlClient.SqlCommand(sql, cn)
