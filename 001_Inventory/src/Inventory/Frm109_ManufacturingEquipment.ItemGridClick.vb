@@ -68,9 +68,10 @@ Partial Public Class Frm109_ManufacturingEquipment
             cmd.Parameters.AddWithValue("@CdItem", time)
             dr = cmd.ExecuteReader
             If dr.Read Then
+                txtsaledesc.Text = "" : txtweight.Text = "" : txtsize.Text = "" : txtspec1.Text = "" : txtspec2.Text = "" : txtspec3.Text = "" : txtspec4.Text = "" : txtspec5.Text = ""
                 ' Convert.ToString turns DBNull into an empty string, so the IsDBNull test is what
                 ' filters nulls; a value of a single space is also skipped. A skipped column
-                ' leaves its text box holding whatever it showed before.
+                ' leaves its text box empty.
                 If (Convert.ToString(dr.GetValue(0))) <> " " And Not IsDBNull(dr.GetValue(0)) Then txtcdequipment.Text = dr.GetInt64(0).ToString
                 If (Convert.ToString(dr.GetValue(1))) <> " " And Not IsDBNull(dr.GetValue(1)) Then itno = dr.GetString(1)
                 If (Convert.ToString(dr.GetValue(2))) <> " " And Not IsDBNull(dr.GetValue(2)) Then itnm = dr.GetString(2)
