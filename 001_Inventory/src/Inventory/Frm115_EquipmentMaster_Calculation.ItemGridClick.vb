@@ -32,9 +32,10 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
             ' Only rows tagged 'MQP' match. When none matches, the header fields stay as they were
             ' and the three grids still load.
             If dr.Read Then
+                txtsaledesc.Text = "" : txtweight.Text = "" : txtsize.Text = ""
 
                 ' A field is skipped when it is DBNull or exactly one space, and a skipped field
-                ' leaves its text box as it was. Because And does not short-circuit, both tests
+                ' leaves its text box empty. Because And does not short-circuit, both tests
                 ' always run.
                 If Convert.ToString((dr.GetValue(0))) <> " " And Not IsDBNull(dr.GetValue(0)) Then
                     ' The typed getters need matching column types: GetInt64 needs bigint,
