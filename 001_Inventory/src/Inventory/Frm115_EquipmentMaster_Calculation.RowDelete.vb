@@ -37,6 +37,7 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
             ' If no MQP row matches, nothing below runs, so the text boxes keep the previous
             ' item's values while the grids still reload for the new code.
             If dr.Read Then
+                txtsaledesc.Text = "" : txtweight.Text = "" : txtsize.Text = ""
                 ' Convert.ToString turns DBNull into an empty string, so the first test only skips
                 ' a value that is exactly one space. And does not short-circuit, so both sides
                 ' always run, and IsDBNull is what keeps nulls out. GetInt64, GetDouble and
