@@ -206,7 +206,7 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
             End If
             If rbpartno.Checked = True Then
                 If MSF1.TextMatrix(MSF1.Row, 1) <> "" Then
-                    sql = "select Name,Det1Eng from MstGen where MstName='PRODUCT GROUP' and MstId=@MstId"
+                    sql = "Select ItemNmE,isnull(Unit,'') from MstItm where CdItem=@MstId"
                     cmd = New SqlCommand(sql, cn)
                     cmd.Parameters.AddWithValue("@MstId", AtxtsetPNo1.TextBox1.Text)
                     cn.Close()
