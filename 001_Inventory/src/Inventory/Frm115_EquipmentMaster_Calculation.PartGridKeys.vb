@@ -435,9 +435,10 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
             If rbpartno.Checked = True Then
                 If MSF2.TextMatrix(MSF2.Row, 1) <> "" Then
                     ' Here the part number is a prefix match on CdItem and the first row wins. For
-                    ' example, "12" can fill the row from item "120" or "1234". ItemNmE goes to
-                    ' column 2 and Unit to column 4.
-                    sql = "Select ItemNmE,Unit from MstItm where CdItem like @CdItem + '%'"
+                    ' example, "12" matches items "12", "120" and "1234", and the shortest code, the
+                    ' exact one when present, is read first. ItemNmE goes to column 2 and Unit to
+                    ' column 4.
+                    sql = "Select ItemNmE,Unit from MstItm where CdItem like @CdItem + '%' order by len(CdItem)"
                     cmd = New SqlCommand(sql, cn)
                     cmd.Parameters.AddWithValue("@CdItem", AtxtsetPNo2.TextBox1.Text)
                     cn.Close()
