@@ -203,8 +203,9 @@ Partial Public Class Frm110_ManufacturingMachine
         ' Only rows whose PartNo matches a 'PRODUCT GROUP' entry in MstGen, and whose CdItem
         ' exists in MstItm, are shown. Entries without such a match stay in the table but never
         ' appear here.
-        sql = "SELECT MstMACL.PartNo, MstGen.Name, MstMACL.Type, MstGen.Det1Eng, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstGen ON MstMACL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstMACL.CdItem = MstItm.CdItem where MstMACL.Data = 'PAK' AND MstGen.MstName = 'PRODUCT GROUP'"
+        sql = "SELECT MstMACL.PartNo, MstGen.Name, MstMACL.Type, MstGen.Det1Eng, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstGen ON MstMACL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstMACL.CdItem = MstItm.CdItem where MstMACL.Data = 'PAK' AND MstGen.MstName = 'PRODUCT GROUP' AND MstMACL.CdItem = @CdItem"
         cmd = New SqlCommand(sql, cn)
+        cmd.Parameters.AddWithValue("@CdItem", txtcdmachine.Text)
         cn.Close()
         cn.Open()
         dr1 = cmd.ExecuteReader
@@ -261,8 +262,9 @@ Partial Public Class Frm110_ManufacturingMachine
         MSF1.Rows = 1
         MSF1.Rows = 2
         ' Same query as fillgrid1, filtered to 'EQP' for the equipment tab.
-        sql = "SELECT MstMACL.PartNo, MstGen.Name, MstMACL.Type, MstGen.Det1Eng, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstGen ON MstMACL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstMACL.CdItem = MstItm.CdItem where MstMACL.Data = 'EQP' AND MstGen.MstName = 'PRODUCT GROUP'"
+        sql = "SELECT MstMACL.PartNo, MstGen.Name, MstMACL.Type, MstGen.Det1Eng, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstGen ON MstMACL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstMACL.CdItem = MstItm.CdItem where MstMACL.Data = 'EQP' AND MstGen.MstName = 'PRODUCT GROUP' AND MstMACL.CdItem = @CdItem"
         cmd = New SqlCommand(sql, cn)
+        cmd.Parameters.AddWithValue("@CdItem", txtcdmachine.Text)
         cn.Close()
         cn.Open()
         dr1 = cmd.ExecuteReader
@@ -310,8 +312,9 @@ Partial Public Class Frm110_ManufacturingMachine
         MSF2.Rows = 2
         ' Other items join PartNo straight to MstItm.CdItem, and column 4 shows MstMACL.Unit
         ' instead of MstGen.Det1Eng.
-        sql = "SELECT MstMACL.PartNo, MstItm.ItemNmE, MstMACL.Type, MstMACL.Unit, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstItm ON MstMACL.PartNo = MstItm.CdItem where MstMACL.Data = 'OTH'"
+        sql = "SELECT MstMACL.PartNo, MstItm.ItemNmE, MstMACL.Type, MstMACL.Unit, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstItm ON MstMACL.PartNo = MstItm.CdItem where MstMACL.Data = 'OTH' AND MstMACL.CdItem = @CdItem"
         cmd = New SqlCommand(sql, cn)
+        cmd.Parameters.AddWithValue("@CdItem", txtcdmachine.Text)
         cn.Close()
         cn.Open()
         dr1 = cmd.ExecuteReader
