@@ -238,9 +238,9 @@ Partial Public Class Frm109_ManufacturingEquipment
                 If (MSF.RowSel = 0) Then SrowIndex = MSF.RowSel + 1 Else SrowIndex = (MSF.RowSel + 1)
             End If
         End If
-        ' Delete passes the row at RowSel, and SelectRecordDelete asks for confirmation before
-        ' removing it.
-        If (e.KeyValue = Keys.Delete) Then SelectRecordDelete(SrowIndex, "MSF")
+        ' With the Del right and DELETE ticked, Delete passes the row at RowSel, and
+        ' SelectRecordDelete asks for confirmation before removing it.
+        If (e.KeyValue = Keys.Delete) AndAlso URights.Del <> 0 AndAlso chkdelete.Checked Then SelectRecordDelete(SrowIndex, "MSF")
     End Sub
     Private Sub MSF_KeyUpEvent(ByVal sender As Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_KeyUpEvent) Handles MSF.KeyUpEvent
         If e.keyCode = Keys.Up Then
@@ -256,7 +256,7 @@ Partial Public Class Frm109_ManufacturingEquipment
                 If (MSF1.RowSel = 0) Then SrowIndex = MSF1.RowSel + 1 Else SrowIndex = (MSF1.RowSel + 1)
             End If
         End If
-        If (e.KeyValue = Keys.Delete) Then SelectRecordDelete(SrowIndex, "MSF1")
+        If (e.KeyValue = Keys.Delete) AndAlso URights.Del <> 0 AndAlso chkdelete.Checked Then SelectRecordDelete(SrowIndex, "MSF1")
     End Sub
     Private Sub MSF1_KeyUpEvent(ByVal sender As Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_KeyUpEvent) Handles MSF1.KeyUpEvent
         If e.keyCode = Keys.Up Then
@@ -272,7 +272,7 @@ Partial Public Class Frm109_ManufacturingEquipment
                 If (MSF2.RowSel = 0) Then SrowIndex = MSF2.RowSel + 1 Else SrowIndex = (MSF2.RowSel + 1)
             End If
         End If
-        If (e.KeyValue = Keys.Delete) Then SelectRecordDelete(SrowIndex, "MSF2")
+        If (e.KeyValue = Keys.Delete) AndAlso URights.Del <> 0 AndAlso chkdelete.Checked Then SelectRecordDelete(SrowIndex, "MSF2")
     End Sub
     Private Sub MSF2_KeyUpEvent(ByVal sender As Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_KeyUpEvent) Handles MSF2.KeyUpEvent
         If e.keyCode = Keys.Up Then
