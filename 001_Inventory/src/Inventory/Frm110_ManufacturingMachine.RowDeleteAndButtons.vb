@@ -20,8 +20,9 @@ Partial Public Class Frm110_ManufacturingMachine
     End Sub
 
     ''' <summary>
-    ''' The Delete key (46) removes the selected row. After a Down arrow (40), row points one below
-    ''' the selection unless the selection is already on the last row.
+    ''' The Delete key (46) removes the selected row when the user has the Del right and DELETE is
+    ''' ticked. After a Down arrow (40), row points one below the selection unless the selection
+    ''' is already on the last row.
     ''' </summary>
     Private Sub MSF_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles MSF.PreviewKeyDown
         Dim row As Integer = MSF.RowSel
@@ -34,7 +35,7 @@ Partial Public Class Frm110_ManufacturingMachine
                 End If
             End If
         End If
-        If e.KeyValue = 46 Then
+        If e.KeyValue = 46 AndAlso URights.Del <> 0 AndAlso chkdelete.Checked Then
             SelectRecordDelete(row, "MSF")
         End If
     End Sub
@@ -58,7 +59,7 @@ Partial Public Class Frm110_ManufacturingMachine
                 End If
             End If
         End If
-        If e.KeyValue = 46 Then
+        If e.KeyValue = 46 AndAlso URights.Del <> 0 AndAlso chkdelete.Checked Then
             SelectRecordDelete(row, "MSF1")
         End If
     End Sub
@@ -82,7 +83,7 @@ Partial Public Class Frm110_ManufacturingMachine
                 End If
             End If
         End If
-        If e.KeyValue = 46 Then
+        If e.KeyValue = 46 AndAlso URights.Del <> 0 AndAlso chkdelete.Checked Then
             SelectRecordDelete(row, "MSF2")
         End If
     End Sub
