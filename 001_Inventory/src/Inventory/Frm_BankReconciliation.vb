@@ -964,6 +964,7 @@ p:
         End Select
 
         Recocode(Etyp)
+        If E_EntNo = "" Then Exit Sub
         ' The row is created only when this Etyp and EntNo pair is absent. The Update below then
         ' fills every column, so running it again with the same number overwrites the row instead
         ' of adding one.
@@ -1010,7 +1011,8 @@ p:
             cn.Close()
 
         Catch ex As Exception
-            ex.ToString()
+            E_EntNo = ""
+            MsgBox("Entry number could not be generated" & vbCr & ex.Message, MsgBoxStyle.Critical, MsgTitle)
         End Try
     End Sub
     Private Sub txtChq_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtChq.KeyPress, txtAmt.KeyPress, GridtxtAcc.TKeyPress
