@@ -50,11 +50,12 @@ Public Class AccountReportTests
                    Assert.Contains("<tr><td>VAT SUPPLIER</td><td>" & Date.Today.ToString("dd-MM-yy") & "</td><td class=""r"">24AAA</td><td class=""r"">200.00</td><td class=""r"">10.00</td><td class=""r"">210.00</td></tr>", vat)
                    Dim ledgers = Report(main, main.LedgerListReportToolStripMenuItem, "C:\temp1\3.html")
                    Assert.Contains("<tr><td>8001</td><td>STEEL TRADERS</td>", ledgers)
-                   ' No item named: refused; all items: the issue at 10 + 2 discount.
+                   ' Item Name ticked but no item named: refused; not ticked, all items: the issue at 10 + 2 discount.
                    Dim c = Open(Of Frm_ChipDiscountReport)(main, main.ChipsDiscountReportToolStripMenuItem)
+                   c.chkitmnm.Checked = True
                    said.AddRange(Answering(Sub() c.btnprint.PerformClick(), "OK"))
                    c.Close()
-                   Dim chips = Report(main, main.ChipsDiscountReportToolStripMenuItem, "C:\temp1\2.html", Sub(f) CType(f, Frm_ChipDiscountReport).chkitmnm.Checked = True)
+                   Dim chips = Report(main, main.ChipsDiscountReportToolStripMenuItem, "C:\temp1\2.html")
                    Assert.Contains("<tr><td>I501</td><td>BOLT M8</td><td class=""r"">3.00</td><td class=""r"">10.00</td><td class=""r"">2.00</td><td class=""r"">36.00</td><td>" & Date.Today.ToString("dd/MM/yyyy") & "</td></tr>", chips)
                    LogOff(main)
                End Sub)
