@@ -122,6 +122,31 @@ Public Class PurchaseTests
     End Sub
 
     <Fact>
+    Public Sub Approve_PO_puts_back_a_rate_outside_the_items_limits()
+        ' BOLT M8 may be bought at 5 to 10 (Reorderlvl and Rate) once the rate check is on.
+        host.Exec("update MstProperty set ProValN = 1 where ProForm = 'MIN' and ProNm = 'MinMax_Check_Rate'; update MstItm set Reorderlvl = 5 where CdItem = 501")
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Entries.Indent(main)
+                       Entries.ApproveIndent(main)
+                       Entries.PurchaseOrder(main)
+                       Entries.ApprovePO(main, Sub(f)
+                                                   f.txtpomsf.Text = f.MSF.TextMatrix(1, 14)
+                                                   KeyPress(f.txtpomsf, ChrW(13))
+                                                   f.txtpomsf.Text = "99"
+                                                   Assert.Equal({"Rate Must Be Between Than 5 And 10 Or Equal To 5 Or 10"}, Answering(Sub() KeyPress(f.txtpomsf, ChrW(13))))
+                                                   Assert.Equal(10.0, Val(f.MSF.TextMatrix(1, 16)))
+                                                   f.MSF.Col = 15
+                                               End Sub)
+                       LogOff(main)
+                   End Sub)
+        Finally
+            host.Exec("update MstProperty set ProValN = 0 where ProForm = 'MIN' and ProNm = 'MinMax_Check_Rate'; update MstItm set Reorderlvl = NULL where CdItem = 501")
+        End Try
+        Assert.Equal(10.0, CDbl(host.Scalar("select Rate from TrnPOL where CdItem = 501 and EntNo = (select max(EntNo) from TrnPurchaseOrder)")))
+    End Sub
+    <Fact>
     Public Sub MIN_receives_the_approved_PO_into_stock_with_its_taxes()
         Dim stock As Double = CDbl(host.Scalar("select isnull(UnitStock, 0) from MstItm where CdItem = 501"))
         Ui.Run(Sub()
