@@ -258,6 +258,29 @@ Public Class SalesTests
         Assert.Equal(Date.Today, CDate(host.Scalar("select ClearingDt from TrnLedger where CdAcc=9831")))
     End Sub
     <Fact>
+    Public Sub Bank_statement_counts_a_cheque_passed_on_its_from_date_once()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('STMT BANK', 9833, 0, '1', 'BB', 'Ledger', 'N'), ('STMT PARTY', 9834, 0, '1', 'SC', 'Ledger', 'N')")
+        host.Exec("insert into TrnLedger (CdAcc, CdRef, DrAmt, CrAmt, EntNo, Etyp, Serial, ChqNo, LedDt, ClearingDt, Status, Data) values (9833, 9834, 0, 300, 78, 'Pay', '1', '654321', @p0, @p1, '1', 'PAY')", Date.Today.AddDays(-2), Date.Today)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_BankReconciliation)(main, main.BankReconciliationToolStripMenuItem)
+                   f.rbtReport.Checked = True
+                   f.rbtBankStatement.Checked = True
+                   f.GridtxtBankName.TextBox1.Text = "STMT BANK"
+                   f.dtpickerfrom.Value = Date.Today
+                   f.dtpickerto.Value = Date.Today
+                   f.ComboBox1.Text = "WIN"
+                   If IO.File.Exists("C:\temp1\3.html") Then IO.File.Delete("C:\temp1\3.html")
+                   Answering(Sub() f.btnprint1.PerformClick(), "OK")
+                   For Each br In Application.OpenForms.OfType(Of FrmBrowser)().ToList() : br.Close() : Next
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        ' The cheque passed on the from date is a row of the statement, not also part of its opening balance.
+        Dim html As String = IO.File.ReadAllText("C:\temp1\3.html")
+        Assert.Contains("<td>Closing Balance</td><td class=""r"">0.00</td><td class=""r"">300.00</td>", html)
+    End Sub
+    <Fact>
     Public Sub Tender_saves_a_work_order_with_its_works()
         host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('WO PARTY', 9841, 0, '1', 'SD', 'Ledger', 'N')")
         Dim said As New List(Of String)
