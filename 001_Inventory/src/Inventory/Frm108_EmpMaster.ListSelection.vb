@@ -453,13 +453,13 @@ Partial Public Class Frm108_EmpMaster
         filllbox()
         ' City and state are set after cleartextbox, codegenerate and filllbox, so the values read
         ' from the settings file are the ones left in the boxes.
-        sValue = INIRead(sPath, "CityState_Registration", "City", True)
+        sValue = INIRead(sPath, "CityState_Registration", "City", "Surat")
         If sValue = "Surat" Then
             txtprecity.Text = "Surat"
         Else
             txtprecity.Text = sValue
         End If
-        sValue = INIRead(sPath, "CityState_Registration", "State", True)
+        sValue = INIRead(sPath, "CityState_Registration", "State", "Gujarat")
         If sValue = "Gujarat" Then
             txtprestate.Text = "Gujarat"
         Else

@@ -37,13 +37,13 @@ Partial Public Class Frm108_EmpMaster
 
         ' The default present city and state come from the CityState_Registration section of the
         ' INI file.
-        sValue = INIRead(sPath, "CityState_Registration", "City", True)
+        sValue = INIRead(sPath, "CityState_Registration", "City", "Surat")
         If sValue = "Surat" Then
             txtprecity.Text = "Surat"
         Else
             txtprecity.Text = sValue
         End If
-        sValue = INIRead(sPath, "CityState_Registration", "State", True)
+        sValue = INIRead(sPath, "CityState_Registration", "State", "Gujarat")
         If sValue = "Gujarat" Then
             txtprestate.Text = "Gujarat"
         Else
@@ -145,13 +145,13 @@ Partial Public Class Frm108_EmpMaster
         btndelete1.Enabled = False : btnsave1.Enabled = False : lblmode.Text = "INSERT MODE"
         ' This refills the defaults that cleartextbox just blanked, so it must run after that
         ' call.
-        sValue = INIRead(sPath, "CityState_Registration", "City", True)
+        sValue = INIRead(sPath, "CityState_Registration", "City", "Surat")
         If sValue = "Surat" Then
             txtprecity.Text = "Surat"
         Else
             txtprecity.Text = sValue
         End If
-        sValue = INIRead(sPath, "CityState_Registration", "State", True)
+        sValue = INIRead(sPath, "CityState_Registration", "State", "Gujarat")
         If sValue = "Gujarat" Then
             txtprestate.Text = "Gujarat"
         Else

@@ -158,13 +158,13 @@ Partial Public Class frm103_LedgerMaster
 
         cn.Close()
 
-        sValue = INIRead(sPath, "Dist_ledger", "District", True)
+        sValue = INIRead(sPath, "Dist_ledger", "District", "Surat")
         If sValue = "Surat" Then
             txtdistrict.Text = "Surat"
         Else
             txtdistrict.Text = sValue
         End If
-        sValue = INIRead(sPath, "Dist_ledger", "State", True)
+        sValue = INIRead(sPath, "Dist_ledger", "State", "Gujarat")
         If sValue = "Gujarat" Then
             txtstate.Text = "Gujarat"
         Else
