@@ -482,12 +482,13 @@ Public Class Frm_AddUser
                         txtconfirm.Focus()
                     End If
                 Else
-                    cmd = New SqlClient.SqlCommand("select UserNm from MstAddUser where UserNm=@UserNm", cn)
+                    cmd = New SqlClient.SqlCommand("select UserNm from MstAddUser where UserNm=@UserNm and CdUser<>@CdUser", cn)
                     cmd.Parameters.AddWithValue("@UserNm", txtusernm.Text)
+                    cmd.Parameters.AddWithValue("@CdUser", txtuserid.Text)
                     cn.Open()
                     dr = cmd.ExecuteReader
                     If dr.Read Then
-                        If txtusernm.Text = dr.GetString(0) Then
+                        If String.Compare(txtusernm.Text, dr.GetString(0), True) = 0 Then
                             MsgBox(txtusernm.Text + " Is Exist In The DataBase !! ", , MsgTitle)
                             txtuserid.Focus()
                         Else
@@ -527,7 +528,7 @@ Public Class Frm_AddUser
                 cn.Open()
                 dr = cmd.ExecuteReader
                 If dr.Read Then
-                    If txtusernm.Text = dr.GetString(0) Then
+                    If String.Compare(txtusernm.Text, dr.GetString(0), True) = 0 Then
                         MsgBox(txtusernm.Text + " Is Exist In The DataBase !! ", , MsgTitle)
                         txtuserid.Focus()
                     Else
