@@ -215,12 +215,12 @@ Public Class Frm_AccItemStockReport
         End If
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rsCompany.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        t1 = rsCompany.Fields("CmpNme").Value
         If rsCompany.EOF Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rsCompany.Close()
             Exit Sub
         End If
+        t1 = rsCompany.Fields("CmpNme").Value
         rsCompany.Close()
 
         ' This rewrites NULL IssReturn values to 0 in TrnSubIssueL itself, on every run.
@@ -550,12 +550,13 @@ Public Class Frm_AccItemStockReport
         hfdt2 = Microsoft.VisualBasic.Compatibility.VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rsCompany.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        t1 = rsCompany.Fields("CmpNme").Value : t2 = "DATE : " & hfdt2 & " TO " & hfdt1 & "" + ""
+        t2 = "DATE : " & hfdt2 & " TO " & hfdt1 & "" + ""
         If rsCompany.EOF = True Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rsCompany.Close()
             Exit Sub
         End If
+        t1 = rsCompany.Fields("CmpNme").Value
 
         rsCompany.Close()
         t5 = "Item Min Report (Pur Unit Wise Item Summary) "
@@ -651,12 +652,13 @@ Public Class Frm_AccItemStockReport
         Dim rs1 As New ADODB.Recordset
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rsCompany.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        t1 = rsCompany.Fields("CmpNme").Value : t2 = "DATE : " & FDT & " TO " & TDT & "" + ""
+        t2 = "DATE : " & FDT & " TO " & TDT & "" + ""
         If rsCompany.EOF = True Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rsCompany.Close()
             Exit Sub
         End If
+        t1 = rsCompany.Fields("CmpNme").Value
 
         rsCompany.Close()
         t4 = "Stock Statement Report"

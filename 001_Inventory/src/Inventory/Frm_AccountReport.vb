@@ -168,7 +168,6 @@ Public Class Frm_AccountReport
 
         sql = "SELECT CmpNme,Add1,add2,city,phone,mobile FROM MstCmp "
         Rssub.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        Me.t1 = Rssub.Fields("CmpNme").Value
         Me.t2 = "DATE : " & Todt & " TO " & dtto & ""
 
         If Rssub.EOF = True Then
@@ -177,6 +176,7 @@ Public Class Frm_AccountReport
             Exit Sub
 
         End If
+        Me.t1 = Rssub.Fields("CmpNme").Value
         t4 = "Account Ledger Report "
 
         cn.Close()

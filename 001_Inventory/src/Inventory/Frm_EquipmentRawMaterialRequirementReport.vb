@@ -539,7 +539,7 @@ Public Class Frm_EquipmentRawMaterialRequirementReport
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         ' 1, 1 are adOpenKeyset and adLockReadOnly.
         RSet.Open(sql, cn1, 1, 1)
-        t1 = RSet.Fields("CmpNme").Value
+        If Not RSet.EOF Then t1 = RSet.Fields("CmpNme").Value
 
         If gridtxtmacnm.TextBox1.Text <> "" Then
             ' GetMachineName and GetQty reuse sql, cmd and dr. fillitemlist1 sets sql again

@@ -49,7 +49,6 @@ Partial Public Class Frm_GRNReport
         DtFstr = VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
         Sqlstr = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs.Open(Sqlstr, cnRep, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        t1 = rs.Fields("CmpNme").Value
         ' t2 is the date-range header line used by every report unless a branch overwrites it.
         t2 = "DATE : " & DtFstr & " TO " & DtTstr & ""
         If rs.EOF = True Then
@@ -58,6 +57,7 @@ Partial Public Class Frm_GRNReport
             rs.Close()
             Exit Sub
         Else
+            t1 = rs.Fields("CmpNme").Value
             rs.Close()
         End If
 

@@ -143,12 +143,12 @@ Public Class Frm_IndentReport
         ' The company name becomes t1, the first header line of every output.
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         RsCmp.Open(sql, cn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-        t1 = RsCmp("CmpNme").Value
         If RsCmp.EOF = True Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             RsCmp.Close()
             Exit Sub
         Else
+            t1 = RsCmp("CmpNme").Value
             RsCmp.Close()
             Q1 = ""
             cm = "" : dpt = "" : hd = ""

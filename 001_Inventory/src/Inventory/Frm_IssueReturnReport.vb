@@ -107,7 +107,6 @@ Public Class Frm_IssueReturnReport
         Dim todt As String = VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rslt.Open(sql, cn1, 1, 1)
-        t1 = rslt.Fields("CmpNme").Value
         t2 = "DATE : " & todt & " TO " & frmdt & ""
 
         ' No company row means no report header, so the run stops here.
@@ -116,6 +115,7 @@ Public Class Frm_IssueReturnReport
             rslt.Close()
             Exit Sub
         End If
+        t1 = rslt.Fields("CmpNme").Value
         rslt.Close()
         If Not dtpickerto.Text = "" And Not dtpickerfrom.Text = "" Then
             If hfqry = "" Then

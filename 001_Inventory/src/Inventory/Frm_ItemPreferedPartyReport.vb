@@ -203,7 +203,7 @@ Public Class Frm_ItemPreferedPartyReport
 
         filter = "SELECT CmpNme,Add1,add2,city,phone,mobile FROM MstCmp "
         rsRs.Open(filter, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        t1 = rsRs.Fields("CmpNme").Value
+        If Not rsRs.EOF Then t1 = rsRs.Fields("CmpNme").Value
         t2 = "Item - Prefered Party Report "
         hfqry = ""
         rsRs.Close()

@@ -240,13 +240,13 @@ Partial Public Class Frm_MEIssueReport
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         rs.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
-        t1 = rs.Fields("CmpNme").Value
         t2 = "DATE : " & Fromdate1 & " TO " & ToDate1 & ""
         If rs.EOF = True Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical, Nothing)
             rs.Close()
             Exit Sub
         End If
+        t1 = rs.Fields("CmpNme").Value
         rs.Close()
         If rbmeissrpt.Checked = True Then
             t5 = "MANUFACTURING EQUIPMENT ISSUE REPORT"

@@ -27,7 +27,6 @@ Partial Public Class Frm_MINReport
         ' 1 (read-only).
         stQuery = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs.Open(stQuery, cn1, CursorTypeEnum.adOpenKeyset, 1)
-        t1 = rs.Fields("CmpNme").Value
 
         t2 = "DATE : " & fdat & " TO " & tdat & ""
         ' An empty company table stops every report type before any query is built.
@@ -36,6 +35,7 @@ Partial Public Class Frm_MINReport
             rs.Close()
             Exit Sub
         Else
+            t1 = rs.Fields("CmpNme").Value
             rs.Close()
 
             ' Tab 1 is the filtered MIN report, tab 0 the register, and tab 2 reuses the output

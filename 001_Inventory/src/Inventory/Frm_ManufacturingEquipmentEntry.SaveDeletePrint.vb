@@ -166,7 +166,6 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
 
             sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
             rs1.Open(sql, cn1, 1, 1)
-            t1 = rs1.Fields("CmpNme").Value
             t2 = "Equipment Detail for Machine No. : " & gridtxtseries.TextBox1.Text & "-" & txtdocno.Text & ""
             t4 = "EQP Name :- " & Gridtxtequipmentname.TextBox1.Text
             If rs1.EOF = True Then
@@ -174,6 +173,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                 rs1.Close()
                 Exit Sub
             Else
+                t1 = rs1.Fields("CmpNme").Value
                 rs1.Close()
             End If
 

@@ -80,14 +80,14 @@ Public Class Frm_MinimumItemStockReport
         hfqry = ""
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         rsCmp.Open(sql, cn1, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-        ' The company name becomes the first header line (t1) of every output format.
-        t1 = rsCmp.Fields("CmpNme").Value
 
         If rsCmp.EOF Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
             rsCmp.Close()
             Exit Sub
         Else
+            ' The company name becomes the first header line (t1) of every output format.
+            t1 = rsCmp.Fields("CmpNme").Value
             rsCmp.Close()
         End If
 

@@ -39,7 +39,6 @@ Public Class Frm_MisMatchReport
 
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rsT1.Open(sql, cn1, 1, 1)
-        t1 = rsT1.Fields("CmpNme").Value
         Dim dt As String = Now.Date.ToString()
         t2 = "Date: " & dt & ""
         t3 = "System Date Time : " & DateTime.Now
@@ -51,6 +50,7 @@ Public Class Frm_MisMatchReport
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rsT1.Close()
         Else
+            t1 = rsT1.Fields("CmpNme").Value
             rsT1.Close()
 
             FilterData()
@@ -399,7 +399,6 @@ Public Class Frm_MisMatchReport
 
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs3.Open(sql, cn1, 1, 1)
-        t1 = rs3.Fields("CmpNme").Value
         Dim dt As String = Now.Date.ToString()
         t2 = "Date: " & dt & ""
         t3 = "System Date Time : " & DateTime.Now
@@ -408,6 +407,7 @@ Public Class Frm_MisMatchReport
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rs3.Close()
         Else
+            t1 = rs3.Fields("CmpNme").Value
             rs3.Close()
             If RbDifQty.Checked = True Then
                 t5 = "Quantity MisMatch Report"

@@ -8,7 +8,7 @@ Partial Public Class Frm_NewWorkOrder
     ''' <summary>
     ''' Builds the work order for the entry number in txtcode as an HTML file at
     ''' C:\Temp1\WorkOrder1.html, stores that path in iERepoFileName and shows FrmBrowser. If the
-    ''' entry has no line items, it only shows "No Data Found.".
+    ''' entry has no line items or the branch no company row, it only shows "No Data Found.".
     ''' </summary>
     Private Sub Win_Print()
 
@@ -57,10 +57,10 @@ Partial Public Class Frm_NewWorkOrder
             sSql = " SELECT     T1, T2, T3, T4, T5, T6, T7, T8, T9, T10 FROM TrnTender WHERE TrnTender.EntNo = " & sEntNo & " AND TrnTender.IsEditDel = 'C'"
             fillds(sSql, "AmtDtl", "")
 
-            ' Only the line-item table is checked for rows. CompDtl, PrtyDtl and AmtDtl are read
-            ' at Rows(0) below without a check, so an empty one throws and lands in the Catch with
-            ' no message.
-            If ds5.Tables("ItmDtl").Rows.Count = 0 Then
+            ' Only the line-item and company tables are checked for rows. PrtyDtl and AmtDtl are
+            ' read at Rows(0) below without a check, so an empty one throws and lands in the Catch
+            ' with no message.
+            If ds5.Tables("ItmDtl").Rows.Count = 0 OrElse ds5.Tables("CompDtl").Rows.Count = 0 Then
                 MsgBox("No Data Found.")
             Else
                 CCnt = ds5.Tables(0).Rows.Count

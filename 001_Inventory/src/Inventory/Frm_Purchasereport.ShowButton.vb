@@ -27,15 +27,19 @@ Partial Public Class Frm_Purchasereport
         If rbdtnprinteng.Checked = True Then
             gsql = "SELECT CmpNme,Add1,add2,city,phone,mobile FROM MstCmp "
             rs.Open(gsql, cn1, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-            t1 = rs.Fields("CmpNme").Value
-            t2 = rs.Fields("Add1").Value + " , " + rs.Fields("Add2").Value + " , " + rs.Fields("City").Value + ""
-            t3 = "Phone No : " + rs.Fields("Phone").Value + " , " + "Mobile No : " + rs.Fields("mobile").Value
+            If Not rs.EOF Then
+                t1 = rs.Fields("CmpNme").Value
+                t2 = rs.Fields("Add1").Value + " , " + rs.Fields("Add2").Value + " , " + rs.Fields("City").Value + ""
+                t3 = "Phone No : " + rs.Fields("Phone").Value + " , " + "Mobile No : " + rs.Fields("mobile").Value
+            End If
         Else
             gsql = "SELECT * FROM MstCmp "
             rs.Open(gsql, cn1, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-            t1 = rs.Fields("CmpNmg").Value
-            t2 = rs.Fields("OAdd1").Value + " , " + rs.Fields("OAdd2").Value + " , " + rs.Fields("OCity").Value + " "
-            t3 = "Phone No : " + rs.Fields("OPhone").Value + " , " + "Mobile No : " + rs.Fields("Omobile").Value
+            If Not rs.EOF Then
+                t1 = rs.Fields("CmpNmg").Value
+                t2 = rs.Fields("OAdd1").Value + " , " + rs.Fields("OAdd2").Value + " , " + rs.Fields("OCity").Value + " "
+                t3 = "Phone No : " + rs.Fields("OPhone").Value + " , " + "Mobile No : " + rs.Fields("Omobile").Value
+            End If
         End If
         ' Without a company row nothing else runs, so no filter, query or R_Set1 change happens.
         If rs.EOF = True Then

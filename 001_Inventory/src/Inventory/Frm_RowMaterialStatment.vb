@@ -207,12 +207,12 @@ Public Class Frm_RowMaterialStatment
         ''''''''''For_Head'''''
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rsrpt.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        t1 = rsrpt("CmpNme").Value
         If rsrpt.EOF = True Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rsrpt.Close()
             Exit Sub
         Else
+            t1 = rsrpt("CmpNme").Value
             rsrpt.Close()
         End If
         ' The issue sums below use sum(PQty) - sum(ISSRETURN). If every ISSRETURN for an item were

@@ -30,16 +30,20 @@ Partial Public Class Frm_Salereport
         If rbdtnprinteng.Checked = True Then
             mq = "SELECT CmpNme,Add1,add2,city,phone,mobile FROM MstCmp "
             rs11.Open(mq, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-            t1 = rs11.Fields("CmpNme").Value
-            t2 = rs11.Fields("Add1").Value + " , " + rs11.Fields("Add2").Value + " , " + rs11.Fields("City").Value + ""
-            t3 = "Phone No : " + rs11.Fields("Phone").Value + " , " + "Mobile No : " + rs11.Fields("mobile").Value
+            If Not rs11.EOF Then
+                t1 = rs11.Fields("CmpNme").Value
+                t2 = rs11.Fields("Add1").Value + " , " + rs11.Fields("Add2").Value + " , " + rs11.Fields("City").Value + ""
+                t3 = "Phone No : " + rs11.Fields("Phone").Value + " , " + "Mobile No : " + rs11.Fields("mobile").Value
+            End If
         Else
             mq = "SELECT * FROM MstCmp "
             rs11.Open(mq, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-            t1 = rs11.Fields("CmpNmg").Value
+            If Not rs11.EOF Then
+                t1 = rs11.Fields("CmpNmg").Value
 
-            t2 = rs11.Fields("OAdd1").Value + " , " + rs11.Fields("OAdd2").Value + " , " + rs11.Fields("OCity").Value + " "
-            t3 = "Phone No : " + rs11.Fields("OPhone").Value + " , " + "Mobile No : " + rs11.Fields("Omobile").Value
+                t2 = rs11.Fields("OAdd1").Value + " , " + rs11.Fields("OAdd2").Value + " , " + rs11.Fields("OCity").Value + " "
+                t3 = "Phone No : " + rs11.Fields("OPhone").Value + " , " + "Mobile No : " + rs11.Fields("Omobile").Value
+            End If
         End If
 
         ' Without a MstCmp row there is no heading, so nothing further is built.

@@ -19,12 +19,12 @@ Partial Public Class Frm_StockWiseItemReport
         frmdate = VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         Rsttitle.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        t1 = Rsttitle("CmpNme").Value
         t2 = "DATE : " + frmdate + " TO " + todate + ""
         If Rsttitle.EOF Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             Rsttitle.Close()
         Else
+            t1 = Rsttitle("CmpNme").Value
             Rsttitle.Close()
             If ChkChipsDisc.Checked = True Then
                 ' The string keeps its own parentheses because it is appended straight after AVG,

@@ -36,7 +36,6 @@ Partial Public Class Frm_StockWiseItemReport
 
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs.Open(sql, cn1, 1, 1)
-        t1 = rs.Fields("CmpNme").Value
         t2 = "DATE : " & DT1S & " TO " & DT2S & ""
 
         If rs.EOF = True Then
@@ -44,6 +43,7 @@ Partial Public Class Frm_StockWiseItemReport
             rs.Close()
             Exit Sub
         Else
+            t1 = rs.Fields("CmpNme").Value
             rs.Close()
             t4 = "Stock Statement Report"
             t5 = "Item Name :- " & IteNm

@@ -150,12 +150,12 @@ Public Class Frm_StockWiseItemSummary
         ' The company name becomes the first heading line, t1.
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs.Open(sql, cn1, 1, 3)
-        t1 = rs.Fields("CmpNme").Value
         If rs.EOF Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rs.Close()
             Exit Sub
         Else
+            t1 = rs.Fields("CmpNme").Value
             rs.Close()
         End If
         cn1.Execute("Update TrnSubIssueL set IssReturn=0 where issreturn is null")
@@ -466,12 +466,12 @@ Public Class Frm_StockWiseItemSummary
 
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs.Open(sql, cn1, 1, 3)
-        t1 = rs.Fields("CmpNme").Value
         If rs.EOF Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rs.Close()
             Exit Sub
         Else
+            t1 = rs.Fields("CmpNme").Value
             rs.Close()
         End If
 
@@ -1105,12 +1105,12 @@ Public Class Frm_StockWiseItemSummary
 
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs.Open(sql, cn1, 1, 3)
-        t1 = rs.Fields("CmpNme").Value
         If rs.EOF Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rs.Close()
             Exit Sub
         Else
+            t1 = rs.Fields("CmpNme").Value
             rs.Close()
         End If
 

@@ -152,7 +152,6 @@ Public Class Frm_TransactionLogReport
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rscmp.Open(sql, cn1, adOpenKeyset, adLockReadOnly)
 
-        t1 = rscmp.Fields("CmpNme").Value
         ' This is the subheading, in the form "DATE : " followed by fd, " TO " and td.
         t2 = "DATE : " & fd & " TO " & td & ""
 
@@ -161,6 +160,7 @@ Public Class Frm_TransactionLogReport
             rscmp.Close()
             Exit Sub
         End If
+        t1 = rscmp.Fields("CmpNme").Value
 
         rscmp.Close()
 

@@ -85,7 +85,6 @@ Public Class Frm_TrdMfgPNL
 		
         Qrr = "SELECT CmpNme,Add1,add2,city,phone,mobile FROM MstCmp "
 		rs.Open(Qrr, cn1, CursorTypeEnum.adOpenDynamic)
-        t1 = rs.Fields("CmpNme").Value
         t2 = "DATE : " & TDate & " TO " & FDate & ""
 		t3 = "Trading & Manufacturing Account"
 		If rs.EOF Then
@@ -97,6 +96,7 @@ Public Class Frm_TrdMfgPNL
 			' Each SqlCommand step below opens cn and closes it again, because opening a
 			' SqlConnection that is already open throws.
 			cn.Close()
+			t1 = rs.Fields("CmpNme").Value
 			rs.Close()
 			
 			hfqry = ""

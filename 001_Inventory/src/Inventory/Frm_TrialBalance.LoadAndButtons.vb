@@ -82,13 +82,13 @@ Partial Public Class Frm_TrialBalance
         ts = VB6.Format(dtpickerto.Text, "dd/mmm/yyyy")
         qry = "SELECT CmpNme,Add1,add2,city,phone,mobile FROM MstCmp "
         RS.Open(qry, cn1, 1, 1)
-        t1 = RS.Fields("CmpNme").Value
         t2 = "DATE : " & fr & " TO " & ts & ""
         If RS.EOF = True Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             RS.Close()
             Exit Sub
         End If
+        t1 = RS.Fields("CmpNme").Value
         ' Each SqlCommand below opens cn and closes it afterwards. Opening a SqlConnection that is
         ' already open throws, so it is closed first.
         cn.Close()

@@ -153,12 +153,12 @@ Public Class Frm_WOReport
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         If rsrpt.State = 1 Then rsrpt.Close()
         rsrpt.Open(sql, cn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-        t1 = rsrpt.Fields("CmpNme").Value
         If rsrpt.EOF = True Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rsrpt.Close()
             Exit Sub
         Else
+            t1 = rsrpt.Fields("CmpNme").Value
             rsrpt.Close()
 
             ' hfqry was emptied above, so when the pickers hold dates this opens the WHERE clause.
@@ -241,13 +241,13 @@ Public Class Frm_WOReport
                     t5 = "Order Payment Report"
                     sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
                     rsrpt.Open(sql, cn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-                    t1 = rsrpt.Fields("CmpNme").Value
                     t2 = "DATE : " & fdate & " TO " & tdate & ""
                     If rsrpt.EOF = True Then
                         MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
                         rsrpt.Close()
                         Exit Sub
                     Else
+                        t1 = rsrpt.Fields("CmpNme").Value
                         rsrpt.Close()
                         ' The columns for one order work out like this. Take WoAmt 100000, SaleAmt
                         ' 50000, bill-to-bill amounts against its sales 20000 and advances 30000

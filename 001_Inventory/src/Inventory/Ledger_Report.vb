@@ -166,13 +166,13 @@ Public Class Ledger_Report
         todate = VB6.Format(dtpickerto.Text, "dd/mmm/yyyy")
         sql = "SELECT CmpNme,Add1,add2,city,phone,mobile FROM MstCmp "
         rs.Open(sql, cn1)
-        t1 = rs.Fields("CmpNme").Value
         t2 = "DATE : " & frdate & " TO " & todate & ""
         If rs.EOF Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rs.Close()
             Exit Sub
         End If
+        t1 = rs.Fields("CmpNme").Value
         ' The typed ledger name becomes a header line and is empty when all ledgers are listed.
         t4 = gridledger.TextBox1.Text
         cn.Close()

@@ -126,7 +126,6 @@ Public Class NewWorkOrderRpt
 
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs1.Open(sql, cn1, 1, 1)
-        t1 = rs1.Fields("CmpNme").Value
         t2 = "Date: " & sdate & ""
         t3 = "System Date Time : " & Date.Now
         t5 = "Work Order Report"
@@ -135,6 +134,7 @@ Public Class NewWorkOrderRpt
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rs1.Close()
         Else
+            t1 = rs1.Fields("CmpNme").Value
             rs1.Close()
             ' Pending needs both actual dates null and Cleared needs both set, so an order with
             ' only one actual date appears only under All.
