@@ -673,7 +673,7 @@ Public Class Frm_DispatchMachine
         Dim arr() As String
         [cdate] = VB6.Format(ServerDateTime, "dd/mm/yyyy")
         arr = accountye.Split(" "c)
-        If Not (Format([cdate], "dd/MMM/yyyy") < Format(arr(0), "dd/MMM/yyyy") OrElse Format([cdate], "dd/MMM/yyyy") > Format(arr(5), "dd/MMM/yyyy")) Then
+        If Not (CDate([cdate]) < CDate(arr(0)) OrElse CDate([cdate]) > CDate(arr(5))) Then
             dtpfrom.Text = "01" & "/" & sermon & "/" & seryear
             dtpto.Text = [cdate]
         Else

@@ -465,7 +465,7 @@ Partial Public Class Frm_Inspection_Clearance
         ' its end. The string must therefore have at least six parts.
         tran1 = accountye.Split(" ")
         Dim fivn As Integer
-        If Format(servdate, "dd/MMM/yyyy") < Format(tran1(0), "dd/MMM/yyyy") OrElse Format(servdate, "dd/MMM/yyyy") > Format(tran1(5), "dd/MMM/yyyy") Then
+        If CDate(servdate) < CDate(tran1(0)) OrElse CDate(servdate) > CDate(tran1(5)) Then
             fivn = 0
         Else fivn = 1
         End If

@@ -214,9 +214,9 @@ Partial Public Class Frm_Issue
         ' accountye is split on single spaces and must have at least six parts. Parts 0 and 5 are
         ' used as the start and end of the year.
         Dim fridate As String() = accountye.Split(" ")
-        ' The test compares the formatted text of each date. When it holds, the pickers span the
-        ' whole year. Otherwise they run from the first of the server month to the server date.
-        If Format(Ldate, "dd/MMM/yyyy") < Format(fridate(0), "dd/MMM/yyyy") OrElse Format(Ldate, "dd/MMM/yyyy") > Format(fridate(5), "dd/MMM/yyyy") Then
+        ' The test compares date values. When it holds, the pickers span the whole year.
+        ' Otherwise they run from the first of the server month to the server date.
+        If CDate(Ldate) < CDate(fridate(0)) OrElse CDate(Ldate) > CDate(fridate(5)) Then
             dtpickerfrom.Text = fridate(0)
             dtpickerto.Text = fridate(5)
         Else

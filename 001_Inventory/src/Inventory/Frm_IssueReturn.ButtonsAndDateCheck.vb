@@ -253,7 +253,7 @@ Partial Public Class Frm_IssueReturn
         ' accountye is split on spaces. Element 0 is used as the year start and element 5 as the
         ' year end.
         Dim yrwithdayarr() As String = Module1.accountye.Split(" ")
-        If Format(ymdstr, "dd/MMM/yyyy") >= Format(yrwithdayarr(0), "dd/MMM/yyyy") And Format(ymdstr, "dd/MMM/yyyy") <= Format(yrwithdayarr(5), "dd/MMM/yyyy") Then
+        If CDate(ymdstr) >= CDate(yrwithdayarr(0)) And CDate(ymdstr) <= CDate(yrwithdayarr(5)) Then
             ' Inside the accounting year, the range runs from the first of the current month to
             ' today. Otherwise it covers the whole year.
             dtpickerfrom.Text = "01/" & Module1.sermon & "/" & seryear

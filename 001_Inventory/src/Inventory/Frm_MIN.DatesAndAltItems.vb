@@ -133,7 +133,7 @@ Partial Public Class Frm_MIN
         sersearch = accountye
         arrser = sersearch.Split(CChar(" "))
 
-        If Format(mydate, "dd/MMM/yyyy") >= Format(arrser(0), "dd/MMM/yyyy") AndAlso Format(mydate, "dd/MMM/yyyy") <= Format(arrser(5), "dd/MMM/yyyy") Then
+        If CDate(mydate) >= CDate(arrser(0)) AndAlso CDate(mydate) <= CDate(arrser(5)) Then
             dtpfrom.Text = "01" & "/" & sermon & "/" & seryear
             dtpto.Text = mydate
         Else

@@ -442,7 +442,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
         Dim CB1 As Integer
         ' sysyr(0) and sysyr(5) are the accounting year's first and last dates taken from the
         ' space-separated accountye.
-        If Format$(d, "dd/MMM/yyyy") < Format$(sysyr(0), "dd/MMM/yyyy") OrElse Format$(d, "dd/MMM/yyyy") > Format$(sysyr(5), "dd/MMM/yyyy") Then
+        If CDate(d) < CDate(sysyr(0)) OrElse CDate(d) > CDate(sysyr(5)) Then
             CB1 = 0
         Else
             CB1 = 1

@@ -75,7 +75,7 @@ Public Class Frm_POClearance
         ' Tokens 0 and 5 of accountye are the start and end of the year. If today falls outside
         ' that range, the whole year is shown; otherwise the range runs from the first of the
         ' current month to today.
-        If Format(Currdate, "dd/MMM/yyyy") < Format(strArray(0), "dd/MMM/yyyy") OrElse Format(Currdate, "dd/MMM/yyyy") > Format(strArray(5), "dd/MMM/yyyy") Then
+        If CDate(Currdate) < CDate(strArray(0)) OrElse CDate(Currdate) > CDate(strArray(5)) Then
             dtpickerfrom.Text = strArray(0)
             dtpickerto.Text = strArray(5)
         Else

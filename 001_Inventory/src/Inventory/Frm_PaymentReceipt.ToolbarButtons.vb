@@ -314,8 +314,8 @@ Partial Public Class Frm_PaymentReceipt
         ' accountye must have at least six space-separated parts: x(0) is used as the period start
         ' and x(5) as the period end.
         x = Module1.accountye.Split(" ")
-        ' Format returns strings, so this compares the formatted text, not date values.
-        If (Format(apDate, "dd/MMM/yyyy") >= Format(x(0), "dd/MMM/yyyy")) AndAlso (Format(apDate, "dd/MMM/yyyy") <= Format(x(5), "dd/MMM/yyyy")) Then
+        ' CDate turns each text into a date, so this compares date values, not text.
+        If (CDate(apDate) >= CDate(x(0))) AndAlso (CDate(apDate) <= CDate(x(5))) Then
             flag = 1
         Else
             flag = 0

@@ -426,7 +426,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
         str1 = accountye
         str = str1.Split(CType(" ", Char))
         Dim f As Integer
-        If Format(datestord, "dd/MMM/yyyy") < Format(str(0), "dd/MMM/yyyy") OrElse Format(datestord, "dd/MMM/yyyy") > Format(str(5), "dd/MMM/yyyy") Then
+        If CDate(datestord) < CDate(str(0)) OrElse CDate(datestord) > CDate(str(5)) Then
             f = 0
         Else
             f = 1

@@ -140,7 +140,7 @@ Partial Public Class Frm_PurchaseOrder
 
         ' Outside the account year, both pickers cover the whole year; inside it, they run from
         ' the first of the current month to today.
-        If Format(TextDate, "dd/MMM/yyyy") < Format(StrArr(0), "dd/MMM/yyyy") OrElse Format(TextDate, "dd/MMM/yyyy") > Format(StrArr(5), "dd/MMM/yyyy") Then
+        If CDate(TextDate) < CDate(StrArr(0)) OrElse CDate(TextDate) > CDate(StrArr(5)) Then
             dtprickerfrom.Text = StrArr(0)
             dtpickerto.Text = StrArr(5)
         Else

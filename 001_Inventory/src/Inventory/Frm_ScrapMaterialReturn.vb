@@ -949,7 +949,7 @@ Public Class Frm_ScrapMaterialReturn
     Public Sub SetFromToDate()
         Dim mydate As String = VB6.Format(ServerDateTime, "dd/mm/yyyy")
         Dim idate() As String = accountye.Split(" "c)
-        If Format(mydate, "dd/MMM/yyyy") < Format(idate(0), "dd/MMM/yyyy") OrElse Format(mydate, "dd/MMM/yyyy") > Format(idate(5), "dd/MMM/yyyy") Then
+        If CDate(mydate) < CDate(idate(0)) OrElse CDate(mydate) > CDate(idate(5)) Then
             dtpfrom.Text = idate(0)
             dtpto.Text = idate(5)
         Else
