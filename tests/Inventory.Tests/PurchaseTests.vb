@@ -50,6 +50,33 @@ Public Class PurchaseTests
         Assert.Equal(15.0, CDbl(host.Scalar("select sum(l.IQty) from TrnIndentL l where l.EntNo = (select max(EntNo) from TrnIndent)")))
     End Sub
     <Fact>
+    Public Sub Indent_line_without_a_quantity_is_refused_after_one_with_a_quantity()
+        Dim before As Integer = CInt(host.Scalar("select count(*) from TrnIndent"))
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Indent)(main, main.IndentToolStripMenuItem1)
+                   f.gridtxtdepartment.TextBox1.Text = "GENERAL"
+                   KeyPress(f.gridtxtdepartment.TextBox1, ChrW(13))
+                   f.gridtxtindentby.TextBox1.Text = "RAM"
+                   KeyPress(f.gridtxtindentby.TextBox1, ChrW(13))
+                   f.MSF.Row = 1 : f.MSF.Col = 2
+                   f.griditemcode.TextBox1.Text = "I501"
+                   KeyPress(f.griditemcode.TextBox1, ChrW(13))
+                   f.txtmsfindent.Text = "5"
+                   KeyPress(f.txtmsfindent, ChrW(13))
+                   f.txtmsfindent.Text = ""
+                   KeyPress(f.txtmsfindent, ChrW(13))
+                   ' The second item is chosen but given no quantity.
+                   f.MSF.Row = 2 : f.MSF.Col = 2
+                   f.griditemcode.TextBox1.Text = "I502"
+                   KeyPress(f.griditemcode.TextBox1, ChrW(13))
+                   Assert.Equal({"Enter Indent Quantity"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal(before, CInt(host.Scalar("select count(*) from TrnIndent")))
+    End Sub
+    <Fact>
     Public Sub Approve_indent_sets_the_approved_quantities()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
@@ -95,6 +122,31 @@ Public Class PurchaseTests
     End Sub
 
     <Fact>
+    Public Sub Approve_PO_puts_back_a_rate_outside_the_items_limits()
+        ' BOLT M8 may be bought at 5 to 10 (Reorderlvl and Rate) once the rate check is on.
+        host.Exec("update MstProperty set ProValN = 1 where ProForm = 'MIN' and ProNm = 'MinMax_Check_Rate'; update MstItm set Reorderlvl = 5 where CdItem = 501")
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Entries.Indent(main)
+                       Entries.ApproveIndent(main)
+                       Entries.PurchaseOrder(main)
+                       Entries.ApprovePO(main, Sub(f)
+                                                   f.txtpomsf.Text = f.MSF.TextMatrix(1, 14)
+                                                   KeyPress(f.txtpomsf, ChrW(13))
+                                                   f.txtpomsf.Text = "99"
+                                                   Assert.Equal({"Rate Must Be Between Than 5 And 10 Or Equal To 5 Or 10"}, Answering(Sub() KeyPress(f.txtpomsf, ChrW(13))))
+                                                   Assert.Equal(10.0, Val(f.MSF.TextMatrix(1, 16)))
+                                                   f.MSF.Col = 15
+                                               End Sub)
+                       LogOff(main)
+                   End Sub)
+        Finally
+            host.Exec("update MstProperty set ProValN = 0 where ProForm = 'MIN' and ProNm = 'MinMax_Check_Rate'; update MstItm set Reorderlvl = NULL where CdItem = 501")
+        End Try
+        Assert.Equal(10.0, CDbl(host.Scalar("select Rate from TrnPOL where CdItem = 501 and EntNo = (select max(EntNo) from TrnPurchaseOrder)")))
+    End Sub
+    <Fact>
     Public Sub MIN_receives_the_approved_PO_into_stock_with_its_taxes()
         Dim stock As Double = CDbl(host.Scalar("select isnull(UnitStock, 0) from MstItm where CdItem = 501"))
         Ui.Run(Sub()
@@ -138,6 +190,53 @@ Public Class PurchaseTests
         Assert.Equal(12.0, CDbl(host.Scalar("select sum(ApprovedQty) from TrnMINL where EntNo = " & min)))
     End Sub
     <Fact>
+    Public Sub Intimation_saved_without_a_date_asks_for_the_date()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_IR)(main, main.IntimationToolStripMenuItem1)
+                   f.mtbirdate.Text = ""
+                   Assert.Equal({"Please Enter The Date"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub Intimation_of_forty_lines_prints_a_page_break_every_page()
+        Dim printed As String = IO.Path.Combine(host.AppDir, "C:\Temp1\Intimation.txt")
+        Dim minEnt As Object = Nothing, lastLine As Object = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   Entries.PurchaseOrder(main)
+                   Entries.ApprovePO(main)
+                   Dim minNo As String = Entries.MIN(main)
+                   ' The MIN's two lines, received 19 times more: 40 lines.
+                   minEnt = host.Scalar("select max(EntNo) from TrnMIN")
+                   lastLine = host.Scalar("select max(AutoNo) from TrnMINL")
+                   For k = 1 To 19
+                       host.Exec("insert into TrnMINL (EntNo, CdItem, CdLocation, CdPONo, POQty, ChlnQty, RecdQty, Rate, DisAmt, Amount, POEntNo, UnitQty, AppUnitqty, IsEditDel) " &
+                                 "select EntNo, CdItem, CdLocation, CdPONo, POQty, ChlnQty, RecdQty, Rate, DisAmt, Amount, POEntNo, UnitQty, AppUnitqty, IsEditDel from TrnMINL where EntNo = @p0 and AutoNo <= @p1", minEnt, lastLine)
+                   Next
+                   IO.File.Delete(printed)
+                   Dim f = Open(Of Frm_IR)(main, main.IntimationToolStripMenuItem1)
+                   f.gridtxtminno.TextBox1.Text = minNo
+                   KeyPress(f.gridtxtminno.TextBox1, ChrW(13))
+                   f.gridtxtintimation.TextBox1.Text = "RAM"
+                   KeyPress(f.gridtxtintimation.TextBox1, ChrW(13))
+                   f.chksaveprint.Checked = True
+                   f.cmbprint.Text = "2"
+                   Assert.Contains("Data Is Inserted Sucessfully", Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        host.Exec("delete from TrnMINL where EntNo = @p0 and AutoNo > @p1", minEnt, lastLine)
+        ' 13 lines on the first page and 11 on each next one: three breaks, each repeating the header.
+        Dim text As String = IO.File.ReadAllText(printed)
+        Assert.Equal(3, text.Split({"Contd..."}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(4, text.Split({"Supplier         : "}, StringSplitOptions.None).Length - 1)
+    End Sub
+    <Fact>
     Public Sub GRN_takes_its_taxes_by_the_stored_formulas_and_posts_the_purchase()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
@@ -156,6 +255,38 @@ Public Class PurchaseTests
         Assert.Equal(1, CInt(host.Scalar("select GRNStatus from TrnInspection where EntNo = (select ICENTNo from TrnGRNL where EntNo = " & grn & ")")))
         ' The receipt is revalued at the passed amount: rate x 210 / 200.
         Assert.Equal(10.5, CDbl(host.Scalar("select NewRate from TrnMINL where CdItem = 501 and EntNo = (select MinEntNo from TrnInspection where EntNo = (select ICENTNo from TrnGRNL where EntNo = " & grn & "))")), 6)
+    End Sub
+    <Fact>
+    Public Sub GRN_posts_a_bill_below_the_passing_amount_as_a_positive_difference()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Received(main)
+                   ' A bill of 200 against the 210 passed, the difference going to IRON HOUSE.
+                   Entries.GRN(main, Sub(f)
+                                         f.TxtBillAmt.Text = "200"
+                                         f.txtrmks.Text = "SHORT BILL"
+                                         f.GridtxtAcHd.TextBox1.Text = "IRON HOUSE"
+                                     End Sub)
+                   LogOff(main)
+               End Sub)
+        Dim grn As String = "(select max(EntNo) from TrnGRN)"
+        ' IRON HOUSE is debited 10 and the supplier credited 10 more than the bill, so it is owed the 210 passed.
+        Assert.Equal(10.0, CDbl(host.Scalar("select DrAmt from TrnLedger where Data = 'GRN' and EntNo = " & grn & " and CdAcc = 8002")))
+        Assert.Equal(210.0, CDbl(host.Scalar("select sum(CrAmt) - sum(DrAmt) from TrnLedger where Data = 'GRN' and EntNo = " & grn & " and CdAcc = 8001")))
+    End Sub
+    <Fact>
+    Public Sub GRN_print_refused_for_want_of_a_ticked_inspection_can_be_pressed_again()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_GRN)(main, main.GRNToolStripMenuItem1)
+                   f.cmbprint.Text = "1"
+                   ' The second press opens the same file again, so the first must have let it go.
+                   For i = 1 To 2
+                       Assert.Equal({"Please Checked Atleast One Indent No."}, Answering(Sub() f.btnprint1.PerformClick()))
+                   Next
+                   f.Close()
+                   LogOff(main)
+               End Sub)
     End Sub
     <Fact>
     Public Sub Purchase_bill_saves_its_lines_taxes_and_ledger_postings()
@@ -271,5 +402,41 @@ Public Class PurchaseTests
                End Sub)
         Assert.Equal(before + 1, CInt(host.Scalar("select count(*) from TrnGRNENC")))
         Assert.Equal("1", CStr(host.Scalar("select GRNEncloseStatus from TrnGRN where EntNo = (select max(EntNo) from TrnGRN)")))
+    End Sub
+    <Fact>
+    Public Sub Encloser_totals_only_the_ticked_receipts_of_each_series()
+        ' Receipts Y-951 and Z-952 are ticked; Y-952 and Z-951 share their series and numbers but are not.
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       For Each g In {({"Y", "951", "10"}), ({"Y", "952", "20"}), ({"Z", "951", "40"}), ({"Z", "952", "80"})}
+                           host.Exec("insert into TrnGRN (EntNo, series, CdGRNNo, GRNDt, CdSupplier, IsEditDel, GRNEncloseStatus, Branchno, PassingAmt) values (@p0, @p1, @p2, @p3, 8001, 'C', 0, @p4, @p5)",
+                                     9000 + CInt(g(2)), g(0), CInt(g(1)), Date.Today, branchno, CDbl(g(2)))
+                       Next
+                       Answering(Sub() main.GRNEncloserToolStripMenuItem1.PerformClick())
+                       Dim f = main.MdiChildren.OfType(Of Frm_Encloser)().First()
+                       For Each no In {"Y 951 ", "Z 952 "}
+                           f.CheckedListBox1.SelectedIndex = f.CheckedListBox1.Items.Cast(Of String)().ToList().FindIndex(Function(x) x.StartsWith(no))
+                           Raise(f.CheckedListBox1, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                       Next
+                       Assert.Equal("90.00", f.txttotpassamt.Text)
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+        Finally
+            host.Exec("delete from TrnGRN where series in ('Y', 'Z') and CdGRNNo in (951, 952)")
+        End Try
+    End Sub
+    <Fact>
+    Public Sub Encloser_save_with_an_empty_date_asks_for_the_date()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Answering(Sub() main.GRNEncloserToolStripMenuItem1.PerformClick())
+                   Dim f = main.MdiChildren.OfType(Of Frm_Encloser)().First()
+                   f.mtbencdate.Text = ""
+                   Assert.Equal({"Enter the GRNENC Date !!!"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
     End Sub
 End Class

@@ -20,8 +20,9 @@ Partial Public Class Frm110_ManufacturingMachine
     End Sub
 
     ''' <summary>
-    ''' The Delete key (46) removes the selected row. After a Down arrow (40), row points one below
-    ''' the selection unless the selection is already on the last row.
+    ''' The Delete key (46) removes the selected row when the user has the Del right and DELETE is
+    ''' ticked. After a Down arrow (40), row points one below the selection unless the selection
+    ''' is already on the last row.
     ''' </summary>
     Private Sub MSF_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles MSF.PreviewKeyDown
         Dim row As Integer = MSF.RowSel
@@ -34,7 +35,7 @@ Partial Public Class Frm110_ManufacturingMachine
                 End If
             End If
         End If
-        If e.KeyValue = 46 Then
+        If e.KeyValue = 46 AndAlso URights.Del <> 0 AndAlso chkdelete.Checked Then
             SelectRecordDelete(row, "MSF")
         End If
     End Sub
@@ -58,7 +59,7 @@ Partial Public Class Frm110_ManufacturingMachine
                 End If
             End If
         End If
-        If e.KeyValue = 46 Then
+        If e.KeyValue = 46 AndAlso URights.Del <> 0 AndAlso chkdelete.Checked Then
             SelectRecordDelete(row, "MSF1")
         End If
     End Sub
@@ -82,7 +83,7 @@ Partial Public Class Frm110_ManufacturingMachine
                 End If
             End If
         End If
-        If e.KeyValue = 46 Then
+        If e.KeyValue = 46 AndAlso URights.Del <> 0 AndAlso chkdelete.Checked Then
             SelectRecordDelete(row, "MSF2")
         End If
     End Sub
@@ -203,8 +204,9 @@ Partial Public Class Frm110_ManufacturingMachine
         ' Only rows whose PartNo matches a 'PRODUCT GROUP' entry in MstGen, and whose CdItem
         ' exists in MstItm, are shown. Entries without such a match stay in the table but never
         ' appear here.
-        sql = "SELECT MstMACL.PartNo, MstGen.Name, MstMACL.Type, MstGen.Det1Eng, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstGen ON MstMACL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstMACL.CdItem = MstItm.CdItem where MstMACL.Data = 'PAK' AND MstGen.MstName = 'PRODUCT GROUP'"
+        sql = "SELECT MstMACL.PartNo, MstGen.Name, MstMACL.Type, MstGen.Det1Eng, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstGen ON MstMACL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstMACL.CdItem = MstItm.CdItem where MstMACL.Data = 'PAK' AND MstGen.MstName = 'PRODUCT GROUP' AND MstMACL.CdItem = @CdItem"
         cmd = New SqlCommand(sql, cn)
+        cmd.Parameters.AddWithValue("@CdItem", txtcdmachine.Text)
         cn.Close()
         cn.Open()
         dr1 = cmd.ExecuteReader
@@ -261,8 +263,9 @@ Partial Public Class Frm110_ManufacturingMachine
         MSF1.Rows = 1
         MSF1.Rows = 2
         ' Same query as fillgrid1, filtered to 'EQP' for the equipment tab.
-        sql = "SELECT MstMACL.PartNo, MstGen.Name, MstMACL.Type, MstGen.Det1Eng, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstGen ON MstMACL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstMACL.CdItem = MstItm.CdItem where MstMACL.Data = 'EQP' AND MstGen.MstName = 'PRODUCT GROUP'"
+        sql = "SELECT MstMACL.PartNo, MstGen.Name, MstMACL.Type, MstGen.Det1Eng, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstGen ON MstMACL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstMACL.CdItem = MstItm.CdItem where MstMACL.Data = 'EQP' AND MstGen.MstName = 'PRODUCT GROUP' AND MstMACL.CdItem = @CdItem"
         cmd = New SqlCommand(sql, cn)
+        cmd.Parameters.AddWithValue("@CdItem", txtcdmachine.Text)
         cn.Close()
         cn.Open()
         dr1 = cmd.ExecuteReader
@@ -310,8 +313,9 @@ Partial Public Class Frm110_ManufacturingMachine
         MSF2.Rows = 2
         ' Other items join PartNo straight to MstItm.CdItem, and column 4 shows MstMACL.Unit
         ' instead of MstGen.Det1Eng.
-        sql = "SELECT MstMACL.PartNo, MstItm.ItemNmE, MstMACL.Type, MstMACL.Unit, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstItm ON MstMACL.PartNo = MstItm.CdItem where MstMACL.Data = 'OTH'"
+        sql = "SELECT MstMACL.PartNo, MstItm.ItemNmE, MstMACL.Type, MstMACL.Unit, MstMACL.Qty, MstMACL.Amount, MstMACL.AutoNo FROM MstMACL INNER JOIN MstItm ON MstMACL.PartNo = MstItm.CdItem where MstMACL.Data = 'OTH' AND MstMACL.CdItem = @CdItem"
         cmd = New SqlCommand(sql, cn)
+        cmd.Parameters.AddWithValue("@CdItem", txtcdmachine.Text)
         cn.Close()
         cn.Open()
         dr1 = cmd.ExecuteReader

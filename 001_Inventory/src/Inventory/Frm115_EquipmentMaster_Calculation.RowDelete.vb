@@ -37,6 +37,7 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
             ' If no MQP row matches, nothing below runs, so the text boxes keep the previous
             ' item's values while the grids still reload for the new code.
             If dr.Read Then
+                txtsaledesc.Text = "" : txtweight.Text = "" : txtsize.Text = ""
                 ' Convert.ToString turns DBNull into an empty string, so the first test only skips
                 ' a value that is exactly one space. And does not short-circuit, so both sides
                 ' always run, and IsDBNull is what keeps nulls out. GetInt64, GetDouble and
@@ -159,7 +160,9 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                     End If
                 End If
             Case Keys.Delete
-                SelectRecordDelete(intRowIndex, "MSF")
+                If URights.Del <> 0 AndAlso chkdelete.Checked Then
+                    SelectRecordDelete(intRowIndex, "MSF")
+                End If
         End Select
 
     End Sub
@@ -187,7 +190,9 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                     End If
                 End If
             Case Keys.Delete
-                SelectRecordDelete(intRowIndex, "MSF1")
+                If URights.Del <> 0 AndAlso chkdelete.Checked Then
+                    SelectRecordDelete(intRowIndex, "MSF1")
+                End If
         End Select
     End Sub
 
@@ -215,8 +220,9 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                     End If
                 End If
             Case Keys.Delete
-
-                SelectRecordDelete(intRowIndex, "MSF2")
+                If URights.Del <> 0 AndAlso chkdelete.Checked Then
+                    SelectRecordDelete(intRowIndex, "MSF2")
+                End If
         End Select
 
     End Sub

@@ -13,6 +13,7 @@ Partial Public Class Frm_GRN
         ' 5 can refer to them. Qty is always 0 here.
         SC1.ExecuteStatement("Ass = " & Val(txtassval.Text))
         SC1.ExecuteStatement("Qty = 0")
+        cshamt = 0
         ' Rows are worked top-down. A formula can only see Tp/Ta values from rows above it, so the
         ' DOrder row order from Flex_Data_1 sets the results.
         For i = 1 To MSFTax.Rows - 1
@@ -38,8 +39,8 @@ Partial Public Class Frm_GRN
                         MSFTax.TextMatrix(i, 4) = str.ToString
                         For j = 1 To MSF.Rows - 1
                             c = Val(MSFTax.TextMatrix(i, 4)) + Val(MSF.TextMatrix(j, 22))
-                            SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
                             MSFTax.TextMatrix(i, 4) = c.ToString
+                            SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
                         Next
                     Else
                         ' A zero-width column 22 makes both the code 7 and code 8 rows 0.
@@ -52,7 +53,7 @@ Partial Public Class Frm_GRN
                                 End If
                                 If MSFTax.TextMatrix(j, 7) = "8" Then
                                     MSFTax.TextMatrix(j, 4) = g.ToString
-                                    SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
+                                    SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(j, 7) & " = " & Val(MSFTax.TextMatrix(j, 4)).ToString)
                                 End If
                             Next
                         End If
@@ -63,8 +64,8 @@ Partial Public Class Frm_GRN
                         MSFTax.TextMatrix(i, 4) = str.ToString
                         For j = 1 To MSF.Rows - 1
                             c = Val(MSFTax.TextMatrix(i, 4)) + Val(MSF.TextMatrix(j, 24))
-                            SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
                             MSFTax.TextMatrix(i, 4) = c.ToString
+                            SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
                         Next
                     Else
                         If MSF.ColWidth(24) = 0 Then
@@ -72,7 +73,7 @@ Partial Public Class Frm_GRN
                             For j = 1 To MSFTax.Rows - 1
                                 If MSFTax.TextMatrix(j, 7) = "7" Then
                                     MSFTax.TextMatrix(j, 4) = g.ToString
-                                    SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 4)).ToString)
+                                    SC1.ExecuteStatement("Ta" & MSFTax.TextMatrix(j, 7) & " = " & Val(MSFTax.TextMatrix(j, 4)).ToString)
                                 End If
                                 If MSFTax.TextMatrix(j, 7) = "8" Then
                                     MSFTax.TextMatrix(j, 4) = g.ToString
@@ -113,9 +114,8 @@ Partial Public Class Frm_GRN
             Else
                 SC1.ExecuteStatement("Tp" & MSFTax.TextMatrix(i, 7) & " = " & Val(MSFTax.TextMatrix(i, 3)).ToString)
                 If Val(MSFTax.TextMatrix(i, 3)) <> 0 And i <> MSFTax.Rows Then
-                    ' cshamt is a form field and keeps its value between calls. When it is
-                    ' nonzero, rows 7 and 8 are taken from the assessable value less cshamt, not
-                    ' from their formulas.
+                    ' cshamt is cleared at the start of each call. When it is nonzero, rows 7 and
+                    ' 8 are taken from the assessable value less cshamt, not from their formulas.
                     If cshamt = 0 Then
                         c = (SC1.Eval(MSFTax.TextMatrix(i, 5))) * Val(MSFTax.TextMatrix(i, 2) & "1")
                     Else
@@ -133,8 +133,8 @@ Partial Public Class Frm_GRN
                     End If
                     MSFTax.TextMatrix(i, 4) = c.ToString
                 End If
-                ' cshamt is set only when the code 2 row is reached. Code 7 and 8 rows above it
-                ' use the value from an earlier call.
+                ' cshamt is set only when the code 2 row is reached, so code 7 and 8 rows above
+                ' it are not reduced by it.
                 If MSFTax.TextMatrix(i, 7) = "2" Then
                     cshamt = Math.Abs(Val(MSFTax.TextMatrix(i, 4)))
                 End If
@@ -222,25 +222,25 @@ Partial Public Class Frm_GRN
             MSF001.Row = MSF001.Rows - 1
             str = MSF001.Rows - 1
             MSF001.TextMatrix(MSF001.Row, 0) = str.ToString
-            str = IIf(dr.IsDBNull(10), "", dr.GetString(10))
+            str = If(dr.IsDBNull(10), "", dr.GetString(10))
             MSF001.TextMatrix(MSF001.Row, 1) = str.ToString
             ' With no sign, the row is taken as "+".
-            str = IIf(dr.IsDBNull(3), "+", dr.GetString(3))
+            str = If(dr.IsDBNull(3), "+", dr.GetString(3))
             MSF001.TextMatrix(MSF001.Row, 2) = str.ToString
-            qty = IIf(dr.IsDBNull(4), "0.00", Format(dr.GetDouble(4), "0.00"))
+            qty = If(dr.IsDBNull(4), "0.00", Format(dr.GetDouble(4), "0.00"))
             MSF001.TextMatrix(MSF001.Row, 3) = qty.ToString
             qty = 0.0
             ' Column 4 holds the computed amount and starts at 0 until Tax_Calc runs.
             MSF001.TextMatrix(MSF001.Row, 4) = qty.ToString
-            str = IIf(dr.IsDBNull(5), "", dr.GetString(5))
+            str = If(dr.IsDBNull(5), "", dr.GetString(5))
             MSF001.TextMatrix(MSF001.Row, 5) = str.ToString
-            i1 = IIf(dr.IsDBNull(7), "", dr.GetByte(7))
+            i1 = If(dr.IsDBNull(7), CByte(0), dr.GetByte(7))
             MSF001.TextMatrix(MSF001.Row, 6) = i1.ToString
-            i1 = IIf(dr.IsDBNull(6), "", dr.GetByte(6))
+            i1 = If(dr.IsDBNull(6), CByte(0), dr.GetByte(6))
             MSF001.TextMatrix(MSF001.Row, 7) = i1.ToString
-            i1 = IIf(dr.IsDBNull(9), "", dr.GetByte(9))
+            i1 = If(dr.IsDBNull(9), CByte(0), dr.GetByte(9))
             MSF001.TextMatrix(MSF001.Row, 8) = i1.ToString
-            str = IIf(dr.IsDBNull(12), "", dr.GetString(12))
+            str = If(dr.IsDBNull(12), "", dr.GetString(12))
             MSF001.TextMatrix(MSF001.Row, 9) = str.ToString
             ' The row number is kept as a string. If several rows share a category, the last one
             ' wins.

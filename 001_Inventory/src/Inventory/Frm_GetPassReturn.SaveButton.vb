@@ -146,7 +146,7 @@ Partial Public Class Frm_GetPassReturn
 
                 ' if a gatepass is already made for this issue no, no other gatepass may be generated for it
 
-                sql = "SELECT ISSSeries, ISSNo FROM TrnGPR WHERE ISSSeries = @ISSSeries AND ISSNo = @ISSNo AND IsEditDel = 'C' AND Branchno = @Branchno"
+                sql = "SELECT ISSSeries, ISSNo FROM TrnGPR WHERE ISSSeries = @ISSSeries AND ISSNo = @ISSNo AND IsEditDel = 'C' AND Branchno = @Branchno AND EntNo <> @OldEntNo"
                 ' Closing first means Open never fails on a connection left open elsewhere.
                 cn.Close()
                 cn.Open()
@@ -154,6 +154,7 @@ Partial Public Class Frm_GetPassReturn
                 cmd.Parameters.AddWithValue("@ISSSeries", Gridtxtissseries.TextBox1.Text)
                 cmd.Parameters.AddWithValue("@ISSNo", Gridtxtissno.TextBox1.Text)
                 cmd.Parameters.AddWithValue("@Branchno", branchno.ToString)
+                cmd.Parameters.AddWithValue("@OldEntNo", If(lblmode.Text = "EDIT MODE", If(entnum1, ""), ""))
                 dr = cmd.ExecuteReader
                 If dr.Read = True Then
                     MsgBox("AlReady Gatepass Is Made This Issue No, So You Can't Made GatePass For This Issue No ", MsgBoxStyle.Information, MsgTitle)
@@ -368,6 +369,7 @@ Partial Public Class Frm_GetPassReturn
             CmdCommit.Parameters.AddWithValue("@ISSNo", Gridtxtissno.TextBox1.Text)
             CmdCommit.Parameters.AddWithValue("@ICSeries", gridtxtclearanceseries.TextBox1.Text)
             CmdCommit.Parameters.AddWithValue("@ICNo", gridtxtclearanceno.TextBox1.Text)
+            If cmb = "R" Then ClrStus01 = "N" Else ClrStus01 = "Y"
             CmdCommit.Parameters.AddWithValue("@ClrStus", Convert.ToString(ClrStus01))
             CmdCommit.CommandText = sql
             CmdCommit.Connection = ConCommit

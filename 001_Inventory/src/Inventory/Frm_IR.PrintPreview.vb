@@ -67,7 +67,7 @@ Partial Public Class Frm_IR
             Inst = (CalCul / 34)
             If Inst > 1 Then
                 Dim pg1 As String = Inst
-                Inst2 = Mid(pg1, 1, InStr(".", Inst).ToString.Length)
+                Inst2 = Fix(CDbl(pg1)).ToString
                 ReDim desg1(ck + dset.Tables(0).Rows.Count + ((CInt(Inst2) + 1) * 5))
             Else
                 ReDim desg1(ck + dset.Tables(0).Rows.Count)
@@ -98,8 +98,9 @@ Partial Public Class Frm_IR
             d = d + 1
             Pline = Pline + 1
             ' These are ESC/P control codes. ESC "-1" and ESC "-0" turn underline on and off, and
-            ' ESC "E" and ESC "F" turn bold on and off.
-            desg1(d) = rrr.StrCenter(rrr.TxtL(Chr(27) & "-1" & Chr(27) & "EIntimation" & Chr(27) & "F" & Chr(27) & "-0", 80), 80)
+            ' ESC "E" and ESC "F" turn bold on and off. They are kept out of the width used to
+            ' centre the title.
+            desg1(d) = Space((80 - Len("Intimation")) \ 2) & Chr(27) & "-1" & Chr(27) & "EIntimation" & Chr(27) & "F" & Chr(27) & "-0"
             d = d + 1
             Pline = Pline + 1
             ' dchr.Con opens the 132-column body. It is closed by dchr.Coff after the totals rule,
@@ -141,10 +142,11 @@ Partial Public Class Frm_IR
             tqty = 0
             Dim i As Integer = 0
             For i = 0 To dset.Tables(0).Rows.Count - 1
-                ' A page break is only tested before the last item row, and only once Pline has
-                ' reached 26. After the break the header block is repeated and that last row is
-                ' printed under it.
-                If Rcnt = i + 1 And Pline >= 26 Then
+                ' A page break is tested before every item row, once Pline has reached 26.
+                ' After the break the header block is repeated and the current row is
+                ' printed under it. Each break writes nine extra lines, so desg1 grows by nine.
+                If Pline >= 26 Then
+                    ReDim Preserve desg1(UBound(desg1) + 9)
                     desg1(d) = "------------------------------------------------------------------------------------------------------------------------------------" + Str(pg) + " Contd..." + dchr.Coff
                     d = d + 1
                     Pline = Pline + 1
@@ -166,9 +168,8 @@ Partial Public Class Frm_IR
                     desg1(d) = "Intimation Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32) & "                               " & "Challan Date     :  " + dsetM.Tables(0).Rows(0).ItemArray(4)
                     d = d + 1
                     Pline = Pline + 1
-                    ' The continuation header always takes Department from column 6, in both
-                    ' intimation types.
-                    desg1(d) = "Supplier         : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32) & "                               " & "Department       :  " + dsetM.Tables(0).Rows(0).ItemArray(6)
+                    ' The continuation header takes Department from the same column as page one.
+                    desg1(d) = "Supplier         : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32) & "                               " & "Department       :  " + dsetM.Tables(0).Rows(0).ItemArray(If(txttype.Text = "Direct", 6, 9))
                     d = d + 1
                     Pline = Pline + 1
                     desg1(d) = "------------------------------------------------------------------------------------------------------------------------------------"

@@ -181,16 +181,18 @@ Public Class Frm_InProcessEquipment
 
     Private Sub GridtxtEqpName_TKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
     GridtxtEqpName.TKeyPress
-        sql = "SELECT TrnEQP.Qty, TrnEQP.EQPNo, TrnEQP.Series,TrnEQP.DocNo,MstItm.ItemNmE FROM TrnEQP INNER JOIN MstItm ON TrnEQP.EQPNm = MstItm.CdItem WHERE MstItm.ItemNmE = @ItemNmE"
+        sql = "SELECT TrnEQP.Qty, TrnEQP.EQPNo, TrnEQP.Series,TrnEQP.DocNo,MstItm.ItemNmE FROM TrnEQP INNER JOIN MstItm ON TrnEQP.EQPNm = MstItm.CdItem WHERE MstItm.ItemNmE = @ItemNmE AND TrnEQP.Branchno = @Branchno AND TrnEQP.IsEditDel = 'C'"
         cn.Close()
         cn.Open()
         cmd = New SqlClient.SqlCommand(sql, cn)
         cmd.Parameters.AddWithValue("@ItemNmE", GridtxtEqpName.TextBox1.Text)
+        cmd.Parameters.AddWithValue("@Branchno", branchno.ToString)
         dr = cmd.ExecuteReader
         Dim i As Integer
+        lbleqpcd.Text = ""
         While dr.Read
-            ' DocNo is read as a 64-bit integer. Each key press appends every document with that
-            ' name to the label.
+            ' DocNo is read as a 64-bit integer. Each key press lists every document with that
+            ' name in the label.
             lbleqpcd.Text = lbleqpcd.Text & dr.GetString(2) & "-" & dr.GetInt64(3).ToString & "   " & dr.GetString(1) & "     "
             i += 1
         End While
@@ -211,7 +213,7 @@ Public Class Frm_InProcessEquipment
     End Sub
 
     Public Sub fillitemlist1(ByVal McNo, ByVal Frm)
-        ' Documents are stored from index 1 up to 100; index 0 is not used.
+        ' Documents are stored from index 1, and the array grows as needed; index 0 is not used.
         Dim SODetail1(100) As String
         Dim rpname As String
         Dim i As Integer, k As Integer
@@ -272,6 +274,7 @@ Public Class Frm_InProcessEquipment
         End If
         dr = cmd.ExecuteReader
         While dr.Read
+            If i > SODetail1.Length - 1 Then ReDim Preserve SODetail1(i * 2)
             SODetail1(i) = dr.GetString(2) & "-" & dr.GetInt64(3).ToString
             i = i + 1
         End While
@@ -450,7 +453,7 @@ Public Class Frm_InProcessEquipment
 
         ' Clamps a negative in-process quantity to 0 for non-'SRM' rows, so over-consumption does
         ' not show as stock. Example: issued 50, used 60, returned 0 gives −10, stored as 0.
-        sql = "UPDATE TEMPDB.DBO.RPT_INPROCESS_EQP SET INPROCESSQTY= (SELECT CASE WHEN TYPE='SRM' THEN InprocessQty WHEN IssQty - InwQty - IssRetQty >0 THEN  ISSQTY-INWQTY-ISSRETQTY ELSE 0 END GROUP BY  EntNo, Type, RMINo, RMI, Unit)"
+        sql = "UPDATE TEMPDB.DBO.RPT_INPROCESS_EQP SET INPROCESSQTY= CASE WHEN TYPE='SRM' THEN InprocessQty WHEN IssQty - InwQty - IssRetQty >0 THEN  ISSQTY-INWQTY-ISSRETQTY ELSE 0 END"
         cn1.Execute(sql)
 
         ' Values in-process stock at the average issue rate. Example: IssAmt 500 over IssQty 100
@@ -518,7 +521,7 @@ Public Class Frm_InProcessEquipment
         fromdate = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Me.dtpickerfrom.Text, "dd/mmm/yyyy")
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         rs.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        t1 = rs.Fields("CmpNme").Value
+        If Not rs.EOF Then t1 = rs.Fields("CmpNme").Value
 
         If gridtxtmacnm.TextBox1.Text <> "" Then
             t4 = "EQP Name :- " & GetMachineName(Me.gridtxtmacnm.TextBox1.Text) & "" & Space(5) & "  EQP No. :- " & GetMacno(Me.gridtxtmacnm.TextBox1.Text)
@@ -604,6 +607,7 @@ Public Class Frm_InProcessEquipment
                     Inst_RSet1("PendingQty", "PendingQty", 10, 1, "N", "R", 1, "0.00", "DocNo", "Unit", "", "", "", "", "", "IPEERpt", "N", "")
                 End If
             End If
+            cn.Close()
 
             sql = "select * from R_Set1 where ReportName='IPEERpt' order By AutoNo"
             rs1.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)

@@ -133,13 +133,15 @@ Public Class Frm_InProcessEquipmentFinishGoodsReport
         cn.Close()
     End Function
     Private Sub GridtxtEqpName_TKeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles GridtxtEqpName.TKeyPress
-        sql = "SELECT TrnEQP.Qty, TrnEQP.EQPNo, TrnEQP.Series,TrnEQP.DocNo,MstItm.ItemNmE FROM TrnEQP INNER JOIN MstItm ON TrnEQP.EQPNm = MstItm.CdItem WHERE MstItm.ItemNmE = @ItemNmE"
+        sql = "SELECT TrnEQP.Qty, TrnEQP.EQPNo, TrnEQP.Series,TrnEQP.DocNo,MstItm.ItemNmE FROM TrnEQP INNER JOIN MstItm ON TrnEQP.EQPNm = MstItm.CdItem WHERE MstItm.ItemNmE = @ItemNmE AND TrnEQP.Branchno = @Branchno AND TrnEQP.IsEditDel = 'C'"
         cn.Close()
         cn.Open()
         cmd = New SqlClient.SqlCommand(sql, cn)
         cmd.Parameters.AddWithValue("@ItemNmE", GridtxtEqpName.TextBox1.Text)
+        cmd.Parameters.AddWithValue("@Branchno", branchno.ToString)
         dr = cmd.ExecuteReader()
         Dim i As Integer
+        lbleqpcd.Text = ""
         Do While dr.Read()
             ' DocNo is read with GetInt64, so the column must come back as a 64-bit integer or the
             ' read throws. Each match adds "Series-DocNo   EQPNo     " to the label.
@@ -268,7 +270,7 @@ Public Class Frm_InProcessEquipmentFinishGoodsReport
         fromdate1 = VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp  "
         rset.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        t1 = rset.Fields("CmpNme").Value
+        If Not rset.EOF Then t1 = rset.Fields("CmpNme").Value
         t2 = "DATE : " & fromdate1 & " TO " & todate1 & ""
 
         cn.Close()
@@ -318,6 +320,7 @@ Public Class Frm_InProcessEquipmentFinishGoodsReport
                 Call Inst_RSet1("Final", "Status", 6, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "IPEFGRpt", "N", "")
                 Call Inst_RSet1("YesORNo", "Yes/No", 6, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "IPEFGRpt", "N", "")
             End If
+            cn.Close()
             sql = "select * from R_Set1 where ReportName='IPEFGRpt' order By AutoNo"
             rset1.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If rset1.EOF Then
