@@ -40,7 +40,7 @@ Partial Public Class Frm_Indent
                     Dim d As Date
                     a1 = dr.GetDateTime(0)
                     c = a1.Date
-                    d = dtpicker.Value
+                    d = dtpicker.Value.Date
                     lastinddate = dr.GetDateTime(0)
                     lastinddate = lastinddate.Date
                     ' Compares the last indent date, with its time removed, against the picker
