@@ -258,10 +258,8 @@ Partial Public Class Frm_Indent
         cmbindenttype.Enabled = True
         If Not ADminlog Then
             txtindentno.ReadOnly = True
-            txtindentno.ReadOnly = False
         Else
             txtindentno.ReadOnly = False
-            txtindentno.ReadOnly = True
         End If
 
     End Sub
@@ -335,11 +333,9 @@ Partial Public Class Frm_Indent
         cmbprint.Show()
         If Not ADminlog Then
             txtindentno.ReadOnly = True
-            txtindentno.ReadOnly = False
             gridtxtentno.Visible = False
         Else
             txtindentno.ReadOnly = False
-            txtindentno.ReadOnly = True
             gridtxtentno.Visible = True
         End If
     End Sub
