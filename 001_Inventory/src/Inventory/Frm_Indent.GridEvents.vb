@@ -341,9 +341,10 @@ Partial Public Class Frm_Indent
         If lblmode.Text = "EDIT MODE" Then
             LBMessage.Text = "Enter The Date"
             dtpicker.Focus()
+        Else
+            LBMessage.Text = "Enter The Indent Series"
+            gridtxtseries.TextBox1.Focus()
         End If
-        LBMessage.Text = "Enter The Indent Series"
-        gridtxtseries.TextBox1.Focus()
     End Sub
     Private Sub gridtxthead_TKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         If Asc(e.KeyChar) = 13 Then
@@ -509,9 +510,8 @@ Partial Public Class Frm_Indent
     Private Sub MSF_KeyPressEvent(ByVal sender As Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_KeyPressEvent) Handles MSF.KeyPressEvent
 
         If e.keyAscii = 13 Then
-            ' After both loops below, v is the current row on column 4 but the next row on every
-            ' other column (column 2 included), and g is 1, so the item-code lookup fills from the
-            ' following row.
+            ' After both loops below, v is the current row on columns 2 and 4 but the next row on
+            ' every other column, and g is 1, so the item-code lookup fills from the current row.
             If MSF.TextMatrix(MSF.Row, 2) = "" And MSF.TextMatrix(MSF.Row, 4) = "" And MSF.TextMatrix(MSF.Row, 13) = "" Then
 
                 If MSF.Row = 1 Then
@@ -551,7 +551,7 @@ Partial Public Class Frm_Indent
                 End If
             Next i
             For j As Integer = 1 To MSF.Rows
-                If MSF.Row = j Then
+                If MSF.Row = j And MSF.Col = 4 Then
                     v = j + 1
                     g = 1
                     If MSF.Col = 4 Then
