@@ -38,8 +38,9 @@ Partial Public Class Frm_Indent
                 End If
             End If
         End If
-        ' The status clause starts with " and". It joins either a where clause built above or the
-        ' WHERE already in the unfiltered queries below.
+        ' The status clause starts with " and". It joins a where clause built above, the WHERE
+        ' already in the unfiltered queries below or, when only the date box is ticked, the ON
+        ' condition of the last inner join, where it filters the same way.
         If cmbrecords.Text = "Approved" Then
             str = str & " and dbo.TrnIndent.Status = 'A' and TrnIndent.Branchno=@branchno"
         ElseIf cmbrecords.Text = "Pending" Then
@@ -268,6 +269,9 @@ Partial Public Class Frm_Indent
 
     Private Sub dgvindent_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DGV.DoubleClick
         Dim X As String
+        If DGV.CurrentRow Is Nothing Then
+            Exit Sub
+        End If
         ' Convert.ToInt16 throws OverflowException for a row index above 32767.
         X = DGV.CurrentRow.Index
         X = Convert.ToString(Convert.ToInt16(X))
