@@ -206,7 +206,7 @@ Partial Public Class Frm_Indent
                 cn.Close()
             Else
                 ' The department and approver are only filled for rows with IsEditDel = 'C'. If no
-                ' row comes back, the department box keeps whatever text it already held.
+                ' row comes back, the department box is cleared.
                 cmd1 = New SqlCommand("SELECT dbo.MstGen.Name FROM dbo.TrnIndent INNER JOIN dbo.MstGen ON dbo.TrnIndent.CdDept = dbo.MstGen.MstID WHERE dbo.TrnIndent.EntNo = '" & en & "' AND dbo.MstGen.MstName = 'DEPARTMENT' AND dbo.TrnIndent.IsEditDel = 'C'", cn)
                 cn.Open()
                 dr = cmd1.ExecuteReader()
@@ -218,6 +218,9 @@ Partial Public Class Frm_Indent
                         gridtxtdepartment.TextBox1.Text = ""
                         gridtxtdepartment.gridvis()
                     End If
+                Else
+                    gridtxtdepartment.TextBox1.Text = ""
+                    gridtxtdepartment.gridvis()
                 End If
 
                 cn.Close()
