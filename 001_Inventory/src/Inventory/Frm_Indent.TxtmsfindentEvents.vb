@@ -91,7 +91,7 @@ Partial Public Class Frm_Indent
 
     Private Sub dtpmsf_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dtpmsf.KeyDown
         Dim diff As Integer
-        If Asc(e.KeyCode = Keys.Down) Then
+        If e.KeyCode = Keys.Down Then
 
             ' This turns the picked date back into lead days for column 18. Picking ten days after
             ' the indent date stores 10.
@@ -104,7 +104,7 @@ Partial Public Class Frm_Indent
     Private Sub dtpmsf_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dtpmsf.KeyUp
 
         Dim diff As Integer
-        If Asc(e.KeyCode = Keys.Up) Then
+        If e.KeyCode = Keys.Up Then
 
             diff = DateDiff("d", dtpicker.Value, dtpmsf.Value)
             MSF.TextMatrix(MSF.Row, 18) = diff
