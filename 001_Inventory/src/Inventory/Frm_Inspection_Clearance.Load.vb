@@ -183,8 +183,9 @@ Partial Public Class Frm_Inspection_Clearance
             End If
             cn.Close()
         Catch ex As Exception
-            ' On any failure txtentno keeps whatever text it held before.
-            ex.ToString()
+            ' On any failure txtentno is emptied so an earlier number is not reused.
+            txtentno.Text = ""
+            MsgBox(ex.Message)
         End Try
         ' Closes the connection on the failure path too, since the Close inside the Try is skipped
         ' when an exception is thrown.
