@@ -143,6 +143,11 @@ Partial Public Class Frm_Inspection_Clearance
                 ' field.
                 If MSF.Row = MSF.Rows - 2 Then
                     If MSF.get_TextMatrix(MSF.Row, 21) = "" Then MSF.set_TextMatrix(MSF.Row, 21, 0)
+                    If MSF.get_TextMatrix(MSF.Row, 21) > Val(MSF.get_TextMatrix(MSF.Row, 20)) Then
+                        MsgBox("You Can't Enter More Than App.Unit Qty", MsgBoxStyle.OkOnly, MsgTitle)
+                        txtmsf.Text = ""
+                        Exit Sub
+                    End If
                     txtmsf.Visible = False
                     LBLEFTprint.Text = ""
                     LBLEFTprint.Visible = False
