@@ -50,11 +50,12 @@ Partial Public Class Frm_Inspection_Clearance
 
         Dim i, j, h, k, st, st1 As Integer
         ' A closed month blocks insert and update before any other check runs.
-        If ChkMonthEnd("Inspection Clearance", mtbicdate.Text) = True Then
+        If IsDate(mtbicdate.Text) AndAlso ChkMonthEnd("Inspection Clearance", mtbicdate.Text) = True Then
             MsgBox("This Month Already Close, You Can Not Insert/Update/Delete Data For This Month", MsgBoxStyle.Critical, devlop)
             Exit Sub
         Else
             Dim mydate As Date
+            If IsDate(mtbicdate.Text) Then
             mydate = CDate(mtbicdate.Text)
             ' The date must fall within stdate to enddate, both ends inclusive.
             If mydate < stdate Then
@@ -66,6 +67,7 @@ Partial Public Class Frm_Inspection_Clearance
                 MsgBox("Inspection Date is Out of Account Period", MsgBoxStyle.Information, MsgTitle)
                 mtbicdate.Focus()
                 Exit Sub
+            End If
             End If
             If lblmode.Text.ToUpper = "INSERT MODE" Then
                 ' Rights are checked again on every save. Without Add or Edit rights, the form is
@@ -94,7 +96,7 @@ Partial Public Class Frm_Inspection_Clearance
                 mtbicdate.Focus()
                 Exit Sub
             End If
-            If mtbicdate.Text.Trim <> "/  /" Then
+            If IsDate(mtbicdate.Text) Then
             Dim var() As String
             var = mtbicdate.Text.Split("/")
             ' The third slash-separated part is taken as the year and compared as text.
@@ -190,7 +192,7 @@ Partial Public Class Frm_Inspection_Clearance
                 If MSF.TextMatrix(i, 16) = "" Then
                     MSF.TextMatrix(i, 16) = 0
                 End If
-                If MSF.TextMatrix(i, 16) >= 0 Then
+                If MSF.TextMatrix(i, 16) > 0 Then
                     h = 1
                     Exit For
 
@@ -218,10 +220,10 @@ Partial Public Class Frm_Inspection_Clearance
             st1 = MSF.Rows - 2
             k = 0
             For j = 1 To st1
-                If MSF.TextMatrix(i, 21) = "" Then
-                    MSF.TextMatrix(i, 21) = 0
+                If MSF.TextMatrix(j, 21) = "" Then
+                    MSF.TextMatrix(j, 21) = 0
                 End If
-                If MSF.TextMatrix(i, 21) >= 0 Then
+                If MSF.TextMatrix(j, 21) > 0 Then
                     k = 1
                     Exit For
 
