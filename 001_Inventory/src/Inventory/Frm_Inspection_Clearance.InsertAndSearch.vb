@@ -133,12 +133,16 @@ Partial Public Class Frm_Inspection_Clearance
                     upd = CmdCommit.ExecuteNonQuery
                 Next
                 Trans.Commit()
-                GenerateItemStock()
+                Try
+                    GenerateItemStock()
+                Catch exStock As Exception
+                    MsgBox("Data Is Inserted, but the item stock was not rebuilt." & Chr(13) & "An exception of type " & exStock.GetType.ToString & " was encountered.", MsgBoxStyle.OkOnly, MsgTitle)
+                End Try
                 ' The success message and clear run only when the header insert reported a row.
                 If ins > 0 Then
-                    ' Stock is rebuilt only after the commit, outside the transaction. Once
-                    ' committed, Trans.Connection is Nothing, so an exception from here reaches
-                    ' the Catch and the rollback there is skipped.
+                    ' Stock is rebuilt only after the commit, outside the transaction. An
+                    ' exception from the rebuild is reported on its own, and the message and
+                    ' clear below still run.
                     MsgBox("Data Is Inserted Sucessfully", MsgBoxStyle.OkOnly, MsgTitle)
                     clear()
                 End If
