@@ -168,8 +168,8 @@ Partial Public Class Frm_Issue
                 cn.Close()
                 cn.Open()
                 dr = cmd.ExecuteReader
-                ' A cost head name not found in mstgen leaves operation as it was for the previous
-                ' row.
+                ' A cost head name not found in mstgen leaves operation empty for this row.
+                operation = ""
                 If dr.Read Then
                     If Convert.ToString(dr.GetValue(0)) <> " " And Not IsDBNull(dr.GetValue(0)) Then
                         operation = dr.GetInt32(0)
@@ -262,7 +262,7 @@ Partial Public Class Frm_Issue
                 m = m + 1
             End While
             '-----------------Integration with purchase------------------------------------------------
-            a = "select entno from trnsubissuel where entno=@EntNo and atonominl=0 "
+            a = "Set Transaction Isolation Level Read Uncommitted select entno from trnsubissuel where entno=@EntNo and atonominl=0 "
             cmd = New SqlCommand(a, cn)
             cmd.Parameters.AddWithValue("@EntNo", txtcode.Text.ToString())
             cn.Close()
@@ -378,6 +378,8 @@ Partial Public Class Frm_Issue
                     cmd.Parameters.AddWithValue("@EntNo", MSF3.TextMatrix(I, 17))
                     rrr.Appendtxt(Issfileloc, a + vbCrLf)
                     cn.Open()
+                    minno = 0
+                    Tkval = 0
                     dr = cmd.ExecuteReader
                     If dr.Read Then
                         If Convert.ToString(dr.GetValue(0)) <> " " And Not IsDBNull(dr.GetValue(0)) Then
