@@ -58,7 +58,7 @@ Partial Public Class Frm_Issue
 
                 If Path = "" Then
 
-                    Path = " where dbo.MstGen.Name=@Department and dbo.MstGen.MstName = 'DEPARTMENT' "
+                    Path = " where dbo.MstGen.Name=@Department and dbo.MstGen.MstName = 'DEPARTMENT' AND dbo.TrnIssue.IsEditDel = 'C' and TrnIssue.Branchno=@Branchno "
                 Else
                     ' Conditions repeated by earlier filters are ANDed again, which leaves the
                     ' result unchanged.
@@ -95,7 +95,7 @@ Partial Public Class Frm_Issue
         If chkissueno.Checked = True Or chkdepart.Checked = True Or chksearchitem.Checked = True Or chkdatewise.Checked = True Or chkslipno.Checked = True Then
             ' Every non-aggregated column in the SELECT, including IssueHead and Issuetyp, must be
             ' listed here because Amount is a SUM.
-            sqlstr = "GROUP BY dbo.TrnIssue.Series, dbo.TrnIssue.CdIssueNo, dbo.TrnIssue.SlipNo, dbo.TrnIssue.IssueDt, dbo.MstGen.Name, dbo.TrnIssue.EntNo,TrnIssue.MachineId, TrnIssue.CdFinishGoods, TrnIssue.IssueHead,TrnIssue.Issuetyp"
+            sqlstr = " GROUP BY dbo.TrnIssue.Series, dbo.TrnIssue.CdIssueNo, dbo.TrnIssue.SlipNo, dbo.TrnIssue.IssueDt, dbo.MstGen.Name, dbo.TrnIssue.EntNo,TrnIssue.MachineId, TrnIssue.CdFinishGoods, TrnIssue.IssueHead,TrnIssue.Issuetyp"
         End If
 
         If chkdatewise.Checked = True Then
