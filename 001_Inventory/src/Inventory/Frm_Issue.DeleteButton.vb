@@ -167,6 +167,8 @@ Partial Public Class Frm_Issue
                     cn.Close()
                     Exit Sub
                 End If
+                dr.Close()
+                cn.Close()
                 Call Del_Iss()
             End If
         End If
