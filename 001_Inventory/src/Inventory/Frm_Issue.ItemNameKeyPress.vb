@@ -95,7 +95,7 @@ Partial Public Class Frm_Issue
                     SetTextBox2()
                 Else
                     gridtxtitemname.Visible = False
-                    MSF2.Row = MSF1.Row
+                    MSF2.Row = 1
                     MSF2.Col = 6
                     SetTextBox1()
                 End If
@@ -290,11 +290,9 @@ Partial Public Class Frm_Issue
                         main = MSF3.TextMatrix(ii, 18)
                         uper = MSF3.TextMatrix(ii, 17)
                         udat = Val(MSF3.TextMatrix(ii, 19))
-                        ' kkk is set only when the first MSF3 row matches; otherwise it keeps its
-                        ' default of 0, and the target MSF2 row is ii + kkk.
-                        If ii = 1 Then
-                            kkk = MSF2.Rows - 2
-                        End If
+                        ' kkk is set for every matching MSF3 row so that the target MSF2 row,
+                        ' ii + kkk, is the last (empty) row of MSF2.
+                        kkk = MSF2.Rows - 1 - ii
                         MSF2.TextMatrix(ii + kkk, 2) = uqty.ToString
                         MSF2.TextMatrix(ii + kkk, 4) = uuprice.ToString
                         MSF2.TextMatrix(ii + kkk, 6) = unqty.ToString
@@ -746,7 +744,7 @@ Partial Public Class Frm_Issue
                         MSF2.TextMatrix(jjj + PPPOQTY, 10) = mlifofifo.ToString
                         MSF2.TextMatrix(jjj + PPPOQTY, 12) = menggm.ToString
                         Dim mz As Double
-                        mz = Val(MSF2.TextMatrix(jjj + PPPOQTY, 2)) - Val(MSF2.TextMatrix(jjj + PPPOQTY, 2))
+                        mz = Val(MSF2.TextMatrix(jjj + PPPOQTY, 2)) - Val(MSF2.TextMatrix(jjj + PPPOQTY, 6))
                         MSF2.TextMatrix(jjj + PPPOQTY, 14) = mz.ToString
                         MSF2.TextMatrix(jjj + PPPOQTY, 15) = mieggm.ToString
                         MSF2.TextMatrix(jjj + PPPOQTY, 17) = mpo.ToString
