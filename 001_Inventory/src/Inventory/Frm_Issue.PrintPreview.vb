@@ -235,7 +235,7 @@ Partial Public Class Frm_Issue
                         strs(count) = rrr.TxtL("Issue     No : " & ds.Tables(0).Rows(0).ItemArray(1).ToString, 53) & "Date : " & IssueDt
                         count += 1
                         Pline = Pline + 1
-                        strs(count) = "----------------------------------------------------------------------------------------------------------------------------------------"
+                        strs(count) = dchr.Con & "----------------------------------------------------------------------------------------------------------------------------------------"
                         count += 1
                         Pline = Pline + 1
                         strs(count) = "#   ItemNo      ItemName                                                       Unit        Rate         Qty             CostHead        "
