@@ -68,7 +68,7 @@ Partial Public Class Frm_Issue
         dtpickerissuedt.Enabled = False
     End Sub
     Private Sub GenerateItemFifo(ByVal CdItem As Integer)
-        Dim i As Integer = 0
+        Dim i As Double = 0
         sql = "select isnull(sum(retqty),0) from trnreturnl inner join trnreturn on trnreturnl.entno=trnreturn.entno where cditem='" & CdItem.ToString & "' and iseditdel='c'       "
         cmd = New SqlCommand(sql, cn)
         cn.Close()
@@ -126,7 +126,7 @@ Partial Public Class Frm_Issue
                 ' This query is rerun for every issue, so lots drained by earlier issues drop out
                 ' through the >0 filter. Lots are taken in autono order, so that order defines
                 ' first-in-first-out.
-                sql = "SELECT isnull(approvedqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0) as stock, EntNo, AutoNo, newrate, rate FROM TrnMINL WHERE (CdItem = '" & cditem.ToString & "') AND (IsEditDel = 'c') and isnull(AppUnitqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0)>0 and isnull(approvedqty,0)>0 ORDER BY autono "
+                sql = "SELECT isnull(approvedqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0) as stock, EntNo, AutoNo, newrate, rate FROM TrnMINL WHERE (CdItem = '" & cditem.ToString & "') AND (IsEditDel = 'c') and isnull(approvedqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0)>0 and isnull(approvedqty,0)>0 ORDER BY autono "
                 Rs.Open(sql, cn1, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
 
                 'Here is the Critical Problem is Description that below.
