@@ -34,14 +34,15 @@ Partial Public Class Frm_Issue
 
             Else
 
-                ' Convert.ToInt32 caps EntNo at 2147483647. Any failure here is swallowed by the
-                ' Catch and leaves txtcode unchanged.
-                txtcode.Text = Convert.ToString(Convert.ToInt32(maxcode) + 1)
+                ' Convert.ToInt64 holds EntNo for high branch numbers. Any failure here is passed
+                ' on to the caller by the Catch.
+                txtcode.Text = Convert.ToString(Convert.ToInt64(maxcode) + 1)
 
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            cn.Close()
+            Throw
         End Try
         cn.Close()
     End Sub
