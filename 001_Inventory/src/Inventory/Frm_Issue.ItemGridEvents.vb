@@ -294,6 +294,8 @@ Partial Public Class Frm_Issue
 
         ' MSF2 is shown even when no receipt line matches.
         MSF2.Visible = True
+        MSF2.Rows = 1
+        MSF2.Rows = 2
 
         Dim Rowcounter As Integer = 1
         Dim ColCounter As Integer = 1
@@ -307,7 +309,7 @@ Partial Public Class Frm_Issue
 
                 If Rowcounter = 1 Then
                     ' Setting Rows to 1 and then 2 drops the rows left from an earlier item before
-                    ' the first match is written. With no match, MSF2 keeps its previous contents.
+                    ' the first match is written. With no match, MSF2 is left with no data rows.
                     MSF2.Rows = 1
                     MSF2.Rows = 2
                 End If
