@@ -140,12 +140,10 @@ Partial Public Class Frm_Issue
                 If lblmode.Text = "INSERT MODE" Then
 
                     ' Problematic Item Insertion Defect
-                    cmd = New SqlClient.SqlCommand("select entno from  trnsubissuel inner join mstitm on trnsubissuel.cditem= mstitm.cditem where mstitm.ItemNo=@itemno and pqty<0 or issue<0 and mstitm.itemnme=@itemname", cn)
-                    ' In the query above, SQL evaluates AND before OR. A row matches when the item
-                    ' number fits and pqty is negative, or when issue is negative and the item
-                    ' name fits. Any match blocks the item in insert mode.
+                    cmd = New SqlClient.SqlCommand("select entno from  trnsubissuel inner join mstitm on trnsubissuel.cditem= mstitm.cditem where mstitm.ItemNo=@itemno and (pqty<0 or issue<0)", cn)
+                    ' In the query above, a row matches when the item number fits and either pqty
+                    ' or issue is negative. Any match blocks the item in insert mode.
                     cmd.Parameters.AddWithValue("@itemno", Me.gridtxtitemcode.TextBox1.Text)
-                    cmd.Parameters.AddWithValue("@itemname", gridtxtitemname.TextBox1.Text)
                     cn.Close()
                     cn.Open()
                     dr = cmd.ExecuteReader
@@ -891,10 +889,9 @@ Partial Public Class Frm_Issue
                 End If
 
                 Stock_Calculation(Mat)
-                ' Both sides go through Val, but only Final_Stock is rounded to two decimals
-                ' first. A Final_Stock of 75.499 formats to "75.50" and matches a grid total of
-                ' 75.5, while a grid total of 75.499 would not match.
-                If Val(MSF1.TextMatrix(MSF1.Row, 9)) = Val(VB6.Format(Final_Stock, "0.00").ToString) Then
+                ' Both sides go through Val and are rounded to two decimals first. A Final_Stock
+                ' of 75.499 formats to "75.50" and matches a grid total of 75.5.
+                If Val(VB6.Format(Val(MSF1.TextMatrix(MSF1.Row, 9)), "0.00").ToString) = Val(VB6.Format(Final_Stock, "0.00").ToString) Then
 
                 Else
                     ' Whatever the answer, the item number, name, unit and stock of the row are
