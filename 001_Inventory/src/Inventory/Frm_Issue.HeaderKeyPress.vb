@@ -137,6 +137,22 @@ Partial Public Class Frm_Issue
 
         If Asc(e.KeyChar) = Keys.Enter Then
 
+            ' Department validation runs before item entry is set up. An empty name, 'NONE'
+            ' or a name not in mstgen is rejected.
+            If cmbtype.Text = "Department" Then
+                cmd = New SqlClient.SqlCommand("select name from mstgen where name = @Name and mstname='DEPARTMENT' and name<>'NONE'", cn)
+                cmd.Parameters.AddWithValue("@Name", griddepart.TextBox1.Text)
+                cn.Close()
+                cn.Open()
+                dr = cmd.ExecuteReader()
+                If (dr.Read() = False) Or griddepart.TextBox1.Text = "" Then
+                    MsgBox("Please Enter The Valid Department Name")
+                    griddepart.TextBox1.Focus()
+                    cn.Close()
+                    Exit Sub
+                End If
+                cn.Close()
+            End If
 
             ' Enter here sets up item entry. The grid is placed on row 1, at column 2 for code
             ' search or column 4 for name search. g is set only while the search panel is hidden,
@@ -168,22 +184,6 @@ Partial Public Class Frm_Issue
 
             End If
 
-            ' Department validation runs after item entry is already set up. An empty name, 'NONE'
-            ' or a name not in mstgen is rejected.
-            If cmbtype.Text = "Department" Then
-                cmd = New SqlClient.SqlCommand("select name from mstgen where name = @Name and mstname='DEPARTMENT' and name<>'NONE'", cn)
-                cmd.Parameters.AddWithValue("@Name", griddepart.TextBox1.Text)
-                cn.Close()
-                cn.Open()
-                dr = cmd.ExecuteReader()
-                If (dr.Read() = False) Or griddepart.TextBox1.Text = "" Then
-                    MsgBox("Please Enter The Valid Department Name")
-                    griddepart.TextBox1.Focus()
-                    cn.Close()
-                    Exit Sub
-                End If
-                cn.Close()
-            End If
         End If
     End Sub
 
@@ -197,9 +197,14 @@ Partial Public Class Frm_Issue
                 ser = ""
                 grn = ""
                 Dim itmna As String = ""
-                ' The id must be "series-number". Text with no hyphen has no arr(1) and throws on
-                ' the next query.
+                ' The id must be "series-number". Text with no hyphen has no arr(1) and is
+                ' stopped here.
                 arr = gridtxtfinishgoodsid.TextBox1.Text.Split("-")
+                If arr.Length < 2 Then
+                    MsgBox("Please Enter The Finish Goods Id", MsgBoxStyle.Information, MsgTitle)
+                    gridtxtfinishgoodsid.TextBox1.Focus()
+                    Exit Sub
+                End If
 
 
                 cmd = New SqlClient.SqlCommand("SELECT TrnFGM.Series, TrnFGM.FGMNo, MstItm.ItemNmE FROM TrnFGM INNER JOIN MstItm ON TrnFGM.FGICode = MstItm.CdItem WHERE TrnFGM.FGMNo = @FGMNo ", cn)
@@ -290,7 +295,7 @@ Partial Public Class Frm_Issue
                     LBMessage.Text = "Please Enter Issue Head Name"
                     CmbIssHd.Focus()
                 Else
-                    LBMessage.Text = "Please Enter The Machine Name"
+                    LBMessage.Text = "Please Select The Type"
                     cmbtype.Focus()
                 End If
             End If
@@ -324,9 +329,8 @@ Partial Public Class Frm_Issue
                 ' The full unsplit id is kept in gridmach.
                 gridmach = gridtxtmachineid.TextBox1.Text
                 arr = gridtxtmachineid.TextBox1.Text.Split("-")
-                ' Empty input is stopped here. Text without a hyphen passes this check but has no
-                ' arr(1).
-                If arr(0) = "" Then
+                ' Empty input and text without a hyphen (no arr(1)) are stopped here.
+                If arr(0) = "" OrElse arr.Length < 2 Then
                     MsgBox("Please Enter The Machine Id", MsgBoxStyle.Information, MsgTitle)
                     gridtxtmachineid.TextBox1.Focus()
                     Exit Sub
