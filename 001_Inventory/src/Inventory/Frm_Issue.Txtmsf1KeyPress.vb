@@ -10,6 +10,7 @@ Partial Public Class Frm_Issue
             If griddepart.TextBox1.Text = "" Then
                 MsgBox("Please Enter The Valid Department Name")
                 griddepart.TextBox1.Focus()
+                e.Handled = True
                 Exit Sub
             End If
         End If
@@ -20,7 +21,7 @@ Partial Public Class Frm_Issue
             Dim Isb2, Isb1, Isb0, Isrem As Double
             Dim Tamt As Double
             Dim chk As Double
-            Dim Regular As Integer
+            Dim Regular As Double
             Dim p As Double
             Dim Rate As Double
             Dim isb9 As Double
