@@ -9,8 +9,9 @@ Partial Public Class Frm_Issue
     ''' without saving.
     ''' </summary>
     Private Sub btnsave1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave1.Click
-        ' A closed month blocks the save before any other check runs.
-        If ChkMonthEnd("Issue", mktissuedt.Text) = True Then
+        ' A closed month blocks the save before any other check runs. An empty date is left to
+        ' the date check below.
+        If mktissuedt.Text.Trim <> "/  /" AndAlso ChkMonthEnd("Issue", mktissuedt.Text) = True Then
             MsgBox("This Month Already Close, You Can Not Insert/Update/Delete Data For This Month", MsgBoxStyle.Critical, devlop)
             Exit Sub
         ElseIf CmbIssHd.Visible = True AndAlso CmbIssHd.Text = "" Then
@@ -36,7 +37,7 @@ Partial Public Class Frm_Issue
                 SumIss_Qty = SumIss_Qty + CDbl(MSF1.get_TextMatrix(cnt, 15))
             End If
             If SumIss_Qty > 0 Then
-                If Budget001 = 1 Then
+                If Budget001 = 1 AndAlso mktissuedt.Text.Trim <> "/  /" Then
                     ChkBud_Val = ChkBud(SumIss_Qty)
                     If ChkBud_Val > 0 Then
                         ' Any positive result stops the save, but only 1 shows a message.
@@ -53,7 +54,7 @@ Partial Public Class Frm_Issue
             End If
         Next
 
-        Dim stdt As Date = mktissuedt.Text
+        Dim stdt As Date = If(mktissuedt.Text.Trim = "/  /", stdate, CDate(mktissuedt.Text))
         ' Both bounds are inclusive: a date equal to stdate or enddate passes.
         If stdt < stdate Then
             MsgBox("Issue Date is Out of Account Period", MsgBoxStyle.Information, MsgTitle)
@@ -214,8 +215,8 @@ Partial Public Class Frm_Issue
         qty0 = MSF1.Rows - 2
         s = 0
         For i = 1 To qty0
-            ' One row with a value of zero or more in column 11 is enough to pass.
-            If Val(MSF1.get_TextMatrix(i, 11)) >= 0 Then
+            ' One row with a value of zero or more in column 11 is enough to pass; a blank cell does not count.
+            If MSF1.get_TextMatrix(i, 11).Trim <> "" AndAlso Val(MSF1.get_TextMatrix(i, 11)) >= 0 Then
                 s = 1
                 Exit For
             End If
