@@ -117,7 +117,7 @@ Partial Public Class Frm_IssueReport
             sql = "SELECT SUM(TrnSubIssueL.Issue * " & Dis001 & ") AS Amount FROM TrnIssue INNER JOIN TrnSubIssueL ON TrnIssue.EntNo = TrnSubIssueL.EntNo INNER JOIN TrnIssueL ON TrnSubIssueL.EntNo = TrnIssueL.EntNo AND TrnSubIssueL.CdItem = TrnIssueL.CdItem INNER JOIN MstGen ON TrnIssueL.CostHead = MstGen.MstID INNER JOIN MstGen MstGen_1 ON TrnIssue.CdDept = MstGen_1.MstID " & Dis001_Join & "" & hfqry & " AND (TrnIssue.IsEditDel = 'C') AND (TrnIssue.Branchno = '" & branchno & "') AND (MstGen.MstName = 'COST HEAD') AND (MstGen_1.MstName = 'DEPARTMENT') GROUP BY MstGen.MstName, MstGen_1.MstName"
             DCT = CmdExeScalar(sql, "")
 
-            sql = "SELECT MstGen_1.Name AS Department, MstGen.Name AS CostHead, SUM(TrnSubIssueL.Issue * " & Dis001 & ") AS Amount, SUM((TrnSubIssueL.Issue * " & Dis001 & ") * 100 / " & DCT & ") AS Per FROM TrnIssue INNER JOIN TrnSubIssueL ON TrnIssue.EntNo = TrnSubIssueL.EntNo INNER JOIN TrnIssueL ON TrnSubIssueL.EntNo = TrnIssueL.EntNo AND TrnSubIssueL.CdItem = TrnIssueL.CdItem INNER JOIN MstGen ON TrnIssueL.CostHead = MstGen.MstID INNER JOIN MstGen MstGen_1 ON TrnIssue.CdDept = MstGen_1.MstID " & Dis001_Join & "" & hfqry & " AND (TrnIssue.IsEditDel = 'C')AND (TrnIssue.Branchno = '" & branchno & "') AND (MstGen.MstName = 'COST HEAD') AND (MstGen_1.MstName = 'DEPARTMENT') GROUP BY MstGen.Name, MstGen_1.Name ORDER BY MstGen_1.Name"
+            sql = "SELECT MstGen_1.Name AS Department, MstGen.Name AS CostHead, SUM(TrnSubIssueL.Issue * " & Dis001 & ") AS Amount, SUM((TrnSubIssueL.Issue * " & Dis001 & ") * 100 / " & DCT.ToString(System.Globalization.CultureInfo.InvariantCulture) & ") AS Per FROM TrnIssue INNER JOIN TrnSubIssueL ON TrnIssue.EntNo = TrnSubIssueL.EntNo INNER JOIN TrnIssueL ON TrnSubIssueL.EntNo = TrnIssueL.EntNo AND TrnSubIssueL.CdItem = TrnIssueL.CdItem INNER JOIN MstGen ON TrnIssueL.CostHead = MstGen.MstID INNER JOIN MstGen MstGen_1 ON TrnIssue.CdDept = MstGen_1.MstID " & Dis001_Join & "" & hfqry & " AND (TrnIssue.IsEditDel = 'C')AND (TrnIssue.Branchno = '" & branchno & "') AND (MstGen.MstName = 'COST HEAD') AND (MstGen_1.MstName = 'DEPARTMENT') GROUP BY MstGen.Name, MstGen_1.Name ORDER BY MstGen_1.Name"
             rs.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If rs.EOF Then
                 MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
@@ -141,10 +141,10 @@ Partial Public Class Frm_IssueReport
         ElseIf rbdeptwisecon.Checked = True Then
             Depttot = 0
             dept = 0
-            sql = " SELECT     SUM(TrnSubIssueL.Issue * TrnSubIssueL.Rate) AS Amount FROM TrnIssue INNER JOIN TrnSubIssueL ON TrnIssue.EntNo = TrnSubIssueL.EntNo INNER JOIN " & Dis001_Join & " MstGen AS MstGen_1 ON TrnIssue.CdDept = MstGen_1.MstID INNER JOIN MstGen ON TrnSubIssueL.CostHead = MstGen.MstID" & hfqry & " and (MstGen.MstName = 'COST HEAD') AND (MstGen_1.MstName = 'DEPARTMENT') AND  (TrnIssue.IsEditDel = 'C') AND (TrnIssue.Branchno = '" & branchno & "')GROUP BY MstGen.MstName, MstGen_1.MstName"
+            sql = " SELECT     SUM(TrnSubIssueL.Issue * " & Dis001 & ") AS Amount FROM TrnIssue INNER JOIN TrnSubIssueL ON TrnIssue.EntNo = TrnSubIssueL.EntNo INNER JOIN MstGen AS MstGen_1 ON TrnIssue.CdDept = MstGen_1.MstID INNER JOIN MstGen ON TrnSubIssueL.CostHead = MstGen.MstID " & Dis001_Join & "" & hfqry & " and (MstGen.MstName = 'COST HEAD') AND (MstGen_1.MstName = 'DEPARTMENT') AND  (TrnIssue.IsEditDel = 'C') AND (TrnIssue.Branchno = '" & branchno & "')GROUP BY MstGen.MstName, MstGen_1.MstName"
             dept = CmdExeScalar(sql, "")
 
-            sql = "SELECT MstGen_1.Name AS DEPARTMENT, SUM(TrnSubIssueL.Issue * " & Dis001 & ") AS Amount, SUM((TrnSubIssueL.Issue * " & Dis001 & ") * 100 / " & dept & ") AS Per FROM TrnIssue INNER JOIN TrnSubIssueL ON TrnIssue.EntNo = TrnSubIssueL.EntNo INNER JOIN TrnIssueL ON TrnSubIssueL.EntNo = TrnIssueL.EntNo AND TrnSubIssueL.CdItem = TrnIssueL.CdItem INNER JOIN MstGen ON TrnIssueL.CostHead = MstGen.MstID INNER JOIN MstGen MstGen_1 ON TrnIssue.CdDept = MstGen_1.MstID " & Dis001_Join & "" & hfqry & " AND (MstGen.MstName = 'COST HEAD') AND (MstGen_1.MstName = 'DEPARTMENT') AND (TrnIssue.IsEditDel = 'C') AND (TrnIssue.Branchno = '" & branchno & "') GROUP BY MstGen_1.Name, TrnIssue.MachineId, TrnIssue.CdFinishGoods"
+            sql = "SELECT MstGen_1.Name AS DEPARTMENT, SUM(TrnSubIssueL.Issue * " & Dis001 & ") AS Amount, SUM((TrnSubIssueL.Issue * " & Dis001 & ") * 100 / " & dept & ") AS Per FROM TrnIssue INNER JOIN TrnSubIssueL ON TrnIssue.EntNo = TrnSubIssueL.EntNo INNER JOIN TrnIssueL ON TrnSubIssueL.EntNo = TrnIssueL.EntNo AND TrnSubIssueL.CdItem = TrnIssueL.CdItem INNER JOIN MstGen ON TrnIssueL.CostHead = MstGen.MstID INNER JOIN MstGen MstGen_1 ON TrnIssue.CdDept = MstGen_1.MstID " & Dis001_Join & "" & hfqry & " AND (MstGen.MstName = 'COST HEAD') AND (MstGen_1.MstName = 'DEPARTMENT') AND (TrnIssue.IsEditDel = 'C') AND (TrnIssue.Branchno = '" & branchno & "') GROUP BY MstGen_1.Name"
 
             rs.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If rs.EOF Then
@@ -153,6 +153,7 @@ Partial Public Class Frm_IssueReport
                 Exit Sub
             End If
         End If
+        If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
     End Sub
 End Class
 End Namespace
