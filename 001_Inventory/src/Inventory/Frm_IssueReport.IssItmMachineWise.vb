@@ -32,7 +32,7 @@ Partial Public Class Frm_IssueReport
             Else
                 reqQty = 0
             End If
-            sql = "update TempDb.Dbo.Rpt_IssItmMachineWise set Req_Qty='" & reqQty.ToString & "'" & " where ItemNo='" & Replace(dr.GetString(4).ToString, "'", "''") & "'"
+            sql = "update TempDb.Dbo.Rpt_IssItmMachineWise set Req_Qty='" & reqQty.ToString & "'" & " where ItemNo='" & Replace(dr.GetString(4).ToString, "'", "''") & "'" & " and MachineName='" & Replace(dr.GetString(3).ToString, "'", "''") & "'"
             cn1.Execute(sql)
         End While
         cn.Close()
@@ -55,7 +55,7 @@ Partial Public Class Frm_IssueReport
             If Convert.ToString(dr.GetValue(0)) <> "0" And Not IsDBNull(dr.GetValue(0)) And Convert.ToString(dr.GetValue(1)) <> "0" And Not IsDBNull(dr.GetValue(1)) Then
 
                 no_of_machine = dr.GetDouble(0) / dr.GetDouble(1)
-                sql = "update TempDb.Dbo.Rpt_IssItmMachineWise set NoOfMachine='" & no_of_machine.ToString & "'" & " where ItemNo='" & Replace(dr.GetString(2).ToString, "'", "''") & "'"
+                sql = "update TempDb.Dbo.Rpt_IssItmMachineWise set NoOfMachine=Iss_Qty/Req_Qty" & " where ItemNo='" & Replace(dr.GetString(2).ToString, "'", "''") & "'" & " and Iss_Qty<>0 and Req_Qty<>0"
                 cn1.Execute(sql)
 
 
@@ -67,7 +67,7 @@ Partial Public Class Frm_IssueReport
                     no_of_machine = dr.GetDouble(0)
                 End If
 
-                sql = "update TempDb.Dbo.Rpt_IssItmMachineWise set NoOfMachine='" & no_of_machine.ToString & "'" & " where ItemNo='" & Replace(dr.GetString(2).ToString, "'", "''") & "'"
+                sql = "update TempDb.Dbo.Rpt_IssItmMachineWise set NoOfMachine='" & no_of_machine.ToString & "'" & " where ItemNo='" & Replace(dr.GetString(2).ToString, "'", "''") & "'" & " and (ISNULL(Iss_Qty,0)=0 or ISNULL(Req_Qty,0)=0)"
                 cn1.Execute(sql)
 
             End If
