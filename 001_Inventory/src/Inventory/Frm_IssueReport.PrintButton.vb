@@ -122,7 +122,7 @@ Partial Public Class Frm_IssueReport
         If TabControl1.SelectedIndex = 1 Then
             grpfld = "MstItm.ItemNo, MstItm.ItemNmE"
             If chkIssueTyp.Checked = True Then
-                grpfld = grpfld & ", TrnIssue.IssueTyp, TrnSubIssueL.Rate"
+                grpfld = grpfld & ", TrnIssue.IssueTyp"
             End If
 
             ' Detail groups by entry and rate too, giving one row per entry and rate instead of
@@ -279,14 +279,14 @@ Partial Public Class Frm_IssueReport
                 End Select
                 Select Case cmbAsc.SelectedItem
                     Case "Asc"
-                        strQry = strQry & "Asc "
+                        strQry = strQry.TrimEnd() & " Asc "
                     Case "Desc"
-                        strQry = strQry & "Desc "
+                        strQry = strQry.TrimEnd() & " Desc "
 
                 End Select
             End If
 
-            ' The two branches differ only in fld. The inner joins with MstName filters leave out
+            ' The two branches differ only in the TrnMINL join. The inner joins with MstName filters leave out
             ' any line whose department, item group or cost head has no matching MstGen row. The
             ' date range is written inline here rather than taken from hfqry. The clause ends with
             ' a space for the filters that follow.
@@ -306,6 +306,7 @@ Partial Public Class Frm_IssueReport
                        " MstGen ON TrnIssue.CdDept = MstGen.MstID INNER JOIN " & _
                        " MstGen AS MstGen_1 ON MstItm.ItGrCd = MstGen_1.MstID INNER JOIN " & _
                        " MstGen AS MstGen_2 ON TrnSubIssueL.CostHead = MstGen_2.MstID " & _
+                       IIf(ChkDisc.Checked = True, " LEFT OUTER JOIN TrnMINL ON TrnSubIssueL.AtoNoMinl = TrnMINL.AutoNo ", "") & _
                        " WHERE (MstGen.MstName = 'department') AND (MstGen_1.MstName = 'ITEM GROUP') AND " & _
                        "(TrnIssue.IsEditDel = 'C') and (MstGen_2.MstName = 'COST HEAD') and TrnIssue.issuedt between '" & dFrom & "' and '" & dTo & "' "
             End If
@@ -525,19 +526,19 @@ Partial Public Class Frm_IssueReport
                 ' several rows per issue. The '0' normalisation at the top keeps NULL and empty
                 ' finish-goods codes in one group.
                 If chkBasicRate.Checked = True Then
-                    ' Basic-rate mode takes the rate from TrnMINL matched on MINNO. The inner join
-                    ' leaves out lines with no match.
+                    ' Basic-rate mode takes the rate from TrnMINL matched on MINNO and item. The inner
+                    ' join leaves out lines with no match.
                     sql = " SELECT TrnIssue.Series + '-' + LTRIM(STR(TrnIssue.CdIssueNo)) AS IssNo, TrnIssue.IssueDt, " & _
                       " TrnIssue.SlipNo, MstGen.Name AS Department, MstGen_2.Name AS CostHead, MstItm.ItemNo, " & _
-                      " MstItm.ItemNmE AS ItemName, SUM(TrnSubIssueL.Issue) AS IssueQty, AVG(TrnMinl.Rate)  AS Rate, " & _
-                      "SUM(TrnSubIssueL.Issue * TrnMinl.Rate ) AS Amount " & _
+                      " MstItm.ItemNmE AS ItemName, SUM(TrnSubIssueL.Issue) AS IssueQty, AVG(TrnMINL_1.Rate)  AS Rate, " & _
+                      "SUM(TrnSubIssueL.Issue * TrnMINL_1.Rate ) AS Amount " & _
                       " FROM         TrnSubIssueL INNER JOIN " & _
                      " TrnIssue ON TrnSubIssueL.EntNo = TrnIssue.EntNo INNER JOIN " & _
                      " MstItm ON TrnSubIssueL.CdItem = MstItm.CdItem INNER JOIN " & _
                      " MstGen ON TrnIssue.CdDept = MstGen.MstID INNER JOIN " & _
                      " MstGen AS MstGen_2 ON TrnSubIssueL.CostHead = MstGen_2.MstID " & _
                      fld & "" & _
-                     " INNER JOIN TRNMINL ON TRNSUBISSUEL.MINNO=TRNMINL.ENTNO " & _
+                     " INNER JOIN TRNMINL AS TrnMINL_1 ON TRNSUBISSUEL.MINNO=TrnMINL_1.ENTNO AND TrnMINL_1.CDITEM=TRNSUBISSUEL.CDITEM " & _
                      "" & hfqry & " AND (TrnIssue.IsEditDel = 'C') AND (TrnIssue.Branchno = '" & branchno & "') AND " & _
                      "(TrnsubIssueL.Issue <> 0) AND (MstGen.MstName = 'DEPARTMENT') AND (MstGen_2.MstName = 'COST HEAD') " & _
                      "GROUP BY MstItm.ItemNo, TrnIssue.Series, TrnIssue.CdIssueNo, TrnIssue.IssueDt, MstGen.Name, " & _
