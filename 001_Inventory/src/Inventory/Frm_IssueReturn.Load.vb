@@ -176,7 +176,8 @@ Partial Public Class Frm_IssueReturn
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            txtcode.Text = ""
+            MessageBox.Show(ex.Message)
         End Try
         cn.Close()
     End Sub
@@ -248,9 +249,9 @@ Partial Public Class Frm_IssueReturn
         txtissreturn.Enabled = True
         gridtxtreturnseries.TextBox1.Focus()
 
-        gridtxtissueno.fieldnm = "Series"
+        gridtxtissueno.fieldnm = "CdIssueNo1"
         gridtxtissueno.TabNm = "TrnIssue"
-        gridtxtissueno.DbQuery = "SELECT Series + '-' + LTRIM(STR(CdIssueNo)) AS CdIssueNo, CdIssueNo AS Expr1 " _
+        gridtxtissueno.DbQuery = "SELECT Series + '-' + LTRIM(STR(CdIssueNo)) AS CdIssueNo1, CdIssueNo AS Expr1 " _
                                  & "FROM dbo.TrnIssue " _
                                  & "WHERE IsEditDel = 'C' " _
                                  & "AND IssueDt <= '" & VB6.Format(mktissuedt.Text, "dd/mmm/yyyy") & "' " _
