@@ -65,10 +65,10 @@ Partial Public Class Frm_IssueReturn
             If dr.Read Then
                 Dim itmissue As String = dr.Item(0).ToString
                 MsgBox("You Can Not Return This Issue Because Item No " & itmissue.ToString & " Is Problematic")
-                Exit Sub
+                cn.Close() : Exit Sub
             End If
             ' The department comes from MstGen rows named DEPARTMENT and is limited to the current
-            ' branch. If no row comes back, the label keeps its previous text.
+            ' branch. If no row comes back, the label is cleared.
             cmd = New SqlCommand("SELECT dbo.MstGen.Name FROM  dbo.TrnIssue INNER JOIN dbo.MstGen ON dbo.TrnIssue.CdDept = dbo.MstGen.MstID WHERE dbo.MstGen.MstName = 'DEPARTMENT' AND dbo.TrnIssue.IsEditDel = 'C' AND dbo.TrnIssue.Series = @Series AND dbo.TrnIssue.CdIssueNo = @CdIssueNo AND TrnIssue.Branchno=@Branchno", cn)
             cmd.Parameters.AddWithValue("@Series", ser.ToString)
             cmd.Parameters.AddWithValue("@CdIssueNo", issno.ToString)
@@ -87,7 +87,8 @@ Partial Public Class Frm_IssueReturn
                 Else
                     LBLEFTheadname.Text = ""
                 End If
-
+            Else
+                LBLEFTheadname.Text = ""
             End If
             cn.Close()
             ' This update is also table-wide: every NULL Issrqty in TrnMINL becomes 0 each time a
