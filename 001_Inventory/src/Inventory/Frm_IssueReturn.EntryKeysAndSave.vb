@@ -244,24 +244,27 @@ Partial Public Class Frm_IssueReturn
         End If
     End Sub
     Private Sub btnsave1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave1.Click
-        ' A closed month stops the save before any other check runs.
-        If ChkMonthEnd("Issue Return", mktissuedt.Text) = True Then
+        ' A closed month stops the save before any other check runs. A blank date is left to the
+        ' checks below.
+        If IsDate(mktissuedt.Text) AndAlso ChkMonthEnd("Issue Return", mktissuedt.Text) = True Then
             MsgBox("This Month Already Close, You Can Not Insert/Update/Delete Data For This Month", MsgBoxStyle.Critical, devlop)
             Exit Sub
         End If
 
         Dim chkdate As DateTime
-        chkdate = mktissuedt.Text
-        ' The account period is stdate to enddate, both ends included.
-        If chkdate < stdate Then
-            MsgBox("Issue Return Date is Out of Account Period", MsgBoxStyle.Information, MsgTitle)
-            mktissuedt.Focus()
-            Exit Sub
-        End If
-        If chkdate > enddate Then
-            MsgBox("Issue Return Date is Out of Account Period", MsgBoxStyle.Information, MsgTitle)
-            mktissuedt.Focus()
-            Exit Sub
+        If IsDate(mktissuedt.Text) Then
+            chkdate = mktissuedt.Text
+            ' The account period is stdate to enddate, both ends included.
+            If chkdate < stdate Then
+                MsgBox("Issue Return Date is Out of Account Period", MsgBoxStyle.Information, MsgTitle)
+                mktissuedt.Focus()
+                Exit Sub
+            End If
+            If chkdate > enddate Then
+                MsgBox("Issue Return Date is Out of Account Period", MsgBoxStyle.Information, MsgTitle)
+                mktissuedt.Focus()
+                Exit Sub
+            End If
         End If
         If lblmode.Text.ToUpper = "INSERT MODE" Then
             ' With no Add right in insert mode, or no Edit right otherwise, the button is
@@ -391,7 +394,7 @@ Partial Public Class Frm_IssueReturn
                                             MSF1.Col = 12
                                             MSF1.Row = 1
                                             If Me.panelsearch.Visible = False Then g = 1
-                                            v = a + 1
+                                            v = MSF1.Row
                                             SetTextBox1()
                                         Else
                                             ' Only insert mode reaches insertproc. In edit mode
