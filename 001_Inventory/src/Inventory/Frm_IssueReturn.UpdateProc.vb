@@ -176,6 +176,7 @@ Partial Public Class Frm_IssueReturn
             tbrows = tbrows - 2
             existingissue = 0
             For rows = 1 To tbrows
+                indentlistno = ""
                 ' The grid row is matched to its TrnMINL line by columns 26, 18 and 28, the same
                 ' values saved above as Minno, CdItem and poseries.
                 cmd = New SqlCommand("Set Transaction Isolation Level Read Uncommitted SELECT dbo.TrnMINL.AutoNo FROM dbo.TrnMINL INNER JOIN dbo.TrnMIN ON dbo.TrnMINL.EntNo = dbo.TrnMIN.EntNo where TrnMin.EntNo=@EntNo and TrnMinl.CdItem=@CdItem AND dbo.TrnMINL.CdPONo =@CdPONo and TrnMin.iseditdel='C'", cn)
