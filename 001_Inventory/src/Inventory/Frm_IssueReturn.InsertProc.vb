@@ -236,7 +236,7 @@ Namespace Inventory
 
                         updrows = CmdCommit.ExecuteNonQuery()
                         If updrows = 0 Then
-                            Stop
+                            Throw New InvalidOperationException("No matching TrnMINL row was updated.")
                         End If
 
                         ' The sub-issue line is found by the AutoNo in column 1, and its ISSRETURN
@@ -265,7 +265,7 @@ Namespace Inventory
 
                         updrows = CmdCommit.ExecuteNonQuery()
                         If updrows = 0 Then
-                            Stop
+                            Throw New InvalidOperationException("No matching TrnSubIssueL row was updated.")
                         End If
                     Else
                         cn.Close()
