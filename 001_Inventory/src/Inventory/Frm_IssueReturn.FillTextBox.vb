@@ -30,8 +30,8 @@ Partial Public Class Frm_IssueReturn
             cn.Close()
         End If
         ' The inner joins and filters mean a return with no matching issue, department, either
-        ' employee, or with IsEditDel other than 'C' yields no row, and the header fields then
-        ' keep whatever they held before.
+        ' employee, or with IsEditDel other than 'C' yields no row, and the header fields are
+        ' then cleared.
         cmd = New SqlCommand("SELECT dbo.TrnReturn.EntNo, dbo.TrnReturn.Series, dbo.TrnReturn.RetNo, dbo.TrnReturn.RetDt, " & _
                              "dbo.TrnIssue.Series AS IssueSeries, dbo.TrnIssue.CdIssueNo,dbo.TrnReturn.SlipNo, dbo.TrnReturn.Remks, " & _
                              "dbo.MstGen.Name, dbo.MstEmp.empnm, MstEmp_1.empnm AS Expr1 FROM  dbo.TrnReturn INNER JOIN " & _
@@ -77,9 +77,9 @@ Partial Public Class Frm_IssueReturn
             Else
                 cdIssueNo = ""
             End If
-            ' Str puts a leading space before a positive number and LTrim removes it, so series
+            ' The number is held as plain decimal text with no leading space, so series
             ' "A" with number 12 shows as "A-12".
-            gridtxtissueno.TextBox1.Text = Issueseries & "-" & LTrim(Str(cdIssueNo))
+            gridtxtissueno.TextBox1.Text = Issueseries & "-" & cdIssueNo
             If Convert.ToString(dr.GetValue(6)) <> " " And Not dr.IsDBNull(6) Then
                 txtslipno.Text = dr.GetString(6)
             Else
@@ -109,6 +109,20 @@ Partial Public Class Frm_IssueReturn
                 gridtxtissreturnto.TextBox1.Text = ""
                 gridtxtissreturnto.gridvis()
             End If
+        Else
+            txtcode.Text = ""
+            gridtxtreturnseries.TextBox1.Text = ""
+            gridtxtreturnseries.gridvis()
+            txtissreturn.Text = ""
+            mktissuedt.Text = ""
+            gridtxtissueno.TextBox1.Text = ""
+            txtslipno.Text = ""
+            txtremarks.Text = ""
+            LBLEFTheadname.Text = ""
+            gridtxtissreturnby.TextBox1.Text = ""
+            gridtxtissreturnby.gridvis()
+            gridtxtissreturnto.TextBox1.Text = ""
+            gridtxtissreturnto.gridvis()
         End If
         ' Closing the connection also ends the open reader, which must happen before the next
         ' ExecuteReader on the same connection.
