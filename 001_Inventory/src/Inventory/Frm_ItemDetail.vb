@@ -231,7 +231,9 @@ Public Class Frm_ItemDetail
             cmd = New SqlCommand(sql, cn)
             dr = cmd.ExecuteReader
             If dr.Read() Then
+                dr.Close()
             Else
+                dr.Close()
                 'fldName  ,fldCaption ,fldWidth  ,fldsno,HideHD , ALIGN1  ,slno    ,c1	,c2	,c3,c4	,c5	,FR_TO	,flstyp
                 Call Inst_RSet1("CdItem", "Item Code", 10, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "IDRpt", "N", "")
                 Call Inst_RSet1("ItemNo", "Item No", 15, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "IDRpt", "N", "")
