@@ -93,9 +93,9 @@ Public Class Frm_ItemPreferedPartyReport
                 gridtxtItem.Focus()
                 Exit Sub
             End If
-            ' FindString matches any listed item that starts with the typed text, ignoring case.
-            ' An item is therefore not added when an existing entry begins with the same text.
-            If ChkSelectAll.FindString((gridtxtItem.TextBox1.Text)) > -1 Then
+            ' FindStringExact matches a listed item with exactly the typed text, ignoring case.
+            ' An item is therefore not added when an existing entry has the same text.
+            If ChkSelectAll.FindStringExact((gridtxtItem.TextBox1.Text)) > -1 Then
                 gridtxtItem.TextBox1.Text = ""
                 gridtxtItem.Focus()
                 Exit Sub
@@ -117,9 +117,9 @@ Public Class Frm_ItemPreferedPartyReport
             Dim I As Integer = ChkSelectAll.Items.Count
             ChkSelectAll.Items.Add(gridtxtItem.TextBox1.Text)
             Dim foundIndex As Integer = -1
-            ' The check above guarantees no other entry starts with this text, so the match found
+            ' The check above guarantees no other entry has this text, so the match found
             ' here is the item just added.
-            foundIndex = ChkSelectAll.FindString(gridtxtItem.TextBox1.Text)
+            foundIndex = ChkSelectAll.FindStringExact(gridtxtItem.TextBox1.Text)
             If foundIndex > -1 Then
                 ChkSelectAll.SetItemChecked(foundIndex, True)
             End If
@@ -224,14 +224,20 @@ Public Class Frm_ItemPreferedPartyReport
             cn.Close()
             cn.Open()
             ' The first code is taken as is, so the list never starts with a comma.
-            If hfqry = "" Then
-                hfqry = Trim(cmd.ExecuteScalar)
+            Dim code As String = Trim(cmd.ExecuteScalar)
+            If code = "" Then
+            ElseIf hfqry = "" Then
+                hfqry = code
             Else
-                hfqry = Trim(hfqry) & "," & Trim(cmd.ExecuteScalar)
+                hfqry = Trim(hfqry) & "," & code
             End If
 
             cn.Close()
         Next
+        If hfqry = "" Then
+            MsgBox(" Record Not Found ", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         ' The right outer join keeps every selected item even when it has no linked party, and
         ' such rows show "***** No Party *****" as the party.
         filter = "Select MstItmL.CdPartyNm,isnull(MstLedger.LedNme+ '   City:-' +MstLedger.City,'***** No Party *****') As Party,MstItm.CdItem,MstItm.ItemNme ,MstLedger.Address1,MstLedger.Address2,MstLedger.City,MstLedger.District,MstLedger.State from MstItmL right outer Join MstItm on MstItmL.CdItem =MstItm.CdItem left outer Join MstLedger On MstLedger.CdLed=MstItmL.CdPartyNm Where MstItm.CdItem in (" & hfqry & ") Order By MstLedger.LedNme,MstItm.ItemNme"
