@@ -160,6 +160,11 @@ Public Class Frm_ItemRate
             txtNewMinRate.Focus()
             Exit Sub
         End If
+        If Val(txtNewMinRate.Text) > Val(txtNewMaxRate.Text) Then
+            MsgBox("Enter Maximum Rate >= Minimum Rate ", , MsgTitle)
+            txtNewMaxRate.Focus()
+            Exit Sub
+        End If
         ' Each item may have only one pending ('P') rate entry. An existing one is either marked
         ' 'C' with the user's consent, or the save is abandoned.
         sql = "Select CdItem From TrnItemRate Where CdItem=@CdItem and Approve='P' "
@@ -185,6 +190,10 @@ Public Class Frm_ItemRate
         End If
         cn.Close()
         codegenerate()
+        If CdEntNo = "" Then
+            MsgBox("Data Not Inserted ", , MsgTitle)
+            Exit Sub
+        End If
         ' This must run after codegenerate, because the entry number comes from CdEntNo rather
         ' than from a parameter. New rows always start as 'P' (pending).
         sql = "Insert Into TrnItemRate (Entno,ItDate,CdItem,MinRate,MaxRate,Approve,CdUser,Host) Values (" & CdEntNo & ",@ItDate,@CdItem,@MinRate,@MaxRate,'P'," & UserCode & "," & host1 & ")"
@@ -225,8 +234,8 @@ Public Class Frm_ItemRate
             End If
             cn.Close()
         Catch ex As Exception
-            ' Any error here is swallowed, so CdEntNo keeps whatever value it held before this
-            ' call.
+            ' On any error CdEntNo is left empty, and the caller then skips the insert.
+            CdEntNo = ""
             ex.ToString()
         End Try
         cn.Close()
