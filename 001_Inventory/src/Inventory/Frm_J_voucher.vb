@@ -67,7 +67,7 @@ Public Class Frm_J_voucher
         GropboxRePaint(Panel1)
     End Sub
 
-    Private Sub Panel2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
+    Private Sub Panel2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
         GropboxRePaint(Panel2)
     End Sub
 
@@ -232,7 +232,11 @@ Public Class Frm_J_voucher
         End If
         If chkpartynm.Checked = True Then
             If gridsearchpartynm.TextBox1.Text <> "" Then
-                If where = "" Then where = " and MstLedger.lednme=@lednme and TrnPayrec.trntype='jv' AND TrnPayrec.IsEditDel = 'C'"
+                If where = "" Then
+                    where = " and MstLedger.lednme=@lednme and TrnPayrec.trntype='jv' AND TrnPayrec.IsEditDel = 'C'"
+                Else
+                    where = where & " and MstLedger.lednme=@lednme and TrnPayrec.trntype='jv' AND TrnPayrec.IsEditDel = 'C'"
+                End If
             End If
         End If
         If chkamt.Checked = True Then
@@ -586,6 +590,10 @@ again:
         i = 0
         ETYP = ""
 
+        If txttotalcredit.Text <> txttotaldebit.Text Then
+            MsgBox("Total credit and Debit must be Equal", MsgBoxStyle.Information)
+            Exit Sub
+        End If
 
         ConCommit.Close()
         ConCommit.Open()
@@ -820,6 +828,10 @@ again:
                 CmdCommit.Connection = ConCommit
                 del = CmdCommit.ExecuteNonQuery()
                 If del > 0 Then
+                    CmdCommit.CommandText = "delete from trnledger where entno=@entno and etyp='JV'"
+                    CmdCommit.Parameters.Clear()
+                    CmdCommit.Parameters.AddWithValue("@entno", txtcode.Text)
+                    CmdCommit.ExecuteNonQuery()
                     MsgBox("Data Is Deleted Sucessfully", , MsgTitle)
                     Call cleartext()
                 End If
@@ -835,6 +847,7 @@ again:
         txtcredit.Text = MSFGrid1.TextMatrix(MSFGrid1.Row, 3)
         txtdiscription.Text = MSFGrid1.TextMatrix(MSFGrid1.Row, 4)
         MSFGrid1.RemoveItem(MSFGrid1.Row)
+        TotalCrDr()
 
     End Sub
 
