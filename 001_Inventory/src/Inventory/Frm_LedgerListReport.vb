@@ -59,6 +59,9 @@ Public Class Frm_LedgerListReport
                 If ChkGroupName.Checked = True Then
                     Call Inst_RSet1("CdGrp", "Code Group", 8, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "LadgerList", "N", "")
                 End If
+                If Chkaddress2.Checked = True Then
+                    Call Inst_RSet1("Address2", "Address 2", 15, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "LadgerList", "N", "")
+                End If
                 If Chksubgrp.Checked = True Then
                     Call Inst_RSet1("CdSub", "Code SubGroup", 8, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "LadgerList", "N", "")
                 End If
@@ -113,7 +116,6 @@ Public Class Frm_LedgerListReport
                         Call rrr.Excel_Export(ss1, "", t1, t2, t3, t4, RptName, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
 
                     End If
-                    FrmBrowser.Show()
                     ss1.Close()
                     ss2.Close()
                 End If
