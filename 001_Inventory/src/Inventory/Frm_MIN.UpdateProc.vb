@@ -168,9 +168,10 @@ Partial Public Class Frm_MIN
             '******************************************************************** code for checking min no exist or not
             '********************************************************
             '*****checking record alerdy exist or not
-            sql = "SELECT TrnMIN.CdMINNo,TrnMIN.Series FROM TrnMIN INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed where MstLedger.LedNmE=@LedNmE and TrnMIN.IsEditDel='C' And TrnMIN.BranchNo='" & branchno.ToString & "'"
+            sql = "SELECT TrnMIN.CdMINNo,TrnMIN.Series FROM TrnMIN INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed where MstLedger.LedNmE=@LedNmE and TrnMIN.IsEditDel='C' And TrnMIN.BranchNo='" & branchno.ToString & "' And TrnMIN.EntNo<>@OldCode"
             cmd = New SqlClient.SqlCommand(sql, cn)
             cmd.Parameters.AddWithValue("@LedNmE", Gridtxtsupplier.TextBox1.Text)
+            cmd.Parameters.AddWithValue("@OldCode", oldcode.ToString)
             cn.Open()
             dr = cmd.ExecuteReader
             While dr.Read
@@ -338,7 +339,9 @@ Partial Public Class Frm_MIN
                         cn.Close()
                     End If
                     ' A row with no item name writes no line and no stock change. Its PO update
-                    ' below still runs when column 16 is set.
+                    ' below still runs when column 16 is set, but with CdItem 0 it matches no
+                    ' PO line.
+                    CdItem = 0
                     If Not MSF.get_TextMatrix(i, 4) = "" Then
                         cmd = New SqlClient.SqlCommand("select CdItem from MstItm where ItemNme=@ItemNme", cn)
                         cmd.Parameters.AddWithValue("@ItemNme", MSF.get_TextMatrix(i, 4))
@@ -381,14 +384,14 @@ Partial Public Class Frm_MIN
 
                         m = CmdCommit.ExecuteNonQuery()
 
-                        ' The WHERE filters on entry number only, so each Direct Stock row
-                        ' rewrites data, ApprovedQty and AppUnitQty on every line of the entry
-                        ' with its own column 22 quantity.
+                        ' The WHERE filters on entry number and data='MIN', so each Direct Stock
+                        ' row rewrites data, ApprovedQty and AppUnitQty only on the line just
+                        ' inserted, with its own column 22 quantity.
                         If cmbtype.Text = "Direct Stock" Then
 
                             CmdCommit.Parameters.Clear()
                             CmdCommit.CommandText = " Update TrnMINL set data='JV', ApprovedQty='" & Format(Val(MSF.get_TextMatrix(i, 22)), "0.00") & "',AppUnitQty='" & _
-                            Format(Val(MSF.get_TextMatrix(i, 22)), "0.00") & "' where entno=@EntNo"
+                            Format(Val(MSF.get_TextMatrix(i, 22)), "0.00") & "' where entno=@EntNo and data='MIN'"
                             CmdCommit.Parameters.AddWithValue("@EntNo", txtcode.Text)
                             CmdCommit.Connection = ConCommit
                             m = CmdCommit.ExecuteNonQuery()
