@@ -204,7 +204,7 @@ Partial Public Class Frm_MIN
                         Indentno += ds.Tables(0).Rows(J).ItemArray(8).ToString + "-" + ds.Tables(0).Rows(J).ItemArray(9).ToString + ","
                     End If
 
-                    If Pono.Contains(ds.Tables(0).Rows(J).ItemArray(5).ToString + "-" + ds.Tables(0).Rows(J).ItemArray(6).ToString) Then
+                    If ("," + Pono).Contains("," + ds.Tables(0).Rows(J).ItemArray(5).ToString + "-" + ds.Tables(0).Rows(J).ItemArray(6).ToString + ",") Then
                     Else
                         Pono += ds.Tables(0).Rows(J).ItemArray(5).ToString + "-" + ds.Tables(0).Rows(J).ItemArray(6).ToString + ","
                     End If
