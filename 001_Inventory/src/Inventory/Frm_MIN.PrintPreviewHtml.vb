@@ -139,7 +139,7 @@ Namespace Inventory
                     ' StreamWriter does not create the folder, so C:\Temp1 must already exist.
                     ' Otherwise the error reaches the Catch. An existing file at this path is
                     ' overwritten.
-                    Dim sw As New StreamWriter("C:\Temp1\Min Detailhtml.html")
+                    Using sw As New StreamWriter("C:\Temp1\Min Detailhtml.html")
                     sw.WriteLine("<!DOCTYPE html PUBLIC ""-//W3C//DTD XHTML 1.0 Transitional//EN"" ""http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd"">")
                     sw.WriteLine("<html xmlns=""http://www.w3.org/1999/xhtml"" >")
                     sw.WriteLine("<head>  <title>MIN Report</title>")
@@ -261,11 +261,11 @@ Namespace Inventory
                                 strText = strText & ds.Tables(0).Rows(s).ItemArray(8).ToString & "-" & ds.Tables(0).Rows(s).ItemArray(9).ToString & ","
                             End If
 
-                            If pono.Contains(ds.Tables(0).Rows(0).ItemArray(5).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(6).ToString) Then
+                            If pono.Contains(ds.Tables(0).Rows(s).ItemArray(5).ToString & "-" & ds.Tables(0).Rows(s).ItemArray(6).ToString) Then
 
                             Else
 
-                                pono = pono & ds.Tables(0).Rows(0).ItemArray(5).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(6).ToString & ","
+                                pono = pono & ds.Tables(0).Rows(s).ItemArray(5).ToString & "-" & ds.Tables(0).Rows(s).ItemArray(6).ToString & ","
                             End If
 
 
@@ -546,6 +546,7 @@ Namespace Inventory
                     ' The writer is closed, which flushes the file, before the browser is shown,
                     ' so the page it opens is complete.
                     sw.Close()
+                    End Using
 
                     ' This must stay the same path as the StreamWriter above.
                     iERepoFileName = "C:\Temp1\Min Detailhtml.html"
