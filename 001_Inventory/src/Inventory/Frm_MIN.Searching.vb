@@ -144,6 +144,8 @@ Partial Public Class Frm_MIN
         While dr.Read <> False
             j = 2
             MSF1.Rows = MSF1.Rows + 1
+            str1 = ""
+            Int1 = 0
 
             If (Convert.ToString(dr.GetValue(0)) <> (" ")) And Not dr.IsDBNull(0) Then
                 str1 = dr.GetString(0)
@@ -368,7 +370,7 @@ Partial Public Class Frm_MIN
                 End If
             End If
             ' Row total is value less discount plus both VATs: 500 - 25 + 47.50 + 9.50 = 532.00.
-            tot1 = assval - Val(Me.MSF.TextMatrix(Me.MSF.Row, 28)) + Val(Me.MSF.TextMatrix(Me.MSF.Row, 32) + Val(Me.MSF.TextMatrix(Me.MSF.Row, 34)))
+            tot1 = assval - Val(Me.MSF.TextMatrix(Me.MSF.Row, 28)) + Val(Me.MSF.TextMatrix(Me.MSF.Row, 32)) + Val(Me.MSF.TextMatrix(Me.MSF.Row, 34))
             tot1 = CDec(Format(tot1, "0.00"))
             Me.MSF.TextMatrix(Me.MSF.Row, 36) = tot1.ToString
         Else
@@ -438,9 +440,11 @@ Partial Public Class Frm_MIN
         If Me.MSF.TextMatrix(Me.MSF.Row, 22) = "" Or Me.MSF.TextMatrix(Me.MSF.Row, 24) = "0.00" Then
             Exit Sub
         End If
-        ' Convert.ToDecimal throws on text that is not a number, so column 22 must hold numeric
-        ' text by this point.
-        qty = Convert.ToDecimal(Me.MSF.TextMatrix(Me.MSF.Row, 22))
+        ' Text in column 22 that is not yet a number, such as a lone "." or "-", stops the
+        ' totals here.
+        If Not Decimal.TryParse(Me.MSF.TextMatrix(Me.MSF.Row, 22), qty) Then
+            Exit Sub
+        End If
         rate1 = Val(Me.MSF.TextMatrix(Me.MSF.Row, 24))
         ' Quantity is kept to three decimals and rate to two, and both are written back to their
         ' cells.
