@@ -59,16 +59,16 @@ Partial Public Class Frm_MIN
             ' Columns: 1 name, 2 sign (default "+"), 3 percentage, 4 amount (zeroed), 5 formula, 6
             ' and 7 from fields 7 and 6 (swapped), 8 from field 9. Column 7 is the code used in
             ' the Tp and Ta script names.
-            MSFTax.set_TextMatrix(MSFTax.Row, 1, IIf(dr.IsDBNull(10), "", dr.GetString(10)).ToString)
-            MSFTax.set_TextMatrix(MSFTax.Row, 2, IIf(dr.IsDBNull(3), "+", dr.GetString(3)).ToString)
-            val = IIf(dr.IsDBNull(4), "0.00", Format(dr.GetDouble(4), "0.00"))
+            MSFTax.set_TextMatrix(MSFTax.Row, 1, If(dr.IsDBNull(10), "", dr.GetString(10)).ToString)
+            MSFTax.set_TextMatrix(MSFTax.Row, 2, If(dr.IsDBNull(3), "+", dr.GetString(3)).ToString)
+            val = If(dr.IsDBNull(4), "0.00", Format(dr.GetDouble(4), "0.00"))
             MSFTax.set_TextMatrix(MSFTax.Row, 3, val.ToString)
             val = 0.0
             MSFTax.set_TextMatrix(MSFTax.Row, 4, val.ToString)
-            MSFTax.set_TextMatrix(MSFTax.Row, 5, IIf(dr.IsDBNull(5), "", dr.GetString(5)).ToString)
-            MSFTax.set_TextMatrix(MSFTax.Row, 6, IIf(dr.IsDBNull(7), "", dr.GetByte(7)).ToString)
-            MSFTax.set_TextMatrix(MSFTax.Row, 7, IIf(dr.IsDBNull(6), "", dr.GetByte(6)).ToString)
-            MSFTax.set_TextMatrix(MSFTax.Row, 8, IIf(dr.IsDBNull(9), "", dr.GetByte(9)).ToString)
+            MSFTax.set_TextMatrix(MSFTax.Row, 5, If(dr.IsDBNull(5), "", dr.GetString(5)).ToString)
+            MSFTax.set_TextMatrix(MSFTax.Row, 6, If(dr.IsDBNull(7), "", dr.GetByte(7).ToString).ToString)
+            MSFTax.set_TextMatrix(MSFTax.Row, 7, If(dr.IsDBNull(6), "", dr.GetByte(6).ToString).ToString)
+            MSFTax.set_TextMatrix(MSFTax.Row, 8, If(dr.IsDBNull(9), "", dr.GetByte(9).ToString).ToString)
 
             ' These row numbers steer Tax_Calc, so each is recorded before Tax_Calc runs for this
             ' row.
@@ -454,7 +454,7 @@ Partial Public Class Frm_MIN
         dr = cmd.ExecuteReader
 
         Do While dr.Read()
-            If gridtxtseries.TextBox1.Text = dr.GetString(1) And txtminno.Text = dr.GetInt64(0) Then
+            If gridtxtseries.TextBox1.Text = dr.GetString(1) And Val(txtminno.Text) = dr.GetInt64(0) Then
                 flag = True
                 LBMessage.Text = "Received Quantity is Read Only !!"
                 Exit Do
