@@ -23,15 +23,17 @@ Partial Public Class Frm_MIN
         dr = cmd.ExecuteReader
 
         While (dr.Read())
-            ' And evaluates both sides, so CDbl(txtminno.Text) runs on every row and throws when
-            ' the number box is empty or not numeric.
-            If (gridtxtseries.TextBox1.Text = dr.GetString(1) And CDbl(txtminno.Text) = dr.GetInt64(0)) Then
+            ' AndAlso stops early, so CDbl(txtminno.Text) runs only when the series matches and
+            ' the number box holds a number.
+            If (gridtxtseries.TextBox1.Text = dr.GetString(1) AndAlso IsNumeric(txtminno.Text) AndAlso CDbl(txtminno.Text) = dr.GetInt64(0)) Then
                 c = True
                 LBMessage.Text = "Received Quantity is Read Only !!"
 
+                dr.Close()
                 Exit Sub
             End If
         End While
+        dr.Close()
 
     End Sub
 
