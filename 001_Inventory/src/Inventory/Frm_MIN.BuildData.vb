@@ -290,7 +290,7 @@ Partial Public Class Frm_MIN
         ' reads only for types outside this group.
         If cmbtype.Text = "Direct" Or cmbtype.Text = "Gate Pass" Or cmbtype.Text = "Direct Stock" Then
 
-            If cmbtype.Text = "Direct" Or cmbtype.Text = "JV" Then
+            If cmbtype.Text = "Direct" Or cmbtype.Text = "Direct Stock" Then
                 CheckedListBox1.Visible = False
             End If
 
