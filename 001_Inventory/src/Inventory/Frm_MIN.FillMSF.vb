@@ -259,10 +259,10 @@ Partial Public Class Frm_MIN
                 If MyVar > 0 Then
                     If Convert.ToString(dr.GetValue(11)) <> " " And Not IsDBNull(dr.GetValue(11)) Then
                         Dim netamt, MyAmt As Double
-                        MyAmt = dr.GetDouble(12)
+                        MyAmt = dr.GetDouble(If(cbimtoimvat.Checked, 14, 12))
                         'compute discount on amount
                         netamt = dr.GetDouble(5)
-                        ' Column 12 is treated as a percentage of the rate. Example: rate 200 with
+                        ' DisPer is treated as a percentage of the rate. Example: rate 200 with
                         ' 5 gives 10 off, so 190 goes into column 24.
                         MyAmt = (netamt * MyAmt) / 100
                         netamt = netamt - MyAmt
@@ -282,14 +282,14 @@ Partial Public Class Frm_MIN
                 ' Columns 30 and 38 are written only when cbimtoimvat is ticked, because only that
                 ' query returns the tax columns.
                 If cbimtoimvat.Checked = True Then
-                    If Convert.ToString(dr.GetValue(12)) <> " " And Not IsDBNull(dr.GetValue(11)) Then
-                        det2 = dr.GetDouble(11)
+                    If Convert.ToString(dr.GetValue(12)) <> " " And Not IsDBNull(dr.GetValue(12)) Then
+                        det2 = dr.GetDouble(12)
                         MSF.TextMatrix(MSF.Row, 30) = det2.ToString
                     Else
                         det2 = ""
                     End If
-                    If Convert.ToString(dr.GetValue(13)) <> " " And Not IsDBNull(dr.GetValue(12)) Then
-                        det2 = dr.GetDouble(12)
+                    If Convert.ToString(dr.GetValue(13)) <> " " And Not IsDBNull(dr.GetValue(13)) Then
+                        det2 = dr.GetDouble(13)
                         MSF.TextMatrix(MSF.Row, 38) = det2.ToString
                     Else
                         det2 = ""
