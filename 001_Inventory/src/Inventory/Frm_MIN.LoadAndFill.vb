@@ -355,7 +355,8 @@ Partial Public Class Frm_MIN
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            txtcode.Text = ""
+            MsgBox(ex.Message)
         End Try
         cn.Close()
     End Sub
