@@ -237,6 +237,8 @@ Partial Public Class Frm_MIN
         Else
             lvalue = 0
         End If
+        dr1.Close()
+        cn.Close()
         If lvalue = 1 Then
             PnlAltItm.Visible = True
             MSFAltItm.Visible = True
@@ -292,7 +294,7 @@ Partial Public Class Frm_MIN
                 SetTextBox1()
             End If
         Else
-            If MSF.Col = 3 Then
+            If MSFTax.Col = 3 Then
                 If MSF.get_TextMatrix(MSF.Row, 7) = "2" Or MSF.get_TextMatrix(MSF.Row, 7) = "7" Or MSF.get_TextMatrix(MSF.Row, 7) = "8" Then
                 Else
                     SetTextBox1()
