@@ -133,7 +133,7 @@ Partial Public Class Frm_MIN
                     lbldesc.SendToBack()
                     lbldesc.Visible = False
 
-                    If MSF.Row = MSF.Rows - 1 Then
+                    If MSF.Row = MSF.Rows - 2 Then
                         MSFTax.Row = 1
                         MSFTax.Col = 3
                         SetTextBox1()
@@ -325,6 +325,19 @@ Partial Public Class Frm_MIN
                     If Val(MSF.TextMatrix(MSF.Row, 22)) <= Val(MSF.TextMatrix(MSF.Row, 20)) Then
                     ElseIf MsgBox("Received Qty Must Be Less Then Challan Quantity !!", MsgBoxStyle.YesNo, MsgTitle) = MsgBoxResult.Yes Then
                         MSF.TextMatrix(MSF.Row, 22) = MSF.TextMatrix(MSF.Row, 20)
+                        MSF.Col = 20
+                        MSF.CellBackColor = Color.White
+                        MSF.Col = 22
+                        MSF.CellBackColor = Color.White
+                        If MSF.TextMatrix(MSF.Row, 6) = MSF.TextMatrix(MSF.Row, 10) Then
+                            newqty = VB6.Format(Val(MSF.TextMatrix(MSF.Row, 22)), "0.00")
+                            MSF.TextMatrix(MSF.Row, 12) = newqty.ToString
+                        Else
+                            itmcode = GetItemCode(MSF.TextMatrix(MSF.Row, 4))
+                            UnitQty = GetUQty(Val(MSF.TextMatrix(MSF.Row, 22)), itmcode)
+                            JUnit = VB6.Format(UnitQty, "0.00")
+                            MSF.TextMatrix(MSF.Row, 12) = JUnit.ToString
+                        End If
                         MSF.Row = MSF.Row
                         MSF.Col = 24
                         SetTextBox()
@@ -457,6 +470,10 @@ Partial Public Class Frm_MIN
                         ' In edit mode, leaving the last row ends grid entry and moves focus to
                         ' the remarks.
                         If MSF.Row = MSF.Rows - 1 Then
+                            If ChkVatAmt.Checked = False And cbimtoimvat.Checked = False Then
+                                assval = Val(MSF.TextMatrix(MSF.Row - 1, 22)) * Val(MSF.TextMatrix(MSF.Row - 1, 24))
+                                MSF.TextMatrix(MSF.Row - 1, 36) = assval.ToString
+                            End If
                             txtremarks.Focus()
                             Exit Sub
                         Else
