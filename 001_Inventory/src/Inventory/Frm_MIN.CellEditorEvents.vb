@@ -284,14 +284,8 @@ Partial Public Class Frm_MIN
             End If
         End If
         If Gridtxtsupplier.TextBox1.Text <> "" Then
-            ' The row index is read from the cell's text at position 50, one digit when the text
-            ' is 53 long and two when it is 54; any other length leaves cellindex at 0, so the
-            ' first row is read.
-            If Atxtset.DataGridView1.CurrentCell.ToString.Length = 53 Then
-                cellindex = Atxtset.DataGridView1.CurrentCell.ToString.Substring(50, 1)
-            ElseIf Atxtset.DataGridView1.CurrentCell.ToString.Length = 54 Then
-                cellindex = Atxtset.DataGridView1.CurrentCell.ToString.Substring(50, 2)
-            End If
+            ' The row index is taken from the current cell.
+            cellindex = Atxtset.DataGridView1.CurrentCell.RowIndex
             If cellindex >= 0 Then
                 ' A blank first cell ends the handler here, so lbldesc keeps its previous text.
                 If Atxtset.DataGridView1.Rows(cellindex).Cells(0).Value.Equals(DBNull.Value) Then
@@ -420,7 +414,6 @@ Partial Public Class Frm_MIN
             Else
                 txtminno.Focus()
             End If
-            txtminno.Focus()
         End If
     End Sub
 
