@@ -17,7 +17,13 @@ Partial Public Class Frm_MIN
                 mtbmindate.Text = Format(ServerDateTime, "dd/MM/yyyy")
             Else
 
-                ' Years before 1940 are rejected and the cursor stays on the date.
+                ' A date that cannot be read and years before 1940 are rejected, and the cursor
+                ' stays on the date.
+                If Not IsDate(mtbmindate.Text) Then
+                    MsgBox("Enter a Valid Date !!", MsgBoxStyle.OkOnly, MsgTitle)
+                    mtbmindate.Focus()
+                    Exit Sub
+                End If
                 If Year(CDate(mtbmindate.Text)) < 1940 Then
                     MsgBox("Year Must Be Greater than 1940 !!", MsgBoxStyle.OkOnly, MsgTitle)
                     mtbmindate.Focus()
@@ -94,6 +100,7 @@ Partial Public Class Frm_MIN
                     Dim pono As String = ""
                     While dr.Read
                         i = i + 1
+                        If i > UBound(s) Then ReDim Preserve s(i + 100)
                         pono = dr(0)
                         s(i) = pono
                     End While
