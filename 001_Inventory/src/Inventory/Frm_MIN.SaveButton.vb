@@ -17,7 +17,11 @@ Partial Public Class Frm_MIN
 #Region "  Save  "
 
     Private Sub btnsave1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave1.Click
-        ' A closed month blocks the save before any other check.
+        ' An empty date mask reads "/  /" and is refused before any date conversion.
+        If mtbmindate.Text.Trim = "/  /" Then
+            MsgBox("Enter the MIN Date !!!") : mtbmindate.Focus() : Exit Sub
+        End If
+        ' A closed month blocks the save before the other checks.
         If ChkMonthEnd("MIN", mtbmindate.Text) = True Then
             MsgBox("This Month Already Close, You Can Not Insert/Update/Delete Data For This Month", MsgBoxStyle.Critical, devlop)
             Exit Sub
@@ -67,9 +71,8 @@ Partial Public Class Frm_MIN
         For i = 1 To MSF.Rows - 2
             If MSF.get_TextMatrix(i, 4) <> "" Then
                 sql = "SELECT Approve FROM MstItm where MstItm.ItemNme = @ItemNme "
-                ' app has no initializer. If an item name is not found, app keeps the previous
-                ' row's value; on the first row it is 0 and the check fails.
-                cn.Close() : cn.Open() : Dim app As Integer
+                ' app starts at 0 on each row, so if an item name is not found the check fails.
+                cn.Close() : cn.Open() : Dim app As Integer = 0
                 cmd.CommandText = sql
                 cmd.Connection = cn
                 cmd.Parameters.Clear()
