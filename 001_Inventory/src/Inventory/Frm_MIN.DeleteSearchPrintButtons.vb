@@ -183,7 +183,7 @@ Partial Public Class Frm_MIN
                     x = CmdCommit.ExecuteNonQuery
                     ' The quantity restores, the stock reversal and the delete marks are committed
                     ' together.
-                    Trans.Commit()
+                    If k > 0 And x > 0 Then Trans.Commit() Else Trans.Rollback()
                     ' The success message needs both the header and at least one line to be
                     ' marked.
                     If k > 0 And x > 0 Then
@@ -316,7 +316,7 @@ Partial Public Class Frm_MIN
             If chkrate.Checked = True Then
                 If cbimtoimvat.Checked = False Then
                     For j = 1 To MSF.Rows - 2
-                        Dim rate As Double
+                        Dim rate As Double = 0
                         avat = 0
                         ' The division is skipped when the quantity is zero.
                         If Val(MSF.TextMatrix(j, 22)) <> 0 Then
