@@ -111,7 +111,8 @@ Partial Public Class Frm_MIN
         Dim purgypno, gypno, purgyentno, gyentno As Integer
         Dim issueentno, issueno, iitmcd As Integer
         Dim rgppono() As String
-        Dim issuentno, issiitmcd, issuenotr, resing, issunotr As Integer
+        Dim issuentno, issiitmcd, issuenotr, resing As Integer
+        Dim issunotr As Double
         Dim srr() As String
         Dim unitdcd As Integer
         Dim iitmst As String
@@ -230,7 +231,7 @@ Partial Public Class Frm_MIN
             While dr.Read()
                 ' GetInt64 compared with text forces a numeric conversion. A non-numeric MIN
                 ' number throws and ends in the Catch block.
-                If dr.GetInt64(0) = txtminno.Text.Trim And dr.GetString(1) = gridtxtseries.TextBox1.Text Then
+                If dr.GetInt64(0) = txtminno.Text.Trim And dr.GetString(1) = Replace(gridtxtseries.TextBox1.Text, " ", "", 1) Then
                     fl = 1
                     Exit While
                 End If
@@ -424,7 +425,7 @@ Partial Public Class Frm_MIN
                 For q As Integer = 1 To MSF.Rows - 1
                     pendqty = Val(MSF.TextMatrix(q, 18)) - Val(MSF.TextMatrix(q, 22))
                     pendqty = Val(MSF.TextMatrix(q, 46))
-                    MSF.TextMatrix(MSF.Row, 46) = pendqty.ToString
+                    MSF.TextMatrix(q, 46) = pendqty.ToString
 
                     ' If the unit name is not found, unitdcd keeps the value from the previous
                     ' grid row (0 before the first).
@@ -532,7 +533,7 @@ Partial Public Class Frm_MIN
                             CmdCommit.Connection = ConCommit
                             res = CmdCommit.ExecuteNonQuery()
                             If cmbtype.Text = "Direct Stock" Then
-                                CmdCommit.CommandText = " Update TrnMINL set data='JV', ApprovedQty=@ApprovedQty,AppUnitQty=@AppUnitQty where entno=@entno"
+                                CmdCommit.CommandText = " Update TrnMINL set data='JV', ApprovedQty=@ApprovedQty,AppUnitQty=@AppUnitQty where entno=@entno and data='MIN'"
                                 CmdCommit.Parameters.Clear()
                                 CmdCommit.Parameters.AddWithValue("@ApprovedQty", Format(Val(MSF.TextMatrix(q, 22)), "0.00"))
                                 CmdCommit.Parameters.AddWithValue("@AppUnitQty", Format(Val(MSF.TextMatrix(q, 22)), "0.00"))
@@ -569,7 +570,7 @@ Partial Public Class Frm_MIN
                                 dr = cmd.ExecuteReader
                                 If dr.HasRows Then
                                     While dr.Read()
-                                        issunotr = CInt(dr(0))
+                                        issunotr = CDbl(dr(0))
                                         issuentno = CInt(dr(1))
                                     End While
                                 End If
@@ -601,9 +602,9 @@ Partial Public Class Frm_MIN
 
                     cnt += 1
 
-                    ' This runs for every grid row with a PO reference, including rows skipped by
-                    ' the item-name check above.
-                    If Not cmbtype.Text = "Gate Pass" And Not MSF.TextMatrix(q, 16) = "" Then
+                    ' This runs for every grid row with a PO reference and an item name, including
+                    ' rows skipped by the quantity check above.
+                    If Not cmbtype.Text = "Gate Pass" And Not MSF.TextMatrix(q, 16) = "" And Not MSF.TextMatrix(q, 4) = "" Then
                         Dim vrgpno As String
                         vrgpno = MSF.TextMatrix(q, 16)
                         rgppono = vrgpno.Split(" ")
