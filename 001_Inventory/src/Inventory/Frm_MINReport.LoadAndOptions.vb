@@ -451,6 +451,7 @@ Partial Public Class Frm_MINReport
                 chkpodate.Enabled = True
                 chkuserDt.Enabled = True
                 chkminudt.Enabled = True
+                ChkAppQty.Enabled = True
                 ChkAppQty.Checked = True
 
                 frst = Clb1.Items.Count
@@ -593,6 +594,7 @@ Partial Public Class Frm_MINReport
             chkrate.Enabled = True
             chkUnit.Enabled = True
             Clb.Enabled = True
+            ChkAppQty.Enabled = True
 
         End If
 
