@@ -158,22 +158,22 @@ Partial Public Class Frm_MINReport
                             "  FROM TrnMIN INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed INNER JOIN MstEmp ON TrnMIN.CdReceivedBy = MstEmp.empid left JOIN TrnPurchaseOrder ON TrnMINL.POEntNo = TrnPurchaseOrder.EntNo" & hfqry & "AND TrnMIN.IsEditDel = 'C' And TrnMIN.BranchNo='" & branchno.ToString & "'"
                 Else
 
-                    ' Summary modes group by supplier, by date, or by month and year. Quantity and
-                    ' tax columns are summed over every line joined to each receipt.
+                    ' Summary modes group by supplier, by date, or by month and year. Quantities
+                    ' are summed over every joined line; each receipt's amount and taxes count once.
                     If rdbtnsupplier.Checked = True Then
-                        stQuery = "SELECT MstLedger.LedNmE AS SupplierName, SUM(TrnMINL.Recddqty) AS 'RecdQty',sum(TrnMINL.ApprovedQty) AS 'AppQty', SUM(DISTINCT TrnMIN.Amt) AS Amount,  SUM(TrnMIN.Ta1) AS Ta1, SUM(TrnMIN.Ta2) AS Ta2, SUM(TrnMIN.Ta3) AS Ta3, SUM(TrnMIN.Ta4) AS Ta4, SUM(TrnMIN.Ta5) AS Ta5, SUM(TrnMIN.Ta6) AS Ta6, SUM(TrnMIN.Ta7) AS Ta7, SUM(TrnMIN.Ta8) AS Ta8, SUM(TrnMIN.Ta9) AS Ta9, SUM(TrnMIN.Ta10) AS Ta10, SUM(TrnMIN.Ta11) AS Ta11, SUM(TrnMIN.Ta12) AS Ta12, SUM(TrnMIN.Ta13) AS Ta13, SUM(TrnMIN.Ta14) AS Ta14 " & _
-                    "FROM TrnMIN INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo" & hfqry & " And TrnMIN.BranchNo='" & branchno.ToString & "' GROUP BY MstLedger.LedNmE"
+                        stQuery = "SELECT SupplierName, SUM(RecdQty) AS 'RecdQty', SUM(AppQty) AS 'AppQty', SUM(Amount) AS Amount, SUM(Ta1) AS Ta1, SUM(Ta2) AS Ta2, SUM(Ta3) AS Ta3, SUM(Ta4) AS Ta4, SUM(Ta5) AS Ta5, SUM(Ta6) AS Ta6, SUM(Ta7) AS Ta7, SUM(Ta8) AS Ta8, SUM(Ta9) AS Ta9, SUM(Ta10) AS Ta10, SUM(Ta11) AS Ta11, SUM(Ta12) AS Ta12, SUM(Ta13) AS Ta13, SUM(Ta14) AS Ta14 FROM (SELECT MstLedger.LedNmE AS SupplierName, SUM(TrnMINL.Recdqty) AS RecdQty,sum(TrnMINL.ApprovedQty) AS AppQty, MAX(TrnMIN.Amt) AS Amount, MAX(TrnMIN.Ta1) AS Ta1, MAX(TrnMIN.Ta2) AS Ta2, MAX(TrnMIN.Ta3) AS Ta3, MAX(TrnMIN.Ta4) AS Ta4, MAX(TrnMIN.Ta5) AS Ta5, MAX(TrnMIN.Ta6) AS Ta6, MAX(TrnMIN.Ta7) AS Ta7, MAX(TrnMIN.Ta8) AS Ta8, MAX(TrnMIN.Ta9) AS Ta9, MAX(TrnMIN.Ta10) AS Ta10, MAX(TrnMIN.Ta11) AS Ta11, MAX(TrnMIN.Ta12) AS Ta12, MAX(TrnMIN.Ta13) AS Ta13, MAX(TrnMIN.Ta14) AS Ta14 " & _
+                    "FROM TrnMIN INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo" & hfqry & " AND TrnMIN.IsEditDel = 'C' And TrnMIN.BranchNo='" & branchno.ToString & "' GROUP BY MstLedger.LedNmE, TrnMIN.EntNo) AS MINSum GROUP BY SupplierName"
                     ElseIf rdbtndtwise.Checked = True Then
-                        stQuery = "SELECT TrnMIN.MINDt, SUM(TrnMINL.Recdqty) AS 'recdQty',sum(TrnMINL.ApprovedQty) AS 'AppQty', SUM(DISTINCT TrnMIN.Amt) AS Amount, SUM(TrnMIN.Ta1) AS Ta1, SUM(TrnMIN.Ta2) AS Ta2, SUM(TrnMIN.Ta3) AS Ta3, SUM(TrnMIN.Ta4) AS Ta4, SUM(TrnMIN.Ta5) AS Ta5, SUM(TrnMIN.Ta6) AS Ta6, SUM(TrnMIN.Ta7) AS Ta7, SUM(TrnMIN.Ta8) AS Ta8, SUM(TrnMIN.Ta9) AS Ta9, SUM(TrnMIN.Ta10) AS Ta10, SUM(TrnMIN.Ta11) AS Ta11, SUM(TrnMIN.Ta12) AS Ta12, SUM(TrnMIN.Ta13) AS Ta13, SUM(TrnMIN.Ta14) AS Ta14 " & _
-                   "FROM TrnMIN INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo" & hfqry & " And TrnMIN.BranchNo='" & branchno.ToString & "' GROUP BY TrnMIN.MINDt"
+                        stQuery = "SELECT MINDt, SUM(RecdQty) AS 'recdQty', SUM(AppQty) AS 'AppQty', SUM(Amount) AS Amount, SUM(Ta1) AS Ta1, SUM(Ta2) AS Ta2, SUM(Ta3) AS Ta3, SUM(Ta4) AS Ta4, SUM(Ta5) AS Ta5, SUM(Ta6) AS Ta6, SUM(Ta7) AS Ta7, SUM(Ta8) AS Ta8, SUM(Ta9) AS Ta9, SUM(Ta10) AS Ta10, SUM(Ta11) AS Ta11, SUM(Ta12) AS Ta12, SUM(Ta13) AS Ta13, SUM(Ta14) AS Ta14 FROM (SELECT TrnMIN.MINDt, SUM(TrnMINL.Recdqty) AS RecdQty,sum(TrnMINL.ApprovedQty) AS AppQty, MAX(TrnMIN.Amt) AS Amount, MAX(TrnMIN.Ta1) AS Ta1, MAX(TrnMIN.Ta2) AS Ta2, MAX(TrnMIN.Ta3) AS Ta3, MAX(TrnMIN.Ta4) AS Ta4, MAX(TrnMIN.Ta5) AS Ta5, MAX(TrnMIN.Ta6) AS Ta6, MAX(TrnMIN.Ta7) AS Ta7, MAX(TrnMIN.Ta8) AS Ta8, MAX(TrnMIN.Ta9) AS Ta9, MAX(TrnMIN.Ta10) AS Ta10, MAX(TrnMIN.Ta11) AS Ta11, MAX(TrnMIN.Ta12) AS Ta12, MAX(TrnMIN.Ta13) AS Ta13, MAX(TrnMIN.Ta14) AS Ta14 " & _
+                   "FROM TrnMIN INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo" & hfqry & " AND TrnMIN.IsEditDel = 'C' And TrnMIN.BranchNo='" & branchno.ToString & "' GROUP BY TrnMIN.MINDt, TrnMIN.EntNo) AS MINSum GROUP BY MINDt"
                     ElseIf rdbtnmonthsumm.Checked = True Then
-                        stQuery = "SELECT MONTH(TrnMIN.MINDt) AS SMonth, YEAR(TrnMIN.MINDt) AS SYear, SUM(TrnMINL.Recdqty) AS 'RecdQty',sum(TrnMINL.ApprovedQty) AS 'AppQty', SUM(DISTINCT TrnMIN.Amt) AS Amount, SUM(TrnMIN.Ta1) AS Ta1, SUM(TrnMIN.Ta2) AS Ta2, SUM(TrnMIN.Ta3) AS Ta3, SUM(TrnMIN.Ta4) AS Ta4, SUM(TrnMIN.Ta5) AS Ta5, SUM(TrnMIN.Ta6) AS Ta6, SUM(TrnMIN.Ta7) AS Ta7, SUM(TrnMIN.Ta8) AS Ta8, SUM(TrnMIN.Ta9) AS Ta9, SUM(TrnMIN.Ta10) AS Ta10, SUM(TrnMIN.Ta11) AS Ta11, SUM(TrnMIN.Ta12) AS Ta12, SUM(TrnMIN.Ta13) AS Ta13, SUM(TrnMIN.Ta14) AS Ta14 " & _
-                    "FROM TrnMIN INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo" & hfqry & " And TrnMIN.BranchNo='" & branchno.ToString & "' GROUP BY MONTH(TrnMIN.MINDt), YEAR(TrnMIN.MINDt)"
+                        stQuery = "SELECT SMonth, SYear, SUM(RecdQty) AS 'RecdQty', SUM(AppQty) AS 'AppQty', SUM(Amount) AS Amount, SUM(Ta1) AS Ta1, SUM(Ta2) AS Ta2, SUM(Ta3) AS Ta3, SUM(Ta4) AS Ta4, SUM(Ta5) AS Ta5, SUM(Ta6) AS Ta6, SUM(Ta7) AS Ta7, SUM(Ta8) AS Ta8, SUM(Ta9) AS Ta9, SUM(Ta10) AS Ta10, SUM(Ta11) AS Ta11, SUM(Ta12) AS Ta12, SUM(Ta13) AS Ta13, SUM(Ta14) AS Ta14 FROM (SELECT MONTH(TrnMIN.MINDt) AS SMonth, YEAR(TrnMIN.MINDt) AS SYear, SUM(TrnMINL.Recdqty) AS RecdQty,sum(TrnMINL.ApprovedQty) AS AppQty, MAX(TrnMIN.Amt) AS Amount, MAX(TrnMIN.Ta1) AS Ta1, MAX(TrnMIN.Ta2) AS Ta2, MAX(TrnMIN.Ta3) AS Ta3, MAX(TrnMIN.Ta4) AS Ta4, MAX(TrnMIN.Ta5) AS Ta5, MAX(TrnMIN.Ta6) AS Ta6, MAX(TrnMIN.Ta7) AS Ta7, MAX(TrnMIN.Ta8) AS Ta8, MAX(TrnMIN.Ta9) AS Ta9, MAX(TrnMIN.Ta10) AS Ta10, MAX(TrnMIN.Ta11) AS Ta11, MAX(TrnMIN.Ta12) AS Ta12, MAX(TrnMIN.Ta13) AS Ta13, MAX(TrnMIN.Ta14) AS Ta14 " & _
+                    "FROM TrnMIN INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo" & hfqry & " AND TrnMIN.IsEditDel = 'C' And TrnMIN.BranchNo='" & branchno.ToString & "' GROUP BY MONTH(TrnMIN.MINDt), YEAR(TrnMIN.MINDt), TrnMIN.EntNo) AS MINSum GROUP BY SMonth, SYear"
                     ElseIf rdbtnmonthdetail.Checked = True Then
                         ' Month detail groups by every selected column, so each row stays one
                         ' line. Rows are ordered by month number and then by MIN number.
                         stQuery = "SELECT TrnMIN.Series+ '-' + LTRIM(STR(TrnMIN.CdMINNo)) AS CdMINNo, TrnMIN.MINDt,MONTH(TrnMIN.MINDt) AS SMonth, YEAR(TrnMIN.MINDt) AS SYear, TrnMIN.BillNo, TrnMIN.BillDt, TrnMIN.ChlnNo, TrnMIN.ChlnDt, TrnMIN.GetEntNo, TrnMIN.GetEntDt, MstLedger.LedNmE AS SupplierName, MstItm.ItemNmE AS ItemName,MstItm.Unit, TrnMIN.Remks AS Remarks, TrnMINL.Recdqty AS 'RecdQty',TrnMINL.ApprovedQty AS 'AppQty', TrnMINL.Rate, TrnMINL.NewRate, TrnMIN.Amt AS Amount, TrnMIN.Ta1, TrnMIN.Ta2, TrnMIN.Ta3, TrnMIN.Ta4, TrnMIN.Ta5, TrnMIN.Ta6, TrnMIN.Ta7, TrnMIN.Ta8, TrnMIN.Ta9, TrnMIN.Ta10, TrnMIN.Ta11, TrnMIN.Ta12, TrnMIN.Ta13, TrnMIN.Ta14, MstEmp.empnm As ReceivedBy " & _
-                     "FROM TrnMIN INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed INNER JOIN MstEmp ON TrnMIN.CdReceivedBy = MstEmp.empid " & hfqry & " AND TrnMIN.IsEditDel = 'C' And TrnMIN.BranchNo='" & branchno.ToString & "' GROUP BY MONTH(TrnMIN.MINDt), TrnMINL.RecdQty, MstLedger.LedNmE, TrnMIN.MINDt, TrnMIN.Series, TrnMIN.CdMINNo, MstItm.ItemNmE, TrnMINL.Rate, TrnMINL.NewRate, TrnMIN.Amt, TrnMIN.Remks, TrnMIN.Ta1, TrnMIN.Ta2, TrnMIN.Ta3, TrnMIN.Ta4, TrnMIN.Ta5, TrnMIN.Ta6, TrnMIN.Ta7, TrnMIN.Ta8, TrnMIN.Ta9, TrnMIN.Ta10, TrnMIN.Ta11, TrnMIN.Ta12, TrnMIN.Ta13, TrnMIN.Ta14, MstEmp.empnm, TrnMIN.BillNo, TrnMIN.BillDt, TrnMIN.ChlnNo, TrnMIN.ChlnDt, TrnMIN.GetEntNo, TrnMIN.GetEntDt ,MONTH(TrnMIN.MINDt), YEAR(TrnMIN.MINDt) ORDER BY MONTH(TrnMIN.MINDt), TrnMIN.CdMINNo"
+                     "FROM TrnMIN INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed INNER JOIN MstEmp ON TrnMIN.CdReceivedBy = MstEmp.empid " & hfqry & " AND TrnMIN.IsEditDel = 'C' And TrnMIN.BranchNo='" & branchno.ToString & "' GROUP BY MONTH(TrnMIN.MINDt), TrnMINL.RecdQty, MstLedger.LedNmE, TrnMIN.MINDt, TrnMIN.Series, TrnMIN.CdMINNo, MstItm.ItemNmE, TrnMINL.Rate, TrnMINL.NewRate, TrnMIN.Amt, TrnMIN.Remks, TrnMIN.Ta1, TrnMIN.Ta2, TrnMIN.Ta3, TrnMIN.Ta4, TrnMIN.Ta5, TrnMIN.Ta6, TrnMIN.Ta7, TrnMIN.Ta8, TrnMIN.Ta9, TrnMIN.Ta10, TrnMIN.Ta11, TrnMIN.Ta12, TrnMIN.Ta13, TrnMIN.Ta14, MstEmp.empnm, TrnMIN.BillNo, TrnMIN.BillDt, TrnMIN.ChlnNo, TrnMIN.ChlnDt, TrnMIN.GetEntNo, TrnMIN.GetEntDt ,MONTH(TrnMIN.MINDt), YEAR(TrnMIN.MINDt), MstItm.Unit, TrnMINL.ApprovedQty ORDER BY MONTH(TrnMIN.MINDt), TrnMIN.CdMINNo"
                     ElseIf (rdbtnsupplier.Checked = False) And (rdbtndtwise.Checked = False) And (rdbtnmonthsumm.Checked = False) And (rdbtnmonthdetail.Checked = False) And (rdbtnitemwise.Checked = False) Then
                         ' Reached when the summary box is ticked but no summary radio is checked.
                         ' Unlike 129, this joins TrnPurchaseOrder with INNER JOIN, so only lines
@@ -182,9 +182,9 @@ Partial Public Class Frm_MINReport
                             "FROM TrnMIN INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed INNER JOIN MstEmp ON TrnMIN.CdReceivedBy = MstEmp.empid INNER JOIN " & _
                             "TrnPurchaseOrder ON TrnMINL.POEntNo = TrnPurchaseOrder.EntNo" & hfqry & "AND TrnMIN.IsEditDel = 'C' And TrnMIN.BranchNo='" & branchno.ToString & "'"
                     Else
-                        stQuery = "SELECT MstItm.ItemNmE AS ItemName,MstItm.Unit, SUM(TrnMINL.Recddqty) AS 'RecdQty',sum(TrnMINL.ApprovedQty) AS 'AppQty', SUM(DISTINCT TrnMIN.Amt) AS Amount, SUM(TrnMIN.Ta1) AS Ta1, "
-                        stQuery = stQuery + "SUM(TrnMIN.Ta2) AS Ta2, SUM(TrnMIN.Ta3) AS Ta3, SUM(TrnMIN.Ta4) AS Ta4, SUM(TrnMIN.Ta5) AS Ta5, SUM(TrnMIN.Ta6) AS Ta6, SUM(TrnMIN.Ta7) AS Ta7, SUM(TrnMIN.Ta8) AS Ta8, SUM(TrnMIN.Ta9) AS Ta9, SUM(TrnMIN.Ta10) AS Ta10, SUM(TrnMIN.Ta11) AS Ta11, SUM(TrnMIN.Ta12) AS Ta12, SUM(TrnMIN.Ta13) AS Ta13, SUM(TrnMIN.Ta14) AS Ta14 "
-                        stQuery = stQuery + "FROM TrnMIN INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem" & hfqry & " And TrnMIN.BranchNo='" & branchno.ToString & "' GROUP BY MstItm.ItemNmE"
+                        stQuery = "SELECT ItemName, Unit, SUM(RecdQty) AS 'RecdQty', SUM(AppQty) AS 'AppQty', SUM(Amount) AS Amount, SUM(Ta1) AS Ta1, SUM(Ta2) AS Ta2, SUM(Ta3) AS Ta3, SUM(Ta4) AS Ta4, SUM(Ta5) AS Ta5, SUM(Ta6) AS Ta6, SUM(Ta7) AS Ta7, SUM(Ta8) AS Ta8, SUM(Ta9) AS Ta9, SUM(Ta10) AS Ta10, SUM(Ta11) AS Ta11, SUM(Ta12) AS Ta12, SUM(Ta13) AS Ta13, SUM(Ta14) AS Ta14 FROM (SELECT MstItm.ItemNmE AS ItemName,MstItm.Unit, SUM(TrnMINL.Recdqty) AS RecdQty,sum(TrnMINL.ApprovedQty) AS AppQty, MAX(TrnMIN.Amt) AS Amount, MAX(TrnMIN.Ta1) AS Ta1, "
+                        stQuery = stQuery + "MAX(TrnMIN.Ta2) AS Ta2, MAX(TrnMIN.Ta3) AS Ta3, MAX(TrnMIN.Ta4) AS Ta4, MAX(TrnMIN.Ta5) AS Ta5, MAX(TrnMIN.Ta6) AS Ta6, MAX(TrnMIN.Ta7) AS Ta7, MAX(TrnMIN.Ta8) AS Ta8, MAX(TrnMIN.Ta9) AS Ta9, MAX(TrnMIN.Ta10) AS Ta10, MAX(TrnMIN.Ta11) AS Ta11, MAX(TrnMIN.Ta12) AS Ta12, MAX(TrnMIN.Ta13) AS Ta13, MAX(TrnMIN.Ta14) AS Ta14 "
+                        stQuery = stQuery + "FROM TrnMIN INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed" & hfqry & " AND TrnMIN.IsEditDel = 'C' And TrnMIN.BranchNo='" & branchno.ToString & "' GROUP BY MstItm.ItemNmE, MstItm.Unit, TrnMIN.EntNo) AS MINSum GROUP BY ItemName, Unit"
                     End If
                 End If
 
@@ -194,7 +194,7 @@ Partial Public Class Frm_MINReport
                 ' sharing a supplier or item are consecutive for the group totals set at 436.
                 If chksummary.Checked = False Then
                     If chksuppliernm.Checked = True And chkitemnm.Checked = True Then
-                        stQuery = stQuery + "order by MstItm.ItemNmE,MstLedger.LedNmE,MINDT,CdMINNo,MstItm.AutoNo"
+                        stQuery = stQuery + "order by MstLedger.LedNmE,MstItm.ItemNmE,MINDT,CdMINNo,MstItm.AutoNo"
                     ElseIf chksuppliernm.Checked = True And chkitemnm.Checked = False Then
                         stQuery = stQuery + "order by MstLedger.LedNmE,MINDT,CdMINNo,MstItm.AutoNo"
                     ElseIf chkitemnm.Checked = True And chksuppliernm.Checked = False Then
@@ -237,7 +237,7 @@ Partial Public Class Frm_MINReport
                     End If
                     ' In date-wise mode the receipt date column is always added, whether or not
                     ' its checkbox is ticked.
-                    If rdbtndtwise.Checked = True Then
+                    If rdbtndtwise.Checked = True And chkqty.Checked = False Then
                         Inst_RSet1("MINDt", "MIN Dt", 8, 2, "D", "R", 1, "DD-mm-yy", "", "", "", "", "N", "", "", "MINRPT", "N", "")
                     End If
                     If chkmindate.Checked = True Then
@@ -252,22 +252,22 @@ Partial Public Class Frm_MINReport
                         End If
 
                     End If
-                    If chkpono.Checked = True Then
+                    If chkpono.Checked = True And (chksummary.Checked = False Or (rdbtnsupplier.Checked = False And rdbtndtwise.Checked = False And rdbtnmonthsumm.Checked = False And rdbtnmonthdetail.Checked = False And rdbtnitemwise.Checked = False)) Then
                         Inst_RSet1("PONO", "PONO", 13, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "MINRPT", "N", "")
                     Else
                     End If
 
-                    If chkpodate.Checked = True Then
+                    If chkpodate.Checked = True And (chksummary.Checked = False Or (rdbtnsupplier.Checked = False And rdbtndtwise.Checked = False And rdbtnmonthsumm.Checked = False And rdbtnmonthdetail.Checked = False And rdbtnitemwise.Checked = False)) Then
                         Inst_RSet1("PoDate", "PoDate", 8, 2, "D", "R", 1, "DD-mm-yy", "", "", "", "", "N", "", "", "MINRPT", "N", "")
                     Else
 
                     End If
                     ' Userdate (PO user date) is returned only by the non-summary query at 129,
                     ' and Minudt comes from the same query.
-                    If chkuserDt.Checked = True Then
+                    If chkuserDt.Checked = True And chksummary.Checked = False Then
                         Inst_RSet1("Userdate", "PO User Date", 23, 2, "T", "R", 1, "", "", "", "", "", "N", "", "", "MINRPT", "Y", "CdMINNo")
                     End If
-                    If chkminudt.Checked = True Then
+                    If chkminudt.Checked = True And chksummary.Checked = False Then
                         Inst_RSet1("Minudt", "MIN User Date", 23, 2, "T", "R", 1, "", "", "", "", "", "N", "", "", "MINRPT", "Y", "CdMINNo")
                     End If
 
@@ -409,11 +409,11 @@ Partial Public Class Frm_MINReport
                             ElseIf rdbtnmonthsumm.Checked = True Then
                                 Inst_RSet1("SMonth", "Month", 8, 2, "T", "R", 1, "", "", "", "", "", "N", "", "", "MINRPT", "N", "")
                                 Inst_RSet1("SYear", "Year", 8, 2, "T", "R", 1, "", "", "", "", "", "N", "", "", "MINRPT", "N", "")
-                                Inst_RSet1("Total Qty", "TotQty.", 10, 7, "N", "R", 1, "0.00", "", "", "", "", "", "", "", "MINRPT", "N", "")
+                                Inst_RSet1("RecdQty", "TotQty.", 10, 7, "N", "R", 1, "0.00", "", "", "", "", "", "", "", "MINRPT", "N", "")
                             ElseIf rdbtnmonthdetail.Checked = True Then
                                 Inst_RSet1("SMonth", "Month", 8, 2, "T", "R", 1, "", "", "", "", "", "N", "", "", "MINRPT", "N", "")
                                 Inst_RSet1("SYear", "Year", 8, 2, "T", "R", 1, "", "", "", "", "", "N", "", "", "MINRPT", "N", "")
-                                Inst_RSet1("Total Qty", "TotQty.", 10, 7, "N", "R", 1, "0.00", "", "", "", "", "", "", "", "MINRPT", "N", "")
+                                Inst_RSet1("RecdQty", "TotQty.", 10, 7, "N", "R", 1, "0.00", "", "", "", "", "", "", "", "MINRPT", "N", "")
                             Else
                                 Inst_RSet1("SMonth", "Month", 8, 2, "T", "R", 1, "", "", "", "", "", "N", "", "", "MINRPT", "N", "")
                                 Inst_RSet1("SYear", "Year", 8, 2, "T", "R", 1, "", "", "", "", "", "N", "", "", "MINRPT", "N", "")
