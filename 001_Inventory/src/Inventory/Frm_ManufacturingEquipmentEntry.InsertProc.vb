@@ -162,6 +162,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             recs = CmdCommit.ExecuteNonQuery
 
             For i = 1 To MSF2.Rows - 2
+                item = 0
                 If Not MSF2.TextMatrix(i, 4) = "" Then
                     sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                     cn.Close()
@@ -201,6 +202,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             Next
 
             For i = 1 To MSF3.Rows - 2
+                item1 = 0
                 If Not MSF3.TextMatrix(i, 2) = "" Then
                     sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                     cn.Close()
@@ -228,6 +230,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             Next
 
             For i = 1 To MSF4.Rows - 2
+                item2 = 0
                 If Not MSF4.TextMatrix(i, 4) = "" Then
                     sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                     cn.Close()
@@ -258,6 +261,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             Dim itemid As Integer = 0
             If Soft_Type = "ACC" Then
                 For i = 1 To MSF.Rows - 2
+                    itemid = 0
                     If Not MSF.TextMatrix(i, 4) = "" Then
                         itemid = 0
                         sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
