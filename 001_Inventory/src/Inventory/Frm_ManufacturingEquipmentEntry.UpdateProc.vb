@@ -131,6 +131,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             ' Row 0 and the last grid row are never saved. With Rows = 5, only rows 1 to 3 are
             ' written.
             For intx3 = 1 To MSF2.Rows - 2
+                PCode1 = "0"
                 If MSF2.get_TextMatrix(intx3, 4) <> "" Then
                     ' Read Uncommitted stops this lookup on cn from waiting on locks held by other
                     ' transactions, including the one open on ConCommit.
@@ -200,6 +201,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             CmdCommit.ExecuteNonQuery()
 
             For intx3 = 1 To MSF3.Rows - 2
+                PCode2 = "0"
                 If MSF3.get_TextMatrix(intx3, 2) <> "" Then
                     sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                     cn.Close()
@@ -250,6 +252,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             CmdCommit.ExecuteNonQuery()
 
             For intx3 = 1 To MSF4.Rows - 2
+                PCode3 = "0"
                 If MSF4.get_TextMatrix(intx3, 4) <> "" Then
                     sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                     cn.Close()
@@ -285,7 +288,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                     ' The item code comes from grid column 12, not from the name lookup. PCode3
                     ' only decides whether the row is inserted.
                     CmdCommit.Parameters.AddWithValue("@ItemCode", MSF4.get_TextMatrix(intx3, 12))
-                    CmdCommit.Parameters.AddWithValue("@INWDate", llMITDate)
+                    CmdCommit.Parameters.AddWithValue("@INWDate", IIf(Trim(llMITDate) = "" OrElse Trim(llMITDate) = "/  /", DBNull.Value, llMITDate))
                     j = CmdCommit.ExecuteNonQuery
                 Else
                     MsgBox(MSF4.get_TextMatrix(intx3, 4) & "Item Name is Not Match With DataBase, So Enter Correct Item Name. Row No : " & intx3 & " Col No : 4", MsgBoxStyle.OkOnly, MsgTitle)
@@ -299,6 +302,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                 ' Material rows whose name does not match are skipped without a message. This
                 ' differs from the other three grids, which stop the save.
                 For intx3 = 1 To MSF.Rows - 2
+                    PCode4 = 0
                     If MSF.get_TextMatrix(intx3, 4) <> "" Then
                         PCode4 = 0
                         sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
@@ -492,7 +496,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
     Private Sub mtbmestartdate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles mtbmestartdate.KeyPress
         If (Asc(e.KeyChar)) = 13 Then
             ' An empty mask trims to "/  /". A start date is required before leaving the field.
-            If mtbmestartdate.Text.Trim = "/  /" Then
+            If mtbmestartdate.Text.Trim = "/  /" OrElse Not IsDate(mtbmestartdate.Text) Then
                 MsgBox("Please Enter The Start Date", MsgBoxStyle.Information, MsgTitle)
                 mtbmestartdate.Focus()
                 Exit Sub
