@@ -259,9 +259,11 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             If e.keyAscii = 13 Then
                 If MSF2.Col = 2 Then
                     SetATextBoxPNo()
+                    AtxtsetPNo.gridvis()
 
                 ElseIf MSF2.Col = 4 Then
                     SetATextBox()
+                    Atxtset.gridvis()
 
                 Else
                     SetTextBox()
@@ -492,6 +494,8 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             MSF.Rows = MSF.Rows + 1
             MSF.Row = MSF.Row + 1
         End While
+        dr.Close()
+        cn.Close()
     End Sub
 
 End Class
