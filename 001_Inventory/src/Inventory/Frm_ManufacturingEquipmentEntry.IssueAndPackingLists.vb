@@ -59,6 +59,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                 cmd.Parameters.AddWithValue("@EndDt", VB6.Format(mtbmeenddate.Text, "dd/mmm/yyyy"))
             End If
             dr = cmd.ExecuteReader
+            Try
 
             MSF1.Rows = 1
             MSF1.Rows = 2
@@ -85,6 +86,10 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                 MSF1.Rows = MSF1.Rows + 1
                 MSF1.Row = MSF1.Row + 1
             End While
+            Finally
+                dr.Close()
+                cn.Close()
+            End Try
         End If
     End Sub
 
@@ -219,15 +224,15 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             End If
             sql = sql & " ORDER BY TrnIssueL.AutoNo"
             cn1.Execute(sql)
-
-            sql = "update TempDB.dbo.ME_ItemList set req_Qty=0 where req_qty is Null"
-            cn1.Execute(sql)
-            sql = "update TempDB.dbo.ME_ItemList set Iss_Qty=0 where Iss_qty is Null"
-            cn1.Execute(sql)
-
-            sql = "update TempDB.dbo.ME_ItemList set Diff_Qty=0 "
-            cn1.Execute(sql)
         End If
+
+        sql = "update TempDB.dbo.ME_ItemList set req_Qty=0 where req_qty is Null"
+        cn1.Execute(sql)
+        sql = "update TempDB.dbo.ME_ItemList set Iss_Qty=0 where Iss_qty is Null"
+        cn1.Execute(sql)
+
+        sql = "update TempDB.dbo.ME_ItemList set Diff_Qty=0 "
+        cn1.Execute(sql)
 
         sql = "SELECT GroupId, GroupNmE, Unit, SUM((Req_Qty )) AS Req_Qty, SUM(Iss_Qty) AS Iss_Qty, SUM((Req_Qty )) - SUM(Iss_Qty) " _
         & "AS Diff_Qty FROM TempDB.dbo.ME_ItemList GROUP BY GroupId, GroupNmE, Unit"
