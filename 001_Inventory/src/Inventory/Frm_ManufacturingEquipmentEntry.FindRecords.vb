@@ -13,6 +13,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
         ' Closing first lets Open succeed even if the connection was left open.
         cn.Close()
         cn.Open()
+        Try
         dr = cmd.ExecuteReader
         ' Setting the row count to 1 clears all earlier results. Each record then adds a row
         ' before it is filled, so the grid always ends with one empty row, and an empty result
@@ -67,6 +68,10 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             End If
             i = i + 1
         End While
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cn.Close()
+        End Try
     End Sub
 #End Region
 
