@@ -449,6 +449,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
         mtbexpcompdate.Text = ""
         lblremaingtime.Text = ""
         txtscrapper.Text = ""
+        txtremark.Text = ""
         MSF.Rows = 1
         MSF.Rows = 2
         MSF1.Rows = 1
@@ -460,6 +461,8 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
         MSF4.Rows = 1
         MSF4.Rows = 2
         mtbmeenddate.Enabled = True
+        ' The end date is now blank, so row deletion is offered as on a tab change.
+        chkdeleterow.Visible = tc1.SelectedTab.Text.Trim = "Consumable Item"
         ' The start date is not user-editable. It always comes from the server time or the stored
         ' record.
         mtbmestartdate.Enabled = False
