@@ -135,6 +135,7 @@ Public Class Frm_MisMatchReport
         da = New SqlDataAdapter(sql, cn)
         cn.Close()
         cn.Open()
+        ds.Clear()
         da.Fill(ds, "MstItm")
 
         cn1.Execute("Delete from tempdb.dbo.Mis_Match")
@@ -322,7 +323,7 @@ Public Class Frm_MisMatchReport
         cn1.Execute(sql)
 
         sql = " update tempdb.dbo.Stock_MISmatch set tempdb.dbo.Stock_MISmatch.InwRs  ="
-        sql &= " (SELECT   sum((ApprovedQty-Preyearissue + PreyearReturn)*newrate) as InwAmt FROM TrnMINL  L where  tempdb.dbo.Stock_MISmatch.cditem = l.cditem)"
+        sql &= " (SELECT   sum((ApprovedQty-Preyearissue + PreyearReturn)*newrate) as InwAmt FROM TrnMINL  L where  (L.IsEditDel = 'c') and tempdb.dbo.Stock_MISmatch.cditem = l.cditem)"
         cn1.Execute(sql)
 
 
@@ -393,6 +394,7 @@ Public Class Frm_MisMatchReport
             rs.MoveNext()
 
         End While
+        rs.Close()
         Dim rs1, rs3, rs4 As New ADODB.Recordset
         Dim hcode As String = ""
 
@@ -406,6 +408,7 @@ Public Class Frm_MisMatchReport
         If rs3.EOF() Then
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rs3.Close()
+            Me.Cursor = Cursors.Default
         Else
             t1 = rs3.Fields("CmpNme").Value
             rs3.Close()
