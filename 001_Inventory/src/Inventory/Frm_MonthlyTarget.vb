@@ -2,8 +2,8 @@ Namespace Inventory
 Public Class Frm_MonthlyTarget
     Dim cmd As SqlClient.SqlCommand
     ''' <summary>
-    ''' Party code from the last Enter in the party box; Save and Delete use it, and Clear leaves it
-    ''' unchanged.
+    ''' Party code from the last Enter in the party box; Save and Delete use it, and Clear resets it
+    ''' to zero.
     ''' </summary>
     Dim LedCode As Integer
 
@@ -29,6 +29,7 @@ Public Class Frm_MonthlyTarget
         Me.txtOct.Text = ""
         Me.txtNov.Text = ""
         Me.txtDec.Text = ""
+        LedCode = 0
         Me.gridtxtPartyNm.TextBox1.Text = ""
         Me.gridtxtPartyNm.gridvis()
         Me.gridtxtPartyNm.TextBox1.Focus()
@@ -78,7 +79,7 @@ Public Class Frm_MonthlyTarget
                 cn.Close()
                 cn.Open()
                 dr = cmd.ExecuteReader
-                ' With no saved target row, the boxes keep whatever they held before.
+                ' With no saved target row, the month boxes are emptied.
                 If dr.Read = True Then
                     Me.txtJan.Text = dr.Item("Jan")
                     Me.txtFeb.Text = dr.Item("Feb")
@@ -92,16 +93,29 @@ Public Class Frm_MonthlyTarget
                     Me.txtOct.Text = dr.Item("Oct")
                     Me.txtNov.Text = dr.Item("Nov")
                     Me.txtDec.Text = dr.Item("Dec")
-
+                Else
+                    Me.txtJan.Text = ""
+                    Me.txtFeb.Text = ""
+                    Me.txtMar.Text = ""
+                    Me.txtApr.Text = ""
+                    Me.txtMay.Text = ""
+                    Me.txtJun.Text = ""
+                    Me.txtJul.Text = ""
+                    Me.txtAug.Text = ""
+                    Me.txtSep.Text = ""
+                    Me.txtOct.Text = ""
+                    Me.txtNov.Text = ""
+                    Me.txtDec.Text = ""
                 End If
                 cn.Close()
             End If
+            SendKeys.Send("{Tab}")
         End If
-        SendKeys.Send("{Tab}")
 
     End Sub
 
     Private Sub btnsave1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave1.Click
+        If LedCode = 0 Then Exit Sub
 
         ' One batch either updates the party's existing row or inserts it, so a party has at most
         ' one MstTarget row.
