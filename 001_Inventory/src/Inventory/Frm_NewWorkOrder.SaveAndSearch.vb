@@ -75,11 +75,18 @@ Partial Public Class Frm_NewWorkOrder
 
             Trans = ConCommit.BeginTransaction
             CmdCommit.Transaction = Trans
+            If lblmode.Text = "EDIT" Then
+                CmdCommit.Parameters.Clear()
+                CmdCommit.CommandText = "update trntender set iseditdel='E' where entno =@entno"
+                CmdCommit.Parameters.AddWithValue("@entno", oldentno.ToString)
+                CmdCommit.Connection = ConCommit
+                CmdCommit.ExecuteNonQuery()
+            End If
             Dim str1 As String
             str1 = ""
 
             ' IsEditDel 'C' marks the current version of an order. Btnfind lists only 'C' rows,
-            ' and updateproc moves the replaced row to 'E'.
+            ' and in EDIT mode the replaced row moves to 'E' in this same transaction.
             str1 = "INSERT INTO TrnTender " & _
                                      "(Entno, OrderNo,OrderDt,CdDepartment,StartDt, EndDt, CdLed, CdUser, CdHost,IsEditDel,BranchNo, T1, T2, T3, T4, T5, T6," & _
                                      "T7, T8, T9, T10, TotAmt, RefNo,oldentno) "
@@ -159,6 +166,9 @@ Partial Public Class Frm_NewWorkOrder
                 clr()
             End If
         Catch ex As Exception
+            If Trans IsNot Nothing AndAlso Trans.Connection IsNot Nothing Then
+                Trans.Rollback()
+            End If
             MsgBox(ex.ToString)
         End Try
     End Sub
@@ -171,14 +181,7 @@ Partial Public Class Frm_NewWorkOrder
         Try
             ' oldentno is read from txtcode before codegenerate runs.
             oldentno = txtcode.Text
-            ' This update runs on cn and is not part of InsertProc's transaction. codegenerate and
-            ' InsertProc run even if it throws.
-            sql = "update trntender set iseditdel='E' where entno =@entno"
-            cmd = New SqlCommand(sql, cn)
-            cmd.Parameters.AddWithValue("@entno", oldentno.ToString)
-            cn.Close()
-            cn.Open()
-            cmd.ExecuteNonQuery()
+            ' The old row is flagged 'E' inside InsertProc's transaction, together with the insert.
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
