@@ -42,20 +42,19 @@ Partial Public Class Frm_NewWorkOrder
                     txtOrderno.Text = dr.Item(1).ToString
                 End If
                 If Not Convert.ToString(dr.GetValue(2)) = " " And Not dr.IsDBNull(2) Then
-                    ' Format returns a string that is turned back into a Date on assignment. That
-                    ' parse follows the current culture, so the day and month order depends on the
-                    ' machine settings.
-                    DTPOrder.Value = Support.Format(dr.Item(2).ToString, "DD/MM/YYYY")
+                    ' The stored date is assigned as a Date value with no text round trip, so the
+                    ' day and month order does not depend on the machine settings.
+                    DTPOrder.Value = CDate(dr.Item(2))
                 End If
                 If Not Convert.ToString(dr.GetValue(3)) = " " And Not dr.IsDBNull(3) Then
                     gridtxtDepartment.TextBox1.Text = dr.Item(3).ToString
                     gridtxtDepartment.gridvis()
                 End If
                 If Not Convert.ToString(dr.GetValue(4)) = " " And Not dr.IsDBNull(4) Then
-                    DTPStart.Value = Support.Format(dr.Item(4).ToString, "DD/MM/YYYY")
+                    DTPStart.Value = CDate(dr.Item(4))
                 End If
                 If Not Convert.ToString(dr.GetValue(5)) = " " And Not dr.IsDBNull(5) Then
-                    DTPEnd.Value = Support.Format(dr.Item(5).ToString, "DD/MM/YYYY")
+                    DTPEnd.Value = CDate(dr.Item(5))
                 End If
                 If Not Convert.ToString(dr.GetValue(6)) = " " And Not dr.IsDBNull(6) Then
                     GridtxtPartyNm.TextBox1.Text = dr.Item(6).ToString
@@ -112,10 +111,10 @@ Partial Public Class Frm_NewWorkOrder
                 End If
             End If
 
-            ' DISTINCT applies across the work name, unit, rate, qty and amount for one entry, so
-            ' two identical line items show as a single grid row. The auto and Entno columns are
-            ' read but never placed; grid column 0 is left untouched.
-            sql = "SELECT Distinct '' AS auto, Entno, NmOWork, Unit,Rate,Qty,  Amount FROM TRNTENDERL WHERE ENTNO='" & k.ToString & "'"
+            ' Every line item of the entry is read, so two identical line items show as two grid
+            ' rows. The auto and Entno columns are read but never placed; grid column 0 is left
+            ' untouched.
+            sql = "SELECT '' AS auto, Entno, NmOWork, Unit,Rate,Qty,  Amount FROM TRNTENDERL WHERE ENTNO='" & k.ToString & "'"
             cmd = New SqlCommand(sql, cn)
             ' Closing here ends the header reader before the line query runs on the same
             ' connection.
