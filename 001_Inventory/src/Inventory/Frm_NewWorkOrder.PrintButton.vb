@@ -20,6 +20,7 @@ Partial Public Class Frm_NewWorkOrder
         cmd = New SqlClient.SqlCommand("SELECT TOP 1 OrderDt FROM TrnTender where IsEditDel='C' And Branchno=@branchno ORDER BY OrderDt desc", cn)
         cmd.Parameters.AddWithValue("@branchno", branchno.ToString)
         dr = cmd.ExecuteReader
+        Try
         If dr.Read Then
             Dim date11 As Date = dr.GetDateTime(0).Date
             Dim date22 As Date = Convert.ToDateTime(DTPOrder.Text).Date
@@ -32,6 +33,10 @@ Partial Public Class Frm_NewWorkOrder
             ' A value of 2 means this branch has no completed order to compare against.
             datestate = 2
         End If
+        Finally
+            dr.Close()
+            cn.Close()
+        End Try
     End Sub
 
 End Class
