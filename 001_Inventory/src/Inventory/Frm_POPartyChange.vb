@@ -266,10 +266,16 @@ Public Class Frm_POPartyChange
         cmd.Parameters.AddWithValue("@CdPoNo", gridtxtDocNo.TextBox1.Text)
         cn.Close()
         cn.Open()
-        ' When nothing matches, cdno becomes Nothing, and the queries below then search for an
-        ' empty EntNo.
+        ' When nothing matches, cdno becomes Nothing and the entry is refused.
         cdno = cmd.ExecuteScalar
         cn.Close()
+        If cdno = "" Then
+            MsgBox("Enter Proper Document No. ! ! !", MsgBoxStyle.OKOnly, MsgTitle)
+            txtPartyname.Text = ""
+            gridtxtNewParty.TextBox1.Text = ""
+            gridtxtDocNo.TextBox1.Focus()
+            Exit Sub
+        End If
         sql = "Select LedNme from TrnPurchaseorder,Mstledger Where  TrnPurchaseorder.cdPartynm=MstLedger.cdled  and  TrnPurchaseorder.entno='" & cdno & "'"
         cmd = New SqlCommand(sql, cn)
         cn.Close()
@@ -352,7 +358,7 @@ Public Class Frm_POPartyChange
     Sub Gen_SMS_String()
         Dim purchaseorder_entryno As String = ""
         Dim poEntAmount As String = ""
-        If chkSendSMS.Checked = False Then
+        If chkSendSMS.Checked = False OrElse SMSApproval.Tables.Count = 0 Then
             Exit Sub
         End If
         '-----------------------------------------
