@@ -30,6 +30,9 @@ Partial Public Class Frm_PaymentReceipt
             ch = "Cash"
         End If
 
+        '---code used for entrying new item -----------'----------------------------
+        Call code()
+
         ' Only the row whose EntNo equals oldcode is marked. If none matches, the method stops
         ' before any insert or ledger change.
         sql = "Update TrnPayRec set IsEditDel='E' ,DelCdUser=@DelCdUser,DelUserDt=GetDate(),DelHost=@DelHost where EntNo=@EntNo"
@@ -39,26 +42,23 @@ Partial Public Class Frm_PaymentReceipt
         cmd.Parameters.AddWithValue("@EntNo", oldcode & "")
         cn.Close()
         cn.Open()
+        Dim trn As SqlTransaction = cn.BeginTransaction()
+        Try
+        cmd.Transaction = trn
         rcount = cmd.ExecuteNonQuery
-        cn.Close()
         If rcount > 0 Then
 
         Else
+            trn.Rollback()
+            cn.Close()
             MsgBox("Record Is Not Updated !!", MsgBoxStyle.OkOnly, MsgTitle)
             Exit Sub
         End If
 
-        '---code used for entrying new item -----------'----------------------------
-        Call code()
-
-        cn.Close()
-
         ' CdOldEnt keeps oldcode so the edited 'E' row can be traced from its 'C' replacement.
         sql = "insert into TrnPayRec(Entno,ETyp,RecTyp,CdAcc,CdPty,TrnDt,VouNo,Amt,CheNo,Descr,CdUser,Host,IsEditDel,CdOldEnt,Branchno) values(@EntNo,'Pay',@RecTyp,@CdAcc,@CdPty,@TrnDt,@VouNo,@Amt,@CheNo,@Descr,@CdUser,@Host,'C',@CdOldEnt,@Branchno)"
-        cn.Close()
 
-        cn.Open()
-        cmd = New SqlCommand(sql, cn)
+        cmd = New SqlCommand(sql, cn, trn)
         cmd.Parameters.AddWithValue("@EntNo", txtcode.Text.ToString)
         cmd.Parameters.AddWithValue("@RecTyp", cmbpaycashbank.Text)
         ' Concatenating with "" turns a Nothing field into an empty string, so the parameter never
@@ -75,20 +75,17 @@ Partial Public Class Frm_PaymentReceipt
         cmd.Parameters.AddWithValue("@CdOldEnt", oldcode.ToString)
         cmd.Parameters.AddWithValue("@Branchno", branchno.ToString)
         count = cmd.ExecuteNonQuery
-        cn.Close()
 
         ' The old ledger lines are found by oldcode, while the new lines below use txtcode.
         ' Running the inserts first with an equal number would not change this, since the delete
         ' only targets oldcode.
         sql = "If exists(Select Entno From TrnLedger Where Entno= @EntNo And Etyp='Pay') " _
          & "Delete From TrnLedger Where Entno= @EntNo and Etyp = 'Pay'"
-        cn.Open()
-        cmd = New SqlCommand(sql, cn)
+        cmd = New SqlCommand(sql, cn, trn)
         cmd.Parameters.AddWithValue("@EntNo", oldcode)
         cmd.ExecuteNonQuery()
-        cn.Close()
 
-        Me.cmd = New SqlCommand("insert into TrnLedger(Entno,ETyp,Serial,BillNo,LedDt,CdAcc,CdRef,DrAmt,CrAmt,SlipNo,ChqNo,ClearingDt,CdBank,LedDesc,DATA) values(@EntNo,'Pay','1',@BillNo,@LedDt,@CdAcc,@CdRef,'0',@Amt,'',@ChqNo,'','0',@LedDesc,'Pay')", cn)
+        Me.cmd = New SqlCommand("insert into TrnLedger(Entno,ETyp,Serial,BillNo,LedDt,CdAcc,CdRef,DrAmt,CrAmt,SlipNo,ChqNo,ClearingDt,CdBank,LedDesc,DATA) values(@EntNo,'Pay','1',@BillNo,@LedDt,@CdAcc,@CdRef,'0',@Amt,'',@ChqNo,'','0',@LedDesc,'Pay')", cn, trn)
         cmd.Parameters.AddWithValue("@EntNo", txtcode.Text.ToString)
         cmd.Parameters.AddWithValue("@BillNo", txtpayvoucher.Text.ToString)
         cmd.Parameters.AddWithValue("@LedDt", VB6.Format(mktpaydate.Text, "dd/mmm/yyyy"))
@@ -97,12 +94,10 @@ Partial Public Class Frm_PaymentReceipt
         cmd.Parameters.AddWithValue("@Amt", txtpayamt.Text.ToString)
         cmd.Parameters.AddWithValue("@ChqNo", ch)
         cmd.Parameters.AddWithValue("@LedDesc", txtpayremarks.Text)
-        cn.Open()
         cmd.ExecuteNonQuery()
-        cn.Close()
 
         ' Account and reference swap here, so each line's CdRef names the other side of the entry.
-        Me.cmd = New SqlCommand("insert into TrnLedger(Entno,ETyp,Serial,BillNo,LedDt,CdAcc,CdRef,DrAmt,CrAmt,SlipNo,ChqNo,ClearingDt,CdBank,LedDesc,DATA) values(@EntNo,'Pay','2',@BillNo,@LedDt,@CdAcc,@CdRef,@Amt,'0','',@ChqNo,'','0',@LedDesc,'Pay')", cn)
+        Me.cmd = New SqlCommand("insert into TrnLedger(Entno,ETyp,Serial,BillNo,LedDt,CdAcc,CdRef,DrAmt,CrAmt,SlipNo,ChqNo,ClearingDt,CdBank,LedDesc,DATA) values(@EntNo,'Pay','2',@BillNo,@LedDt,@CdAcc,@CdRef,@Amt,'0','',@ChqNo,'','0',@LedDesc,'Pay')", cn, trn)
         cmd.Parameters.AddWithValue("@EntNo", txtcode.Text.ToString)
         cmd.Parameters.AddWithValue("@BillNo", txtpayvoucher.Text.ToString)
         cmd.Parameters.AddWithValue("@LedDt", VB6.Format(mktpaydate.Text, "dd/mmm/yyyy"))
@@ -111,8 +106,13 @@ Partial Public Class Frm_PaymentReceipt
         cmd.Parameters.AddWithValue("@Amt", txtpayamt.Text.ToString)
         cmd.Parameters.AddWithValue("@ChqNo", ch)
         cmd.Parameters.AddWithValue("@LedDesc", txtpayremarks.Text)
-        cn.Open()
         cmd.ExecuteNonQuery()
+        trn.Commit()
+        Catch
+            trn.Rollback()
+            cn.Close()
+            Throw
+        End Try
         cn.Close()
 
         MSFPAY()
