@@ -88,8 +88,8 @@ Partial Public Class Frm_PaymentReceipt
                         cn.Close()
                     End If
                 End If
-                ' This runs even when column 2 was blank. In that case it uses the EntNo from the
-                ' last row looked up, or 0 if no row has been looked up yet.
+                ' Rows with a blank column 2 have no invoice to reverse and are skipped.
+                If MSF1.TextMatrix(j, 2) = "" Then Continue For
                 If TabControl1.SelectedTab.Text.Trim() = "Payment/Contra" Then
                     sql = "select RecPayemt,PenPayment,IntAmt,DisAmt,CusAmt from TrnPur where EntNo='" & Edtnopurchase.ToString & "'"
                     cmd = New SqlCommand(sql, cn)
@@ -315,11 +315,11 @@ Partial Public Class Frm_PaymentReceipt
             str = " where Etyp='Rec'"
             EntType = "Rec"
         End If
-        ' A party filter replaces the Etyp condition rather than adding to it. The results then
-        ' include both payments and receipts for that party.
+        ' A party filter is added to the Etyp condition, so only that tab's entries for the
+        ' party are listed.
         If chksearchpartynm.Checked = True Then
             If gridsearchpartynm.TextBox1.Text <> "" Then
-                str = " where LedNme=@LedNme"
+                str = str & " and LedNme=@LedNme"
             Else
                 str = ""
             End If
