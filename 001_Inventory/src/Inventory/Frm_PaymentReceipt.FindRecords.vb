@@ -249,7 +249,7 @@ Partial Public Class Frm_PaymentReceipt
 
         ' The bill-to-bill panel and billstatus change only inside this branch. Otherwise
         ' billstatus keeps its earlier value.
-        If cmbAgainst.SelectedItem = "AgreementNo" Or cmbAgainst.SelectedItem = "NONE" Then
+        If cmbAgainst.SelectedItem = "Agreement No" Or cmbAgainst.SelectedItem = "NONE" Then
             sql = "SELECT BilSta FROM MstLedger WHERE LedNmE = @LedNme "
             cmd = New SqlCommand(sql, cn)
             cmd.Parameters.AddWithValue("@LedNme", gridpaypartynm.TextBox1.Text)
