@@ -249,6 +249,7 @@ Partial Public Class Frm_PaymentReceipt
         cn.Close()
         cn.Open()
         Dim dt1, dt2 As Date
+        Try
         cmd = New SqlClient.SqlCommand("SELECT ProValN FROM MstProperty WHERE (ProNm = 'check_date') AND (ProForm = 'PAYREC')", cn)
         dr = cmd.ExecuteReader()
         If dr.Read Then
@@ -282,6 +283,10 @@ Partial Public Class Frm_PaymentReceipt
                 datestate = 2
             End If
         End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cn.Close()
+        End Try
     End Sub
 
     Private Sub chksaveprint_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chksaveprint.CheckedChanged
@@ -381,6 +386,7 @@ Partial Public Class Frm_PaymentReceipt
     ''' </summary>
     Private Sub btnchequeprint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnchequeprint.Click
         Dim iRowCnt As String
+        If dgvsearch.CurrentRow Is Nothing Then Exit Sub
         iRowCnt = Convert.ToString(dgvsearch.CurrentRow.Index)
         iRowCnt = Convert.ToInt16(iRowCnt)
 
