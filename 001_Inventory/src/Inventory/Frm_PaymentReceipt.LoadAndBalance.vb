@@ -295,8 +295,8 @@ Partial Public Class Frm_PaymentReceipt
     Private Sub cmbpaycashbank_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbpaycashbank.KeyPress
         If Asc(e.KeyChar) = 13 Then
             cmbpaydetail.Focus()
-            ' Assumes at least one book is listed, since index 0 on an empty list throws.
-            cmbpaydetail.SelectedIndex = 0
+            ' Index 0 is set only when at least one book is listed, since it throws on an empty list.
+            If cmbpaydetail.Items.Count > 0 Then cmbpaydetail.SelectedIndex = 0
 
         End If
     End Sub
