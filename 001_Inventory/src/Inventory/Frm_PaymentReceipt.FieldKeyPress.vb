@@ -202,6 +202,7 @@ Partial Public Class Frm_PaymentReceipt
                                     Else
                                         txtpayremarks.Focus()
                                     End If
+                                    Exit Sub
                                 End If
                             End If
                             ' Grid entry starts at the first data row, amount column. The
