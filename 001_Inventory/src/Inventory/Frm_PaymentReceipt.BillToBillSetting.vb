@@ -45,7 +45,7 @@ Partial Public Class Frm_PaymentReceipt
                     End If
                     ' DuePer is the interest rate. It is shown in column 5 and passed to
                     ' GetIntrest for every bill.
-                    Intresetper = dr.GetDouble(2)
+                    Intresetper = If(IsDBNull(dr.GetValue(2)), 0, dr.GetDouble(2))
                     lblpartyname.Text = gridpaypartynm.TextBox1.Text
                     panbilltobill.Visible = True
                     lblbilltobill.Visible = True
@@ -325,8 +325,9 @@ Partial Public Class Frm_PaymentReceipt
             End If
             cn.Close()
         Catch ex As Exception
-            ' On any error, txtcode keeps its previous value.
-            ex.ToString()
+            ' On any error, the connection is closed and the error is passed to the caller.
+            cn.Close()
+            Throw
         End Try
     End Sub
 
