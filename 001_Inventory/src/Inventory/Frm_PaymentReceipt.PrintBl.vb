@@ -186,7 +186,7 @@ Partial Public Class Frm_PaymentReceipt
                 If Convert.ToString(dr.GetValue(3)) <> "" And Not IsDBNull(dr.GetValue(3)) Then
                     vno = dr.GetValue(3)
                 Else
-                    vno = ""
+                    vno = 0
                 End If
 
                 If Convert.ToString(dr.GetValue(8)) <> "" And Not IsDBNull(dr.GetValue(8)) Then
@@ -239,8 +239,11 @@ Partial Public Class Frm_PaymentReceipt
             cmd.Parameters.AddWithValue("@cdLed", hdpartycode)
             cn.Open()
             dr = cmd.ExecuteReader
-            dr.Read()
-            bookname = dr("lednme")
+            If dr.Read() Then
+                bookname = dr("lednme")
+            Else
+                bookname = ""
+            End If
             cn.Close()
             Vouchertypenm = ""
             Title1 = ""
