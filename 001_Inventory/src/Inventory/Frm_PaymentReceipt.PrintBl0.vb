@@ -231,6 +231,8 @@ Partial Public Class Frm_PaymentReceipt
             Else
                 ' Leaving here still runs the Finally, which disposes the writer. An empty
                 ' Cashreceipt.html remains on disk, since the constructor already truncated it.
+                dr.Close()
+                cn.Close()
                 MsgBox("Record is not cash or Receipt")
                 Exit Sub
             End If
@@ -245,12 +247,10 @@ Partial Public Class Frm_PaymentReceipt
             cn.Open()
 
             dr = cmd.ExecuteReader
-            ' The result of Read is not checked. With no ledger for cdacc, reading lednme throws.
-            dr.Read()
+            ' With no ledger for cdacc, bookname stays "".
+            Dim bookname As String = ""
 
-            Dim bookname As String
-
-            bookname = dr("lednme")
+            If dr.Read() Then bookname = dr("lednme")
 
             cn.Close()
 
@@ -403,7 +403,7 @@ Partial Public Class Frm_PaymentReceipt
             fh.WriteLine("</tr>")
 
             fh.WriteLine("<tr style='font-size: 12pt'>")
-            fh.WriteLine("<td style='height = '26'; text-align :left;border-bottom : black thin solid;font-family: Arial' colspan='3' >")
+            fh.WriteLine("<td style='height: 26px; text-align :left;border-bottom : black thin solid;font-family: Arial' colspan='3' >")
             ' The amount in figures, the amount in words and the received line all come from
             ' amtpay1 (column 14), not from amt.
             fh.WriteLine("&nbsp; Rs. <font size='4'><b>" & VB6.Format(amtpay1.ToString, "0.00") & "</b></font></td>")
@@ -433,9 +433,9 @@ Partial Public Class Frm_PaymentReceipt
 
             fh.WriteLine("<td style='text-align :left;border-bottom : thin solid black;font-family: Arial' colspan='3' height='25'>")
             fh.WriteLine("&nbsp; With Rupees<strong><span style='text-align : center ; font-family:Arial; font-size: 12pt;'>&nbsp;&nbsp; ")
-            ' CDbl needs amtpay1 to be numeric. An empty column 14 leaves "" here, and the
-            ' conversion throws.
-            fh.WriteLine(rrr.NumToText(CDbl(amtpay1.ToString)) & "</span></strong>")
+            ' CDbl needs amtpay1 to be numeric. An empty column 14 leaves "" here, and no
+            ' words are written.
+            fh.WriteLine(If(amtpay1 = "", "", rrr.NumToText(CDbl(amtpay1.ToString))) & "</span></strong>")
             fh.WriteLine("</td>")
             fh.WriteLine("</tr>")
 
