@@ -40,8 +40,10 @@ Partial Public Class Frm_PaymentReceipt
         dr = cmd.ExecuteReader()
         If (dr.Read() = True) Then
             ' A value of a single space counts as empty. If no ledger row matches, billstatus
-            ' keeps whatever value it had before. Only "1" selects the bill-wise layout.
+            ' is cleared. Only "1" selects the bill-wise layout.
             If (Not Convert.ToString(dr.GetValue(0)) = " " And Not IsDBNull(dr.GetValue(0))) = True Then billstatus = dr.GetString(0) Else billstatus = ""
+        Else
+            billstatus = ""
         End If
         cn.Close()
 
@@ -88,7 +90,7 @@ Partial Public Class Frm_PaymentReceipt
             If dr.Read() Then
                 If Not Convert.ToString(dr.GetValue(1)) = "" And Not IsDBNull(dr.GetValue(1)) = True Then EntryNo = dr.GetValue(1).ToString Else EntryNo = ""
                 If (Not Convert.ToString(dr.GetValue(2)) = "" And Not IsDBNull(dr.GetValue(2))) = True Then Entry = dr.GetString(2) Else Entry = ""
-                If (Not Convert.ToString(dr.GetValue(3)) = "" And Not IsDBNull(dr.GetValue(3))) = True Then I = dr.GetValue(3) Else I = ""
+                If (Not Convert.ToString(dr.GetValue(3)) = "" And Not IsDBNull(dr.GetValue(3))) = True Then I = dr.GetValue(3) Else I = 0
                 If (Not Convert.ToString(dr.GetValue(8)) = "" And Not IsDBNull(dr.GetValue(8))) = True Then type1 = dr.GetString(8) Else type1 = ""
                 If (Not Convert.ToString(dr.GetValue(10)) = "" And Not IsDBNull(dr.GetValue(10))) = True Then BillDate = dr.GetValue(10) Else BillDate = ""
                 ' cdAcc gives the ledger whose name is printed under the company address.
@@ -116,8 +118,7 @@ Partial Public Class Frm_PaymentReceipt
             cmd.Parameters.AddWithValue("@CdLed", CDLedS)
             cn.Open()
             dr = cmd.ExecuteReader
-            dr.Read()
-            Ledh = dr("lednme")
+            If dr.Read() Then Ledh = dr("lednme") Else Ledh = ""
             cn.Close()
             Dim vouname As String
             vouname = ""
@@ -144,7 +145,7 @@ Partial Public Class Frm_PaymentReceipt
             Dim ledCity As String
             ledCity = ""
 
-            cmd = New SqlClient.SqlCommand("select LedNmE,Address1,Address1,city from MstLedger where CdLed=@CdLed", cn)
+            cmd = New SqlClient.SqlCommand("select LedNmE,Address1,Address2,city from MstLedger where CdLed=@CdLed", cn)
             cmd.Parameters.AddWithValue("@CdLed", EntT & " ")
             ' The connection was opened above, so it must be closed before this Open.
             cn.Close()
