@@ -92,6 +92,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
                     " TrnPhysicalDispatchL.Qty, TrnPhysicalDispatchL.DispStatus " & _
                      "FROM TrnPhysicalDispatch INNER JOIN TrnPhysicalDispatchL ON TrnPhysicalDispatch.EntNo = TrnPhysicalDispatchL.EntNo " & _
                      "WHERE TrnPhysicalDispatch.IsEditDel = 'C' AND TrnPhysicalDispatch.DispatchNo = @DispatchNo " & _
+                     "AND TrnPhysicalDispatchL.DispStatus <> 'YES' " & _
                      "ORDER BY TrnPhysicalDispatchL.CdItem"
                 cn.Close()
                 cn.Open()
