@@ -51,10 +51,11 @@ Partial Public Class Frm_PhysicalDispatchMachine
 
         ' InwQty must already be zero here, because adding to a null InwQty leaves it null. The
         ' CASE returns 0 when no matching issue rows exist, so items never issued keep their
-        ' inward figure.
+        ' inward figure. Only the dispatch rows, whose InwQty is still zero, take the issue
+        ' quantity, so it is counted once per item.
         sql = " Update tempdb.dbo.DispatchData Set Tempdb.dbo.DispatchData.InwQty = InwQty + (select abc = CASE WHEN  sum(TrnSubIssueL.PQty)IS NOT NULL THEN sum(TrnSubIssueL.PQty) Else 0 End from TrnSubIssueL, TrnIssue ,Mstitm where" & _
         " (TrnIssue.IsEditDel = 'C' OR TrnIssue.IsEditDel = 'P')  And MstItm.Data = 'ITM' and " & _
-        " TrnIssue.EntNo = TrnSubIssueL.EntNo AND TrnSubIssueL.CdItem = MstItm.CdItem AND TrnSubIssueL.CdItem = tempdb.dbo.DispatchData.CdItem And TrnIssue.IssueTyp='MACH' and TrnIssue.BranchNo='" & branchno.ToString & "' and TrnIssue.MachineId = '" & Gridtxtdispatchno.TextBox1.Text.Replace("'", "''") + "')"
+        " TrnIssue.EntNo = TrnSubIssueL.EntNo AND TrnSubIssueL.CdItem = MstItm.CdItem AND TrnSubIssueL.CdItem = tempdb.dbo.DispatchData.CdItem And TrnIssue.IssueTyp='MACH' and TrnIssue.BranchNo='" & branchno.ToString & "' and TrnIssue.MachineId = '" & Gridtxtdispatchno.TextBox1.Text.Replace("'", "''") + "') Where tempdb.dbo.DispatchData.InwQty = 0"
 
         cn1.Execute(sql)
 
