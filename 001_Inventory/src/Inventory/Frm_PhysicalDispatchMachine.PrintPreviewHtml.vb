@@ -12,6 +12,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
     Private Sub PrintPreviewHtml()
 
 
+        Dim iHFile As System.IO.StreamWriter = Nothing
         Try
             Dim j As Integer = 0
             ' The line count starts from zero for this report.
@@ -22,7 +23,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
 
             ' Opening the writer replaces any earlier report at this fixed path. C:\Temp1 must
             ' already exist, or the constructor throws and the Catch below shows the error.
-            Dim iHFile As New System.IO.StreamWriter("C:\Temp1\DispatchDetail.html")
+            iHFile = New System.IO.StreamWriter("C:\Temp1\DispatchDetail.html")
 
             adp = New SqlClient.SqlDataAdapter("SELECT CmpNme, Add1, add2," _
             & " city, Phone, Mobile, Email, Per1, Per2 FROM MstCmp where CmpNo=@BranchNo", cn)
@@ -75,9 +76,6 @@ Partial Public Class Frm_PhysicalDispatchMachine
             If dset.Tables(0).Rows.Count = 0 Then
                 MsgBox("No Data Found.")
             Else
-                ' Used in both item loops to recognise the last item (iRow = i + 1).
-                Dim iRow As Integer = dset.Tables(0).Rows.Count
-
                 Dim total As String = dset.Tables(0).Rows.Count + pagemo
                 Dim pages As String = total / 60
                 Dim nos As String
@@ -350,12 +348,11 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 ' returns them.
                 For i = 0 To dset.Tables(0).Rows.Count - 1
 
-                    ' This is the only page break in the item list. It fires when the last item is
-                    ' reached and 45 or more lines are already counted. The table is then closed,
+                    ' This is the only page break in the item list. It fires at any item once 45
+                    ' or more lines are already counted. The table is then closed,
                     ' a "Contd..." note and a page break are written, a short header is repeated,
-                    ' and the last item goes on the new page. Earlier items never cause a break,
-                    ' whatever Pline reaches.
-                    If iRow = i + 1 And Pline >= 45 Then
+                    ' and that item goes on the new page.
+                    If Pline >= 45 Then
 
 
                         iHFile.WriteLine("</table>")
@@ -388,7 +385,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
                         End If
                         iHFile.WriteLine("<tr> ")
                         iHFile.WriteLine("<td width='435' align='left' class ='lblHead' style='height: 4px; width: 435px;'>PhysicalDispatch : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString & "</td> ")
-                        iHFile.WriteLine("<td width='278' align='left' class ='lblHead'  style='height: 4px; width: 200px;'>Date : '" & Dgatepass.ToString & "'</td> ")
+                        iHFile.WriteLine("<td width='278' align='left' class ='lblHead'  style='height: 4px; width: 200px;'>Date : " & Dgatepass.ToString & "</td> ")
                         j = j + 1
                         Pline = Pline + 1
                         iHFile.WriteLine("</tr>")
@@ -399,8 +396,8 @@ Partial Public Class Frm_PhysicalDispatchMachine
                         If ds.Tables(0).Rows(0).ItemArray(5) = "" And ds.Tables(0).Rows(0).ItemArray(6) = "" Then
                         Else
                             iHFile.WriteLine("<tr>")
-                            iHFile.WriteLine("<td class ='lblHead' align='left' style='width: 435px'>Machine No : '" & ds.Tables(0).Rows(0).ItemArray(5).ToString & "' </td>")
-                            iHFile.WriteLine("<td class ='lblHead' align='left' style='width: 200px'>'" & ds.Tables(0).Rows(0).ItemArray(6).ToString & "'</td>")
+                            iHFile.WriteLine("<td class ='lblHead' align='left' style='width: 435px'>Machine No : " & ds.Tables(0).Rows(0).ItemArray(5).ToString & " </td>")
+                            iHFile.WriteLine("<td class ='lblHead' align='left' style='width: 200px'>" & ds.Tables(0).Rows(0).ItemArray(6).ToString & "</td>")
                             j = j + 1
                             Pline = Pline + 1
                             iHFile.WriteLine("</tr>")
@@ -418,7 +415,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
                             iHFile.WriteLine("<tr> ")
                             iHFile.WriteLine("<td class ='lblHead' colspan ='2'  style=' width: 635px;'>  <span class='lblHead' style='width: 635px'>")
                             iHFile.WriteLine("&nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp;&nbsp;")
-                            iHFile.WriteLine("'" & ds.Tables(0).Rows(0).ItemArray(11).ToString & "'</span></td> ")
+                            iHFile.WriteLine("" & ds.Tables(0).Rows(0).ItemArray(11).ToString & "</span></td> ")
                             j = j + 1
                             Pline = Pline + 1
                             iHFile.WriteLine("</tr>")
@@ -754,10 +751,10 @@ Partial Public Class Frm_PhysicalDispatchMachine
 
                 j = j + 1
                 Pline = Pline + 1
-                ' Same last-item break rule as the first copy. Here Pline starts from the count
+                ' Same page break rule as the first copy. Here Pline starts from the count
                 ' built up by the gate pass header.
                 For i = 0 To dset.Tables(0).Rows.Count - 1
-                    If iRow = i + 1 And Pline >= 45 Then
+                    If Pline >= 45 Then
 
                         iHFile.WriteLine("</table>")
                         iHFile.WriteLine("&nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; ")
@@ -785,7 +782,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
                         End If
                         iHFile.WriteLine("<tr> ")
                         iHFile.WriteLine("<td width='435' align='left' class ='lblHead' style='height: 4px; width: 435px;'>PhysicalDispatch : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString & "</td> ")
-                        iHFile.WriteLine("<td width='278' align='left' class ='lblHead'  style='height: 4px; width: 200px;'>Date : '" & Dgatepass.ToString & "'</td> ")
+                        iHFile.WriteLine("<td width='278' align='left' class ='lblHead'  style='height: 4px; width: 200px;'>Date : " & Dgatepass.ToString & "</td> ")
                         j = j + 1
                         Pline = Pline + 1
                         iHFile.WriteLine("</tr>")
@@ -794,8 +791,8 @@ Partial Public Class Frm_PhysicalDispatchMachine
                         If ds.Tables(0).Rows(0).ItemArray(5) = "" And ds.Tables(0).Rows(0).ItemArray(6) = "" Then
                         Else
                             iHFile.WriteLine("<tr>")
-                            iHFile.WriteLine("<td class ='lblHead' align='left' style='width: 435px'>Machine No : '" & ds.Tables(0).Rows(0).ItemArray(5).ToString & "' </td>")
-                            iHFile.WriteLine("<td class ='lblHead' align='left' style='width: 200px'>'" & ds.Tables(0).Rows(0).ItemArray(6).ToString & "'</td>")
+                            iHFile.WriteLine("<td class ='lblHead' align='left' style='width: 435px'>Machine No : " & ds.Tables(0).Rows(0).ItemArray(5).ToString & " </td>")
+                            iHFile.WriteLine("<td class ='lblHead' align='left' style='width: 200px'>" & ds.Tables(0).Rows(0).ItemArray(6).ToString & "</td>")
                             j = j + 1
                             Pline = Pline + 1
                             iHFile.WriteLine("</tr>")
@@ -813,7 +810,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
                             iHFile.WriteLine("<tr> ")
                             iHFile.WriteLine("<td class ='lblHead' colspan ='2'  style=' width: 635px;'>  <span class='lblHead' style='width: 635px'>")
                             iHFile.WriteLine("&nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp;&nbsp;")
-                            iHFile.WriteLine("'" & ds.Tables(0).Rows(0).ItemArray(11).ToString & "'</span></td> ")
+                            iHFile.WriteLine("" & ds.Tables(0).Rows(0).ItemArray(11).ToString & "</span></td> ")
                             j = j + 1
                             Pline = Pline + 1
                             iHFile.WriteLine("</tr>")
@@ -960,6 +957,8 @@ Partial Public Class Frm_PhysicalDispatchMachine
             ' company or dispatch row. The message shows the full exception text, and no report is
             ' opened.
             MsgBox(ex.ToString)
+        Finally
+            If iHFile IsNot Nothing Then iHFile.Close()
         End Try
 
     End Sub
