@@ -59,9 +59,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
 
                 Dim w As String
                 Dim dt, D1 As String
-                Dim Rcnt As Integer
                 Dim rowcount As Integer = 0
-                Rcnt = dset.Tables(0).Rows.Count
                 ' w is the item row count plus MaxLine, divided by 60 lines per page. For example,
                 ' 30 rows with MaxLine 60 give 1.5.
                 w = dset.Tables(0).Rows.Count + I : w = w / 60
@@ -69,14 +67,17 @@ Partial Public Class Frm_PhysicalDispatchMachine
                     Dim r As String = w
                     Dim i3 As Integer
                     Dim A As Integer
-                    A = InStr(".", w)
-                    Dim Ss = Mid(r, 1, A.ToString.Length)
+                    A = InStr(r, ".")
+                    Dim Ss = If(A > 0, Mid(r, 1, A - 1), r)
                     i3 = CInt(Ss) + 1
-                    ' ReDim without Preserve clears Ps. That is harmless here because nothing has
-                    ' been written yet.
-                    ReDim Ps(I + dset.Tables(0).Rows.Count + (i3 * 4))
+                    ' ReDim without Preserve clears Ps and Pb. That is harmless here because nothing has
+                    ' been written yet. Page breaks and the padding of the last page take slots beyond
+                    ' the item rows, so i3 * I more are kept.
+                    ReDim Ps(I + dset.Tables(0).Rows.Count + (i3 * I))
+                    ReDim Pb(I + dset.Tables(0).Rows.Count + (i3 * I))
                 Else
                     ReDim Ps(I + dset.Tables(0).Rows.Count)
+                    ReDim Pb(I + dset.Tables(0).Rows.Count)
                 End If
 
                 ' Slot 0 is kept blank in both copies.
@@ -231,10 +232,10 @@ Partial Public Class Frm_PhysicalDispatchMachine
 
                 For rowcount = 0 To dset.Tables(0).Rows.Count - 1
 
-                    ' A page break is tested only before the last item row. Once Pline reaches 55,
+                    ' A page break is tested before each item row. Once Pline reaches 55,
                     ' that row is moved to a new page after a "Contd..." line with page number K
                     ' and a form feed (Chr(12)).
-                    If Rcnt = rowcount + 1 And Pline >= 55 Then
+                    If Pline >= 55 Then
                         Ps(J) = "-------------------------------------------------------------------------------------------------------------------------" + Str(K) + " Contd..." + dchr.Coff + Chr(12) : Pb(J) = "-------------------------------------------------------------------------------------------------------------------------" + Str(K) + " Contd..." + dchr.Coff + Chr(12) : J = J + 1 : Pline = Pline + 1
                         K = K + 1
                         ' Pline restarts at 7 on the new page. The extra J step leaves one slot
@@ -249,9 +250,9 @@ Partial Public Class Frm_PhysicalDispatchMachine
                         Ps(J) = "-------------------------------------------------------------------------------------------------------------------------" : Pb(J) = "-------------------------------------------------------------------------------------------------------------------------" : J = J + 1 : Pline = Pline + 1
                         ' Row widths: 3 + 50 + 30 + 7 + 10 + 16 plus five separator spaces = 121,
                         ' matching the rule lines.
-                        Ps(J) = rrr.TxtL(CStr(rowcount + 1), 3) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + rrr.TxtL(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
+                        Ps(J) = rrr.TxtL(CStr(rowcount + 1), 3) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
 
-                        Pb(J) = rrr.TxtL(CStr(rowcount + 1), 3) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + rrr.TxtL(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
+                        Pb(J) = rrr.TxtL(CStr(rowcount + 1), 3) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
 
                         J = J + 1
                         Pline = Pline + 1
@@ -281,17 +282,17 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 Ps(J) = "              (Received By)                           (Checked By)                          (Authorised Sign.) " : Pb(J) = "              (Received By)                           (Checked By)                          (Authorised Sign.) " : J = J + 1 : Pline = Pline + 1
                 ' The closing line turns condensed mode off and ejects the page. J and Pline are
                 ' reset for reuse below.
+                Dim Last As Integer = J
                 Ps(J) = "-------------------------------------------------------------------------------------------------------------------------" + dchr.Coff + Chr(12) : Pb(J) = "-------------------------------------------------------------------------------------------------------------------------" + dchr.Coff + Chr(12) : J = 0
                 Pline = 0
-                ' 121 slots: 0-59 take Ps(0..59) and 60-120 take Pb(0..60). Lines past those
-                ' counts never reach the file.
-                Dim lineprint(120) As String
-                For J = 0 To 59
+                ' Slots 0 to Last take Ps(0..Last) and the rest take Pb(0..Last).
+                Dim lineprint(2 * Last + 1) As String
+                For J = 0 To Last
                     lineprint(J) = Ps(J)
                 Next
                 Dim X As Integer = 0
-                ' J is 60 here, one past the previous loop's end.
-                For J = J To 120
+                ' J is Last + 1 here, one past the previous loop's end.
+                For J = J To 2 * Last + 1
                     lineprint(J) = Pb(X)
                     X = X + 1
                 Next
