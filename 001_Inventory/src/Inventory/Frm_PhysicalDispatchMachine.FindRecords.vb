@@ -31,6 +31,8 @@ Partial Public Class Frm_PhysicalDispatchMachine
             ' A row is added per record before it is filled, so the grid always ends with one
             ' blank row.
             MSFSearch.Rows = MSFSearch.Rows + 1
+            a = ""
+            acpur = 0
             If (Convert.ToString(dr.GetValue(0)) <> " " And Not dr.IsDBNull(0)) Then
                 a = dr.GetString(0)
             End If
@@ -246,6 +248,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
 
         Else
             MsgBox("Record Not Fetch !!", , MsgTitle)
+            Exit Sub
         End If
         d = Gridtxtdispatchno.TextBox1.Text.Split("-")
         ' Inward entries are matched on trimmed series plus "-" plus document number, e.g. series
