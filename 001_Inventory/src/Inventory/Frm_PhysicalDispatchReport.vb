@@ -60,8 +60,8 @@ Public Class Frm_PhysicalDispatchReport
 
 
         ' This runs after the server-date block above and overwrites both pickers, so this
-        ' comparison against the local clock decides the range shown.
-        If (Now >= fromdate) And (Now <= todate) Then
+        ' comparison repeats the server-date check to keep the same range.
+        If (Convert.ToDateTime(ServerDateTime).Date >= fromdate) And (Convert.ToDateTime(ServerDateTime).Date <= todate) Then
             dtpickerfrom.Text = fromdate
             dtpickerto.Value = CDate(ServerDateTime)
         Else
@@ -214,6 +214,7 @@ OneStepAhead:
 
         If chkDispatchRegiser.Checked = True Then
             t3 = "Period   : " + FromDTT + " TO " + toDTT + ""
+            t5 = ""
             Dim hfqry1 = "Order By "
             Dim hfcheck = ""
             ' The filter applies only when a value is entered. An empty box lists every dispatch
@@ -226,7 +227,7 @@ OneStepAhead:
 
                     ' Single quotes in the typed value are doubled so it stays inside the SQL
                     ' literal.
-                    hfcheck = "And Ltrim(Rtrim(TrnPhysicalDispatch.Series))+'-'+Ltrim(Rtrim(TrnPhysicalDispatch.PhysicalDispNo)) = '" + Replace(gridtxtSelective.TextBox1.Text, "'", "''") + "'"
+                    hfcheck = "And TrnEQP.Series + '-' + LTRIM(STR(TrnEQP.DocNo)) = '" + Replace(gridtxtSelective.TextBox1.Text, "'", "''") + "'"
 
 
                 ElseIf rbtParty.Checked Then
