@@ -713,6 +713,11 @@ Partial Public Class Frm_Purchase
             cn.Close()
         End If
 
+        If ImportData = True Then
+            dr.Close()
+            RemoteCn.Close()
+        End If
+
         GridtxtPurHead.TextBox1.Focus()
     End Sub
 End Class
