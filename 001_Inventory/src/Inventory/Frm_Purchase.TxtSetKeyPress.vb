@@ -156,8 +156,8 @@ Partial Public Class Frm_Purchase
                                 If p = 0 Then
                                     If Asc(TxtSet.Text.Substring(p, 1)) >= 48 And Asc(TxtSet.Text.Substring(p, 1)) <= 57 Then
                                         ' The first character must be the digit 0 or 1, the tens
-                                        ' place of a month.
-                                        If CDbl(TxtSet.Text.Substring(p, 1)) = 0 Or CDbl(TxtSet.Text.Substring(p, 1)) = 1 Then
+                                        ' place of a month, unless a slash or backslash follows it.
+                                        If CDbl(TxtSet.Text.Substring(p, 1)) = 0 Or CDbl(TxtSet.Text.Substring(p, 1)) = 1 Or Asc(TxtSet.Text.Substring(1, 1)) = 92 Or Asc(TxtSet.Text.Substring(1, 1)) = 47 Then
 
                                         Else
                                             MsgBox("Enter The Only Month And Year", MsgBoxStyle.OkOnly, MsgTitle)
@@ -186,7 +186,7 @@ Partial Public Class Frm_Purchase
                                         End If
                                     ElseIf Asc(TxtSet.Text.Substring(p, 1)) >= 48 And Asc(TxtSet.Text.Substring(p, 1)) <= 57 Then
                                         If TxtSet.Text.Substring(0, 1) = "0" Then
-                                            If CDbl(TxtSet.Text.Substring(p, 1)) >= 1 Or CDbl(TxtSet.Text.Substring(p, 1)) <= 9 Then
+                                            If CDbl(TxtSet.Text.Substring(p, 1)) >= 1 And CDbl(TxtSet.Text.Substring(p, 1)) <= 9 Then
 
                                             Else
                                                 MsgBox("Enter The Only Month And Year", MsgBoxStyle.OkOnly, MsgTitle)
@@ -235,7 +235,8 @@ Partial Public Class Frm_Purchase
                                         SetTextBox()
                                         Exit Sub
                                     End If
-                                    If Convert.ToInt32(w(1)) >= 1900 Then
+                                    Dim yr As Integer
+                                    If Integer.TryParse(w(1), yr) AndAlso yr >= 1900 Then
                                         If Asc(TxtSet.Text.Substring(p, 1)) >= 48 And Asc(TxtSet.Text.Substring(p, 1)) <= 57 Then
                                             If CDbl(TxtSet.Text.Substring(p, 1)) >= 0 And CDbl(TxtSet.Text.Substring(p, 1)) <= 9 Then
 
