@@ -303,11 +303,9 @@ Partial Public Class Frm_Indent
         lblhead.Hide()
         If Not ADminlog Then
             txtindentno.ReadOnly = True
-            txtindentno.ReadOnly = False
             gridtxtentno.Visible = False
         Else
             txtindentno.ReadOnly = False
-            txtindentno.ReadOnly = True
             gridtxtentno.Visible = False
         End If
     End Sub
