@@ -76,6 +76,8 @@ Partial Public Class Frm_Indent
 
             Dim str2 As String
 
+            ' The New button calls this with cn still open, so it is closed before Open.
+            cn.Close()
             cn.Open()
             str2 = Convert.ToString(cmd1.ExecuteScalar)
             If str2 = "" Then
@@ -88,8 +90,9 @@ Partial Public Class Frm_Indent
             End If
             cn.Close()
         Catch ex As Exception
-            ' Any failure is swallowed, so txtcodeno keeps whatever text it had before.
-            ex.ToString()
+            ' On any failure txtcodeno is emptied so an earlier number is not reused.
+            txtcodeno.Text = ""
+            MsgBox(ex.Message)
         End Try
         ' Closes the shared connection again in case the exception skipped the close inside the
         ' Try.
