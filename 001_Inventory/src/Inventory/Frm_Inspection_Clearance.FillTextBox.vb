@@ -35,7 +35,8 @@ Partial Public Class Frm_Inspection_Clearance
         cn.Close()
         cn.Open()
         dr = cmd.ExecuteReader
-        ' If no row matches, the header boxes keep whatever they held before.
+        ' If no row matches, the entry number is cleared and the other header boxes keep whatever
+        ' they held before.
         If dr.Read Then
 
             ' Each field is cleared when its column is null, so no text from an earlier record is
@@ -168,6 +169,8 @@ Partial Public Class Frm_Inspection_Clearance
                 txtremark.Text = ""
 
             End If
+        Else
+            txtentno.Text = ""
         End If
 
         ' Closing the connection ends the header reader before the next command reuses cn and dr.
