@@ -332,6 +332,7 @@ Partial Public Class Frm_Indent
             If Asc(e.KeyChar) = 13 Then
                 ' Enter has already moved the current row down by the time KeyPress runs, so one
                 ' is subtracted to reach the row the user picked.
+                If DGV.CurrentRow Is Nothing Then Exit Sub
                 valstr1 = DGV.CurrentRow.Index
                 valstr1 = Convert.ToString(Convert.ToInt16(valstr1) - 1)
                 cdno = DGV.Rows(valstr1).Cells(1).Value
