@@ -77,6 +77,22 @@ Public Class PurchaseTests
         Assert.Equal(before, CInt(host.Scalar("select count(*) from TrnIndent")))
     End Sub
     <Fact>
+    Public Sub Indent_search_list_double_clicked_again_after_loading_keeps_the_indent()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim no As String = Entries.Indent(main)
+                   Dim f = Open(Of Frm_Indent)(main, main.IndentToolStripMenuItem1)
+                   f.btnsearch1.PerformClick()
+                   f.DGV.CurrentCell = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value).EndsWith("-" & no)).Cells(0)
+                   Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                   ' Loading the indent empties the list; a second double-click on it loads nothing.
+                   Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                   Assert.Equal(no, f.txtindentno.Text)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
     Public Sub Approve_indent_sets_the_approved_quantities()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
@@ -188,6 +204,57 @@ Public Class PurchaseTests
         Dim min As String = "(select max(EntNo) from TrnMIN)"
         Assert.Equal(1, CInt(host.Scalar("select count(*) from TrnIntimation where MINEntNo = " & min)))
         Assert.Equal(12.0, CDbl(host.Scalar("select sum(ApprovedQty) from TrnMINL where EntNo = " & min)))
+    End Sub
+    <Fact>
+    Public Sub Inspection_saved_without_a_date_asks_for_the_date()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Inspection_Clearance)(main, main.InspectionClearanceToolStripMenuItem)
+                   f.mtbicdate.Text = ""
+                   Assert.Equal({"Please Enter The Date"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub Inspection_with_no_quantity_passed_is_refused()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   Entries.PurchaseOrder(main)
+                   Entries.ApprovePO(main)
+                   Dim irNo As String = Entries.Intimation(main, Entries.MIN(main))
+                   Dim f = Open(Of Frm_Inspection_Clearance)(main, main.InspectionClearanceToolStripMenuItem)
+                   f.gridtxtirno.TextBox1.Text = irNo
+                   KeyPress(f.gridtxtirno.TextBox1, ChrW(13))
+                   ' No passed quantity is typed in any row.
+                   f.Gridtxticby.TextBox1.Text = "RAM"
+                   KeyPress(f.Gridtxticby.TextBox1, ChrW(13))
+                   Assert.Equal({"Required To Enter The Approved Qty. Atleast In One Row"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub Inspection_delete_after_an_unknown_entry_number_deletes_nothing()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Received(main)
+                   Dim ent As String = CStr(host.Scalar("select max(EntNo) from TrnInspection where IsEditDel = 'C'"))
+                   ' Loading it shows in the title when it was saved, which the insert leaves to the database.
+                   host.Exec("update TrnInspection set UseDt = getdate() where EntNo = @p0", ent)
+                   Dim f = Open(Of Frm_Inspection_Clearance)(main, main.InspectionClearanceToolStripMenuItem)
+                   f.gridtxtentno.TextBox1.Text = ent
+                   KeyPress(f.gridtxtentno.TextBox1, ChrW(13))
+                   ' Then a number that no clearance has, and DELETE.
+                   f.gridtxtentno.TextBox1.Text = "999999999"
+                   KeyPress(f.gridtxtentno.TextBox1, ChrW(13))
+                   Answering(Sub() f.Button1.PerformClick())
+                   f.Close()
+                   LogOff(main)
+                   Assert.Equal("C", CStr(host.Scalar("select IsEditDel from TrnInspection where EntNo = @p0", ent)))
+               End Sub)
     End Sub
     <Fact>
     Public Sub Intimation_saved_without_a_date_asks_for_the_date()
