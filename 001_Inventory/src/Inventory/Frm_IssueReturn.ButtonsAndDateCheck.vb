@@ -39,13 +39,17 @@ Partial Public Class Frm_IssueReturn
                     CmdCommit.Parameters.Clear()
                     ' Marks the header as deleted instead of removing it, and records who and
                     ' where. Only a return still at 'C' is marked, so deleting it twice leaves upd
-                    ' at 0.
+                    ' at 0, and then nothing else is changed.
                     CmdCommit.CommandText = "update TrnReturn set IsEditDel='D' ,DelCdUser=@DelCdUser,DelUserDt=GetDate(),DelHost=@DelHost WHERE EntNo=@EntNo AND ISEDITDEL='C'"
                     CmdCommit.Parameters.AddWithValue("@DelCdUser", UserCode.ToString)
                     CmdCommit.Parameters.AddWithValue("@DelHost", host1.ToString)
                     CmdCommit.Parameters.AddWithValue("@EntNo", txtcode.Text)
                     CmdCommit.Connection = ConCommit
                     upd = CmdCommit.ExecuteNonQuery()
+                    If upd = 0 Then
+                        Trans.Rollback()
+                        Return
+                    End If
                     rowcnt = MSF1.Rows
                     totissueret = 0
 
