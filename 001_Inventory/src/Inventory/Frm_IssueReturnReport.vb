@@ -168,6 +168,8 @@ Public Class Frm_IssueReturnReport
                 Inst_RSet1("Amount", "Amount", 10, 1, "N", "R", 1, "0.00", "", "", "Y", "", "Y", "", "", "IssRetHdr", "N", "")
                 Inst_RSet1("CostHead", "CostHead", 20, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "IssRetHdr", "N", "")
             End If
+            dr.Close()
+            cn.Close()
         End If
         If rbissretheader.Checked = True Then
             sql = "select * from R_Set1 where ReportName='IssRetHdr' order By AutoNo"
