@@ -121,7 +121,7 @@ Partial Public Class Frm_MEIssueReport
         Return MachineCode
     End Function
     Private Sub fillitemlist()
-        ' Index 0 is never used and K starts at 1, so rows fill indices 1 to 50.
+        ' Index 0 is never used and K starts at 1, so rows fill indices from 1 upward.
         Dim jobid(50) As Integer, cnt As Integer = 0
         Dim jobQty() As Double
         Dim i, J, K As Integer
@@ -148,6 +148,10 @@ Partial Public Class Frm_MEIssueReport
             dr = cmd.ExecuteReader
             Do While dr.Read
                 ' The labels end up showing the quantity and number of the last row read.
+                If K > UBound(jobQty) Then
+                    ReDim Preserve jobQty(K * 2)
+                    ReDim Preserve jobid(K * 2)
+                End If
                 jobQty(K) = dr.GetDouble(0)
                 lblqty.Text = jobQty(K)
                 lbleqpnm.Text = dr.GetString(1)
@@ -213,11 +217,14 @@ Partial Public Class Frm_MEIssueReport
             ' Sums per product group and entry: required is scaled by the equipment quantity, and
             ' pending is required minus issued. For example, required 4 with quantity 3 gives 12;
             ' with 5 issued, pending is 7.
-            sql = "insert into TempDB.dbo.Rpt_MEINPROC(GroupId,GroupNmE,Req_Qty,Iss_Qty,Diff_Qty,EntNo) SELECT GroupId, " & _
-                      "GroupNmE, SUM(Req_Qty  * " & jobQty(J).ToString & ") AS Req_Qty, SUM(Iss_Qty) AS Iss_Qty, " & _
-                      "SUM(Req_Qty  * " & jobQty(J).ToString & ") - SUM(Iss_Qty) AS Diff_Qty,EntNo FROM TempDB.dbo.ME_ItemList " & _
-                        "GROUP BY GroupId, GroupNmE,EntNo"
-            cn1.Execute(sql)
+            For J = 1 To K - 1
+                sql = "insert into TempDB.dbo.Rpt_MEINPROC(GroupId,GroupNmE,Req_Qty,Iss_Qty,Diff_Qty,EntNo) SELECT GroupId, " & _
+                          "GroupNmE, SUM(Req_Qty  * " & jobQty(J).ToString & ") AS Req_Qty, SUM(Iss_Qty) AS Iss_Qty, " & _
+                          "SUM(Req_Qty  * " & jobQty(J).ToString & ") - SUM(Iss_Qty) AS Diff_Qty,EntNo FROM TempDB.dbo.ME_ItemList " & _
+                          "WHERE EntNo = '" & jobid(J).ToString & "' " & _
+                            "GROUP BY GroupId, GroupNmE,EntNo"
+                cn1.Execute(sql)
+            Next
 
             ' Callers read the report query from the shared sql field, so this must stay the last
             ' assignment to sql here.
