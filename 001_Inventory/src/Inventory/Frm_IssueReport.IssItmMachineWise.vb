@@ -81,6 +81,7 @@ Partial Public Class Frm_IssueReport
             itmwise_machine_rs.Close()
             Exit Sub
         End If
+        itmwise_machine_rs.Close()
 
     End Sub
 End Class
