@@ -32,7 +32,7 @@ Partial Public Class Frm_IssueReport
             Else
                 reqQty = 0
             End If
-            sql = "update TempDb.Dbo.Rpt_IssItmMachineWise set Req_Qty='" & reqQty.ToString & "'" & " where ItemNo='" & Replace(dr.GetString(4).ToString, "'", "''") & "'" & " and MachineName='" & Replace(dr.GetString(3).ToString, "'", "''") & "'"
+            sql = "update TempDb.Dbo.Rpt_IssItmMachineWise set Req_Qty='" & reqQty.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'" & " where ItemNo='" & Replace(dr.GetString(4).ToString, "'", "''") & "'" & " and MachineName='" & Replace(dr.GetString(3).ToString, "'", "''") & "'"
             cn1.Execute(sql)
         End While
         cn.Close()
@@ -67,7 +67,7 @@ Partial Public Class Frm_IssueReport
                     no_of_machine = dr.GetDouble(0)
                 End If
 
-                sql = "update TempDb.Dbo.Rpt_IssItmMachineWise set NoOfMachine='" & no_of_machine.ToString & "'" & " where ItemNo='" & Replace(dr.GetString(2).ToString, "'", "''") & "'" & " and (ISNULL(Iss_Qty,0)=0 or ISNULL(Req_Qty,0)=0)"
+                sql = "update TempDb.Dbo.Rpt_IssItmMachineWise set NoOfMachine='" & no_of_machine.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'" & " where ItemNo='" & Replace(dr.GetString(2).ToString, "'", "''") & "'" & " and (ISNULL(Iss_Qty,0)=0 or ISNULL(Req_Qty,0)=0)"
                 cn1.Execute(sql)
 
             End If
