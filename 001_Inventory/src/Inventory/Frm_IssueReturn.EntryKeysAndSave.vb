@@ -102,7 +102,7 @@ Partial Public Class Frm_IssueReturn
             If mktissuedt.Text.Trim <> "/  /" Then dtpickerissuedt.Text = mktissuedt.Text
 
 
-            gridtxtissueno.fieldnm = "Series"
+            gridtxtissueno.fieldnm = "CdIssueNo"
             gridtxtissueno.TabNm = "TrnIssue"
             ' Lists only issues in this branch with IsEditDel 'C', SysStatus 'N' and dated on or
             ' before the return date, shown as Series-Number. The dd/mmm/yyyy format puts the
