@@ -865,8 +865,8 @@ Public Class Frm_AccountReport
             Next SelCnt
 
             Dim I As Integer = -1
-            ' FindString returns the first item that starts with the text, ignoring case, or -1.
-            I = ChkSelectAll.FindString(gridledger.TextBox1.Text)
+            ' FindStringExact returns the item with exactly the text, ignoring case, or -1.
+            I = ChkSelectAll.FindStringExact(gridledger.TextBox1.Text)
             If I > -1 Then
                 ChkSelectAll.SetItemChecked(I, True)
             End If
