@@ -186,6 +186,58 @@ Public Class SalesTests
         Assert.Equal(-120.0, CDbl(host.Scalar("select sum(DrAmt) - sum(CrAmt) from TrnLedger where CdAcc=9722")))
         Assert.Equal(Date.Today, CDate(host.Scalar("select max(LedDt) from TrnLedger where CdAcc=9722")))
     End Sub
+    ''' <summary>Saves a journal voucher of the amount from the first ledger to the second and opens it again for editing.</summary>
+    Function SavedVoucher(main As MDIParent1, debitParty As String, creditParty As String, amount As String) As Frm_J_voucher
+        Dim f = Open(Of Frm_J_voucher)(main, main.JournalVovcharToolStripMenuItem)
+        f.gridpartynm.TextBox1.Text = debitParty
+        KeyPress(f.gridpartynm.TextBox1, ChrW(13))
+        f.txtdebit.Text = amount
+        KeyPress(f.txtdebit, ChrW(13))
+        KeyPress(f.txtdiscription, ChrW(13))
+        f.gridpartynm.TextBox1.Text = creditParty
+        KeyPress(f.gridpartynm.TextBox1, ChrW(13))
+        KeyPress(f.txtcredit, ChrW(13))
+        KeyPress(f.txtdiscription, ChrW(13))
+        Assert.Contains("Data saved successfully...", Answering(Sub() f.btnsave.PerformClick(), "Yes", "OK"))
+        Dim jv As String = CStr(host.Scalar("select max(p.jv) from TrnPayRec p join MstLedger l on l.CdLed = p.CdPty where p.TrnType = 'jv' and l.LedNmE = @p0", debitParty))
+        ' What a double click on the voucher in the search grid does (the grid reads the varchar jv with GetInt64, which fails here).
+        f.filltextbox(jv, debitParty)
+        Assert.Equal("EDIT MODE", f.lblmode.Text)
+        Return f
+    End Function
+    <Fact>
+    Public Sub Journal_voucher_deleted_takes_its_ledger_postings_with_it()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('JV DROP DEBIT', 9723, 0, '1', 'EX', 'Ledger', 'N'), ('JV DROP CREDIT', 9724, 0, '1', 'IN', 'Ledger', 'N')")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = SavedVoucher(main, "JV DROP DEBIT", "JV DROP CREDIT", "80")
+                   Assert.Equal(2, CInt(host.Scalar("select count(*) from TrnLedger where CdAcc in (9723, 9724)")))
+                   said.AddRange(Answering(Sub() f.btndelete.PerformClick(), "Yes", "OK"))
+                   Answering(Sub() f.Close(), "OK")
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Are You Sure Want To Delete", "Data Is Deleted Sucessfully"}, said)
+        Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnLedger where CdAcc in (9723, 9724)")))
+    End Sub
+    <Fact>
+    Public Sub Journal_voucher_edited_out_of_balance_is_refused_and_kept_whole()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('JV KEEP DEBIT', 9725, 0, '1', 'EX', 'Ledger', 'N'), ('JV KEEP CREDIT', 9726, 0, '1', 'IN', 'Ledger', 'N')")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = SavedVoucher(main, "JV KEEP DEBIT", "JV KEEP CREDIT", "70")
+                   ' A click on the credit line takes it out of the grid for re-entry; saving now leaves the debit alone.
+                   f.MSFGrid1.Row = 2
+                   Raise(f.MSFGrid1.Controls(0), "OnClick", EventArgs.Empty)
+                   said.AddRange(Answering(Sub() f.btnsave.PerformClick(), "Yes", "OK"))
+                   Answering(Sub() f.Close(), "OK")
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Are You Sure Want To Updated The Data", "Total credit and Debit must be Equal"}, said)
+        Assert.Equal(2, CInt(host.Scalar("select count(*) from TrnPayRec where CdPty in (9725, 9726) and IsEditDel = 'C'")))
+        Assert.Equal(2, CInt(host.Scalar("select count(*) from TrnLedger where CdAcc in (9725, 9726)")))
+    End Sub
     <Fact>
     Public Sub Sale_report_for_a_party_lists_its_bills_lines_and_totals_each_bill_once()
         SaleMasters()
