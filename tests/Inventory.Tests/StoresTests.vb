@@ -56,6 +56,20 @@ Public Class StoresTests
     End Sub
 
     <Fact>
+    Public Sub Issue_return_saved_without_a_date_asks_for_the_date()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_IssueReturn)(main, main.IssueReturnToolStripMenuItem1)
+                   f.txtslipno.Text = "R1"
+                   f.gridtxtissueno.TextBox1.Text = "A-1"
+                   f.mktissuedt.Text = ""
+                   Assert.Equal({"Please Enter The Issue Return Date"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Stock_recalculation_rebuilds_item_stock_and_receipt_rates()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
