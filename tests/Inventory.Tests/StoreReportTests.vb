@@ -167,6 +167,22 @@ Public Class StoreReportTests
     End Sub
 
     <Fact>
+    Public Sub Manufacturing_equipment_issue_report_scales_the_parts_by_the_equipment_made()
+        ' Two PUMP A made on one entry; each takes 2 WASHER M8 and 3 SPRING M8, both of the GENERAL product group.
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, ItGrCd, LocNm, Rate, Pcs) values (701, 'E701', 'PUMP A', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1', 10001, 10001, 100, 1)")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, IsEditDel, Branchno, Data) values (-1000001, 'A', 1, 'E701', '701', 2, getdate(), 'C', '1', 'EQP')")
+        host.Exec("insert into MstEQPL (CdItem, ItemCode, Qty, Unit, Data) values (701, 601, 2, 'NOS', 'DI'), (701, 602, 3, 'NOS', 'DI')")
+        Dim parts As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   parts = Print(main, main.ManufacturingEquipmentIssueReportToolStripMenuItem, Sub(f) CType(f, Frm_MEIssueReport).GridtxtEqpName.TextBox1.Text = "PUMP A")
+                   LogOff(main)
+               End Sub)
+        ' Nothing is issued yet, so the 2 x (2 + 3) parts are all required and all pending.
+        Assert.Contains("<td>GENERAL</td><td class=""r"">10.000</td><td class=""r"">0.000</td><td class=""r"">10.000</td><td>-1000001</td>", parts)
+    End Sub
+
+    <Fact>
     Public Sub Gate_pass_return_with_receive_report_runs_each_items_balance_down_its_receipts()
         ' A returnable pass of 10 BOLT M8 and 5 NUT M8, received in three MINs: 4 bolts, then 3 bolts with 1 nut, then 2 bolts.
         host.Exec("insert into TrnGPR (EntNo, Series, GPNo, GPDt, GPTyp, CdPartyNm, IsEditDel, Branchno, DirectIC, ClrStus) values (-1000702, 'GR', 902, convert(datetime, convert(varchar(10), getdate(), 120)), 'R', 8001, 'C', '1', 'D', 'N')")
