@@ -261,7 +261,7 @@ Namespace Inventory
                                 strText = strText & ds.Tables(0).Rows(s).ItemArray(8).ToString & "-" & ds.Tables(0).Rows(s).ItemArray(9).ToString & ","
                             End If
 
-                            If pono.Contains(ds.Tables(0).Rows(s).ItemArray(5).ToString & "-" & ds.Tables(0).Rows(s).ItemArray(6).ToString) Then
+                            If ("," & pono).Contains("," & ds.Tables(0).Rows(s).ItemArray(5).ToString & "-" & ds.Tables(0).Rows(s).ItemArray(6).ToString & ",") Then
 
                             Else
 
