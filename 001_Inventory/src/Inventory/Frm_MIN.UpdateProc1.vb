@@ -238,8 +238,8 @@ Partial Public Class Frm_MIN
                     intValue3 = dr.GetInt32(0)
                     cn.Close()
                 End If
-                ' A row without an item name inserts no line and does not touch stock. gatepass_cd
-                ' carries the item code into the PO or gate-pass update below.
+                ' A row without an item name inserts no line, does not touch stock and skips the
+                ' PO or gate-pass update below. gatepass_cd carries the item code into that update.
                 If MSF.get_TextMatrix(i, 4) <> "" Then
                     cmd = New SqlCommand("select CdItem from MstItm where ItemNme='" & Replace(MSF.get_TextMatrix(i, 4), "'", "''") & "'", cn)
                     cn.Close()
@@ -257,7 +257,7 @@ Partial Public Class Frm_MIN
                         Stockcalculate("INW", "E", MSF.get_TextMatrix(i, 2), MSF.get_TextMatrix(i, 12), MSF.get_TextMatrix(i, 22), OldUQty, OldPUQty)
                     End If
                 End If
-                If MSF.get_TextMatrix(i, 16) <> "" Then
+                If MSF.get_TextMatrix(i, 16) <> "" And MSF.get_TextMatrix(i, 4) <> "" Then
                     Dim pono() As String = MSF.get_TextMatrix(i, 16).Split(" ")
                     If cmbtype.Text <> "Gate Pass" Then
                         ' The PO line is found by its PO entry number (column 50) plus item. Its
