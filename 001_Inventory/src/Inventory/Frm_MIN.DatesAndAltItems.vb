@@ -149,7 +149,9 @@ Partial Public Class Frm_MIN
     Private Sub gridtxtentno_TKeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles gridtxtentno.TKeyPress
         If Asc(e.KeyChar) = Keys.Enter Then
 
-            ' Enter loads an existing entry for viewing, so Save and Delete are turned off.
+            ' Enter loads an existing entry for viewing, so Save and Delete are turned off. A box
+            ' that holds no number loads nothing.
+            If Not IsNumeric(gridtxtentno.TextBox1.Text) Then Exit Sub
             builddata(CInt(gridtxtentno.TextBox1.Text))
 
             gridtxtentno.gridvis()
@@ -336,11 +338,11 @@ Partial Public Class Frm_MIN
             End If
             Dim k As Integer = 1
             MSFAltItm.Text = GridtxtAltItm.TextBox1.Text.Trim
-            ' The item name is checked against the names already in rows 1 to Rows-2. A repeat is
-            ' cleared and the picker is shown again.
+            ' The item name is checked against the names already in rows 1 to Rows-2, other than
+            ' the row being edited. A repeat is cleared and the picker is shown again.
             For i As Integer = 1 To MSFAltItm.Rows - 2
                 Dim stritm As String = MSFAltItm.TextMatrix(i, 1)
-                If MSFAltItm.TextMatrix(MSFAltItm.Row, 1) = stritm Then
+                If i <> MSFAltItm.Row AndAlso MSFAltItm.TextMatrix(MSFAltItm.Row, 1) = stritm Then
                     MsgBox("Item Name Can't Be Reapeted", MsgBoxStyle.OkOnly, MsgTitle)
                     GridtxtAltItm.TextBox1.Text = ""
                     GridtxtAltItm.gridvis()
@@ -484,15 +486,15 @@ Partial Public Class Frm_MIN
         iRowF = 1
         iRowT = MSF.Rows - 1
         For iRow = iRowF To iRowT
+            ' Marked split rows get their gross zeroed before it is summed, so they are left out
+            ' of the gross total.
+            If MSF.TextMatrix(iRow, 52) = "A" Then MSF.TextMatrix(iRow, 36) = "0"
             TAmt += Val(MSF.TextMatrix(iRow, 36))
         Next
         jAmtP = 0
         iRowF = 0
         iRowT = MSF.Rows - 1
         For iRow = iRowF To iRowT
-            ' Marked split rows get their gross zeroed after TAmt has been summed. Only later
-            ' calls leave them out of the gross total.
-            If MSF.TextMatrix(iRow, 52) = "A" Then MSF.TextMatrix(iRow, 36) = "0"
             jAmtP += Val(MSF.TextMatrix(iRow, 22)) * Val(MSF.TextMatrix(iRow, 24))
         Next
         txtassval.Text = CStr(jAmtP)
