@@ -25,7 +25,8 @@ Partial Public Class Frm_IR
     End Sub
     Private Sub gridtxtentno_TKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles gridtxtentno.TKeyPress
         If Asc(e.KeyChar) = 13 Then
-            ' Throws if the entry number is not numeric.
+            ' A box that holds no number loads nothing.
+            If Not IsNumeric(gridtxtentno.TextBox1.Text) Then Exit Sub
             filltextbox(CInt(gridtxtentno.TextBox1.Text))
             gridtxtentno.gridvis()
             btnsave1.Enabled = False
