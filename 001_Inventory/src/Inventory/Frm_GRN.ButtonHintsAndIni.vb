@@ -156,9 +156,9 @@ Partial Public Class Frm_GRN
     End Sub
 
     Private Sub gridtxtentno_TKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles gridtxtentno.TKeyPress
-        ' Only Enter (13) loads the entry, and an empty box is ignored.
+        ' Only Enter (13) loads the entry, and an empty or non-numeric box is ignored.
         If Asc(e.KeyChar) = 13 Then
-            If gridtxtentno.TextBox1.Text = "" Then
+            If Not IsNumeric(gridtxtentno.TextBox1.Text) Then
                 Exit Sub
             End If
             builddata(CInt(gridtxtentno.TextBox1.Text))
