@@ -252,8 +252,8 @@ ShowEditor:
         Dim tqty As Decimal
         Dim trate As Decimal
 
-        ' Convert.ToDecimal throws on non-numeric quantity text, unlike Val.
-        tqty = Convert.ToDecimal(MSF.TextMatrix(MSF.Row, 12))
+        ' Quantity text that is not yet a number, such as a lone "." or "-", stops the totals here.
+        If Not Decimal.TryParse(MSF.TextMatrix(MSF.Row, 12), tqty) Then Exit Sub
         trate = Val(MSF.TextMatrix(MSF.Row, 14))
 
         ' The quantity is stored with 3 decimals and the rate with 4.
