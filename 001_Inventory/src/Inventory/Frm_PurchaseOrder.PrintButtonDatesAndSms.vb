@@ -27,13 +27,8 @@ Partial Public Class Frm_PurchaseOrder
         Dim itemcd As String = ""
         Dim i As Integer
         If gridpartynm.TextBox1.Text <> "" Then
-            ' The row index is taken from the cell's text: length 53 means a one-digit index at
-            ' position 50, length 54 a two-digit one; any other length leaves i at 0.
-            If gridtxtitemcode.DataGridView1.CurrentCell.ToString.Length = 53 Then
-                i = gridtxtitemcode.DataGridView1.CurrentCell.ToString.Substring(50, 1)
-            ElseIf gridtxtitemcode.DataGridView1.CurrentCell.ToString.Length = 54 Then
-                i = gridtxtitemcode.DataGridView1.CurrentCell.ToString.Substring(50, 2)
-            End If
+            ' The row index is taken from the current cell.
+            i = gridtxtitemcode.DataGridView1.CurrentCell.RowIndex
             If (i >= 0) Then
                 ' An empty code cell leaves the description unchanged.
                 If gridtxtitemcode.DataGridView1.Rows(i).Cells(0).Value.Equals(DBNull.Value) Then
