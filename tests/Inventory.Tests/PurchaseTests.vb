@@ -506,4 +506,15 @@ Public Class PurchaseTests
                    LogOff(main)
                End Sub)
     End Sub
+    <Fact>
+    Public Sub MIN_saved_without_a_date_asks_for_the_date()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_MIN)(main, main.MaterialInwardNoteToolStripMenuItem)
+                   f.mtbmindate.Text = ""
+                   Assert.Equal({"Enter the MIN Date !!!"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
 End Class
