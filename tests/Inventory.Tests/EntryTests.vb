@@ -41,6 +41,24 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub MIN_quantity_typed_from_a_decimal_point_goes_on_to_the_amount()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_MIN)(main, main.MaterialInwardNoteToolStripMenuItem)
+                   f.cmbtype.Text = "Direct"
+                   f.MSF.set_TextMatrix(1, 24, "10")
+                   f.MSF.Row = 1
+                   f.MSF.Col = 22
+                   ' The quantity is typed one key at a time: first the point alone, then ".5".
+                   f.Txtset.Text = "."
+                   f.Txtset.Text = ".5"
+                   Assert.Equal("5.00", f.MSF.get_TextMatrix(1, 36))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MIN_report_exit_closes_the_report()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
