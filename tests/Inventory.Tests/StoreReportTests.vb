@@ -23,8 +23,8 @@ Public Class StoreReportTests
                   "delete from MstGen where MstName = 'COMPANY NAME' and Name = 'ACME'; delete from TrnEQP where EntNo in (-1000001, -1000002); " &
                   "delete from TrnEQPL where EntNo = -1000001; delete from MstEQPL where CdItem = 701; delete from TrnReturn where EntNo = -1000901; " &
                   "delete from TrnReturnL where EntNo = -1000901; delete from TrnPhysicalDispatch where EntNo = -1000801; delete from TrnPhysicalDispatchL where EntNo = -1000801; " &
-                  "delete from TrnGPR where EntNo in (-1000701, -1000702); delete from TrnGPRL where EntNo in (-1000701, -1000702); delete from TrnMIN where EntNo between -1000713 and -1000711; " &
-                  "delete from TrnMINL where EntNo between -1000713 and -1000711; delete from TrnFGIInward where EntNo = -1000601; " &
+                  "delete from TrnGPR where EntNo in (-1000701, -1000702); delete from TrnGPRL where EntNo in (-1000701, -1000702); delete from TrnMIN where EntNo between -1000716 and -1000711; " &
+                  "delete from TrnMINL where EntNo between -1000716 and -1000711; delete from TrnFGIInward where EntNo = -1000601; " &
                   "delete from TrnFGIInwardL where EntNo = -1000601; delete from TrnScrapReturn where EntNo = -1000501; delete from TrnWorkOrder where EntNo = -1000401; " &
                   "delete from TrnWorkOrderL where EntNo = -1000401; delete from TrnTender where EntNo = -1000301; delete from TrnTenderL where EntNo = -1000301; " &
                   "delete from TrnPur where InvNo in ('91', '92') and PartyNm = 'STEEL TRADERS'")
@@ -62,6 +62,34 @@ Public Class StoreReportTests
                    Assert.Contains("STEEL TRADERS", grn)
                    LogOff(main)
                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MIN_report_supplier_summary_counts_each_current_receipt_once()
+        ' Two current receipts from IRON HOUSE of 150 each, the first with two lines, and a deleted one.
+        host.Exec("insert into TrnMIN (EntNo, Series, CdMINNo, MINDt, CdSupplier, Amt, IsEditDel, BranchNo) select -1000714 - n, 'GM', 11 + n, convert(datetime, convert(varchar(10), getdate(), 120)), 8002, 150, " &
+                  "case when n = 2 then 'D' else 'C' end, (select top 1 CmpNo from MstCmp) from (select 0 as n union all select 1 union all select 2) k")
+        host.Exec("insert into TrnMINL (EntNo, CdItem, RecdQty) values (-1000714, 501, 4), (-1000714, 502, 8), (-1000715, 501, 5), (-1000716, 501, 7)")
+        Dim html As String = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   html = Print(main, main.MINRepotToolStripMenuItem,
+                                Sub(f)
+                                    Dim r = CType(f, Frm_MINReport)
+                                    r.TabControl1.SelectedIndex = 1
+                                    r.chksuppliernm.Checked = True
+                                    r.gridtxtpartynm.TextBox1.Text = "IRON HOUSE"
+                                    r.chksummary.Checked = True
+                                    r.rdbtnsupplier.Checked = True
+                                    r.chkqty.Checked = True
+                                    r.chkamount.Checked = True
+                                End Sub)
+                   LogOff(main)
+               End Sub)
+        Assert.Contains("IRON HOUSE", html)
+        ' Received 4 + 8 + 5; the amount 150 + 150.
+        Assert.Contains("17.00", html)
+        Assert.Contains("300.00", html)
     End Sub
 
     <Fact>
