@@ -59,14 +59,15 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             maccode = GetMachineCode(Gridtxtequipmentname.TextBox1.Text)
 
             If Not endt = "" Then
-                ' This conversion needs the start date filled whenever an end date is entered,
-                ' because Convert.ToDateTime cannot parse an empty string.
-                If Convert.ToDateTime(endt) < Convert.ToDateTime(StDt) Then
+                ' The comparison is skipped while the start date is blank, because
+                ' Convert.ToDateTime cannot parse an empty string.
+                If Not StDt = "" AndAlso Convert.ToDateTime(endt) < Convert.ToDateTime(StDt) Then
                     MsgBox("Please Enter End Date is Greter Then Start Date", , MsgTitle)
                     mtbmeenddate.Focus()
                     Exit Sub
                 End If
                 checkpackinglistinward(vdocno)
+                If f = 1 Then Exit Sub
                 checkDirectItemIssue(maccode, vdocno)
             End If
 
@@ -105,7 +106,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
 
             If IsDate(mtbexpcompdate.Text) Then
 
-                Dim vdate As DateTime = VB6.Format(mtbmestartdate.Text, "dd/mmm/yyyy")
+                Dim vdate As DateTime = If(IsDate(mtbmestartdate.Text), CDate(VB6.Format(mtbmestartdate.Text, "dd/mmm/yyyy")), DateTime.MinValue)
                 Dim exdate, esysdate As String
                 exdate = VB6.Format(mtbexpcompdate.Text, "dd/MMM/yyyy")
                 esysdate = VB6.Format(ServerDateTime, "dd/MMM/yyyy")
@@ -430,6 +431,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             MSF2.Row = MSF2.Row + 1
 
         Loop
+        lbltotAmt.Text = CStr(tt)
         cn.Close()
 
     End Sub
