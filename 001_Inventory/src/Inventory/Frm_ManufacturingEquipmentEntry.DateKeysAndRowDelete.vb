@@ -69,6 +69,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                 checkpackinglistinward(vdocno)
                 If f = 1 Then Exit Sub
                 checkDirectItemIssue(maccode, vdocno)
+                If fg = 1 Then Exit Sub
             End If
 
             If Not endt = "" Then
