@@ -28,7 +28,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             txtqty.Focus()
             Exit Sub
         End If
-        If mtbmestartdate.Text = "" Then
+        If mtbmestartdate.Text = "" Or mtbmestartdate.Text.Trim = "/  /" Then
             MsgBox("Please Enter The Start Date !!", , MsgTitle)
             mtbmestartdate.Focus()
             Exit Sub
@@ -65,7 +65,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             Exit Sub
         Else
             If Not mtbmeenddate.Text.Trim = "/  /" Then
-                For I = 1 To MSF.Row - 1
+                For I = 1 To MSF.Rows - 1
 
                     If Val(MSF.TextMatrix(I, 12)) > 0 Then
                         MsgBox("Total Quantity not recieved")
@@ -125,7 +125,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                     Trans.Commit()
                 Catch ex As Exception
                     Try
-                        If Not Trans.Connection Is Nothing Then
+                        If Not Trans Is Nothing AndAlso Not Trans.Connection Is Nothing Then
                             Trans.Rollback()
                         End If
                     Catch exRollback As SqlException
@@ -139,10 +139,10 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                     CmdCommit.Parameters.Clear()
                     CmdCommit.Dispose()
                     ConCommit.Close()
-                    Trans.Dispose()
+                    If Not Trans Is Nothing Then Trans.Dispose()
                 End Try
 
-                If cmt > 0 And i > 0 Then
+                If cmt > 0 Then
                     MsgBox("Record Is Deleted !!", , MsgTitle)
                     NewData()
                 Else
