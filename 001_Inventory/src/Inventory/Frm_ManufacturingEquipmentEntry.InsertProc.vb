@@ -308,7 +308,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
 
             Try
 
-                If Not Trans.Connection Is Nothing Then
+                If Not Trans Is Nothing AndAlso Not Trans.Connection Is Nothing Then
                     Trans.Rollback()
                 End If
 
@@ -328,7 +328,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
         Finally
             CmdCommit.Dispose()
             ConCommit.Close()
-            Trans.Dispose()
+            If Not Trans Is Nothing Then Trans.Dispose()
         End Try
         If recs > 0 Then
             MsgBox("Record Is Successfully Inserted !!", MsgBoxStyle.OkOnly, MsgTitle)

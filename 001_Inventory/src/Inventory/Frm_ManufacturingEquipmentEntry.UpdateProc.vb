@@ -366,7 +366,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
 
                 ' Trans.Connection is Nothing once the transaction has already completed. Rollback
                 ' is only attempted while it is still live.
-                If Not Trans.Connection Is Nothing Then
+                If Not Trans Is Nothing AndAlso Not Trans.Connection Is Nothing Then
                     Trans.Rollback()
                 End If
             Catch exRollback As SqlException
@@ -388,7 +388,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             CmdCommit.Parameters.Clear()
             CmdCommit.Dispose()
             ConCommit.Close()
-            Trans.Dispose()
+            If Not Trans Is Nothing Then Trans.Dispose()
         End Try
 
 
