@@ -249,7 +249,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
 
                 hdate = VB6.Format(MSF4.TextMatrix(i, 14), "dd/MMM/yyyy")
                 If Not item2 = 0 Then
-                    sql = "insert into TrnEQPL(EntNo,PartNo,UQty,Data,ItemCode,INWDate) values('" & Replace(txtmeecode.Text, "'", "''") & "','" & Replace(MSF4.TextMatrix(i, 2), "'", "''") & "','" & Replace(MSF4.TextMatrix(i, 8), "'", "''") & "','" & "INW" & "','" & Replace(MSF4.TextMatrix(i, 12), "'", "''") & "'," & IIf(hdate.ToString.Trim.Equals("/  /"), "NULL", "'" & Replace(hdate.ToString, "'", "''") & "'") & ")"
+                    sql = "insert into TrnEQPL(EntNo,PartNo,UQty,Data,ItemCode,INWDate) values('" & Replace(txtmeecode.Text, "'", "''") & "','" & Replace(MSF4.TextMatrix(i, 2), "'", "''") & "','" & Replace(MSF4.TextMatrix(i, 8), "'", "''") & "','" & "INW" & "','" & Replace(MSF4.TextMatrix(i, 12), "'", "''") & "'," & IIf(hdate.ToString.Trim.Equals("/  /") OrElse hdate.Trim = "", "NULL", "'" & Replace(hdate.ToString, "'", "''") & "'") & ")"
                     CmdCommit.CommandText = sql
                     CmdCommit.Connection = ConCommit
                     rec1 = CmdCommit.ExecuteNonQuery
