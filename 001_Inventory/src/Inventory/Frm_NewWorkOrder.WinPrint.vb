@@ -24,6 +24,7 @@ Partial Public Class Frm_NewWorkOrder
         Dim Z As Integer = 0
         Dim CompAdd(REcInPage) As String
         Dim J As Integer
+        Dim Fs As System.IO.StreamWriter = Nothing
         HdPrinted = False
 
         Try
@@ -58,8 +59,7 @@ Partial Public Class Frm_NewWorkOrder
             fillds(sSql, "AmtDtl", "")
 
             ' Only the line-item and company tables are checked for rows. PrtyDtl and AmtDtl are
-            ' read at Rows(0) below without a check, so an empty one throws and lands in the Catch
-            ' with no message.
+            ' read at Rows(0) below without a check, so an empty one throws and lands in the Catch.
             If ds5.Tables("ItmDtl").Rows.Count = 0 OrElse ds5.Tables("CompDtl").Rows.Count = 0 Then
                 MsgBox("No Data Found.")
             Else
@@ -76,8 +76,8 @@ Partial Public Class Frm_NewWorkOrder
                 End If
 
                 ' This path is fixed and is overwritten on every print. If C:\Temp1 does not
-                ' exist, the constructor throws and the Catch ends the print silently.
-                Dim Fs As New System.IO.StreamWriter("C:\Temp1\WorkOrder1.html")
+                ' exist, the constructor throws and the Catch ends the print with a message.
+                Fs = New System.IO.StreamWriter("C:\Temp1\WorkOrder1.html")
                 Fs.WriteLine("<!DOCTYPE html PUBLIC ""-//W3C//DTD XHTML 1.1//EN"" ""http://www.w3.org/TR/xhtml11/DTD/xhtml11.dtd"">")
                 PathPos = PathPos + 1
                 Pline = Pline + 1
@@ -266,9 +266,8 @@ Partial Public Class Frm_NewWorkOrder
                 TotQCut = 0
                 For Y As Integer = 0 To ds5.Tables("ItmDtl").Rows.Count - 1
 
-                    ' This can be true for only one value of Y, so at most one "Contd..." break is
-                    ' written per print. It happens only if Pline has reached 41 by then.
-                    If CCnt = Y + 1 And Pline >= 41 Then
+                    ' A "Contd..." break is written before any row once Pline has reached 41.
+                    If Pline >= 41 Then
                         PathPos = PathPos + 1
                         Pline = Pline + 1
                         Fs.WriteLine("</table>")
@@ -291,7 +290,7 @@ Partial Public Class Frm_NewWorkOrder
                         PathPos = PathPos + 1
                         Pline = Pline + 1
 
-                        Fs.WriteLine("<tr><td align =""left"" class =""lblHead""  style="" height: 16px; width: 435px;"">" & "PO No    : -  " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString & "</td><td align=""left"" class =""lblHead""  style="" width: 200px; height: 16px; "">Date   : - " & ds.Tables(0).Rows(0).ItemArray(2) & "</td></tr>")
+                        Fs.WriteLine("<tr><td align =""left"" class =""lblHead""  style="" height: 16px; width: 435px;"">" & "PO No    : -  " & ds5.Tables("PrtyDtl").Rows(0).ItemArray(0).ToString & "-" & ds5.Tables("PrtyDtl").Rows(0).ItemArray(1).ToString & "</td><td align=""left"" class =""lblHead""  style="" width: 200px; height: 16px; "">Date   : - " & ds5.Tables("PrtyDtl").Rows(0).ItemArray(2) & "</td></tr>")
                         PathPos = PathPos + 1
                         Pline = Pline + 1
 
@@ -454,6 +453,8 @@ Partial Public Class Frm_NewWorkOrder
             ds5_reset("ItmDtl")
             ds5_reset("AmtDtl")
         Catch ex As Exception
+            If Fs IsNot Nothing Then Fs.Close()
+            MsgBox(ex.Message)
             ds5_reset("CompDtl")
             ds5_reset("PrtyDtl")
             ds5_reset("ItmDtl")
