@@ -137,8 +137,8 @@ Public Class Frm_WorkOrderClearence
                 ' and single spaces.
                 If Convert.ToString(dr.GetValue(0)) <> " " And Not dr.IsDBNull(0) Then TxtEntno.Text = dr.Item(0).ToString
                 If Convert.ToString(dr.GetValue(1)) <> " " And Not dr.IsDBNull(1) Then TxtOrderNoPnl2.Text = dr.Item(1).ToString
-                If Convert.ToString(dr.GetValue(2)) <> " " And Not dr.IsDBNull(2) Then AproxSdt.Value = CDate(Support.Format(dr.Item(2).ToString, "DD/MM/YYYY"))
-                If Convert.ToString(dr.GetValue(3)) <> " " And Not dr.IsDBNull(3) Then AproxEdt.Value = CDate(Support.Format(dr.Item(3).ToString, "DD/MM/YYYY"))
+                If Convert.ToString(dr.GetValue(2)) <> " " And Not dr.IsDBNull(2) Then AproxSdt.Value = CDate(dr.Item(2))
+                If Convert.ToString(dr.GetValue(3)) <> " " And Not dr.IsDBNull(3) Then AproxEdt.Value = CDate(dr.Item(3))
                 If Convert.ToString(dr.GetValue(4)) <> " " And Not dr.IsDBNull(4) Then TxtLednm.Text = dr.Item(4).ToString
             End If
             AActualSDt.Focus()
