@@ -449,6 +449,30 @@ Public Class PurchaseTests
                End Sub)
     End Sub
     <Fact>
+    Public Sub PO_party_change_refuses_the_number_of_an_order_that_is_no_longer_current()
+        ' Order A-99999 was deleted: its number is still in the table, but no current order has it.
+        host.Exec("insert into TrnPurchaseOrder (EntNo, Series, CdPoNo, IsEditDel) values (-931, 'A', 99999, 'D')")
+        Dim before As Integer = CInt(host.Scalar("select count(*) from TrnPurchaseOrder"))
+        Dim said As New List(Of String)
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_POPartyChange)(main, main.POChangePartyToolStripMenuItem)
+                       f.gridtxtseries.TextBox1.Text = "A"
+                       f.gridtxtDocNo.TextBox1.Text = "99999"
+                       said.AddRange(Answering(Sub() KeyPress(f.gridtxtDocNo.TextBox1, ChrW(13))))
+                       f.gridtxtNewParty.TextBox1.Text = "IRON HOUSE"
+                       said.AddRange(Answering(Sub() f.btnsave1.PerformClick()))
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+            Assert.Equal(before, CInt(host.Scalar("select count(*) from TrnPurchaseOrder")))
+            Assert.Equal({"Enter Proper Document No. ! ! !", "Enter Proper Document No. ! ! !", "Enter Proper Party Name ! ! ! "}, said)
+        Finally
+            host.Exec("delete from TrnPurchaseOrder where EntNo = -931")
+        End Try
+    End Sub
+    <Fact>
     Public Sub Encloser_encloses_the_chosen_GRN()
         Dim before As Integer = CInt(host.Scalar("select count(*) from TrnGRNENC"))
         Ui.Run(Sub()
