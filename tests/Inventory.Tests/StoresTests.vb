@@ -295,4 +295,31 @@ Public Class StoresTests
                End Sub)
         Assert.Equal(601L, CLng(host.Scalar("select EQPNm from TrnEQP where Series = 'A' and DocNo = @p0 and IsEditDel = 'C'", no)))
     End Sub
+    <Fact>
+    Public Sub Manufacturing_equipment_entry_refuses_a_consumed_part_whose_name_no_item_has()
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        Dim no As String = ""
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
+                   f.GridtxtEQPNo.TextBox1.Text = "E601"
+                   KeyPress(f.GridtxtEQPNo.TextBox1, ChrW(13))
+                   KeyPress(f.Gridtxtequipmentname.TextBox1, ChrW(13))
+                   f.txtqty.Text = "1"
+                   no = f.txtdocno.Text
+                   ' Two consumed parts: 2 NUT M8 at 4, then one under a name that no item has.
+                   f.MSF2.Rows = 4
+                   f.MSF2.set_TextMatrix(1, 2, "I502") : f.MSF2.set_TextMatrix(1, 4, "NUT M8")
+                   f.MSF2.set_TextMatrix(1, 6, "2") : f.MSF2.set_TextMatrix(1, 8, "4") : f.MSF2.set_TextMatrix(1, 10, "8")
+                   f.MSF2.set_TextMatrix(2, 4, "NUT M9") : f.MSF2.set_TextMatrix(2, 6, "1")
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Are U Sure Want To Insert", "Item Name is Not Match With DataBase, So Enter Correct Item Name !!"}, said)
+        Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnEQP where Series = 'A' and DocNo = @p0", no)))
+    End Sub
 End Class
