@@ -390,6 +390,33 @@ Public Class SalesTests
         Assert.Equal(200.0, CDbl(host.Scalar("select sum(Amount) from TrnTenderL where Entno = @p0", ent)))
     End Sub
     <Fact>
+    Public Sub Work_order_print_carries_a_long_order_over_to_a_second_page()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('WO LONG PARTY', 9843, 0, '1', 'SD', 'Ledger', 'N')")
+        host.Exec("insert into TrnTender (Entno, OrderNo, OrderDt, CdDepartment, StartDt, EndDt, CdLed, IsEditDel, TotAmt) values (5102, '562', @p0, 10001, @p0, @p0, 9843, 'C', 600)", Date.Today)
+        For i = 1 To 20
+            host.Exec("insert into TrnTenderL (Entno, NmOWork, Unit, Rate, Qty, Amount) values (5102, @p0, 'NOS', 10, 3, 30)", "WORK " & i)
+        Next
+        Dim html As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_NewWorkOrder)(main, main.TenderToolStripMenuItem)
+                   Answering(Sub() f.btnsearch1.PerformClick(), "OK")
+                   Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "562")
+                   f.DGV.CurrentCell = row.Cells(0)
+                   Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                   If IO.File.Exists("C:\Temp1\WorkOrder1.html") Then IO.File.Delete("C:\Temp1\WorkOrder1.html")
+                   Answering(Sub() f.btnprint1.PerformClick(), "OK")
+                   For Each br In Application.OpenForms.OfType(Of FrmBrowser)().ToList() : br.Close() : Next
+                   f.Close()
+                   html = IO.File.ReadAllText("C:\Temp1\WorkOrder1.html")
+                   LogOff(main)
+               End Sub)
+        ' All twenty works are printed, and the page is broken before the first page overflows.
+        Assert.Equal(20, Text.RegularExpressions.Regex.Matches(html, "<p>WORK \d+</p>").Count)
+        Assert.Contains("Contd...", html)
+        Assert.Contains("<p>WORK ", html.Substring(html.IndexOf("Contd...")))
+    End Sub
+    <Fact>
     Public Sub Work_order_clearance_closes_a_pending_order_with_its_actual_dates()
         host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('WOC PARTY', 9851, 0, '1', 'SD', 'Ledger', 'N')")
         host.Exec("insert into TrnTender (Entno, OrderNo, OrderDt, CdDepartment, StartDt, EndDt, CdLed, IsEditDel, TotAmt) values (5001, '551', @p0, 10001, @p0, @p0, 9851, 'C', 100)", Date.Today.AddDays(-10))
