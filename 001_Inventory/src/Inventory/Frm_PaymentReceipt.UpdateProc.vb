@@ -143,6 +143,9 @@ Partial Public Class Frm_PaymentReceipt
             ch = "Cash"
         End If
 
+        '---code used for entrying new item -----------'----------------------------
+        Call code()
+
         sql = "Update TrnPayRec set IsEditDel='E' ,DelCdUser=@DelCdUser,DelUserDt=GetDate(),DelHost=@DelHost where EntNo=@EntNo"
         cmd = New SqlCommand(sql, cn)
         cmd.Parameters.AddWithValue("@DelCdUser", UserCode.ToString)
@@ -150,26 +153,23 @@ Partial Public Class Frm_PaymentReceipt
         cmd.Parameters.AddWithValue("@EntNo", oldcode & "")
         cn.Close()
         cn.Open()
+        Dim trn As SqlTransaction = cn.BeginTransaction()
+        Try
+        cmd.Transaction = trn
         rcount = cmd.ExecuteNonQuery
-        cn.Close()
         If rcount > 0 Then
 
         Else
+            trn.Rollback()
+            cn.Close()
             MsgBox("Record Is Not Updated !!", MsgBoxStyle.OkOnly, MsgTitle)
             Exit Sub
         End If
 
-        '---code used for entrying new item -----------'----------------------------
-        Call code()
-
-        cn.Close()
-
         ' Only receipts write Against and AgreementNo.
         sql = "insert into TrnPayRec(Entno,ETyp,RecTyp,CdAcc,CdPty,TrnDt,VouNo,Amt,CheNo,Descr,CdUser,Host,IsEditDel,CdOldEnt,Branchno,Against,AgreementNo) values(@EntNo,'Rec',@RecTyp,@CdAcc,@CdPty,@TrnDt,@VouNo,@Amt,@CheNo,@Descr,@CdUser,@Host,'C',@CdOldEnt,@Branchno,@Against,@AgreementNo)"
-        cn.Close()
 
-        cn.Open()
-        cmd = New SqlCommand(sql, cn)
+        cmd = New SqlCommand(sql, cn, trn)
         cmd.Parameters.AddWithValue("@EntNo", txtcode.Text.ToString)
         cmd.Parameters.AddWithValue("@RecTyp", cmbpaycashbank.Text)
         cmd.Parameters.AddWithValue("@CdAcc", cd & "")
@@ -187,19 +187,16 @@ Partial Public Class Frm_PaymentReceipt
         cmd.Parameters.AddWithValue("@Against", Aga & "")
         cmd.Parameters.AddWithValue("@AgreementNo", gridtxtAgreeNo.TextBox1.Text)
         count = cmd.ExecuteNonQuery
-        cn.Close()
 
         ' This removes only 'Rec' lines, so a payment ledger entry with the same number is left
         ' untouched.
         sql = "If exists (Select Entno From TrnLedger Where Entno= @EntNo and Etyp='Rec') " _
          & "Delete From TrnLedger Where Entno= @EntNo and Etyp='Rec'"
-        cn.Open()
-        cmd = New SqlCommand(sql, cn)
+        cmd = New SqlCommand(sql, cn, trn)
         cmd.Parameters.AddWithValue("@EntNo", oldcode)
         cmd.ExecuteNonQuery()
-        cn.Close()
 
-        Me.cmd = New SqlCommand("insert into TrnLedger(Entno,ETyp,Serial,BillNo,LedDt,CdAcc,CdRef,DrAmt,CrAmt,SlipNo,ChqNo,ClearingDt,CdBank,LedDesc,DATA) values(@EntNo,'Rec','1',@BillNo,@LedDt,@CdAcc,@CdRef,@Amt,'0','',@ChqNo,'','0',@LedDesc,'REC')", cn)
+        Me.cmd = New SqlCommand("insert into TrnLedger(Entno,ETyp,Serial,BillNo,LedDt,CdAcc,CdRef,DrAmt,CrAmt,SlipNo,ChqNo,ClearingDt,CdBank,LedDesc,DATA) values(@EntNo,'Rec','1',@BillNo,@LedDt,@CdAcc,@CdRef,@Amt,'0','',@ChqNo,'','0',@LedDesc,'REC')", cn, trn)
         cmd.Parameters.AddWithValue("@EntNo", txtcode.Text.ToString)
         cmd.Parameters.AddWithValue("@BillNo", txtpayvoucher.Text.ToString)
         cmd.Parameters.AddWithValue("@LedDt", VB6.Format(mktpaydate.Text, "dd/mmm/yyyy"))
@@ -208,11 +205,9 @@ Partial Public Class Frm_PaymentReceipt
         cmd.Parameters.AddWithValue("@Amt", txtpayamt.Text.ToString)
         cmd.Parameters.AddWithValue("@ChqNo", ch)
         cmd.Parameters.AddWithValue("@LedDesc", txtpayremarks.Text)
-        cn.Open()
         cmd.ExecuteNonQuery()
-        cn.Close()
 
-        Me.cmd = New SqlCommand("insert into TrnLedger(Entno,ETyp,Serial,BillNo,LedDt,CdAcc,CdRef,DrAmt,CrAmt,SlipNo,ChqNo,ClearingDt,CdBank,LedDesc,DATA) values(@EntNo,'Rec','2',@BillNo,@LedDt,@CdAcc,@CdRef,'0',@Amt,'',@ChqNo,'','0',@LedDesc,'REC')", cn)
+        Me.cmd = New SqlCommand("insert into TrnLedger(Entno,ETyp,Serial,BillNo,LedDt,CdAcc,CdRef,DrAmt,CrAmt,SlipNo,ChqNo,ClearingDt,CdBank,LedDesc,DATA) values(@EntNo,'Rec','2',@BillNo,@LedDt,@CdAcc,@CdRef,'0',@Amt,'',@ChqNo,'','0',@LedDesc,'REC')", cn, trn)
         cmd.Parameters.AddWithValue("@EntNo", txtcode.Text.ToString)
         cmd.Parameters.AddWithValue("@BillNo", txtpayvoucher.Text.ToString)
         cmd.Parameters.AddWithValue("@LedDt", VB6.Format(mktpaydate.Text, "dd/mmm/yyyy"))
@@ -221,8 +216,13 @@ Partial Public Class Frm_PaymentReceipt
         cmd.Parameters.AddWithValue("@Amt", txtpayamt.Text.ToString)
         cmd.Parameters.AddWithValue("@ChqNo", ch)
         cmd.Parameters.AddWithValue("@LedDesc", txtpayremarks.Text)
-        cn.Open()
         cmd.ExecuteNonQuery()
+        trn.Commit()
+        Catch
+            trn.Rollback()
+            cn.Close()
+            Throw
+        End Try
         cn.Close()
 
         MSFREC()
