@@ -191,8 +191,8 @@ Partial Public Class Frm_PaymentReceipt
                     CusAmt = CusAmt - Val(OldCusAmt(j))
                     sql = "Update TrnSale set RecPayemt='" & VB6.Format(RecPayemt, "0.00") & "',PenPayment='" & VB6.Format(PenPayment, "0.00") & "',IntAmt='" & VB6.Format(intAmt, "0.00") & "',DisAmt='" & VB6.Format(disAmt, "0.00") & "',CusAmt='" & VB6.Format(CusAmt, "0.00") & "',IntSta=@IntSta,BSta=@BSta where EntNo='" & Edtnopurchase.ToString & "'"
                     cmd = New SqlCommand(sql, cn)
-                    cmd.Parameters.AddWithValue("@IntSta", MSF1.TextMatrix(j, 13).ToUpper)
-                    cmd.Parameters.AddWithValue("@BSta", MSF1.TextMatrix(j, 14).ToUpper)
+                    cmd.Parameters.AddWithValue("@IntSta", MSF1.TextMatrix(j, 14).ToUpper)
+                    cmd.Parameters.AddWithValue("@BSta", MSF1.TextMatrix(j, 13).ToUpper)
                     cn.Close()
                     cn.Open()
                     reccnt = cmd.ExecuteNonQuery()

@@ -241,8 +241,8 @@ Partial Public Class Frm_PaymentReceipt
 
                 sql = "Update TrnSale set RecPayemt='" + VB6.Format(RecAmt, "0.00") + "',PenPayment='" + VB6.Format(PenAmt, "0.00") + "',IntAmt='" + VB6.Format(IntAmt, "0.00") + "',DisAmt='" + VB6.Format(DisAmt, "0.00") + "',CusAmt='" + VB6.Format(CusAmt, "0.00") + "',IntSta=@IntSta,BSta=@BSta where EntNo='" + PsCode.ToString() + "'"
                 cmd = New SqlCommand(sql, cn)
-                cmd.Parameters.AddWithValue("@IntSta", MSF1.TextMatrix(i, 13).ToUpper)
-                cmd.Parameters.AddWithValue("@BSta", MSF1.TextMatrix(i, 14).ToUpper)
+                cmd.Parameters.AddWithValue("@IntSta", MSF1.TextMatrix(i, 14).ToUpper)
+                cmd.Parameters.AddWithValue("@BSta", MSF1.TextMatrix(i, 13).ToUpper)
                 cn.Close()
                 cn.Open()
                 rec = cmd.ExecuteNonQuery
