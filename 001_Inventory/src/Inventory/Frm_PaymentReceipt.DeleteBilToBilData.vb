@@ -320,8 +320,6 @@ Partial Public Class Frm_PaymentReceipt
         If chksearchpartynm.Checked = True Then
             If gridsearchpartynm.TextBox1.Text <> "" Then
                 str = str & " and LedNme=@LedNme"
-            Else
-                str = ""
             End If
         End If
         str += " AND IsEditDel='C'"
