@@ -262,7 +262,7 @@ Partial Public Class Frm_PaymentReceipt
             cmbAgainst.Items.Add("PURCHASE")
             cmbAgainst.Items.Add("NONE")
             cmbAgainst.SelectedIndex = 0
-            cmbpaydetail.SelectedIndex = 0
+            If cmbpaydetail.Items.Count > 0 Then cmbpaydetail.SelectedIndex = 0
             lblAgreeNo.Visible = False
             gridtxtAgreeNo.Visible = False
         ElseIf TabControl1.SelectedTab.Text.Trim = "Receipt" Then
