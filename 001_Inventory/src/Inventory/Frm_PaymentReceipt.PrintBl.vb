@@ -38,8 +38,8 @@ Partial Public Class Frm_PaymentReceipt
         cn.Close()
         cn.Open()
         dr = cmd.ExecuteReader
-        ' When no ledger has this name, billstatus keeps the value it had from the previous print,
-        ' because it is a form field.
+        ' When no ledger has this name, billstatus is cleared, so it does not keep the value of
+        ' an earlier print.
         If dr.Read() Then
             ' Convert.ToString turns DBNull into "", and VB's And evaluates both sides. A lone
             ' space is treated the same as a missing value.
@@ -48,6 +48,8 @@ Partial Public Class Frm_PaymentReceipt
             Else
                 billstatus = ""
             End If
+        Else
+            billstatus = ""
         End If
         cn.Close()
         ' The folder C:\Temp1 must already exist. Each print overwrites the previous voucher file.

@@ -27,8 +27,8 @@ Partial Public Class Frm_PaymentReceipt
         cn.Close()
         cn.Open()
         dr = cmd.ExecuteReader()
-        ' billstatus is a form field. With no matching ledger it is not reset, so it keeps the
-        ' value from the previous call.
+        ' billstatus is a form field. With no matching ledger it is cleared, so it does not keep
+        ' the value from the previous call.
         If dr.Read Then
             ' And evaluates both sides. Convert.ToString turns DBNull into "", so both a null and
             ' a single space end up as "".
@@ -37,6 +37,8 @@ Partial Public Class Frm_PaymentReceipt
             Else
                 billstatus = ""
             End If
+        Else
+            billstatus = ""
         End If
         cn.Close()
 
