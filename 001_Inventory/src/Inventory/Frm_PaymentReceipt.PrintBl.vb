@@ -231,6 +231,8 @@ Partial Public Class Frm_PaymentReceipt
             Else
                 ' The StreamWriter above has already created or emptied the file, so leaving here
                 ' leaves an empty Cashreceipt.html behind.
+                dr.Close()
+                cn.Close()
                 MsgBox("Record is not cash or Receipt")
                 Exit Sub
             End If

@@ -108,6 +108,8 @@ Partial Public Class Frm_PaymentReceipt
             Else
                 ' Exit Sub still runs the Finally block, so the writer is disposed and
                 ' Cashreceipt.html is left empty.
+                dr.Close()
+                cn.Close()
                 MsgBox("Record is not cash or Receipt")
                 Exit Sub
             End If
