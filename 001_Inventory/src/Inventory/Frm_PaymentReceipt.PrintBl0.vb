@@ -425,7 +425,7 @@ Partial Public Class Frm_PaymentReceipt
             fh.WriteLine("</tr>")
 
             fh.WriteLine("<tr style='font-size: 12pt'>")
-            fh.WriteLine("<td style='height = '25'; text-align :left;border-bottom : thin solid black;font-size:12pt' colspan='3' >")
+            fh.WriteLine("<td style='height: 25px; text-align :left;border-bottom : thin solid black;font-size:12pt' colspan='3' >")
             fh.WriteLine("<span style='font-size: 12pt; font-family: Arial'><strong>&nbsp; </strong></span>")
             fh.WriteLine("<font face='arial'><span style='font-size: 12pt; '>Expenses Head : </span></font><strong><span style='font-size: 12pt; font-family: Arial'> " & ledname & "</span></strong>&nbsp;<strong><span style='font-size: 12pt; font-family: Arial'>&nbsp</span></strong>&nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; ")
             fh.WriteLine("</td>")
