@@ -62,8 +62,9 @@ Partial Public Class Frm_PaymentReceipt
             MsgBox("Please approve the ledger first " & gridpaypartynm.TextBox1.Text)
             Exit Sub
         End If
-        ' A mask with only its separators left means no date was typed.
-        If mktpaydate.Text.Trim = "/  /" Then
+        ' A mask with only its separators left means no date was typed; a partial or impossible
+        ' date is refused the same way, before anything converts it.
+        If mktpaydate.Text.Trim = "/  /" Or Not IsDate(mktpaydate.Text) Then
             MsgBox("Enter The Date", , MsgTitle)
             mktpaydate.Focus()
             Exit Sub
