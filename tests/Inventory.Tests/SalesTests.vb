@@ -157,6 +157,40 @@ Public Class SalesTests
         End Sub)
     End Sub
     <Fact>
+    Public Sub Payment_against_a_purchase_bill_keeps_its_waived_interest_as_the_interest_status()
+        WithCashBook(Sub()
+            host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, BilSta, DueDay, DuePer, TableName, Deactive) values ('BILL SUPPLIER', 9715, 0, '1', 'SC', '1', 0, 0, 'Ledger', 'N')")
+            host.Exec("insert into TrnPur (EntNo, InvNo, InvDT, CdLed, Ta15, RecPayemt, IsEditDel, IntSta) values (1000902, '9002', @p0, 9715, 80, 0, 'C', 'Y')", Date.Today.AddDays(-3))
+            Dim said As New List(Of String)
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
+                       f.cmbpaycashbank.SelectedItem = "Cash"
+                       f.cmbpaydetail.SelectedItem = "CASH IN HAND"
+                       f.gridpaypartynm.TextBox1.Text = "BILL SUPPLIER"
+                       said.AddRange(Answering(Sub() KeyPress(f.gridpaypartynm.TextBox1, ChrW(13)), "OK"))
+                       f.mktpaydate.Text = Date.Today.ToString("dd/MM/yyyy")
+                       f.txtpayvoucher.Text = "9"
+                       f.cmbAgainst.SelectedItem = "PURCHASE"
+                       f.txtpayamt.Text = "50"
+                       said.AddRange(Answering(Sub() KeyPress(f.txtpayamt, ChrW(13)), "OK"))
+                       ' The bill is listed with its interest waived (IntSta Y in column 14); 50 of it is paid.
+                       Assert.Equal("9002", f.MSF1.get_TextMatrix(1, 2))
+                       Assert.Equal("Y", f.MSF1.get_TextMatrix(1, 14))
+                       f.txtset.Text = "50"
+                       said.Add("--save")
+                       said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
+                       said.AddRange(Answering(Sub() f.Close(), "OK"))
+                       LogOff(main)
+                   End Sub)
+            Assert.Equal({"--save", "Are You Sure Want To Insert The Data", "Data Is Inserted Sucessfully"}, said)
+            Assert.Equal(50.0, CDbl(host.Scalar("select RecPayemt from TrnPur where EntNo=1000902")))
+            ' The bill keeps its interest status, and is not marked as a bill left out of the list.
+            Assert.Equal("Y", CStr(host.Scalar("select IntSta from TrnPur where EntNo=1000902")))
+            Assert.NotEqual("Y", Convert.ToString(host.Scalar("select BSta from TrnPur where EntNo=1000902")))
+        End Sub)
+    End Sub
+    <Fact>
     Public Sub Journal_voucher_posts_equal_debit_and_credit_lines()
         host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('JV DEBIT', 9721, 0, '1', 'EX', 'Ledger', 'N'), ('JV CREDIT', 9722, 0, '1', 'IN', 'Ledger', 'N')")
         Dim said As New List(Of String)
