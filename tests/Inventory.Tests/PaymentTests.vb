@@ -33,4 +33,23 @@ Public Class PaymentTests
                    LogOff(main)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Search_by_party_on_the_payment_tab_lists_only_its_payments()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('SEARCH PARTY', 9716, 0, '1', 'SC', 'Ledger', 'N')")
+        host.Exec("insert into TrnPayRec (EntNo, Etyp, VouNo, CdAcc, CdPty, Amt, TrnDt, RecTyp, CheNo, IsEditDel) values (1000991, 'Pay', 41, 9211, 9716, 300, @p0, 'Cash', 'Cash', 'C'), (1000992, 'Rec', 42, 9211, 9716, 400, @p0, 'Cash', 'Cash', 'C')", Date.Today)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
+                   Messages(Sub() f.btnsearch1.PerformClick())
+                   f.chksearchpartynm.Checked = True
+                   f.gridsearchpartynm.TextBox1.Text = "SEARCH PARTY"
+                   f.btnfind1.PerformClick()
+                   ' The party's receipt is left out of the payment search.
+                   Dim amounts = f.dgvsearch.Rows.Cast(Of DataGridViewRow)().Where(Function(r) CStr(r.Cells(1).Value) = "SEARCH PARTY").Select(Function(r) CDbl(r.Cells(5).Value)).ToList()
+                   Assert.Equal({300.0}, amounts)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
 End Class
