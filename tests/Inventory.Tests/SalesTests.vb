@@ -123,6 +123,28 @@ Public Class SalesTests
         End Sub)
     End Sub
     <Fact>
+    Public Sub Payment_with_an_impossible_date_asks_for_the_date()
+        WithCashBook(Sub()
+            Dim said As New List(Of String)
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
+                       f.cmbpaycashbank.SelectedItem = "Cash"
+                       f.cmbpaydetail.SelectedItem = "CASH IN HAND"
+                       f.gridpaypartynm.TextBox1.Text = "PAY PARTY"
+                       Answering(Sub() KeyPress(f.gridpaypartynm.TextBox1, ChrW(13)), "OK")
+                       ' Month 13.
+                       f.mktpaydate.Text = "10/13/" & Date.Today.Year
+                       f.txtpayvoucher.Text = "10"
+                       f.txtpayamt.Text = "20"
+                       said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
+                       Answering(Sub() f.Close(), "OK")
+                       LogOff(main)
+                   End Sub)
+            Assert.Equal({"Enter The Date"}, said)
+        End Sub)
+    End Sub
+    <Fact>
     Public Sub Receipt_against_a_sale_bill_posts_bill_to_bill_and_lowers_what_the_bill_has_pending()
         WithCashBook(Sub()
             host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, BilSta, DueDay, DuePer, TableName, Deactive) values ('BILL PARTY', 9713, 0, '1', 'SD', '1', 0, 0, 'Ledger', 'N')")
