@@ -91,6 +91,7 @@ Partial Public Class Frm_PaymentReceipt
     Private Sub dgvsearch_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvsearch.DoubleClick
         Dim search As String
 
+        If dgvsearch.CurrentRow Is Nothing Then Exit Sub
         search = dgvsearch.CurrentRow.Index
         no = dgvsearch.Rows(search).Cells(0).Value
         ' Cell 0 is empty when EntNo was null, and such rows are not opened.
