@@ -342,14 +342,14 @@ Partial Public Class Frm_PaymentReceipt
         End If
     End Sub
     ''' <summary>
-    ''' Maps the chosen type to a code: PURCHASE or SALE give SL, AgreementNo gives WO, and anything
-    ''' else, including no selection, gives NA.
+    ''' Maps the chosen type to a code: PURCHASE or SALE give SL, AgreementNo (listed as "Agreement
+    ''' No" for a loaded voucher) gives WO, and anything else, including no selection, gives NA.
     ''' </summary>
     Private Sub cmbAgainst_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles cmbAgainst.Leave
         Me.cmbAgainst.DroppedDown = False
         If Me.cmbAgainst.SelectedItem = "PURCHASE" Or Me.cmbAgainst.SelectedItem = "SALE" Then
             Aga = "SL"
-        ElseIf Me.cmbAgainst.SelectedItem = "AgreementNo" Then
+        ElseIf Me.cmbAgainst.SelectedItem = "AgreementNo" Or Me.cmbAgainst.SelectedItem = "Agreement No" Then
             Aga = "WO"
         Else
             Aga = "NA"
