@@ -58,6 +58,8 @@ Partial Public Class Frm_PaymentReceipt
                         cn.Close()
                     End If
                 End If
+                ' Rows with a blank column 2 have no invoice to settle and are skipped.
+                If MSF1.TextMatrix(i, 2) = "" Then Continue For
 
                 If c <> 0 And leds <> 0 Then
                     sql = "Insert Into TrnBilToBil(PayRecEntNo,PurSalEntNo,CdParty,TotAmt,IntAmt,DisAmt,CusAmt,BSta,ISta,CdUser,Host,IsEditDel,CdOldEnt,Branchno)" & _
