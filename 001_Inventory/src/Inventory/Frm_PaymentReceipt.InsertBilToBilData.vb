@@ -75,6 +75,8 @@ Partial Public Class Frm_PaymentReceipt
                     cn.Close()
                 End If
             End If
+            ' Rows with a blank column 2 have no invoice to settle and are skipped.
+            If MSF1.TextMatrix(i, 2) = "" Then Continue For
             ' PsCode and CdPartyCd are declared outside the loop and kept across rows, so this
             ' stops the save only while no invoice has been found yet.
             If PsCode = 0 Or CdPartyCd = 0 Then
