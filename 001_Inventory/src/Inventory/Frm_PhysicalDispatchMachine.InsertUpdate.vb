@@ -178,7 +178,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
         Call Update_Status()
 
         'Print Option.
-        If a > 0 Or i > 0 Then
+        If i > 0 Then
             MsgBox("Record Is Successfully Inserted !!", MsgBoxStyle.OkOnly, MsgTitle)
             Try
                 ' Printing needs chksaveprint ticked. cmbprint "1" gives the HTML preview and "2"
@@ -378,7 +378,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
 
         Call Update_Status()
         'Print Option.
-        If a > 0 Or i > 0 Or k > 0 Then
+        If i > 0 Or k > 0 Then
             MsgBox("Record Is Successfully Updated !!", MsgBoxStyle.OkOnly, MsgTitle)
             Try
                 If chksaveprint.Checked = True Then
