@@ -162,7 +162,7 @@ Partial Public Class Frm_SaleEntry
                             Do While i <> TxtSet.Text.Length
                                 If i = 0 Then
                                     If (Asc(TxtSet.Text.Substring(i, 1)) >= 48 And Asc(TxtSet.Text.Substring(i, 1)) <= 57) Then
-                                        If CDbl(TxtSet.Text.Substring(i, 1)) = 0 Or CDbl(TxtSet.Text.Substring(i, 1)) = 1 Then
+                                        If CDbl(TxtSet.Text.Substring(i, 1)) = 0 Or CDbl(TxtSet.Text.Substring(i, 1)) = 1 Or Asc(TxtSet.Text.Substring(1, 1)) = 92 Or Asc(TxtSet.Text.Substring(1, 1)) = 47 Then
                                         Else
                                             MsgBox("Enter The Only Month And Year", , MsgTitle)
                                             MSF.Col = 18
