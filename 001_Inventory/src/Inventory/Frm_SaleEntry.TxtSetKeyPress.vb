@@ -233,7 +233,8 @@ Partial Public Class Frm_SaleEntry
                                         SetTextBox()
                                         Exit Sub
                                     End If
-                                    If Convert.ToInt32(bchno1(1)) >= 1900 Then
+                                    Dim yr As Integer
+                                    If Integer.TryParse(bchno1(1), yr) AndAlso yr >= 1900 Then
                                         If (Asc(TxtSet.Text.Substring(i, 1)) >= 48 And Asc(TxtSet.Text.Substring(i, 1)) <= 57) Then
                                             If CDbl(TxtSet.Text.Substring(i, 1)) >= 0 And CDbl(TxtSet.Text.Substring(i, 1)) <= 9 Then
                                             Else
