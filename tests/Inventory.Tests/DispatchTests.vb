@@ -197,6 +197,39 @@ Public Class DispatchTests
         Assert.Equal("NO", CStr(host.Scalar(String.Format(lines, "DispStatus", 502))))
     End Sub
     <Fact>
+    Public Sub Physical_dispatch_answered_No_saves_nothing_and_keeps_the_entry()
+        ' A finished PUMP SET job that packs two BOLT M8, both inwarded.
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from TrnEQP where EntNo = -906; delete from TrnEQPL where EntNo = -906; delete from TrnFGIInward where Entno = -906; delete from TrnFGIInwardL where EntNo = -906; delete from TrnPhysicalDispatch where DispatchNo = 'P-906'")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, EndDt, IsEditDel, Branchno, Data) values (-906, 'P', 906, 'E906', '601', 1, getdate(), getdate(), 'C', '1', 'EQP')")
+        host.Exec("insert into TrnEQPL (EntNo, ItemCode, PartNo, UQty, Data, YesORNo) values (-906, 501, 'I501', 2, 'PAK', 'NO')")
+        host.Exec("insert into TrnFGIInward (Entno, EQPNo, IsEditDel, Data, Branchno) values (-906, 'P-906', 'C', 'INW', '1')")
+        host.Exec("insert into TrnFGIInwardL (EntNo, CdItem, ReqQty, InwQty) values (-906, 501, 2, 2)")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_PhysicalDispatchMachine)(main, main.PhysicalDispatchMachineToolStripMenuItem)
+                   f.GridtxtdispatchPartyNm.TextBox1.Text = "STEEL TRADERS"
+                   f.Gridtxtdispatchno.TextBox1.Text = "P-906"
+                   Raise(f.Gridtxtdispatchno, "OnLeave", EventArgs.Empty)
+                   f.txttranspoternm.Text = "FAST CARRIERS"
+                   f.txttruckno.Text = "GJ-1"
+                   f.txtdrivernm.Text = "SHYAM"
+                   f.txtcontactno.Text = "98250"
+                   KeyPress(f.txtcontactno, ChrW(13))
+                   f.Txtset.Text = "2"
+                   KeyPress(f.Txtset, ChrW(13))
+                   ' No to the question: nothing is reported saved and the entry stays on the screen.
+                   Assert.Equal({"Are U Sure Want To Insert"}, Answering(Sub() f.btnsave1.PerformClick(), "No", "OK"))
+                   Assert.Equal("P-906", f.Gridtxtdispatchno.TextBox1.Text)
+                   Assert.Equal("2.00", f.MSF.TextMatrix(1, 13))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnPhysicalDispatch where DispatchNo = 'P-906'")))
+    End Sub
+    <Fact>
     Public Sub Scrap_return_takes_no_more_than_the_jobs_steel_still_in_process()
         ' A PUMP SET job packing two SHAFTs of 5 KG of SCRAP STEEL each, with 8 KG issued to it.
         If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
