@@ -230,6 +230,40 @@ Public Class DispatchTests
         Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnPhysicalDispatch where DispatchNo = 'P-906'")))
     End Sub
     <Fact>
+    Public Sub Physical_dispatch_opened_again_counts_a_machine_issue_once_in_what_came_in()
+        ' A finished PUMP SET job packing four BOLT M8: two inwarded, one more issued to the machine, one already dispatched.
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from TrnEQP where EntNo = -907; delete from TrnEQPL where EntNo = -907; delete from TrnFGIInward where Entno = -907; delete from TrnFGIInwardL where EntNo = -907; " &
+                  "delete from TrnIssue where EntNo = -907; delete from TrnSubIssueL where EntNo = -907; delete from TrnPhysicalDispatch where EntNo = -907; delete from TrnPhysicalDispatchL where EntNo = -907")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, EndDt, IsEditDel, Branchno, Data) values (-907, 'P', 907, 'E907', '601', 1, getdate(), getdate(), 'C', '1', 'EQP')")
+        host.Exec("insert into TrnEQPL (EntNo, ItemCode, PartNo, UQty, Data, YesORNo) values (-907, 501, 'I501', 4, 'PAK', 'NO')")
+        host.Exec("insert into TrnFGIInward (Entno, EQPNo, IsEditDel, Data, Branchno) values (-907, 'P-907', 'C', 'INW', '1')")
+        host.Exec("insert into TrnFGIInwardL (EntNo, CdItem, ReqQty, InwQty) values (-907, 501, 4, 2)")
+        host.Exec("insert into TrnSubIssueL (EntNo, CdItem, Issue, PQty, Rate) values (-907, 501, 1, 1, 10)")
+        host.Exec("insert into TrnPhysicalDispatchL (EntNo, CdItem, ReqQty, PendQty, Qty, DispStatus, Weight) values (-907, 501, 4, 3, 1, 'NO', 0)")
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       host.Exec("insert into TrnIssue (EntNo, MachineId, IssueTyp, IsEditDel, Branchno) values (-907, 'P-907', 'MACH', 'C', @p0)", branchno)
+                       host.Exec("insert into TrnPhysicalDispatch (EntNo, Series, PhysicalDispNo, physicalDispDt, DispatchNo, CdDispatch, TranspoterNm, TruckNo, DriverName, ContactNo, IsEditDel, Data, Branchno, CdParty) " &
+                                 "values (-907, 'A', 907, getdate(), 'P-907', 601, 'FAST CARRIERS', 'GJ-1', 'SHYAM', '98250', 'C', 'PDP', @p0, 8001)", branchno)
+                       Dim f = Open(Of Frm_PhysicalDispatchMachine)(main, main.PhysicalDispatchMachineToolStripMenuItem)
+                       f.GridtxtdispatchPartyNm.TextBox1.Text = "STEEL TRADERS"
+                       f.Gridtxtdispatchno.TextBox1.Text = "P-907"
+                       Assert.Empty(Answering(Sub() Raise(f.Gridtxtdispatchno, "OnLeave", EventArgs.Empty)))
+                       ' Two inwarded and one issued came in; with one dispatched, two are pending.
+                       Assert.Equal({"3.00", "2.00"}, {f.MSF.TextMatrix(1, 10), f.MSF.TextMatrix(1, 11)})
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+        Finally
+            ' The issue would count in the stock of BOLT M8 that other tests work out.
+            host.Exec("delete from TrnSubIssueL where EntNo = -907; delete from TrnIssue where EntNo = -907")
+        End Try
+    End Sub
+    <Fact>
     Public Sub Scrap_return_takes_no_more_than_the_jobs_steel_still_in_process()
         ' A PUMP SET job packing two SHAFTs of 5 KG of SCRAP STEEL each, with 8 KG issued to it.
         If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
