@@ -264,6 +264,32 @@ Public Class DispatchTests
         End Try
     End Sub
     <Fact>
+    Public Sub Physical_dispatch_of_a_machine_sent_in_full_is_refused_on_its_number()
+        ' A finished PUMP SET job whose two BOLT M8 were both dispatched.
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from TrnEQP where EntNo = -908; delete from TrnEQPL where EntNo = -908; delete from TrnFGIInward where Entno = -908; delete from TrnFGIInwardL where EntNo = -908; " &
+                  "delete from TrnPhysicalDispatch where EntNo = -908; delete from TrnPhysicalDispatchL where EntNo = -908")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, EndDt, IsEditDel, Branchno, Data) values (-908, 'P', 908, 'E908', '601', 1, getdate(), getdate(), 'C', '1', 'EQP')")
+        host.Exec("insert into TrnEQPL (EntNo, ItemCode, PartNo, UQty, Data, YesORNo) values (-908, 501, 'I501', 2, 'PAK', 'NO')")
+        host.Exec("insert into TrnFGIInward (Entno, EQPNo, IsEditDel, Data, Branchno) values (-908, 'P-908', 'C', 'INW', '1')")
+        host.Exec("insert into TrnFGIInwardL (EntNo, CdItem, ReqQty, InwQty) values (-908, 501, 2, 2)")
+        host.Exec("insert into TrnPhysicalDispatchL (EntNo, CdItem, ReqQty, PendQty, Qty, DispStatus, Weight) values (-908, 501, 2, 2, 2, 'YES', 0)")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   host.Exec("insert into TrnPhysicalDispatch (EntNo, Series, PhysicalDispNo, physicalDispDt, DispatchNo, CdDispatch, TranspoterNm, TruckNo, DriverName, ContactNo, IsEditDel, Data, Branchno, CdParty) " &
+                             "values (-908, 'A', 908, getdate(), 'P-908', 601, 'FAST CARRIERS', 'GJ-1', 'SHYAM', '98250', 'C', 'PDP', @p0, 8001)", branchno)
+                   Dim f = Open(Of Frm_PhysicalDispatchMachine)(main, main.PhysicalDispatchMachineToolStripMenuItem)
+                   f.GridtxtdispatchPartyNm.TextBox1.Text = "STEEL TRADERS"
+                   f.Gridtxtdispatchno.TextBox1.Text = "P-908"
+                   Assert.Equal({"All Item Is Dispatch of 'P-908', So You Can't Dispatch More Item"}, Answering(Sub() Raise(f.Gridtxtdispatchno, "OnLeave", EventArgs.Empty)))
+                   Assert.Equal("", f.Gridtxtdispatchno.TextBox1.Text)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
     Public Sub Scrap_return_takes_no_more_than_the_jobs_steel_still_in_process()
         ' A PUMP SET job packing two SHAFTs of 5 KG of SCRAP STEEL each, with 8 KG issued to it.
         If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
