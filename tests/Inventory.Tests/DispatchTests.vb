@@ -290,6 +290,58 @@ Public Class DispatchTests
                End Sub)
     End Sub
     <Fact>
+    Public Sub Physical_dispatch_slip_of_thirty_six_lines_prints_both_copies_whole()
+        Dim printed As String = IO.Path.Combine(host.AppDir, "C:\Temp1\Dispatch Detail.txt")
+        ' A finished PUMP SET job whose dispatch to PUMP BUYERS lists thirty-six lines of one SPRING S9 of 0.5 KG each.
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from MstItm where CdItem = 961; delete from MstLedger where CdLed = 8961; delete from TrnEQP where EntNo = -909; delete from TrnFGIInward where Entno = -909; delete from TrnFGIInwardL where EntNo = -909; " &
+                  "delete from TrnPhysicalDispatch where EntNo = -909; delete from TrnPhysicalDispatchL where EntNo = -909")
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, DrawingNo, ItWeight) values (961, 'I961', 'SPRING S9', 'NOS', 10001, 10001, 10001, 'ITM', 0, '1', 'D961', 0.5)")
+        host.Exec("insert into MstLedger (LedNmE, CdLed, Approve, TableName, Deactive, AccTy, Other5, Address1, Address2, City) values ('PUMP BUYERS', 8961, '1', 'Ledger', 'N', 'SD', '', 'MAIN ROAD', 'NEAR GATE', 'SURAT')")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, EndDt, IsEditDel, Branchno, Data) values (-909, 'P', 909, 'E909', '601', 1, getdate(), getdate(), 'C', '1', 'EQP')")
+        host.Exec("insert into TrnFGIInward (Entno, EQPNo, IsEditDel, Data, Branchno) values (-909, 'P-909', 'C', 'INW', '1')")
+        host.Exec("insert into TrnFGIInwardL (EntNo, CdItem, ReqQty, InwQty) values (-909, 961, 36, 36)")
+        For k = 1 To 36
+            host.Exec("insert into TrnPhysicalDispatchL (EntNo, CdItem, ReqQty, PendQty, Qty, DispStatus, Weight) values (-909, 961, 1, 1, 1, 'YES', 0.5)")
+        Next
+        Dim said As New List(Of String)
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       host.Exec("insert into TrnPhysicalDispatch (EntNo, Series, PhysicalDispNo, physicalDispDt, DispatchNo, CdDispatch, TranspoterNm, TruckNo, DriverName, ContactNo, IsEditDel, Data, Branchno, CdParty) " &
+                                 "values (-909, 'A', 909, @p1, 'P-909', 601, 'FAST CARRIERS', 'GJ-1', 'SHYAM', '98250', 'C', 'PDP', @p0, 8961)", branchno, Date.Today)
+                       IO.File.Delete(printed)
+                       Dim f = Open(Of Frm_PhysicalDispatchMachine)(main, main.PhysicalDispatchMachineToolStripMenuItem)
+                       f.btnsearch1.PerformClick()
+                       f.Gridtxtdspno.TextBox1.Text = "P-909"
+                       f.btnfind1.PerformClick()
+                       f.MSFSearch.Focus()
+                       f.MSFSearch.Row = 1 : f.MSFSearch.Col = 1
+                       Raise(f.MSFSearch.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty)
+                       Assert.Equal({"P-909", "SPRING S9"}, {f.Gridtxtdispatchno.TextBox1.Text, f.MSF.TextMatrix(1, 5)})
+                       f.cmbprint.Text = "2"
+                       ' The slip goes to dpnt.exe, which is not here: its failure is the one message.
+                       said.AddRange(Answering(Sub() f.btnprint1.PerformClick(), "OK"))
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+        Finally
+            host.Exec("delete from MstItm where CdItem = 961; delete from MstLedger where CdLed = 8961")
+        End Try
+        Assert.True(IO.File.Exists(printed), String.Join(" | ", said))
+        Dim text As String = IO.File.ReadAllText(printed)
+        ' Each copy breaks its page once and ends with its total of 36 x 0.5 and the signatures.
+        Assert.Equal(2, text.Split({"Contd..."}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(2, text.Split({"Total Weight        18.00"}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(2, text.Split({"(Authorised Sign.)"}, StringSplitOptions.None).Length - 1)
+        ' The line moved to the new page lines up with the others.
+        Dim lines = text.Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.Contains("SPRING S9")).Select(Function(l) l.Substring(4).TrimEnd()).ToList()
+        Assert.Equal(72, lines.Count)
+        Assert.Single(lines.Distinct())
+    End Sub
+    <Fact>
     Public Sub Scrap_return_takes_no_more_than_the_jobs_steel_still_in_process()
         ' A PUMP SET job packing two SHAFTs of 5 KG of SCRAP STEEL each, with 8 KG issued to it.
         If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
