@@ -1153,7 +1153,7 @@ CREATE TABLE [dbo].[TrnInspection] (
     [CdUser] int NULL,
     [Host] int NULL,
     [IsOldEnt] varchar(255) NULL,
-    [UseDt] datetime NULL
+    [UseDt] datetime NULL DEFAULT (getdate())
 );
 GO
 
@@ -1169,7 +1169,7 @@ CREATE TABLE [dbo].[TrnIntimation] (
     [IRBy] varchar(255) NULL,
     [IsEditDel] varchar(1) NULL,
     [Branch] varchar(255) NULL,
-    [UseDt] datetime NULL,
+    [UseDt] datetime NULL DEFAULT (getdate()),
     [Host] int NULL,
     [CdUser] int NULL,
     [Data] varchar(5) NULL,
@@ -1419,7 +1419,7 @@ CREATE TABLE [dbo].[TrnPayRec] (
     [Etyp] varchar(255) NULL,
     [VouNo] bigint NULL,
     [Trntype] varchar(255) NULL,
-    [jv] varchar(255) NULL,
+    [jv] bigint NULL,
     [jv1] varchar(255) NULL,
     [CdAcc] bigint NULL,
     [RecTyp] varchar(255) NULL,

@@ -242,8 +242,6 @@ Public Class PurchaseTests
                    Dim main As MDIParent1 = LogIn()
                    Entries.Received(main)
                    Dim ent As String = CStr(host.Scalar("select max(EntNo) from TrnInspection where IsEditDel = 'C'"))
-                   ' Loading it shows in the title when it was saved, which the insert leaves to the database.
-                   host.Exec("update TrnInspection set UseDt = getdate() where EntNo = @p0", ent)
                    Dim f = Open(Of Frm_Inspection_Clearance)(main, main.InspectionClearanceToolStripMenuItem)
                    f.gridtxtentno.TextBox1.Text = ent
                    KeyPress(f.gridtxtentno.TextBox1, ChrW(13))

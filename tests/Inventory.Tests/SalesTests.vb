@@ -256,7 +256,7 @@ Public Class SalesTests
         KeyPress(f.txtdiscription, ChrW(13))
         Assert.Contains("Data saved successfully...", Answering(Sub() f.btnsave.PerformClick(), "Yes", "OK"))
         Dim jv As String = CStr(host.Scalar("select max(p.jv) from TrnPayRec p join MstLedger l on l.CdLed = p.CdPty where p.TrnType = 'jv' and l.LedNmE = @p0", debitParty))
-        ' What a double click on the voucher in the search grid does (the grid reads the varchar jv with GetInt64, which fails here).
+        ' What a double click on the voucher in the search grid does.
         f.filltextbox(jv, debitParty)
         Assert.Equal("EDIT MODE", f.lblmode.Text)
         Return f
