@@ -82,8 +82,9 @@ Public Class Frm_Budget
             End If
             cn.Close()
         Catch ex As Exception
-            ' On any failure entno keeps its previous value.
-            ex.ToString()
+            ' On any failure entno is emptied so an earlier number is not reused.
+            entno = ""
+            MsgBox(ex.Message)
         End Try
         cn.Close()
     End Sub

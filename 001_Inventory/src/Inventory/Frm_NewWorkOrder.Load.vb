@@ -159,9 +159,9 @@ Partial Public Class Frm_NewWorkOrder
             End If
             cn.Close()
         Catch ex As Exception
-            ' On any error, including a value too large for Int32, the code box keeps its previous
-            ' value.
-            ex.ToString()
+            ' On any failure txtcode is emptied so an earlier number is not reused.
+            txtcode.Text = ""
+            MsgBox(ex.Message)
         End Try
         cn.Close()
     End Sub

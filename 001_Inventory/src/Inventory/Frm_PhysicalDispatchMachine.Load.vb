@@ -151,6 +151,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
             ' locks.
             cmd = New SqlClient.SqlCommand("Set Transaction Isolation Level Read Uncommitted select top 1 EntNo from TrnPhysicalDispatch where EntNo/1000000=@Branch order by EntNo desc ", cn)
             cmd.Parameters.AddWithValue("@Branch", branch)
+            cn.Close()
             cn.Open()
             Dim mant As String = cmd.ExecuteScalar
             ' ExecuteScalar returns Nothing when the branch has no entries yet, and Nothing equals
@@ -163,9 +164,9 @@ Partial Public Class Frm_PhysicalDispatchMachine
             End If
             cn.Close()
         Catch ex As Exception
-            ' A failure is discarded and txtcodeno keeps its previous text. The Close after the
-            ' Try makes sure the connection is shut on that path too.
-            ex.ToString()
+            ' On any failure txtcodeno is emptied so an earlier number is not reused.
+            txtcodeno.Text = ""
+            MsgBox(ex.Message)
         End Try
         cn.Close()
 

@@ -57,8 +57,9 @@ Partial Public Class Frm_SaleEntry
             End If
             cn.Close()
         Catch ex As Exception
-            ' On any failure the exception is dropped and txtcode keeps its previous text.
-            ex.ToString()
+            ' On any failure txtcode is emptied so an earlier number is not reused.
+            txtcode.Text = ""
+            MsgBox(ex.Message)
         End Try
         cn.Close()
     End Sub

@@ -116,6 +116,7 @@ Public Class Frm_ScrapMaterialReturn
             ' committed, so the new code skips them.
             cmd = New SqlCommand("Set Transaction Isolation Level Read Uncommitted select top 1 EntNo from TrnScrapReturn where EntNo/1000000=@Branch order by EntNo desc ", cn)
             cmd.Parameters.AddWithValue("@Branch", Convert.ToString(branch))
+            cn.Close()
             cn.Open()
             Dim rt As String = Convert.ToString(cmd.ExecuteScalar)
             If rt = "" Then
@@ -126,8 +127,9 @@ Public Class Frm_ScrapMaterialReturn
             cn.Close()
 
         Catch ex As Exception
-            ' On error no message is shown and txtcodeno keeps its previous value.
-            ex.ToString()
+            ' On any failure txtcodeno is emptied so an earlier number is not reused.
+            txtcodeno.Text = ""
+            MsgBox(ex.Message)
         End Try
         ' Closes again so the connection is closed even after an exception. Close on a closed
         ' connection does nothing.
