@@ -754,7 +754,9 @@ again:
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            ' On any failure txtcode is emptied so an earlier number is not reused.
+            txtcode.Text = ""
+            MsgBox(ex.Message)
         End Try
     End Sub
 
