@@ -602,7 +602,7 @@ again:
         upd = CmdCommit.ExecuteNonQuery()
         ConCommit.Close()
         ConCommit.Open()
-        CmdCommit.CommandText = "delete from trnledger where entno=" & Me.txtcode.Text & ""
+        CmdCommit.CommandText = "delete from trnledger where entno=" & Me.txtcode.Text & " and etyp='JV'"
         CmdCommit.Connection = ConCommit
         Dim lednm As Integer = CmdCommit.ExecuteNonQuery()
 
