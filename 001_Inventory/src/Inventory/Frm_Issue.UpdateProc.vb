@@ -236,7 +236,7 @@ Partial Public Class Frm_Issue
 
             ' If any sub line of this entry has atonominl = 0, the save is abandoned. Commit is
             ' never reached, and the transaction is disposed here and again in Finally.
-            qry4 = "select entno from trnsubissuel where entno=@entno and atonominl=0 "
+            qry4 = "Set Transaction Isolation Level Read Uncommitted select entno from trnsubissuel where entno=@entno and atonominl=0 "
             cmd = New SqlCommand(qry4, cn)
             cmd.Parameters.AddWithValue("@entno", txtcode.Text.ToString())
 
