@@ -106,7 +106,7 @@ Partial Public Class Frm_Issue
                 SetTextBox2()
             Else
                 gridtxtitemname.Visible = False
-                MSF2.Row = MSF1.Row
+                MSF2.Row = 1
                 MSF2.Col = 6
                 SetTextBox1()
             End If
