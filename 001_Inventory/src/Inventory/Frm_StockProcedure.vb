@@ -70,7 +70,7 @@ Public Class Frm_StockProcedure
     ''' returns are skipped with a message.
     ''' </summary>
     Private Sub GenerateAll()
-        Dim x As Integer
+        Dim x As Double
 
         Module1.sql = "select cditem from mstitm where cditem in (select distinct cditem from trnsubissuel)order by autono"
         RSItem.Open(Module1.sql, Module1.cn1, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -142,7 +142,7 @@ Public Class Frm_StockProcedure
         cn.Open()
         dr = cmd.ExecuteReader
 
-        Dim x As Integer
+        Dim x As Double
         ' If no item has this name, cditem1 keeps its value from an earlier run.
         If dr.Read Then
             If Convert.ToString(dr.Item(0)) <> "" And Not IsDBNull(dr.Item(0)) Then cditem1 = dr.Item(0).ToString
