@@ -218,7 +218,7 @@ Public Class Frm_StockProcedure
             If Rs.State = 1 Then Rs.Close()
             ' Stock is approved quantity plus issue returns and prior-year returns, minus issued
             ' and prior-year issues. Only receipts with stock left are returned, in autono order.
-            Module1.sql = "SELECT isnull(approvedqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0) as stock, EntNo, AutoNo, newrate, rate FROM TrnMINL WHERE (CdItem = ?) AND (IsEditDel = 'c') and isnull(AppUnitqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0)>0 and isnull(approvedqty,0)>0 ORDER BY autono "
+            Module1.sql = "SELECT isnull(approvedqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0) as stock, EntNo, AutoNo, newrate, rate FROM TrnMINL WHERE (CdItem = ?) AND (IsEditDel = 'c') and isnull(approvedqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0)>0 and isnull(approvedqty,0)>0 ORDER BY autono "
             ' The receipt query is re-run for every issue because the previous issue raised
             ' Issueunitqty, so the stock column and the filter must be computed again.
             Rs.Open(AdoCommand(Module1.sql, cditem.ToString), , CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
