@@ -49,14 +49,14 @@ Namespace Inventory
                     ' of column 4 before the new issue is added. For example, stock 100, earlier
                     ' issue 10 and new issue 15 give 90 + 15 = 105.
                     last = ibal + getissue 'getting last balance
-                    MSF2.set_TextMatrix(MSF2.Row, 7, getissue)
                     If getissue > Val(MSF2.get_TextMatrix(MSF2.Row, 2)) Then
                         MsgBox("You Can't Enter More Than Stock Qty", MsgBoxStyle.OkOnly, MsgTitle)
                         txtstock.Text = ""
                         Exit Sub
                     End If
-                    ' Column 4 is changed only after the quantity has passed the stock check.
+                    ' Columns 4 and 7 are changed only after the quantity has passed the stock check.
                     MSF2.set_TextMatrix(MSF2.Row, 4, Math.Abs(last))
+                    MSF2.set_TextMatrix(MSF2.Row, 7, getissue)
                     'remain issue
                     diff = (Val(MSF2.get_TextMatrix(MSF2.Row, 2)) - Val(MSF2.get_TextMatrix(MSF2.Row, 6)))
                     MSF2.set_TextMatrix(MSF2.Row, 14, diff.ToString)
@@ -239,9 +239,9 @@ Namespace Inventory
                         Dim p As Integer
                         p = 1
                         For p = 1 To MSF1.Rows - 2
-                            ' MSF1 and MSF2 are compared at the same row index p. If no row
-                            ' matches, control falls through to the row advance below.
-                            If MSF1.get_TextMatrix(p, 16) = MSF2.get_TextMatrix(p, 15) Then
+                            ' Each MSF1 row p is compared with the item of MSF2 row 1. If no
+                            ' row matches, control falls through to the row advance below.
+                            If MSF1.get_TextMatrix(p, 16) = MSF2.get_TextMatrix(1, 15) Then
                                 MSF1.set_TextMatrix(p, 11, totissue.ToString)
                                 MSF1.Row = p
                                 MSF1.Col = 13
