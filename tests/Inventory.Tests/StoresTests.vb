@@ -95,6 +95,30 @@ Public Class StoresTests
         Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnMINL where NewRate <> Rate")))
     End Sub
     <Fact>
+    Public Sub Stock_recalculation_leaves_an_item_with_a_fractional_return_alone()
+        ' WASHER M8: one passed receipt of 5 of which 0.25 came back on an issue return.
+        Dim clean As String = "delete from TrnReturn where EntNo = -1000801; delete from TrnReturnL where EntNo = -1000801; delete from TrnMINL where EntNo = -1000801; delete from MstItm where CdItem = 503"
+        host.Exec(clean)
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, ItGrCd, LocNm, Rate, MaxQty, CurrStock, UnitStock, PurUnitStock, Pcs) values " &
+                  "(503, 'I503', 'WASHER M8', 'NOS', 10001, 10001, 10001, 'ITM', 0, '1', 10001, 10001, 1, 0, 0, 5.25, 5.25, 1)")
+        host.Exec("insert into TrnMINL (EntNo, CdItem, RecdQty, ApprovedQty, AppUnitQty, IssueUnitQty, IssRQty, Rate, NewRate, IsEditDel, Data) values (-1000801, 503, 5, 5, 5, 0.25, 0.25, 1, 1, 'C', 'OPN')")
+        host.Exec("insert into TrnReturn (EntNo, IsEditDel) values (-1000801, 'C')")
+        host.Exec("insert into TrnReturnL (EntNo, CdItem, RetQty) values (-1000801, 503, 0.25)")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_StockProcedure)(main, main.StockCalculationToolStripMenuItem)
+                   f.Gridtxtitemno.TextBox1.Text = "WASHER M8"
+                   said = Answering(Sub() f.btnProceed.PerformClick())
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Dim kept As Double = CDbl(host.Scalar("select IssRQty from TrnMINL where EntNo = -1000801"))
+        host.Exec(clean)
+        Assert.Equal({"Item Has Issue Return Entry"}, said)
+        Assert.Equal(0.25, kept)
+    End Sub
+    <Fact>
     Public Sub Stockcalculate_adds_receipts_takes_issues_and_edits_by_the_difference()
         Dim stock = Function() CDbl(host.Scalar("select UnitStock from MstItm where ItemNo = 'I502'"))
         Ui.Run(Sub()
