@@ -119,6 +119,23 @@ Public Class StoresTests
         Assert.Equal(0.25, kept)
     End Sub
     <Fact>
+    Public Sub Issue_search_lists_the_issue_just_saved()
+        Dim listed As New List(Of String)
+        Dim no As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Received(main)
+                   no = Entries.Issue(main)
+                   Dim f = Open(Of Frm_Issue)(main, main.IssueToolStripMenuItem1)
+                   ' The search opens on the dates of the current period.
+                   f.btnsearch1.PerformClick()
+                   listed.AddRange(f.DGV.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Contains(listed, Function(x) x IsNot Nothing AndAlso x.EndsWith("  " & no))
+    End Sub
+    <Fact>
     Public Sub Stockcalculate_adds_receipts_takes_issues_and_edits_by_the_difference()
         Dim stock = Function() CDbl(host.Scalar("select UnitStock from MstItm where ItemNo = 'I502'"))
         Ui.Run(Sub()
