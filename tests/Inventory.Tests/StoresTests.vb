@@ -136,6 +136,20 @@ Public Class StoresTests
         Assert.Contains(listed, Function(x) x IsNot Nothing AndAlso x.EndsWith("  " & no))
     End Sub
     <Fact>
+    Public Sub Issue_without_a_date_asks_for_the_date()
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Issue)(main, main.IssueToolStripMenuItem1)
+                   f.griddepart.TextBox1.Text = "GENERAL"
+                   f.mktissuedt.Text = ""
+                   said = Answering(Sub() f.btnsave1.PerformClick())
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Please Enter The Issue Date"}, said)
+    End Sub
+    <Fact>
     Public Sub Stockcalculate_adds_receipts_takes_issues_and_edits_by_the_difference()
         Dim stock = Function() CDbl(host.Scalar("select UnitStock from MstItm where ItemNo = 'I502'"))
         Ui.Run(Sub()
