@@ -127,7 +127,7 @@ Partial Public Class Frm_Issue
                 rcd1 = dset.Tables(0).Rows.Count + cnt
                 LFED1 = rcd1 / MaxLine
                 If LFED1 > 1 Then
-                    [rem] = Mid(LFED1, 1, InStr(".", LFED1).ToString.Length)
+                    [rem] = If(InStr(LFED1, ".") > 0, Mid(LFED1, 1, InStr(LFED1, ".") - 1), LFED1)
                     ReDim strs(cnt + dset.Tables(0).Rows.Count + ((CInt([rem]) + 1) * 4))
                 Else
                     ReDim strs(cnt + dset.Tables(0).Rows.Count)
