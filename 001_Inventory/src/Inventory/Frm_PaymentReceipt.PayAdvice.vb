@@ -70,7 +70,7 @@ Partial Public Class Frm_PaymentReceipt
             dd = (dsetV.Tables(0).Rows.Count + l1) / MaxLine
 
             If dd > 1 Then
-                ii = Mid(dd, 1, InStr(".", dd).ToString.Length)
+                ii = If(InStr(dd, ".") > 0, Mid(dd, 1, InStr(dd, ".") - 1), dd)
                 ReDim adv(l1 + dsetV.Tables(0).Rows.Count + (CInt(ii) + 1) * 5)
             Else
 

@@ -68,8 +68,8 @@ Partial Public Class Frm_PaymentReceipt
             If pg > 1 Then
                 p = pg
                 Dim st = 1
-                Dim sp = InStr(".", pg)
-                Dim chk = Mid(p, st, sp.ToString.Length)
+                Dim sp = InStr(pg, ".")
+                Dim chk = If(sp > 0, Mid(p, st, sp - 1), p)
 
                 ' Both ReDim branches keep the upper bound at L plus the row count or more (35 at
                 ' least). The fixed layout below only reaches index 25, so it cannot run past the
@@ -275,8 +275,8 @@ Partial Public Class Frm_PaymentReceipt
             If pg > 1 Then
                 p = pg
                 Dim st = 1
-                Dim sp = InStr(".", pg)
-                Dim chk = Mid(p, st, sp.ToString.Length)
+                Dim sp = InStr(pg, ".")
+                Dim chk = If(sp > 0, Mid(p, st, sp - 1), p)
 
                 ReDim lines(L + dsetV.Tables(0).Rows.Count + (CInt(chk) + 1) * 5)
             Else
