@@ -121,11 +121,12 @@ Partial Public Class Frm_MIN
             Dim Linecount As String = (dset.Tables(0).Rows.Count + dsetVatDet.Tables(0).Rows.Count + MaxLn) / MaxLine
             If Linecount > 1 Then
                 Dim LTrim As String = Linecount
-                Dim facpoint As Integer = InStr(".", Linecount)
+                Dim facpoint As Integer = InStr(Linecount, ".")
                 Dim code As String
-                ' facpoint is 0 here, so code is the first character of Linecount. In the example
-                ' that is "2", giving 60 + 70 + (2 + 1) * 4 = 142 as the upper bound.
-                code = Mid(LTrim, 1, facpoint.ToString.Length)
+                ' facpoint is the position of the point, so code is the whole pages before it, or
+                ' all of Linecount when there is no point. In the example that is "2", giving
+                ' 60 + 70 + (2 + 1) * 4 = 142 as the upper bound.
+                code = If(facpoint > 0, Mid(LTrim, 1, facpoint - 1), LTrim)
                 ReDim ArrStr(MaxLn + dset.Tables(0).Rows.Count + (CInt(code) + 1) * 4)
             Else
                 ReDim ArrStr(MaxLn + dset.Tables(0).Rows.Count)

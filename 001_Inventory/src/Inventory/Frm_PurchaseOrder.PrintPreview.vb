@@ -129,8 +129,8 @@ Partial Public Class Frm_PurchaseOrder
             End If
             tot = (dset.Tables(0).Rows.Count + RowsUsedInFileLast) / MaxLine 'total print row 60
             If tot > 1 Then
-                C = InStr(".", tot)
-                unit = Mid(tot, 1, C.ToString.Length)
+                C = InStr(tot, ".")
+                unit = If(C > 0, Mid(tot, 1, C - 1), tot)
                 ReDim rowfile(RowsUsedInFileLast + dset.Tables(0).Rows.Count + (CInt(unit) + 1) * 5)
             Else
                 ReDim rowfile(RowsUsedInFileLast + dset.Tables(0).Rows.Count)

@@ -118,7 +118,7 @@ Partial Public Class Frm_PurchaseOrder
             Else
                 temp = (dset.Tables(0).Rows.Count() + Dn) / MaxLine
                 If temp > 1 Then
-                    Lb = Mid(temp, 1, (InStr(".", temp)).ToString.Length)
+                    Lb = If(InStr(temp, ".") > 0, Mid(temp, 1, InStr(temp, ".") - 1), temp)
                     ' This adds five slots per page-break block, matching the five header lines
                     ' written after each form feed.
                     ReDim Plines(Dn + dset.Tables(0).Rows.Count + (CInt(Lb) + 1) * 5)
