@@ -197,6 +197,151 @@ Public Class DispatchTests
         Assert.Equal("NO", CStr(host.Scalar(String.Format(lines, "DispStatus", 502))))
     End Sub
     <Fact>
+    Public Sub Physical_dispatch_answered_No_saves_nothing_and_keeps_the_entry()
+        ' A finished PUMP SET job that packs two BOLT M8, both inwarded.
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from TrnEQP where EntNo = -906; delete from TrnEQPL where EntNo = -906; delete from TrnFGIInward where Entno = -906; delete from TrnFGIInwardL where EntNo = -906; delete from TrnPhysicalDispatch where DispatchNo = 'P-906'")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, EndDt, IsEditDel, Branchno, Data) values (-906, 'P', 906, 'E906', '601', 1, getdate(), getdate(), 'C', '1', 'EQP')")
+        host.Exec("insert into TrnEQPL (EntNo, ItemCode, PartNo, UQty, Data, YesORNo) values (-906, 501, 'I501', 2, 'PAK', 'NO')")
+        host.Exec("insert into TrnFGIInward (Entno, EQPNo, IsEditDel, Data, Branchno) values (-906, 'P-906', 'C', 'INW', '1')")
+        host.Exec("insert into TrnFGIInwardL (EntNo, CdItem, ReqQty, InwQty) values (-906, 501, 2, 2)")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_PhysicalDispatchMachine)(main, main.PhysicalDispatchMachineToolStripMenuItem)
+                   f.GridtxtdispatchPartyNm.TextBox1.Text = "STEEL TRADERS"
+                   f.Gridtxtdispatchno.TextBox1.Text = "P-906"
+                   Raise(f.Gridtxtdispatchno, "OnLeave", EventArgs.Empty)
+                   f.txttranspoternm.Text = "FAST CARRIERS"
+                   f.txttruckno.Text = "GJ-1"
+                   f.txtdrivernm.Text = "SHYAM"
+                   f.txtcontactno.Text = "98250"
+                   KeyPress(f.txtcontactno, ChrW(13))
+                   f.Txtset.Text = "2"
+                   KeyPress(f.Txtset, ChrW(13))
+                   ' No to the question: nothing is reported saved and the entry stays on the screen.
+                   Assert.Equal({"Are U Sure Want To Insert"}, Answering(Sub() f.btnsave1.PerformClick(), "No", "OK"))
+                   Assert.Equal("P-906", f.Gridtxtdispatchno.TextBox1.Text)
+                   Assert.Equal("2.00", f.MSF.TextMatrix(1, 13))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnPhysicalDispatch where DispatchNo = 'P-906'")))
+    End Sub
+    <Fact>
+    Public Sub Physical_dispatch_opened_again_counts_a_machine_issue_once_in_what_came_in()
+        ' A finished PUMP SET job packing four BOLT M8: two inwarded, one more issued to the machine, one already dispatched.
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from TrnEQP where EntNo = -907; delete from TrnEQPL where EntNo = -907; delete from TrnFGIInward where Entno = -907; delete from TrnFGIInwardL where EntNo = -907; " &
+                  "delete from TrnIssue where EntNo = -907; delete from TrnSubIssueL where EntNo = -907; delete from TrnPhysicalDispatch where EntNo = -907; delete from TrnPhysicalDispatchL where EntNo = -907")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, EndDt, IsEditDel, Branchno, Data) values (-907, 'P', 907, 'E907', '601', 1, getdate(), getdate(), 'C', '1', 'EQP')")
+        host.Exec("insert into TrnEQPL (EntNo, ItemCode, PartNo, UQty, Data, YesORNo) values (-907, 501, 'I501', 4, 'PAK', 'NO')")
+        host.Exec("insert into TrnFGIInward (Entno, EQPNo, IsEditDel, Data, Branchno) values (-907, 'P-907', 'C', 'INW', '1')")
+        host.Exec("insert into TrnFGIInwardL (EntNo, CdItem, ReqQty, InwQty) values (-907, 501, 4, 2)")
+        host.Exec("insert into TrnSubIssueL (EntNo, CdItem, Issue, PQty, Rate) values (-907, 501, 1, 1, 10)")
+        host.Exec("insert into TrnPhysicalDispatchL (EntNo, CdItem, ReqQty, PendQty, Qty, DispStatus, Weight) values (-907, 501, 4, 3, 1, 'NO', 0)")
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       host.Exec("insert into TrnIssue (EntNo, MachineId, IssueTyp, IsEditDel, Branchno) values (-907, 'P-907', 'MACH', 'C', @p0)", branchno)
+                       host.Exec("insert into TrnPhysicalDispatch (EntNo, Series, PhysicalDispNo, physicalDispDt, DispatchNo, CdDispatch, TranspoterNm, TruckNo, DriverName, ContactNo, IsEditDel, Data, Branchno, CdParty) " &
+                                 "values (-907, 'A', 907, getdate(), 'P-907', 601, 'FAST CARRIERS', 'GJ-1', 'SHYAM', '98250', 'C', 'PDP', @p0, 8001)", branchno)
+                       Dim f = Open(Of Frm_PhysicalDispatchMachine)(main, main.PhysicalDispatchMachineToolStripMenuItem)
+                       f.GridtxtdispatchPartyNm.TextBox1.Text = "STEEL TRADERS"
+                       f.Gridtxtdispatchno.TextBox1.Text = "P-907"
+                       Assert.Empty(Answering(Sub() Raise(f.Gridtxtdispatchno, "OnLeave", EventArgs.Empty)))
+                       ' Two inwarded and one issued came in; with one dispatched, two are pending.
+                       Assert.Equal({"3.00", "2.00"}, {f.MSF.TextMatrix(1, 10), f.MSF.TextMatrix(1, 11)})
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+        Finally
+            ' The issue would count in the stock of BOLT M8 that other tests work out.
+            host.Exec("delete from TrnSubIssueL where EntNo = -907; delete from TrnIssue where EntNo = -907")
+        End Try
+    End Sub
+    <Fact>
+    Public Sub Physical_dispatch_of_a_machine_sent_in_full_is_refused_on_its_number()
+        ' A finished PUMP SET job whose two BOLT M8 were both dispatched.
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from TrnEQP where EntNo = -908; delete from TrnEQPL where EntNo = -908; delete from TrnFGIInward where Entno = -908; delete from TrnFGIInwardL where EntNo = -908; " &
+                  "delete from TrnPhysicalDispatch where EntNo = -908; delete from TrnPhysicalDispatchL where EntNo = -908")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, EndDt, IsEditDel, Branchno, Data) values (-908, 'P', 908, 'E908', '601', 1, getdate(), getdate(), 'C', '1', 'EQP')")
+        host.Exec("insert into TrnEQPL (EntNo, ItemCode, PartNo, UQty, Data, YesORNo) values (-908, 501, 'I501', 2, 'PAK', 'NO')")
+        host.Exec("insert into TrnFGIInward (Entno, EQPNo, IsEditDel, Data, Branchno) values (-908, 'P-908', 'C', 'INW', '1')")
+        host.Exec("insert into TrnFGIInwardL (EntNo, CdItem, ReqQty, InwQty) values (-908, 501, 2, 2)")
+        host.Exec("insert into TrnPhysicalDispatchL (EntNo, CdItem, ReqQty, PendQty, Qty, DispStatus, Weight) values (-908, 501, 2, 2, 2, 'YES', 0)")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   host.Exec("insert into TrnPhysicalDispatch (EntNo, Series, PhysicalDispNo, physicalDispDt, DispatchNo, CdDispatch, TranspoterNm, TruckNo, DriverName, ContactNo, IsEditDel, Data, Branchno, CdParty) " &
+                             "values (-908, 'A', 908, getdate(), 'P-908', 601, 'FAST CARRIERS', 'GJ-1', 'SHYAM', '98250', 'C', 'PDP', @p0, 8001)", branchno)
+                   Dim f = Open(Of Frm_PhysicalDispatchMachine)(main, main.PhysicalDispatchMachineToolStripMenuItem)
+                   f.GridtxtdispatchPartyNm.TextBox1.Text = "STEEL TRADERS"
+                   f.Gridtxtdispatchno.TextBox1.Text = "P-908"
+                   Assert.Equal({"All Item Is Dispatch of 'P-908', So You Can't Dispatch More Item"}, Answering(Sub() Raise(f.Gridtxtdispatchno, "OnLeave", EventArgs.Empty)))
+                   Assert.Equal("", f.Gridtxtdispatchno.TextBox1.Text)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub Physical_dispatch_slip_of_thirty_six_lines_prints_both_copies_whole()
+        Dim printed As String = IO.Path.Combine(host.AppDir, "C:\Temp1\Dispatch Detail.txt")
+        ' A finished PUMP SET job whose dispatch to PUMP BUYERS lists thirty-six lines of one SPRING S9 of 0.5 KG each.
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from MstItm where CdItem = 961; delete from MstLedger where CdLed = 8961; delete from TrnEQP where EntNo = -909; delete from TrnFGIInward where Entno = -909; delete from TrnFGIInwardL where EntNo = -909; " &
+                  "delete from TrnPhysicalDispatch where EntNo = -909; delete from TrnPhysicalDispatchL where EntNo = -909")
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, DrawingNo, ItWeight) values (961, 'I961', 'SPRING S9', 'NOS', 10001, 10001, 10001, 'ITM', 0, '1', 'D961', 0.5)")
+        host.Exec("insert into MstLedger (LedNmE, CdLed, Approve, TableName, Deactive, AccTy, Other5, Address1, Address2, City) values ('PUMP BUYERS', 8961, '1', 'Ledger', 'N', 'SD', '', 'MAIN ROAD', 'NEAR GATE', 'SURAT')")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, EndDt, IsEditDel, Branchno, Data) values (-909, 'P', 909, 'E909', '601', 1, getdate(), getdate(), 'C', '1', 'EQP')")
+        host.Exec("insert into TrnFGIInward (Entno, EQPNo, IsEditDel, Data, Branchno) values (-909, 'P-909', 'C', 'INW', '1')")
+        host.Exec("insert into TrnFGIInwardL (EntNo, CdItem, ReqQty, InwQty) values (-909, 961, 36, 36)")
+        For k = 1 To 36
+            host.Exec("insert into TrnPhysicalDispatchL (EntNo, CdItem, ReqQty, PendQty, Qty, DispStatus, Weight) values (-909, 961, 1, 1, 1, 'YES', 0.5)")
+        Next
+        Dim said As New List(Of String)
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       host.Exec("insert into TrnPhysicalDispatch (EntNo, Series, PhysicalDispNo, physicalDispDt, DispatchNo, CdDispatch, TranspoterNm, TruckNo, DriverName, ContactNo, IsEditDel, Data, Branchno, CdParty) " &
+                                 "values (-909, 'A', 909, @p1, 'P-909', 601, 'FAST CARRIERS', 'GJ-1', 'SHYAM', '98250', 'C', 'PDP', @p0, 8961)", branchno, Date.Today)
+                       IO.File.Delete(printed)
+                       Dim f = Open(Of Frm_PhysicalDispatchMachine)(main, main.PhysicalDispatchMachineToolStripMenuItem)
+                       f.btnsearch1.PerformClick()
+                       f.Gridtxtdspno.TextBox1.Text = "P-909"
+                       f.btnfind1.PerformClick()
+                       f.MSFSearch.Focus()
+                       f.MSFSearch.Row = 1 : f.MSFSearch.Col = 1
+                       Raise(f.MSFSearch.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty)
+                       Assert.Equal({"P-909", "SPRING S9"}, {f.Gridtxtdispatchno.TextBox1.Text, f.MSF.TextMatrix(1, 5)})
+                       f.cmbprint.Text = "2"
+                       ' The slip goes to dpnt.exe, which is not here: its failure is the one message.
+                       said.AddRange(Answering(Sub() f.btnprint1.PerformClick(), "OK"))
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+        Finally
+            host.Exec("delete from MstItm where CdItem = 961; delete from MstLedger where CdLed = 8961")
+        End Try
+        Assert.True(IO.File.Exists(printed), String.Join(" | ", said))
+        Dim text As String = IO.File.ReadAllText(printed)
+        ' Each copy breaks its page once and ends with its total of 36 x 0.5 and the signatures.
+        Assert.Equal(2, text.Split({"Contd..."}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(2, text.Split({"Total Weight        18.00"}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(2, text.Split({"(Authorised Sign.)"}, StringSplitOptions.None).Length - 1)
+        ' The line moved to the new page lines up with the others.
+        Dim lines = text.Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.Contains("SPRING S9")).Select(Function(l) l.Substring(4).TrimEnd()).ToList()
+        Assert.Equal(72, lines.Count)
+        Assert.Single(lines.Distinct())
+    End Sub
+    <Fact>
     Public Sub Scrap_return_takes_no_more_than_the_jobs_steel_still_in_process()
         ' A PUMP SET job packing two SHAFTs of 5 KG of SCRAP STEEL each, with 8 KG issued to it.
         If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then

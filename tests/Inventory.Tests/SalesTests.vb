@@ -123,6 +123,28 @@ Public Class SalesTests
         End Sub)
     End Sub
     <Fact>
+    Public Sub Payment_with_an_impossible_date_asks_for_the_date()
+        WithCashBook(Sub()
+            Dim said As New List(Of String)
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
+                       f.cmbpaycashbank.SelectedItem = "Cash"
+                       f.cmbpaydetail.SelectedItem = "CASH IN HAND"
+                       f.gridpaypartynm.TextBox1.Text = "PAY PARTY"
+                       Answering(Sub() KeyPress(f.gridpaypartynm.TextBox1, ChrW(13)), "OK")
+                       ' Month 13.
+                       f.mktpaydate.Text = "10/13/" & Date.Today.Year
+                       f.txtpayvoucher.Text = "10"
+                       f.txtpayamt.Text = "20"
+                       said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
+                       Answering(Sub() f.Close(), "OK")
+                       LogOff(main)
+                   End Sub)
+            Assert.Equal({"Enter The Date"}, said)
+        End Sub)
+    End Sub
+    <Fact>
     Public Sub Receipt_against_a_sale_bill_posts_bill_to_bill_and_lowers_what_the_bill_has_pending()
         WithCashBook(Sub()
             host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, BilSta, DueDay, DuePer, TableName, Deactive) values ('BILL PARTY', 9713, 0, '1', 'SD', '1', 0, 0, 'Ledger', 'N')")
@@ -157,6 +179,40 @@ Public Class SalesTests
         End Sub)
     End Sub
     <Fact>
+    Public Sub Payment_against_a_purchase_bill_keeps_its_waived_interest_as_the_interest_status()
+        WithCashBook(Sub()
+            host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, BilSta, DueDay, DuePer, TableName, Deactive) values ('BILL SUPPLIER', 9715, 0, '1', 'SC', '1', 0, 0, 'Ledger', 'N')")
+            host.Exec("insert into TrnPur (EntNo, InvNo, InvDT, CdLed, Ta15, RecPayemt, IsEditDel, IntSta) values (1000902, '9002', @p0, 9715, 80, 0, 'C', 'Y')", Date.Today.AddDays(-3))
+            Dim said As New List(Of String)
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_PaymentReceipt)(main, main.PaymentReceiptToolStripMenuItem)
+                       f.cmbpaycashbank.SelectedItem = "Cash"
+                       f.cmbpaydetail.SelectedItem = "CASH IN HAND"
+                       f.gridpaypartynm.TextBox1.Text = "BILL SUPPLIER"
+                       said.AddRange(Answering(Sub() KeyPress(f.gridpaypartynm.TextBox1, ChrW(13)), "OK"))
+                       f.mktpaydate.Text = Date.Today.ToString("dd/MM/yyyy")
+                       f.txtpayvoucher.Text = "9"
+                       f.cmbAgainst.SelectedItem = "PURCHASE"
+                       f.txtpayamt.Text = "50"
+                       said.AddRange(Answering(Sub() KeyPress(f.txtpayamt, ChrW(13)), "OK"))
+                       ' The bill is listed with its interest waived (IntSta Y in column 14); 50 of it is paid.
+                       Assert.Equal("9002", f.MSF1.get_TextMatrix(1, 2))
+                       Assert.Equal("Y", f.MSF1.get_TextMatrix(1, 14))
+                       f.txtset.Text = "50"
+                       said.Add("--save")
+                       said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
+                       said.AddRange(Answering(Sub() f.Close(), "OK"))
+                       LogOff(main)
+                   End Sub)
+            Assert.Equal({"--save", "Are You Sure Want To Insert The Data", "Data Is Inserted Sucessfully"}, said)
+            Assert.Equal(50.0, CDbl(host.Scalar("select RecPayemt from TrnPur where EntNo=1000902")))
+            ' The bill keeps its interest status, and is not marked as a bill left out of the list.
+            Assert.Equal("Y", CStr(host.Scalar("select IntSta from TrnPur where EntNo=1000902")))
+            Assert.NotEqual("Y", Convert.ToString(host.Scalar("select BSta from TrnPur where EntNo=1000902")))
+        End Sub)
+    End Sub
+    <Fact>
     Public Sub Journal_voucher_posts_equal_debit_and_credit_lines()
         host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('JV DEBIT', 9721, 0, '1', 'EX', 'Ledger', 'N'), ('JV CREDIT', 9722, 0, '1', 'IN', 'Ledger', 'N')")
         Dim said As New List(Of String)
@@ -185,6 +241,58 @@ Public Class SalesTests
         Assert.Equal(120.0, CDbl(host.Scalar("select sum(DrAmt) - sum(CrAmt) from TrnLedger where CdAcc=9721")))
         Assert.Equal(-120.0, CDbl(host.Scalar("select sum(DrAmt) - sum(CrAmt) from TrnLedger where CdAcc=9722")))
         Assert.Equal(Date.Today, CDate(host.Scalar("select max(LedDt) from TrnLedger where CdAcc=9722")))
+    End Sub
+    ''' <summary>Saves a journal voucher of the amount from the first ledger to the second and opens it again for editing.</summary>
+    Function SavedVoucher(main As MDIParent1, debitParty As String, creditParty As String, amount As String) As Frm_J_voucher
+        Dim f = Open(Of Frm_J_voucher)(main, main.JournalVovcharToolStripMenuItem)
+        f.gridpartynm.TextBox1.Text = debitParty
+        KeyPress(f.gridpartynm.TextBox1, ChrW(13))
+        f.txtdebit.Text = amount
+        KeyPress(f.txtdebit, ChrW(13))
+        KeyPress(f.txtdiscription, ChrW(13))
+        f.gridpartynm.TextBox1.Text = creditParty
+        KeyPress(f.gridpartynm.TextBox1, ChrW(13))
+        KeyPress(f.txtcredit, ChrW(13))
+        KeyPress(f.txtdiscription, ChrW(13))
+        Assert.Contains("Data saved successfully...", Answering(Sub() f.btnsave.PerformClick(), "Yes", "OK"))
+        Dim jv As String = CStr(host.Scalar("select max(p.jv) from TrnPayRec p join MstLedger l on l.CdLed = p.CdPty where p.TrnType = 'jv' and l.LedNmE = @p0", debitParty))
+        ' What a double click on the voucher in the search grid does.
+        f.filltextbox(jv, debitParty)
+        Assert.Equal("EDIT MODE", f.lblmode.Text)
+        Return f
+    End Function
+    <Fact>
+    Public Sub Journal_voucher_deleted_takes_its_ledger_postings_with_it()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('JV DROP DEBIT', 9723, 0, '1', 'EX', 'Ledger', 'N'), ('JV DROP CREDIT', 9724, 0, '1', 'IN', 'Ledger', 'N')")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = SavedVoucher(main, "JV DROP DEBIT", "JV DROP CREDIT", "80")
+                   Assert.Equal(2, CInt(host.Scalar("select count(*) from TrnLedger where CdAcc in (9723, 9724)")))
+                   said.AddRange(Answering(Sub() f.btndelete.PerformClick(), "Yes", "OK"))
+                   Answering(Sub() f.Close(), "OK")
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Are You Sure Want To Delete", "Data Is Deleted Sucessfully"}, said)
+        Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnLedger where CdAcc in (9723, 9724)")))
+    End Sub
+    <Fact>
+    Public Sub Journal_voucher_edited_out_of_balance_is_refused_and_kept_whole()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('JV KEEP DEBIT', 9725, 0, '1', 'EX', 'Ledger', 'N'), ('JV KEEP CREDIT', 9726, 0, '1', 'IN', 'Ledger', 'N')")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = SavedVoucher(main, "JV KEEP DEBIT", "JV KEEP CREDIT", "70")
+                   ' A click on the credit line takes it out of the grid for re-entry; saving now leaves the debit alone.
+                   f.MSFGrid1.Row = 2
+                   Raise(f.MSFGrid1.Controls(0), "OnClick", EventArgs.Empty)
+                   said.AddRange(Answering(Sub() f.btnsave.PerformClick(), "Yes", "OK"))
+                   Answering(Sub() f.Close(), "OK")
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Are You Sure Want To Updated The Data", "Total credit and Debit must be Equal"}, said)
+        Assert.Equal(2, CInt(host.Scalar("select count(*) from TrnPayRec where CdPty in (9725, 9726) and IsEditDel = 'C'")))
+        Assert.Equal(2, CInt(host.Scalar("select count(*) from TrnLedger where CdAcc in (9725, 9726)")))
     End Sub
     <Fact>
     Public Sub Sale_report_for_a_party_lists_its_bills_lines_and_totals_each_bill_once()
@@ -312,6 +420,57 @@ Public Class SalesTests
         Assert.Equal(9841L, CLng(host.Scalar("select CdLed from TrnTender where Entno=@p0", ent)))
         Assert.Equal(190.0, CDbl(host.Scalar("select TotAmt from TrnTender where Entno=@p0", ent)))
         Assert.Equal(190.0, CDbl(host.Scalar("select sum(Amount) from TrnTenderL where Entno=@p0", ent)))
+    End Sub
+    <Fact>
+    Public Sub Tender_edit_keeps_two_identical_works_of_the_order()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('WO TWIN PARTY', 9842, 0, '1', 'SD', 'Ledger', 'N')")
+        host.Exec("insert into TrnTender (Entno, OrderNo, OrderDt, CdDepartment, StartDt, EndDt, CdLed, IsEditDel, TotAmt) values (5101, '561', @p0, 10001, @p0, @p0, 9842, 'C', 200)", Date.Today)
+        host.Exec("insert into TrnTenderL (Entno, NmOWork, Unit, Rate, Qty, Amount) values (5101, 'PAINTING', 'SQM', 50, 2, 100), (5101, 'PAINTING', 'SQM', 50, 2, 100)")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_NewWorkOrder)(main, main.TenderToolStripMenuItem)
+                   Answering(Sub() f.btnsearch1.PerformClick(), "OK")
+                   Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "561")
+                   f.DGV.CurrentCell = row.Cells(0)
+                   Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                   Assert.Equal({"PAINTING", "PAINTING"}, {f.MSF1.get_TextMatrix(1, 1), f.MSF1.get_TextMatrix(2, 1)})
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Are U Sure Want To Update..?", "Data Updated Successfully..."}, said)
+        Assert.Equal("E", CStr(host.Scalar("select IsEditDel from TrnTender where Entno = 5101")))
+        Dim ent As Object = host.Scalar("select Entno from TrnTender where OrderNo = '561' and IsEditDel = 'C'")
+        Assert.Equal(2, CInt(host.Scalar("select count(*) from TrnTenderL where Entno = @p0", ent)))
+        Assert.Equal(200.0, CDbl(host.Scalar("select sum(Amount) from TrnTenderL where Entno = @p0", ent)))
+    End Sub
+    <Fact>
+    Public Sub Work_order_print_carries_a_long_order_over_to_a_second_page()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('WO LONG PARTY', 9843, 0, '1', 'SD', 'Ledger', 'N')")
+        host.Exec("insert into TrnTender (Entno, OrderNo, OrderDt, CdDepartment, StartDt, EndDt, CdLed, IsEditDel, TotAmt) values (5102, '562', @p0, 10001, @p0, @p0, 9843, 'C', 600)", Date.Today)
+        For i = 1 To 20
+            host.Exec("insert into TrnTenderL (Entno, NmOWork, Unit, Rate, Qty, Amount) values (5102, @p0, 'NOS', 10, 3, 30)", "WORK " & i)
+        Next
+        Dim html As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_NewWorkOrder)(main, main.TenderToolStripMenuItem)
+                   Answering(Sub() f.btnsearch1.PerformClick(), "OK")
+                   Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "562")
+                   f.DGV.CurrentCell = row.Cells(0)
+                   Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                   If IO.File.Exists("C:\Temp1\WorkOrder1.html") Then IO.File.Delete("C:\Temp1\WorkOrder1.html")
+                   Answering(Sub() f.btnprint1.PerformClick(), "OK")
+                   For Each br In Application.OpenForms.OfType(Of FrmBrowser)().ToList() : br.Close() : Next
+                   f.Close()
+                   html = IO.File.ReadAllText("C:\Temp1\WorkOrder1.html")
+                   LogOff(main)
+               End Sub)
+        ' All twenty works are printed, and the page is broken before the first page overflows.
+        Assert.Equal(20, Text.RegularExpressions.Regex.Matches(html, "<p>WORK \d+</p>").Count)
+        Assert.Contains("Contd...", html)
+        Assert.Contains("<p>WORK ", html.Substring(html.IndexOf("Contd...")))
     End Sub
     <Fact>
     Public Sub Work_order_clearance_closes_a_pending_order_with_its_actual_dates()

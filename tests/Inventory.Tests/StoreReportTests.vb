@@ -23,8 +23,8 @@ Public Class StoreReportTests
                   "delete from MstGen where MstName = 'COMPANY NAME' and Name = 'ACME'; delete from TrnEQP where EntNo in (-1000001, -1000002); " &
                   "delete from TrnEQPL where EntNo = -1000001; delete from MstEQPL where CdItem = 701; delete from TrnReturn where EntNo = -1000901; " &
                   "delete from TrnReturnL where EntNo = -1000901; delete from TrnPhysicalDispatch where EntNo = -1000801; delete from TrnPhysicalDispatchL where EntNo = -1000801; " &
-                  "delete from TrnGPR where EntNo in (-1000701, -1000702); delete from TrnGPRL where EntNo in (-1000701, -1000702); delete from TrnMIN where EntNo between -1000713 and -1000711; " &
-                  "delete from TrnMINL where EntNo between -1000713 and -1000711; delete from TrnFGIInward where EntNo = -1000601; " &
+                  "delete from TrnGPR where EntNo in (-1000701, -1000702); delete from TrnGPRL where EntNo in (-1000701, -1000702); delete from TrnMIN where EntNo between -1000716 and -1000711; " &
+                  "delete from TrnMINL where EntNo between -1000716 and -1000711; delete from TrnFGIInward where EntNo = -1000601; " &
                   "delete from TrnFGIInwardL where EntNo = -1000601; delete from TrnScrapReturn where EntNo = -1000501; delete from TrnWorkOrder where EntNo = -1000401; " &
                   "delete from TrnWorkOrderL where EntNo = -1000401; delete from TrnTender where EntNo = -1000301; delete from TrnTenderL where EntNo = -1000301; " &
                   "delete from TrnPur where InvNo in ('91', '92') and PartyNm = 'STEEL TRADERS'")
@@ -62,6 +62,34 @@ Public Class StoreReportTests
                    Assert.Contains("STEEL TRADERS", grn)
                    LogOff(main)
                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MIN_report_supplier_summary_counts_each_current_receipt_once()
+        ' Two current receipts from IRON HOUSE of 150 each, the first with two lines, and a deleted one.
+        host.Exec("insert into TrnMIN (EntNo, Series, CdMINNo, MINDt, CdSupplier, Amt, IsEditDel, BranchNo) select -1000714 - n, 'GM', 11 + n, convert(datetime, convert(varchar(10), getdate(), 120)), 8002, 150, " &
+                  "case when n = 2 then 'D' else 'C' end, (select top 1 CmpNo from MstCmp) from (select 0 as n union all select 1 union all select 2) k")
+        host.Exec("insert into TrnMINL (EntNo, CdItem, RecdQty) values (-1000714, 501, 4), (-1000714, 502, 8), (-1000715, 501, 5), (-1000716, 501, 7)")
+        Dim html As String = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   html = Print(main, main.MINRepotToolStripMenuItem,
+                                Sub(f)
+                                    Dim r = CType(f, Frm_MINReport)
+                                    r.TabControl1.SelectedIndex = 1
+                                    r.chksuppliernm.Checked = True
+                                    r.gridtxtpartynm.TextBox1.Text = "IRON HOUSE"
+                                    r.chksummary.Checked = True
+                                    r.rdbtnsupplier.Checked = True
+                                    r.chkqty.Checked = True
+                                    r.chkamount.Checked = True
+                                End Sub)
+                   LogOff(main)
+               End Sub)
+        Assert.Contains("IRON HOUSE", html)
+        ' Received 4 + 8 + 5; the amount 150 + 150.
+        Assert.Contains("17.00", html)
+        Assert.Contains("300.00", html)
     End Sub
 
     <Fact>
@@ -164,6 +192,22 @@ Public Class StoreReportTests
                    Assert.Contains("GENERAL", parts)
                    LogOff(main)
                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Manufacturing_equipment_issue_report_scales_the_parts_by_the_equipment_made()
+        ' Two PUMP A made on one entry; each takes 2 WASHER M8 and 3 SPRING M8, both of the GENERAL product group.
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, ItGrCd, LocNm, Rate, Pcs) values (701, 'E701', 'PUMP A', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1', 10001, 10001, 100, 1)")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, IsEditDel, Branchno, Data) values (-1000001, 'A', 1, 'E701', '701', 2, getdate(), 'C', '1', 'EQP')")
+        host.Exec("insert into MstEQPL (CdItem, ItemCode, Qty, Unit, Data) values (701, 601, 2, 'NOS', 'DI'), (701, 602, 3, 'NOS', 'DI')")
+        Dim parts As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   parts = Print(main, main.ManufacturingEquipmentIssueReportToolStripMenuItem, Sub(f) CType(f, Frm_MEIssueReport).GridtxtEqpName.TextBox1.Text = "PUMP A")
+                   LogOff(main)
+               End Sub)
+        ' Nothing is issued yet, so the 2 x (2 + 3) parts are all required and all pending.
+        Assert.Contains("<td>GENERAL</td><td class=""r"">10.000</td><td class=""r"">0.000</td><td class=""r"">10.000</td><td>-1000001</td>", parts)
     End Sub
 
     <Fact>

@@ -56,6 +56,20 @@ Public Class StoresTests
     End Sub
 
     <Fact>
+    Public Sub Issue_return_saved_without_a_date_asks_for_the_date()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_IssueReturn)(main, main.IssueReturnToolStripMenuItem1)
+                   f.txtslipno.Text = "R1"
+                   f.gridtxtissueno.TextBox1.Text = "A-1"
+                   f.mktissuedt.Text = ""
+                   Assert.Equal({"Please Enter The Issue Return Date"}, Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Stock_recalculation_rebuilds_item_stock_and_receipt_rates()
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
@@ -79,6 +93,61 @@ Public Class StoresTests
         Assert.Equal(expected, CDbl(host.Scalar("select UnitStock from MstItm where CdItem = 501")))
         ' A receipt without a GRN is valued at its own rate.
         Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnMINL where NewRate <> Rate")))
+    End Sub
+    <Fact>
+    Public Sub Stock_recalculation_leaves_an_item_with_a_fractional_return_alone()
+        ' WASHER M8: one passed receipt of 5 of which 0.25 came back on an issue return.
+        Dim clean As String = "delete from TrnReturn where EntNo = -1000801; delete from TrnReturnL where EntNo = -1000801; delete from TrnMINL where EntNo = -1000801; delete from MstItm where CdItem = 503"
+        host.Exec(clean)
+        host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve, ItGrCd, LocNm, Rate, MaxQty, CurrStock, UnitStock, PurUnitStock, Pcs) values " &
+                  "(503, 'I503', 'WASHER M8', 'NOS', 10001, 10001, 10001, 'ITM', 0, '1', 10001, 10001, 1, 0, 0, 5.25, 5.25, 1)")
+        host.Exec("insert into TrnMINL (EntNo, CdItem, RecdQty, ApprovedQty, AppUnitQty, IssueUnitQty, IssRQty, Rate, NewRate, IsEditDel, Data) values (-1000801, 503, 5, 5, 5, 0.25, 0.25, 1, 1, 'C', 'OPN')")
+        host.Exec("insert into TrnReturn (EntNo, IsEditDel) values (-1000801, 'C')")
+        host.Exec("insert into TrnReturnL (EntNo, CdItem, RetQty) values (-1000801, 503, 0.25)")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_StockProcedure)(main, main.StockCalculationToolStripMenuItem)
+                   f.Gridtxtitemno.TextBox1.Text = "WASHER M8"
+                   said = Answering(Sub() f.btnProceed.PerformClick())
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Dim kept As Double = CDbl(host.Scalar("select IssRQty from TrnMINL where EntNo = -1000801"))
+        host.Exec(clean)
+        Assert.Equal({"Item Has Issue Return Entry"}, said)
+        Assert.Equal(0.25, kept)
+    End Sub
+    <Fact>
+    Public Sub Issue_search_lists_the_issue_just_saved()
+        Dim listed As New List(Of String)
+        Dim no As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Received(main)
+                   no = Entries.Issue(main)
+                   Dim f = Open(Of Frm_Issue)(main, main.IssueToolStripMenuItem1)
+                   ' The search opens on the dates of the current period.
+                   f.btnsearch1.PerformClick()
+                   listed.AddRange(f.DGV.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Contains(listed, Function(x) x IsNot Nothing AndAlso x.EndsWith("  " & no))
+    End Sub
+    <Fact>
+    Public Sub Issue_without_a_date_asks_for_the_date()
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Issue)(main, main.IssueToolStripMenuItem1)
+                   f.griddepart.TextBox1.Text = "GENERAL"
+                   f.mktissuedt.Text = ""
+                   said = Answering(Sub() f.btnsave1.PerformClick())
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Please Enter The Issue Date"}, said)
     End Sub
     <Fact>
     Public Sub Stockcalculate_adds_receipts_takes_issues_and_edits_by_the_difference()
@@ -280,5 +349,32 @@ Public Class StoresTests
                    LogOff(main)
                End Sub)
         Assert.Equal(601L, CLng(host.Scalar("select EQPNm from TrnEQP where Series = 'A' and DocNo = @p0 and IsEditDel = 'C'", no)))
+    End Sub
+    <Fact>
+    Public Sub Manufacturing_equipment_entry_refuses_a_consumed_part_whose_name_no_item_has()
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        Dim no As String = ""
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
+                   f.GridtxtEQPNo.TextBox1.Text = "E601"
+                   KeyPress(f.GridtxtEQPNo.TextBox1, ChrW(13))
+                   KeyPress(f.Gridtxtequipmentname.TextBox1, ChrW(13))
+                   f.txtqty.Text = "1"
+                   no = f.txtdocno.Text
+                   ' Two consumed parts: 2 NUT M8 at 4, then one under a name that no item has.
+                   f.MSF2.Rows = 4
+                   f.MSF2.set_TextMatrix(1, 2, "I502") : f.MSF2.set_TextMatrix(1, 4, "NUT M8")
+                   f.MSF2.set_TextMatrix(1, 6, "2") : f.MSF2.set_TextMatrix(1, 8, "4") : f.MSF2.set_TextMatrix(1, 10, "8")
+                   f.MSF2.set_TextMatrix(2, 4, "NUT M9") : f.MSF2.set_TextMatrix(2, 6, "1")
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Are U Sure Want To Insert", "Item Name is Not Match With DataBase, So Enter Correct Item Name !!"}, said)
+        Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnEQP where Series = 'A' and DocNo = @p0", no)))
     End Sub
 End Class

@@ -162,6 +162,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             recs = CmdCommit.ExecuteNonQuery
 
             For i = 1 To MSF2.Rows - 2
+                item = 0
                 If Not MSF2.TextMatrix(i, 4) = "" Then
                     sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                     cn.Close()
@@ -201,6 +202,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             Next
 
             For i = 1 To MSF3.Rows - 2
+                item1 = 0
                 If Not MSF3.TextMatrix(i, 2) = "" Then
                     sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                     cn.Close()
@@ -228,6 +230,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             Next
 
             For i = 1 To MSF4.Rows - 2
+                item2 = 0
                 If Not MSF4.TextMatrix(i, 4) = "" Then
                     sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                     cn.Close()
@@ -246,7 +249,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
 
                 hdate = VB6.Format(MSF4.TextMatrix(i, 14), "dd/MMM/yyyy")
                 If Not item2 = 0 Then
-                    sql = "insert into TrnEQPL(EntNo,PartNo,UQty,Data,ItemCode,INWDate) values('" & Replace(txtmeecode.Text, "'", "''") & "','" & Replace(MSF4.TextMatrix(i, 2), "'", "''") & "','" & Replace(MSF4.TextMatrix(i, 8), "'", "''") & "','" & "INW" & "','" & Replace(MSF4.TextMatrix(i, 12), "'", "''") & "'," & IIf(hdate.ToString.Trim.Equals("/  /"), "NULL", "'" & Replace(hdate.ToString, "'", "''") & "'") & ")"
+                    sql = "insert into TrnEQPL(EntNo,PartNo,UQty,Data,ItemCode,INWDate) values('" & Replace(txtmeecode.Text, "'", "''") & "','" & Replace(MSF4.TextMatrix(i, 2), "'", "''") & "','" & Replace(MSF4.TextMatrix(i, 8), "'", "''") & "','" & "INW" & "','" & Replace(MSF4.TextMatrix(i, 12), "'", "''") & "'," & IIf(hdate.ToString.Trim.Equals("/  /") OrElse hdate.Trim = "", "NULL", "'" & Replace(hdate.ToString, "'", "''") & "'") & ")"
                     CmdCommit.CommandText = sql
                     CmdCommit.Connection = ConCommit
                     rec1 = CmdCommit.ExecuteNonQuery
@@ -258,6 +261,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             Dim itemid As Integer = 0
             If Soft_Type = "ACC" Then
                 For i = 1 To MSF.Rows - 2
+                    itemid = 0
                     If Not MSF.TextMatrix(i, 4) = "" Then
                         itemid = 0
                         sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
@@ -304,7 +308,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
 
             Try
 
-                If Not Trans.Connection Is Nothing Then
+                If Not Trans Is Nothing AndAlso Not Trans.Connection Is Nothing Then
                     Trans.Rollback()
                 End If
 
@@ -324,7 +328,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
         Finally
             CmdCommit.Dispose()
             ConCommit.Close()
-            Trans.Dispose()
+            If Not Trans Is Nothing Then Trans.Dispose()
         End Try
         If recs > 0 Then
             MsgBox("Record Is Successfully Inserted !!", MsgBoxStyle.OkOnly, MsgTitle)

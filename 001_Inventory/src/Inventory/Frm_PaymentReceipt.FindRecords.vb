@@ -91,6 +91,7 @@ Partial Public Class Frm_PaymentReceipt
     Private Sub dgvsearch_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvsearch.DoubleClick
         Dim search As String
 
+        If dgvsearch.CurrentRow Is Nothing Then Exit Sub
         search = dgvsearch.CurrentRow.Index
         no = dgvsearch.Rows(search).Cells(0).Value
         ' Cell 0 is empty when EntNo was null, and such rows are not opened.
@@ -249,7 +250,7 @@ Partial Public Class Frm_PaymentReceipt
 
         ' The bill-to-bill panel and billstatus change only inside this branch. Otherwise
         ' billstatus keeps its earlier value.
-        If cmbAgainst.SelectedItem = "AgreementNo" Or cmbAgainst.SelectedItem = "NONE" Then
+        If cmbAgainst.SelectedItem = "Agreement No" Or cmbAgainst.SelectedItem = "NONE" Then
             sql = "SELECT BilSta FROM MstLedger WHERE LedNmE = @LedNme "
             cmd = New SqlCommand(sql, cn)
             cmd.Parameters.AddWithValue("@LedNme", gridpaypartynm.TextBox1.Text)

@@ -75,6 +75,8 @@ Partial Public Class Frm_PaymentReceipt
                     cn.Close()
                 End If
             End If
+            ' Rows with a blank column 2 have no invoice to settle and are skipped.
+            If MSF1.TextMatrix(i, 2) = "" Then Continue For
             ' PsCode and CdPartyCd are declared outside the loop and kept across rows, so this
             ' stops the save only while no invoice has been found yet.
             If PsCode = 0 Or CdPartyCd = 0 Then
@@ -171,8 +173,8 @@ Partial Public Class Frm_PaymentReceipt
                 ' flags are parameters.
                 sql = "Update TrnPur set RecPayemt='" + VB6.Format(RecAmt, "0.00") + "',PenPayment='" + VB6.Format(PenAmt, "0.00") + "',IntAmt='" + VB6.Format(IntAmt, "0.00") + "',DisAmt='" + VB6.Format(DisAmt, "0.00") + "',CusAmt='" + VB6.Format(CusAmt, "0.00") + "',IntSta=@IntSta,BSta=@BSta where EntNo='" + PsCode.ToString() + "'"
                 cmd = New SqlCommand(sql, cn)
-                cmd.Parameters.AddWithValue("@IntSta", MSF1.TextMatrix(i, 13).ToUpper)
-                cmd.Parameters.AddWithValue("@BSta", MSF1.TextMatrix(i, 14).ToUpper)
+                cmd.Parameters.AddWithValue("@IntSta", MSF1.TextMatrix(i, 14).ToUpper)
+                cmd.Parameters.AddWithValue("@BSta", MSF1.TextMatrix(i, 13).ToUpper)
                 cn.Close()
                 cn.Open()
                 isUpd1 = cmd.ExecuteNonQuery
@@ -241,8 +243,8 @@ Partial Public Class Frm_PaymentReceipt
 
                 sql = "Update TrnSale set RecPayemt='" + VB6.Format(RecAmt, "0.00") + "',PenPayment='" + VB6.Format(PenAmt, "0.00") + "',IntAmt='" + VB6.Format(IntAmt, "0.00") + "',DisAmt='" + VB6.Format(DisAmt, "0.00") + "',CusAmt='" + VB6.Format(CusAmt, "0.00") + "',IntSta=@IntSta,BSta=@BSta where EntNo='" + PsCode.ToString() + "'"
                 cmd = New SqlCommand(sql, cn)
-                cmd.Parameters.AddWithValue("@IntSta", MSF1.TextMatrix(i, 13).ToUpper)
-                cmd.Parameters.AddWithValue("@BSta", MSF1.TextMatrix(i, 14).ToUpper)
+                cmd.Parameters.AddWithValue("@IntSta", MSF1.TextMatrix(i, 14).ToUpper)
+                cmd.Parameters.AddWithValue("@BSta", MSF1.TextMatrix(i, 13).ToUpper)
                 cn.Close()
                 cn.Open()
                 rec = cmd.ExecuteNonQuery

@@ -70,7 +70,7 @@ Partial Public Class Frm_PaymentReceipt
             dd = (dsetV.Tables(0).Rows.Count + l1) / MaxLine
 
             If dd > 1 Then
-                ii = Mid(dd, 1, InStr(".", dd).ToString.Length)
+                ii = If(InStr(dd, ".") > 0, Mid(dd, 1, InStr(dd, ".") - 1), dd)
                 ReDim adv(l1 + dsetV.Tables(0).Rows.Count + (CInt(ii) + 1) * 5)
             Else
 
@@ -249,6 +249,7 @@ Partial Public Class Frm_PaymentReceipt
         cn.Close()
         cn.Open()
         Dim dt1, dt2 As Date
+        Try
         cmd = New SqlClient.SqlCommand("SELECT ProValN FROM MstProperty WHERE (ProNm = 'check_date') AND (ProForm = 'PAYREC')", cn)
         dr = cmd.ExecuteReader()
         If dr.Read Then
@@ -282,6 +283,10 @@ Partial Public Class Frm_PaymentReceipt
                 datestate = 2
             End If
         End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cn.Close()
+        End Try
     End Sub
 
     Private Sub chksaveprint_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chksaveprint.CheckedChanged
@@ -337,14 +342,14 @@ Partial Public Class Frm_PaymentReceipt
         End If
     End Sub
     ''' <summary>
-    ''' Maps the chosen type to a code: PURCHASE or SALE give SL, AgreementNo gives WO, and anything
-    ''' else, including no selection, gives NA.
+    ''' Maps the chosen type to a code: PURCHASE or SALE give SL, AgreementNo (listed as "Agreement
+    ''' No" for a loaded voucher) gives WO, and anything else, including no selection, gives NA.
     ''' </summary>
     Private Sub cmbAgainst_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles cmbAgainst.Leave
         Me.cmbAgainst.DroppedDown = False
         If Me.cmbAgainst.SelectedItem = "PURCHASE" Or Me.cmbAgainst.SelectedItem = "SALE" Then
             Aga = "SL"
-        ElseIf Me.cmbAgainst.SelectedItem = "AgreementNo" Then
+        ElseIf Me.cmbAgainst.SelectedItem = "AgreementNo" Or Me.cmbAgainst.SelectedItem = "Agreement No" Then
             Aga = "WO"
         Else
             Aga = "NA"
@@ -381,6 +386,7 @@ Partial Public Class Frm_PaymentReceipt
     ''' </summary>
     Private Sub btnchequeprint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnchequeprint.Click
         Dim iRowCnt As String
+        If dgvsearch.CurrentRow Is Nothing Then Exit Sub
         iRowCnt = Convert.ToString(dgvsearch.CurrentRow.Index)
         iRowCnt = Convert.ToInt16(iRowCnt)
 

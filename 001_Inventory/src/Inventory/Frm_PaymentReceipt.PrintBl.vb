@@ -38,8 +38,8 @@ Partial Public Class Frm_PaymentReceipt
         cn.Close()
         cn.Open()
         dr = cmd.ExecuteReader
-        ' When no ledger has this name, billstatus keeps the value it had from the previous print,
-        ' because it is a form field.
+        ' When no ledger has this name, billstatus is cleared, so it does not keep the value of
+        ' an earlier print.
         If dr.Read() Then
             ' Convert.ToString turns DBNull into "", and VB's And evaluates both sides. A lone
             ' space is treated the same as a missing value.
@@ -48,6 +48,8 @@ Partial Public Class Frm_PaymentReceipt
             Else
                 billstatus = ""
             End If
+        Else
+            billstatus = ""
         End If
         cn.Close()
         ' The folder C:\Temp1 must already exist. Each print overwrites the previous voucher file.
@@ -186,7 +188,7 @@ Partial Public Class Frm_PaymentReceipt
                 If Convert.ToString(dr.GetValue(3)) <> "" And Not IsDBNull(dr.GetValue(3)) Then
                     vno = dr.GetValue(3)
                 Else
-                    vno = ""
+                    vno = 0
                 End If
 
                 If Convert.ToString(dr.GetValue(8)) <> "" And Not IsDBNull(dr.GetValue(8)) Then
@@ -229,6 +231,8 @@ Partial Public Class Frm_PaymentReceipt
             Else
                 ' The StreamWriter above has already created or emptied the file, so leaving here
                 ' leaves an empty Cashreceipt.html behind.
+                dr.Close()
+                cn.Close()
                 MsgBox("Record is not cash or Receipt")
                 Exit Sub
             End If
@@ -239,8 +243,11 @@ Partial Public Class Frm_PaymentReceipt
             cmd.Parameters.AddWithValue("@cdLed", hdpartycode)
             cn.Open()
             dr = cmd.ExecuteReader
-            dr.Read()
-            bookname = dr("lednme")
+            If dr.Read() Then
+                bookname = dr("lednme")
+            Else
+                bookname = ""
+            End If
             cn.Close()
             Vouchertypenm = ""
             Title1 = ""

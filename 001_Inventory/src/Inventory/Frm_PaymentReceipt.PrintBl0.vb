@@ -27,8 +27,8 @@ Partial Public Class Frm_PaymentReceipt
         cn.Close()
         cn.Open()
         dr = cmd.ExecuteReader()
-        ' billstatus is a form field. With no matching ledger it is not reset, so it keeps the
-        ' value from the previous call.
+        ' billstatus is a form field. With no matching ledger it is cleared, so it does not keep
+        ' the value from the previous call.
         If dr.Read Then
             ' And evaluates both sides. Convert.ToString turns DBNull into "", so both a null and
             ' a single space end up as "".
@@ -37,6 +37,8 @@ Partial Public Class Frm_PaymentReceipt
             Else
                 billstatus = ""
             End If
+        Else
+            billstatus = ""
         End If
         cn.Close()
 
@@ -231,6 +233,8 @@ Partial Public Class Frm_PaymentReceipt
             Else
                 ' Leaving here still runs the Finally, which disposes the writer. An empty
                 ' Cashreceipt.html remains on disk, since the constructor already truncated it.
+                dr.Close()
+                cn.Close()
                 MsgBox("Record is not cash or Receipt")
                 Exit Sub
             End If
@@ -245,12 +249,10 @@ Partial Public Class Frm_PaymentReceipt
             cn.Open()
 
             dr = cmd.ExecuteReader
-            ' The result of Read is not checked. With no ledger for cdacc, reading lednme throws.
-            dr.Read()
+            ' With no ledger for cdacc, bookname stays "".
+            Dim bookname As String = ""
 
-            Dim bookname As String
-
-            bookname = dr("lednme")
+            If dr.Read() Then bookname = dr("lednme")
 
             cn.Close()
 
@@ -403,7 +405,7 @@ Partial Public Class Frm_PaymentReceipt
             fh.WriteLine("</tr>")
 
             fh.WriteLine("<tr style='font-size: 12pt'>")
-            fh.WriteLine("<td style='height = '26'; text-align :left;border-bottom : black thin solid;font-family: Arial' colspan='3' >")
+            fh.WriteLine("<td style='height: 26px; text-align :left;border-bottom : black thin solid;font-family: Arial' colspan='3' >")
             ' The amount in figures, the amount in words and the received line all come from
             ' amtpay1 (column 14), not from amt.
             fh.WriteLine("&nbsp; Rs. <font size='4'><b>" & VB6.Format(amtpay1.ToString, "0.00") & "</b></font></td>")
@@ -423,7 +425,7 @@ Partial Public Class Frm_PaymentReceipt
             fh.WriteLine("</tr>")
 
             fh.WriteLine("<tr style='font-size: 12pt'>")
-            fh.WriteLine("<td style='height = '25'; text-align :left;border-bottom : thin solid black;font-size:12pt' colspan='3' >")
+            fh.WriteLine("<td style='height: 25px; text-align :left;border-bottom : thin solid black;font-size:12pt' colspan='3' >")
             fh.WriteLine("<span style='font-size: 12pt; font-family: Arial'><strong>&nbsp; </strong></span>")
             fh.WriteLine("<font face='arial'><span style='font-size: 12pt; '>Expenses Head : </span></font><strong><span style='font-size: 12pt; font-family: Arial'> " & ledname & "</span></strong>&nbsp;<strong><span style='font-size: 12pt; font-family: Arial'>&nbsp</span></strong>&nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; ")
             fh.WriteLine("</td>")
@@ -433,9 +435,9 @@ Partial Public Class Frm_PaymentReceipt
 
             fh.WriteLine("<td style='text-align :left;border-bottom : thin solid black;font-family: Arial' colspan='3' height='25'>")
             fh.WriteLine("&nbsp; With Rupees<strong><span style='text-align : center ; font-family:Arial; font-size: 12pt;'>&nbsp;&nbsp; ")
-            ' CDbl needs amtpay1 to be numeric. An empty column 14 leaves "" here, and the
-            ' conversion throws.
-            fh.WriteLine(rrr.NumToText(CDbl(amtpay1.ToString)) & "</span></strong>")
+            ' CDbl needs amtpay1 to be numeric. An empty column 14 leaves "" here, and no
+            ' words are written.
+            fh.WriteLine(If(amtpay1 = "", "", rrr.NumToText(CDbl(amtpay1.ToString))) & "</span></strong>")
             fh.WriteLine("</td>")
             fh.WriteLine("</tr>")
 

@@ -70,7 +70,7 @@ Public Class Frm_StockProcedure
     ''' returns are skipped with a message.
     ''' </summary>
     Private Sub GenerateAll()
-        Dim x As Integer
+        Dim x As Double
 
         Module1.sql = "select cditem from mstitm where cditem in (select distinct cditem from trnsubissuel)order by autono"
         RSItem.Open(Module1.sql, Module1.cn1, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -142,7 +142,7 @@ Public Class Frm_StockProcedure
         cn.Open()
         dr = cmd.ExecuteReader
 
-        Dim x As Integer
+        Dim x As Double
         ' If no item has this name, cditem1 keeps its value from an earlier run.
         If dr.Read Then
             If Convert.ToString(dr.Item(0)) <> "" And Not IsDBNull(dr.Item(0)) Then cditem1 = dr.Item(0).ToString
@@ -218,7 +218,7 @@ Public Class Frm_StockProcedure
             If Rs.State = 1 Then Rs.Close()
             ' Stock is approved quantity plus issue returns and prior-year returns, minus issued
             ' and prior-year issues. Only receipts with stock left are returned, in autono order.
-            Module1.sql = "SELECT isnull(approvedqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0) as stock, EntNo, AutoNo, newrate, rate FROM TrnMINL WHERE (CdItem = ?) AND (IsEditDel = 'c') and isnull(AppUnitqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0)>0 and isnull(approvedqty,0)>0 ORDER BY autono "
+            Module1.sql = "SELECT isnull(approvedqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0) as stock, EntNo, AutoNo, newrate, rate FROM TrnMINL WHERE (CdItem = ?) AND (IsEditDel = 'c') and isnull(approvedqty,0) + isnull(IssRQty,0) + isnull(PreYearReturn,0) - isnull(Issueunitqty,0) - isnull(PreYearIssue,0)>0 and isnull(approvedqty,0)>0 ORDER BY autono "
             ' The receipt query is re-run for every issue because the previous issue raised
             ' Issueunitqty, so the stock column and the filter must be computed again.
             Rs.Open(AdoCommand(Module1.sql, cditem.ToString), , CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
