@@ -17,6 +17,16 @@ Public Class Frm_MonthlyTarget
     ''' next entry.
     ''' </summary>
     Private Sub Clear()
+        ClearMonths()
+        LedCode = 0
+        Me.gridtxtPartyNm.TextBox1.Text = ""
+        Me.gridtxtPartyNm.gridvis()
+        Me.gridtxtPartyNm.TextBox1.Focus()
+
+    End Sub
+
+    ''' <summary>Empties the twelve month boxes.</summary>
+    Private Sub ClearMonths()
         Me.txtJan.Text = ""
         Me.txtFeb.Text = ""
         Me.txtMar.Text = ""
@@ -29,12 +39,8 @@ Public Class Frm_MonthlyTarget
         Me.txtOct.Text = ""
         Me.txtNov.Text = ""
         Me.txtDec.Text = ""
-        LedCode = 0
-        Me.gridtxtPartyNm.TextBox1.Text = ""
-        Me.gridtxtPartyNm.gridvis()
-        Me.gridtxtPartyNm.TextBox1.Focus()
-
     End Sub
+
     Private Sub Frm_MonthlyTarget_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.gridtxtPartyNm.fieldnm = "Lednme"
         Me.gridtxtPartyNm.TabNm = "mstledger"
@@ -94,18 +100,7 @@ Public Class Frm_MonthlyTarget
                     Me.txtNov.Text = dr.Item("Nov")
                     Me.txtDec.Text = dr.Item("Dec")
                 Else
-                    Me.txtJan.Text = ""
-                    Me.txtFeb.Text = ""
-                    Me.txtMar.Text = ""
-                    Me.txtApr.Text = ""
-                    Me.txtMay.Text = ""
-                    Me.txtJun.Text = ""
-                    Me.txtJul.Text = ""
-                    Me.txtAug.Text = ""
-                    Me.txtSep.Text = ""
-                    Me.txtOct.Text = ""
-                    Me.txtNov.Text = ""
-                    Me.txtDec.Text = ""
+                    ClearMonths()
                 End If
                 cn.Close()
             End If
