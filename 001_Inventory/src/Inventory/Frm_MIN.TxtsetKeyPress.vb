@@ -21,8 +21,8 @@ Partial Public Class Frm_MIN
             MSF.Text = Txtset.Text
             Dim Value1, item As String
             Dim Value, itmcode As Integer
-            Dim UnitQty, PurQty, PQty, Bal, TotAmt, QQuantity As Double
-            Dim JUnit, newqty, BalQty As String
+            Dim PurQty, PQty, Bal, TotAmt, QQuantity As Double
+            Dim BalQty As String
             Dim assval As Double
             item = ""
             If MSF.TextMatrix(MSF.Row, 4) <> "" Then
@@ -262,17 +262,7 @@ Partial Public Class Frm_MIN
                     MSF.CellBackColor = Color.White
                     MSF.Col = 22
                 End If
-                ' Column 12 is recomputed from the received qty. This is the reverse of the
-                ' conversion done on column 12.
-                If MSF.TextMatrix(MSF.Row, 6) = MSF.TextMatrix(MSF.Row, 10) Then
-                    newqty = VB6.Format(Val(MSF.TextMatrix(MSF.Row, 22)), "0.00")
-                    MSF.TextMatrix(MSF.Row, 12) = newqty.ToString
-                Else
-                    itmcode = GetItemCode(MSF.TextMatrix(MSF.Row, 4))
-                    UnitQty = GetUQty(Val(MSF.TextMatrix(MSF.Row, 22)), itmcode)
-                    JUnit = VB6.Format(UnitQty, "0.00")
-                    MSF.TextMatrix(MSF.Row, 12) = JUnit.ToString
-                End If
+                SetUnitQtyFromReceived()
                 If cmbtype.Text = "Purchase Order" Or cmbtype.Text = "Direct" Or cmbtype.Text = "Direct Stock" Then
                     If cmbtype.Text = "Purchase Order" Then
 
@@ -329,15 +319,7 @@ Partial Public Class Frm_MIN
                         MSF.CellBackColor = Color.White
                         MSF.Col = 22
                         MSF.CellBackColor = Color.White
-                        If MSF.TextMatrix(MSF.Row, 6) = MSF.TextMatrix(MSF.Row, 10) Then
-                            newqty = VB6.Format(Val(MSF.TextMatrix(MSF.Row, 22)), "0.00")
-                            MSF.TextMatrix(MSF.Row, 12) = newqty.ToString
-                        Else
-                            itmcode = GetItemCode(MSF.TextMatrix(MSF.Row, 4))
-                            UnitQty = GetUQty(Val(MSF.TextMatrix(MSF.Row, 22)), itmcode)
-                            JUnit = VB6.Format(UnitQty, "0.00")
-                            MSF.TextMatrix(MSF.Row, 12) = JUnit.ToString
-                        End If
+                        SetUnitQtyFromReceived()
                         MSF.Row = MSF.Row
                         MSF.Col = 24
                         SetTextBox()
@@ -519,6 +501,25 @@ Partial Public Class Frm_MIN
                 SetTextBox()
             End If
 
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Column 12 is recomputed from the received qty (column 22) of the current row. This is the
+    ''' reverse of the conversion done on column 12.
+    ''' </summary>
+    Private Sub SetUnitQtyFromReceived()
+        Dim itmcode As Integer
+        Dim UnitQty As Double
+        Dim JUnit, newqty As String
+        If MSF.TextMatrix(MSF.Row, 6) = MSF.TextMatrix(MSF.Row, 10) Then
+            newqty = VB6.Format(Val(MSF.TextMatrix(MSF.Row, 22)), "0.00")
+            MSF.TextMatrix(MSF.Row, 12) = newqty.ToString
+        Else
+            itmcode = GetItemCode(MSF.TextMatrix(MSF.Row, 4))
+            UnitQty = GetUQty(Val(MSF.TextMatrix(MSF.Row, 22)), itmcode)
+            JUnit = VB6.Format(UnitQty, "0.00")
+            MSF.TextMatrix(MSF.Row, 12) = JUnit.ToString
         End If
     End Sub
 
