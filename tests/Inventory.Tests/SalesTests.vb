@@ -421,6 +421,15 @@ Public Class SalesTests
         Assert.Equal(190.0, CDbl(host.Scalar("select TotAmt from TrnTender where Entno=@p0", ent)))
         Assert.Equal(190.0, CDbl(host.Scalar("select sum(Amount) from TrnTenderL where Entno=@p0", ent)))
     End Sub
+    ''' <summary>Opens the work order screen and the order of the given number from its search list, as a double click does.</summary>
+    Function OpenedWorkOrder(main As MDIParent1, orderNo As String) As Frm_NewWorkOrder
+        Dim f = Open(Of Frm_NewWorkOrder)(main, main.TenderToolStripMenuItem)
+        Answering(Sub() f.btnsearch1.PerformClick(), "OK")
+        Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = orderNo)
+        f.DGV.CurrentCell = row.Cells(0)
+        Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+        Return f
+    End Function
     <Fact>
     Public Sub Tender_edit_keeps_two_identical_works_of_the_order()
         host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values ('WO TWIN PARTY', 9842, 0, '1', 'SD', 'Ledger', 'N')")
@@ -429,11 +438,7 @@ Public Class SalesTests
         Dim said As New List(Of String)
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
-                   Dim f = Open(Of Frm_NewWorkOrder)(main, main.TenderToolStripMenuItem)
-                   Answering(Sub() f.btnsearch1.PerformClick(), "OK")
-                   Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "561")
-                   f.DGV.CurrentCell = row.Cells(0)
-                   Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                   Dim f = OpenedWorkOrder(main, "561")
                    Assert.Equal({"PAINTING", "PAINTING"}, {f.MSF1.get_TextMatrix(1, 1), f.MSF1.get_TextMatrix(2, 1)})
                    said.AddRange(Answering(Sub() f.btnsave1.PerformClick(), "Yes", "OK"))
                    f.Close()
@@ -455,11 +460,7 @@ Public Class SalesTests
         Dim html As String = ""
         Ui.Run(Sub()
                    Dim main As MDIParent1 = LogIn()
-                   Dim f = Open(Of Frm_NewWorkOrder)(main, main.TenderToolStripMenuItem)
-                   Answering(Sub() f.btnsearch1.PerformClick(), "OK")
-                   Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "562")
-                   f.DGV.CurrentCell = row.Cells(0)
-                   Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                   Dim f = OpenedWorkOrder(main, "562")
                    If IO.File.Exists("C:\Temp1\WorkOrder1.html") Then IO.File.Delete("C:\Temp1\WorkOrder1.html")
                    Answering(Sub() f.btnprint1.PerformClick(), "OK")
                    For Each br In Application.OpenForms.OfType(Of FrmBrowser)().ToList() : br.Close() : Next
