@@ -108,7 +108,7 @@ Partial Public Class Frm_Purchase
             End If
 
             ' Line total = base + tax + additional tax. Example: 465.50 + 18.62 + 0 = 484.12.
-            tot1 = CDec(tot - Val(MSF.TextMatrix(MSF.Row, 28)) - Val(MSF.TextMatrix(MSF.Row, 32)) + Val(CDbl(MSF.TextMatrix(MSF.Row, 36)) + Val(MSF.TextMatrix(MSF.Row, 37))))
+            tot1 = CDec(tot - Val(MSF.TextMatrix(MSF.Row, 28)) - Val(MSF.TextMatrix(MSF.Row, 32)) + Val(MSF.TextMatrix(MSF.Row, 36)) + Val(MSF.TextMatrix(MSF.Row, 37)))
             tot1 = CDec(Format(tot1, "0.00"))
             MSF.TextMatrix(MSF.Row, 38) = tot1.ToString
         ElseIf ChkVatAmt.Checked = True Then
@@ -123,10 +123,10 @@ Partial Public Class Frm_Purchase
             ' Works back from the tax-inclusive line total in column 38 to a net unit rate.
             ' Example: total 105, tax 5%, additional tax 0%, quantity 1 gives 100.
             arate = Val(MSF.TextMatrix(MSF.Row, 38)) / ((ataxper / 100) + 1) / Val(MSF.TextMatrix(MSF.Row, 22))
-            ' Undoes the discount percentage and then the scheme percentage to reach the gross
+            ' Undoes the scheme percentage and then the discount percentage to reach the gross
             ' rate written to column 24. With both at 0 the rate stays 100.
-            taxablerate = (CDec(arate) * 100) / (100 - Val(MSF.TextMatrix(MSF.Row, 26)))
-            discrate = (CDec(taxablerate) * 100) / (100 - Val(MSF.TextMatrix(MSF.Row, 30)))
+            taxablerate = (CDec(arate) * 100) / (100 - Val(MSF.TextMatrix(MSF.Row, 30)))
+            discrate = (CDec(taxablerate) * 100) / (100 - Val(MSF.TextMatrix(MSF.Row, 26)))
             discrate = CDbl((Format(discrate, "0.00")))
             MSF.TextMatrix(MSF.Row, 24) = discrate.ToString
             disamt = CDec(Val(discrate) * (Val(MSF.TextMatrix(MSF.Row, 26)) / 100 * Val(MSF.TextMatrix(MSF.Row, 22))))
@@ -175,14 +175,14 @@ Partial Public Class Frm_Purchase
             ' Decimal.Round rounds halves to the even neighbour: 100.50 becomes 100, and 101.50
             ' becomes 102.
             txtnetamt.Text = CStr(Decimal.Round(CDec(txtamt.Text)))
+            netamt = Convert.ToDecimal(txtnetamt.Text)
+            txtrndoff.Text = CStr(netamt - Convert.ToDecimal(txtamt.Text))
         Else
             If cbimtoimvat.Checked = True Then
                 Call Tax_Calc()
             End If
             Call Tot_Amt(Val(txtassval.Text))
         End If
-        netamt = Convert.ToDecimal(txtnetamt.Text)
-        txtrndoff.Text = CStr(netamt - Convert.ToDecimal(txtnetamt.Text))
     End Sub
 
     Private Sub AtxtSet_DGVKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles AtxtSet.DGVKeyUp
@@ -440,7 +440,6 @@ Partial Public Class Frm_Purchase
                             SetTextBox()
                         End If
                     Else
-                        MsgBox(Asc(e.KeyChar))
                         SetATextBox()
                     End If
                 End If
