@@ -436,30 +436,30 @@ Partial Public Class Frm_Purchase
 
             ' Reader ordinals count across MstTaxFeild.* first and then tname and ReportString.
             ' Adding or removing a column in MstTaxFeild shifts ordinals 10 and 11.
-            str = IIf(dr.IsDBNull(10) = True, "", dr.GetString(10))
+            str = If(dr.IsDBNull(10) = True, "", dr.GetString(10))
             MSF1.TextMatrix(MSF1.Row, 1) = str.ToString
 
-            str = IIf(dr.IsDBNull(3) = True, "+", dr.GetString(3))
+            str = If(dr.IsDBNull(3) = True, "+", dr.GetString(3))
             MSF1.TextMatrix(MSF1.Row, 2) = str.ToString
-            b = IIf(dr.IsDBNull(4) = True, "0.00", Format(dr.GetDouble(4), "0.00"))
+            b = If(dr.IsDBNull(4) = True, "0.00", Format(dr.GetDouble(4), "0.00"))
 
             MSF1.TextMatrix(MSF1.Row, 3) = b.ToString
 
             str = ""
             MSF1.TextMatrix(MSF1.Row, 4) = str.ToString
 
-            str = IIf(dr.IsDBNull(5) = True, "", dr.GetString(5))
+            str = If(dr.IsDBNull(5) = True, "", dr.GetString(5))
             MSF1.TextMatrix(MSF1.Row, 5) = str.ToString
 
-            b1 = IIf(dr.IsDBNull(7) = True, "", dr.GetByte(7))
-            MSF1.TextMatrix(MSF1.Row, 6) = b1.ToString
+            b1 = If(dr.IsDBNull(7) = True, CByte(0), dr.GetByte(7))
+            MSF1.TextMatrix(MSF1.Row, 6) = If(dr.IsDBNull(7) = True, "", b1.ToString)
 
             ' Columns 6 and 7 take reader ordinals 7 and 6 in that crossed order.
-            b1 = IIf(dr.IsDBNull(6) = True, "", dr.GetByte(6))
-            MSF1.TextMatrix(MSF1.Row, 7) = b1.ToString
+            b1 = If(dr.IsDBNull(6) = True, CByte(0), dr.GetByte(6))
+            MSF1.TextMatrix(MSF1.Row, 7) = If(dr.IsDBNull(6) = True, "", b1.ToString)
 
-            b1 = IIf(dr.IsDBNull(9) = True, "", dr.GetByte(9))
-            MSF1.TextMatrix(MSF1.Row, 8) = b1.ToString
+            b1 = If(dr.IsDBNull(9) = True, CByte(0), dr.GetByte(9))
+            MSF1.TextMatrix(MSF1.Row, 8) = If(dr.IsDBNull(9) = True, "", b1.ToString)
 
             ' The name match ignores case. If a name appears twice, the later row wins.
             If (dr.GetString(11).ToUpper = "VAT") Then
