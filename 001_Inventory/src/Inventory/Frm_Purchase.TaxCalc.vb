@@ -102,10 +102,11 @@ Partial Public Class Frm_Purchase
                         Amt = Math.Abs(Amt)
                         MSF1.TextMatrix(i, 4) = Amt.ToString
                     End If
-                    ' The last row is always evaluated, even at zero percent, and keeps its sign
-                    ' here.
+                    ' The last row is always evaluated, even at zero percent, and is stored
+                    ' unsigned like the other rows.
                     If i = MSF1.Rows - 1 Then
                         Amt = SC1.Eval(MSF1.TextMatrix(i, 5)) * Val(MSF1.TextMatrix(i, 2) & "1")
+                        Amt = Math.Abs(Amt)
                         MSF1.TextMatrix(i, 4) = Amt.ToString
                     End If
                     If Not Val(MSF1.TextMatrix(i, 3)) = 0 Then
