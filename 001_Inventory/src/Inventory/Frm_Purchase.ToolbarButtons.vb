@@ -333,8 +333,8 @@ Partial Public Class Frm_Purchase
 
     Private Sub finddata()
         Dim CashCreditType As String
-        Dim F_date As String = Support.Format(Convert.ToString(dtpfrom.Value).Substring(0, 10), "dd/mmm/yyyy")
-        Dim T_date As String = Support.Format(Convert.ToString(dtpto.Value).Substring(0, 10), "dd/mmm/yyyy")
+        Dim F_date As String = dtpfrom.Value.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        Dim T_date As String = dtpto.Value.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
         Dim commcode As String = ""
         Dim amountOp As String = "="
         Dim amountVal As String = ""
