@@ -15,7 +15,7 @@ Partial Public Class Frm_Purchase
     ''' </summary>
     Private Sub Insert_Ledger(ByVal Cd As Object)
         ' A null or empty code has no account to copy, so Gen_Code is left untouched.
-        If IsDBNull(Cd) Or Cd = "" Then Exit Sub
+        If IsDBNull(Cd) OrElse Cd = "" Then Exit Sub
         Dim SqlS As String = ""
         Dim Sql As String = ""
         Dim Result As String = ""
