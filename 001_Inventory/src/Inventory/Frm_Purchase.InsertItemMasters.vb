@@ -101,7 +101,7 @@ Partial Public Class Frm_Purchase
             AlternativeItem = NullNum(drImp("AlternativeItem"))
             Unit = NullStr(drImp("Unit").ToString)
             Pcs = NullNum(drImp("Pcs"))
-            ItWeight = NullStr(drImp("ItWeight").ToString)
+            ItWeight = NullNum(drImp("ItWeight"))
             ItSize = NullStr(drImp("ItSize").ToString)
             ItCate = NullStr(drImp("ItCate").ToString)
             ItBarCd = NullStr(drImp("ItBarCd").ToString)
@@ -244,7 +244,7 @@ Partial Public Class Frm_Purchase
                     "[Length], [Width], [Height], [Rate], [OpQty], [OpAmt], [InwQty], [InwAmt], " & _
                     "[IssQty], [IssAmt], [UnitStock], [PurUnitStock], [POQtyPlusMinus], " & _
                     "[POQty], [InwardQtyPlusMinus], [InwardQty], [Deactive]) VALUES( @CdItem, @ItemNo, @OItemNo, @ItemNmE, " & _
-                    "@CdItem, @AlternativeItem, @Unit, @Pcs, @ItWeight, @ItSize, " & _
+                    "@ItemAliasE, @AlternativeItem, @Unit, @Pcs, @ItWeight, @ItSize, " & _
                     "@ItCate, @ItBarCd, @ItGrCd, @ItSGrCd, @ItTxCd, @ItPGrCd, @LocNm, " & _
                     "@DeptCd, @MinQty, @MaxQty, @Reorderlvl, @DrawingNo, @ItDiscPer, " & _
                     "@ItDiscAmt, @ChkMaintStock, @ChkActInact, @ChkStopSale, @ChkAllDept, " & _
@@ -260,6 +260,7 @@ Partial Public Class Frm_Purchase
             cmd2.Parameters.AddWithValue("@ItemNo", ItemNo)
             cmd2.Parameters.AddWithValue("@OItemNo", pu)
             cmd2.Parameters.AddWithValue("@ItemNmE", ItemNmE)
+            cmd2.Parameters.AddWithValue("@ItemAliasE", ItemAliasE)
             cmd2.Parameters.AddWithValue("@AlternativeItem", AlternativeItem)
             cmd2.Parameters.AddWithValue("@Unit", Unit)
             cmd2.Parameters.AddWithValue("@Pcs", Pcs)
@@ -448,7 +449,7 @@ Lbl:    Gen_Code = Cdt
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            Throw
         End Try
         Return maxid
     End Function
@@ -514,8 +515,9 @@ Lbl:    Gen_Code = Cdt
                 GoTo Lbl
             End If
 
-            StrTes = "select CdTax from MstTax where TaxNme = @TaxNme"
+            StrTes = "select CdTax from MstTax where CdTax = @CdTax and TaxNme <> @TaxNme"
             cmd2 = New SqlCommand(StrTes, cn)
+            cmd2.Parameters.AddWithValue("@CdTax", If(Cdt, ""))
             cmd2.Parameters.AddWithValue("@TaxNme", TaxNme)
             cn.Close()
             cn.Open()
