@@ -73,11 +73,12 @@ Partial Public Class Frm_Purchase
                                                "values('" & Replace(txtcode.Text.ToString, "'", "''") & "','" & "Pur" & "','2','" & Replace(txtbillno.Text.ToString, "'", "''") & "'," & IIf(dtpbilldt.Text.Trim.Equals("/  /"), "NULL", "'" & VB6.Format(dtpbilldt.Text, "dd/mmm/yyyy") & "'") & ",'" & partycode.ToString & "','" & cdpurhead.ToString & "','0','" & tmpstr & "','','',Null,'0','','PUR')"
         CmdCommit.Connection = ConCommit
         CmdCommit.ExecuteNonQuery()
-        ' The adjustment pair is posted only when the bill total is non-zero and differs from the
-        ' passed amount. DbtAmt is the bill total minus the passed amount, with its sign kept. For
+        ' The adjustment pair is posted only when the bill total and the passed amount are non-zero
+        ' and differ. DbtAmt is the bill total minus the passed amount; its sign picks the branch
+        ' and the rows carry its size. For
         ' example, a total of 1000 and a passed amount of 950 give 50, which takes the Pdr branch.
         ' A passed amount of 1050 gives -50, which takes the Pcr branch.
-        If Val(txtnetamt.Text) <> Val(txtPassingAmt.Text) And Val(txtnetamt.Text) <> 0 Then
+        If Val(txtnetamt.Text) <> Val(txtPassingAmt.Text) And Val(txtnetamt.Text) <> 0 And Val(txtPassingAmt.Text) <> 0 Then
             ''JV Entry if found
             Dim DbtAmt As Double = 0
             DbtAmt = Val(txtnetamt.Text) - Val(txtPassingAmt.Text)
@@ -94,6 +95,7 @@ Partial Public Class Frm_Purchase
                 CmdCommit.Connection = ConCommit
                 CmdCommit.ExecuteNonQuery()
             ElseIf DbtAmt < 0 Then
+                DbtAmt = -DbtAmt
                 CmdCommit.CommandText = "insert into TrnLedger(Entno,ETyp,Serial,BillNo,LedDt,CdAcc,CdRef,DrAmt,CrAmt,SlipNo,ChqNo,ClearingDt,CdBank,LedDesc,data) " & _
                  "values('" & Replace(txtcode.Text.ToString, "'", "''") & "','" & "Pcr" & "','3','" & Replace(txtbillno.Text.ToString, "'", "''") & "'," & IIf(dtpbilldt.Text.Trim.Equals("/  /"), "NULL", "'" & VB6.Format(dtpbilldt.Text, "dd/mmm/yyyy") & "'") & ",'" & CdCredit.ToString & "','" & partycode.ToString & "','" & DbtAmt.ToString & "','0','','',Null,'0','" & Replace(txtJVRemark.Text, "'", "''") & "','PUR')"
                 CmdCommit.Connection = ConCommit
