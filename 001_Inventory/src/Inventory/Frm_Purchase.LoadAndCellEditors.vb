@@ -36,7 +36,7 @@ Partial Public Class Frm_Purchase
                         TxtSet.Text = "0" & TxtSet.Text.Substring(0, 1) & TxtSet.Text.Substring(1, 1) & TxtSet.Text.Substring(2, k)
                     End If
                 ElseIf Asc(TxtSet.Text.Substring(i, 1)) >= 48 And Asc(TxtSet.Text.Substring(i, 1)) <= 57 Then
-                    If TxtSet.Text.Substring(i, 1) <> 1 And TxtSet.Text.Substring(i, 1) <> 2 Then
+                    If Not (TxtSet.Text.Substring(0, 1) = "0" And TxtSet.Text.Substring(i, 1) <> "0") And Not (TxtSet.Text.Substring(0, 1) = "1" And TxtSet.Text.Substring(i, 1) <= "2") Then
                         MsgBox("Please Check The Date", MsgBoxStyle.OkOnly, MsgTitle)
                     End If
                 Else
@@ -51,11 +51,12 @@ Partial Public Class Frm_Purchase
                 End If
             Else
                 pass = TxtSet.Text
-                Dim dateformat() As String = pass.Split("/")
-                ' From position 3 on, the part after the first "/" must be exactly four
+                Dim dateformat() As String = pass.Split("/"c, "\"c, "-"c)
+                ' From position 3 on, the part after the first separator must be exactly four
                 ' characters.
                 If dateformat(1).Length <> 4 Then
                     MsgBox("Please Check The Date", MsgBoxStyle.OkOnly, MsgTitle)
+                    Exit Sub
                 Else
                     If Asc(TxtSet.Text.Substring(i, 1)) >= 48 And Asc(TxtSet.Text.Substring(i, 1)) <= 57 Then
                         If TxtSet.Text.Substring(i, 1) >= 0 And TxtSet.Text.Substring(i, 1) <= 9 Then
@@ -64,7 +65,7 @@ Partial Public Class Frm_Purchase
                         End If
                     Else
                         MsgBox("Please Check The Date", MsgBoxStyle.OkOnly, MsgTitle)
-                        ' Only a non-digit in this part stops the scan. Every other failed check
+                        ' A non-digit or a wrong length in this part stops the scan. Every other failed check
                         ' shows its message and keeps going.
                         Exit Sub
                     End If
@@ -220,13 +221,13 @@ Partial Public Class Frm_Purchase
             MsgBox("Invalid Unit Name , Unit Name Not In Database Check It Out The Unit Name !!!", 0 + 0, MsgTitle)
             Exit Sub
         Else
-            While dr.Read = True
+            Do
                 If dr.GetString(0) = cmbunit.Text Then
                     MSF.Text = cmbunit.Text
                 Else
                     SetComboBox()
                 End If
-            End While
+            Loop While dr.Read = True
             cn.Close()
         End If
     End Sub
@@ -292,7 +293,7 @@ Partial Public Class Frm_Purchase
                 MSF.ColWidth(32) = 0
                 ' The comparison sits inside Convert.ToInt32, so column 20 (free pieces) shows
                 ' only when the stored setting equals 1.
-                If Convert.ToInt32(changecheck("REGU_FREEPICES") = 1) Then
+                If Convert.ToInt32(changecheck("REGU_FREEPICES") = "1") Then
                     MSF.ColWidth(20) = 1000
                 Else
                     MSF.ColWidth(20) = 0
@@ -315,7 +316,7 @@ Partial Public Class Frm_Purchase
                 MSF.ColWidth(28) = 0
                 MSF.ColWidth(30) = 0
                 MSF.ColWidth(32) = 0
-                If Convert.ToInt32(changecheck("PEST_FREEPICES") = 1) Then
+                If Convert.ToInt32(changecheck("PEST_FREEPICES") = "1") Then
                     MSF.ColWidth(20) = 1000
                 Else
                     MSF.ColWidth(20) = 0
@@ -342,7 +343,7 @@ Partial Public Class Frm_Purchase
                 MSF.ColWidth(28) = 0
                 MSF.ColWidth(30) = 0
                 MSF.ColWidth(32) = 0
-                If Convert.ToInt32(changecheck("FOOD_FREEPICES") = 1) Then
+                If Convert.ToInt32(changecheck("FOOD_FREEPICES") = "1") Then
                     MSF.ColWidth(20) = 1000
                 Else
                     MSF.ColWidth(20) = 0
@@ -455,7 +456,7 @@ Partial Public Class Frm_Purchase
         Else
             rbparty.Checked = False
         End If
-        sValue = INIRead(sPath, "OrderBy", "Pur_billdate", "False")
+        sValue = INIRead(sPath, "OrderBy", "Pur_billdate", CStr(Not rbparty.Checked))
         If CBool(sValue) = True Then
             rbbilldate.Checked = True
         Else
