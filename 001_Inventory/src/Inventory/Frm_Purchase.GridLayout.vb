@@ -287,7 +287,7 @@ Partial Public Class Frm_Purchase
                     MSF.Col = 36
                     Exit Sub
                 Else
-                    MSF.Col = 37
+                    MSF.Col = 36
                 End If
             End If
             ' This last test catches every column still unmatched, so the cursor ends on 37 or 38.
@@ -385,7 +385,7 @@ Partial Public Class Frm_Purchase
                     MSF.Col = 36
                     Exit Sub
                 Else
-                    MSF.Col = 37
+                    MSF.Col = 36
                 End If
             End If
             If MSF.Col = 36 Then
@@ -482,7 +482,7 @@ Partial Public Class Frm_Purchase
                     MSF.Col = 36
                     Exit Sub
                 Else
-                    MSF.Col = 37
+                    MSF.Col = 36
                 End If
             End If
             If MSF.Col = 36 Then
@@ -703,8 +703,9 @@ Partial Public Class Frm_Purchase
             cn.Close()
 
         Catch exception As Exception
-            ' Any exception ends here: the string is discarded and txtcode keeps its earlier text.
-            exception.ToString()
+            ' Any exception ends here: txtcode is cleared and the message is shown.
+            txtcode.Text = ""
+            MsgBox(exception.Message, MsgBoxStyle.OkOnly, MsgTitle)
         End Try
 
         ' Also closes the connection when the Try failed after Open.
