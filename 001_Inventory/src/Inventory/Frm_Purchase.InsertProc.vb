@@ -144,7 +144,7 @@ Partial Public Class Frm_Purchase
             dr = cmd.ExecuteReader
             While (dr.Read())
                 Dim str1 As String = dr.GetString(0)
-                If str1 = txtbillno.Text.Trim Then
+                If str1.Trim = txtbillno.Text.Trim Then
                     f = 1
                     Exit While
                 End If
@@ -321,6 +321,7 @@ Partial Public Class Frm_Purchase
                     Else
                         cmd = New SqlClient.SqlCommand("select mstid from mstgen where MStName = 'UNIT' and name = @name", cn)
                         cmd.Parameters.AddWithValue("@name", MSF.TextMatrix(i, 8))
+                        cm = 0
                         cn.Close()
                         cn.Open()
                         dr = cmd.ExecuteReader()
@@ -336,6 +337,7 @@ Partial Public Class Frm_Purchase
                     Else
                         cmd = New SqlClient.SqlCommand("select mstid from mstgen where MStName = 'COMPANY NAME' and name = @name", cn)
                         cmd.Parameters.AddWithValue("@name", MSF.TextMatrix(i, 14))
+                        mk = 0
                         cn.Close()
                         cn.Open()
                         dr = cmd.ExecuteReader()
