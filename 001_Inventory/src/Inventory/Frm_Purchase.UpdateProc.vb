@@ -122,11 +122,12 @@ A:
             End If
 
 
-            ' Every TrnPur row for this party whose InvNo equals the trimmed bill number sets f to
+            ' Every other current TrnPur row for this party whose InvNo equals the trimmed bill number sets f to
             ' 1, which blocks the whole save below. The comparison is case-sensitive and trims
             ' only the typed value.
-            cmd = New SqlCommand("Select InvNo from TrnPur where PartyNm=@PartyNm", cn)
+            cmd = New SqlCommand("Select InvNo from TrnPur where PartyNm=@PartyNm and EntNo<>@EntNo and IsNull(IsEditDel,'')<>'E'", cn)
             cmd.Parameters.AddWithValue("@PartyNm", GridtxtPartyNm.TextBox1.Text.Trim)
+            cmd.Parameters.AddWithValue("@EntNo", CStr(CdNo))
             cn.Open()
             dr = cmd.ExecuteReader
             While dr.Read
@@ -167,11 +168,11 @@ es:
             cmd = New SqlCommand(sql, cn)
             cmd.Parameters.AddWithValue("@ledNme", GridtxtPartyNm.TextBox1.Text)
             cn.Close()
+            codeled = 0
             cn.Open()
             dr = cmd.ExecuteReader
             If dr.Read Then
-                ' codeled is a field and is not reset, so an unmatched party name leaves the code
-                ' from an earlier save in place.
+                ' codeled is cleared before this lookup, so an unmatched party name leaves it 0.
                 codeled = dr.GetInt64(0)
             End If
             cn.Close()
@@ -186,7 +187,18 @@ es:
                 bal = dr.GetDouble(0)
             End If
             cn.Close()
-            bal = bal - CType(finalamt, Double)
+            Dim oldled As String = ""
+            cmd = New SqlCommand("select CdLed from TrnPur where EntNo=@EntNo", cn)
+            cmd.Parameters.AddWithValue("@EntNo", CStr(CdNo))
+            cn.Open()
+            dr = cmd.ExecuteReader
+            If dr.Read Then
+                oldled = dr.GetValue(0).ToString
+            End If
+            cn.Close()
+            If oldled = "" Or oldled = codeled.ToString Then
+                bal = bal - CType(finalamt, Double)
+            End If
 
 
             ' A JV account is required only when a passing amount is entered and it differs from
@@ -314,6 +326,14 @@ es:
                 CmdCommit.Parameters.AddWithValue("@CdLed", codeled.ToString)
                 CmdCommit.ExecuteNonQuery()
 
+                If oldled <> "" And oldled <> codeled.ToString Then
+                    CmdCommit.CommandText = "Update MstLedger set Purbal=Purbal-@Amt where CdLed=@CdLed"
+                    CmdCommit.Parameters.Clear()
+                    CmdCommit.Parameters.AddWithValue("@Amt", CType(finalamt, Double))
+                    CmdCommit.Parameters.AddWithValue("@CdLed", oldled)
+                    CmdCommit.ExecuteNonQuery()
+                End If
+
 
                 ' Old line items are removed by CdNo before the grid rows are written again.
                 CmdCommit.CommandText = "Delete from TrnPurL where EntNo=@EntNo"
@@ -323,9 +343,8 @@ es:
                 CmdCommit.ExecuteNonQuery()
 
                 For j = 1 To MSF.Rows - 1
-                    ' Declared without an initializer inside the loop, these keep the previous
-                    ' row's value when a lookup finds no row for the current row.
-                    Dim unitid1, compid1 As Integer
+                    ' Initialized on each row, so a lookup that finds no row stores 0.
+                    Dim unitid1 As Integer = 0, compid1 As Integer = 0
                     Dim cditem As String
 
                     If MSF.get_TextMatrix(j, 8) = "" Then
@@ -458,6 +477,7 @@ es:
             ' closed here.
             CmdCommit.Dispose()
             ConCommit.Close()
+            cn.Close()
             Trans.Dispose()
         End Try
 
