@@ -17,6 +17,7 @@ Partial Public Class Frm_Purchase
 
         While dr.Read
             j = 0
+            opnstock = 0
             DGV.Rows.Add()
 
             If Convert.ToString(dr.GetValue(0)) <> " " And Not dr.IsDBNull(0) Then
@@ -40,9 +41,8 @@ Partial Public Class Frm_Purchase
             End If
             j = j + 2
             If Convert.ToString(dr.GetValue(3)) <> " " And Not dr.IsDBNull(3) Then
-                ' Keeps the first ten characters, the date part when the current culture writes a
-                ' ten-character date first.
-                DGV.Rows(k).Cells(j).Value = Convert.ToString(dr.GetDateTime(3)).Substring(0, 10)
+                ' Keeps the date part, written in the current culture's short date format.
+                DGV.Rows(k).Cells(j).Value = dr.GetDateTime(3).ToShortDateString()
             End If
             j = j + 2
             If Convert.ToString(dr.GetValue(4)) <> " " And Not dr.IsDBNull(4) Then
