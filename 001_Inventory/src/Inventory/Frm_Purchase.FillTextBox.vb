@@ -480,8 +480,8 @@ Partial Public Class Frm_Purchase
                     Exit Sub
                 End If
             Next
-            cn.Close()
         End If
+        cn.Close()
 
         ' Leaves focus in the header entry box once loading ends.
         GridtxtPurHead.TextBox1.Focus()
