@@ -38,8 +38,8 @@ Partial Public Class Frm_PurchaseOrder
         Dim PoRemQty As Double = 0
         Dim ctr As Integer
         Dim itemcd As Integer
-        Dim PRPOQty As Integer
-        Dim PRInQty As Integer
+        Dim PRPOQty As Double
+        Dim PRInQty As Double
         Dim rt As Double
         Dim amnt As Double
         Dim r As Integer
@@ -226,18 +226,19 @@ Partial Public Class Frm_PurchaseOrder
 
                     PoRemQty = 0
                     rt = 0
+                    cdind = ""
+                    ssere = ""
                     itemcd = Val(msf.get_TextMatrix(r, 24))
                     ' Every MSF3 indent row for this item is processed. cdind, ssere and PoRemQty
                     ' keep the values of the last matching row, and those are written to TrnPOL.
-                    ' If no row matches, PoRemQty is 0, and cdind and ssere keep whatever the
-                    ' previous item left in them.
+                    ' If no row matches, PoRemQty is 0, and cdind and ssere are empty.
                     For ctr = 1 To MSF3.Rows - 2 Step 1
                         If itemcd = CType(MSF3.get_TextMatrix(ctr, 2), Double) Then
 
-                            ' CInt rounds fractional quantities to whole numbers, e.g. 2.5 becomes
-                            ' 2, and throws on non-numeric text.
-                            PRPOQty = CInt(MSF3.get_TextMatrix(ctr, 3).ToString)
-                            PRInQty = CInt(MSF3.get_TextMatrix(ctr, 4).ToString)
+                            ' CDbl keeps fractional quantities, e.g. 2.5, and throws on
+                            ' non-numeric text.
+                            PRPOQty = CDbl(MSF3.get_TextMatrix(ctr, 3).ToString)
+                            PRInQty = CDbl(MSF3.get_TextMatrix(ctr, 4).ToString)
                             cdind = MSF3.get_TextMatrix(ctr, 1).ToString
                             ssere = MSF3.get_TextMatrix(ctr, 6).ToString
                             PoRemQty = 0
@@ -342,12 +343,13 @@ Partial Public Class Frm_PurchaseOrder
                     i = CmdCommit.ExecuteNonQuery()     ' Insert Query Execute
                 Next
                 sql = "select entno from trnpol1 where entno=@entno"
-                cmd = New SqlCommand(sql, cn)
-                cmd.Parameters.AddWithValue("@entno", txtpocode.Text)
-                cn.Close()
-                cn.Open()
-                dr = cmd.ExecuteReader
+                CmdCommit.Parameters.Clear()
+                CmdCommit.CommandText = sql
+                CmdCommit.Parameters.AddWithValue("@entno", txtpocode.Text)
+                CmdCommit.Connection = ConCommit
+                dr = CmdCommit.ExecuteReader
                 If dr.Read Then
+                    dr.Close()
                 Else
                     MsgBox("data not updated...")
                     CmdCommit.Dispose()
