@@ -8,16 +8,19 @@ Partial Public Class Frm_PurchaseOrder
         Dim arr() As String
         ' Row text is "DataGridViewRow { Index=N }", so its length gives the index's digit count;
         ' a trailing space caught by the slice is ignored when parsing.
+        If DGV.SelectedRows.Count = 0 Then
+            Exit Sub
+        End If
         If Convert.ToString(DGV.SelectedRows(0)).Length = 27 Then
             srno = Convert.ToString(DGV.SelectedRows(0)).Substring(24, 1)
 
         ElseIf Convert.ToString(DGV.SelectedRows(0)).Length = 28 Then
             srno = Convert.ToString(DGV.SelectedRows(0)).Substring(24, 3)
         Else
-            srno = Convert.ToString(DGV.SelectedRows(0)).Substring(24, 4)
+            srno = Convert.ToString(DGV.SelectedRows(0).Index)
         End If
 
-        srno = Convert.ToString(Convert.ToInt16(srno))
+        srno = Convert.ToString(Convert.ToInt32(srno))
 
         entpodo = DGV.Rows.Item(srno).Cells(4).Value
 
