@@ -263,11 +263,11 @@ Partial Public Class Frm_PurchaseOrder
                                 End If
                             End If
                         Next
-                        gridtxtitemcode.Visible = False
+                        gridtxtitemname.Visible = False
                         msf.Col = 6
 
                     Else
-                        gridtxtitemcode.Visible = False
+                        gridtxtitemname.Visible = False
                         msf.Col = 6
 
                     End If
