@@ -52,9 +52,9 @@ Partial Public Class Frm_PurchaseOrder
                 Dim Startw As Integer = 1
                 Dim Endw As Integer = InStr(".", lpage)
                 Dim TestString As String = Mid(fmstring, Startw, Endw.ToString.Length)
-                ReDim prints(PageSz + ds5.Tables(0).Rows.Count)
+                ReDim prints((PageSz + 1) * (ds5.Tables("podtl").Rows.Count + 1))
             Else
-                ReDim prints(PageSz + ds5.Tables(0).Rows.Count)
+                ReDim prints((PageSz + 1) * (ds5.Tables("podtl").Rows.Count + 1))
             End If
             i = 8 : PLine = 8
             prints(i) = dchr.C96 & rrr.TxtL(ds5.Tables("tbl01").Rows(0).Item("lednme"), 30) : i += 1 : PLine += 1
