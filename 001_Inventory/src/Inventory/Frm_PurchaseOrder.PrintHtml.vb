@@ -146,12 +146,12 @@ Partial Public Class Frm_PurchaseOrder
             If dsetM.Tables(0).Rows.Count = 0 Then
             Else
                 For l4ctr = 0 To dsetM.Tables(0).Rows.Count - 1
-                    If fline.Contains(dsetM.Tables(0).Rows(l4ctr).ItemArray(0)) Then
+                    If ("," & fline).Contains("," & dsetM.Tables(0).Rows(l4ctr).ItemArray(0) & ",") Then
                     Else
                         fline = fline + dsetM.Tables(0).Rows(l4ctr).ItemArray(0) + ","
                     End If
 
-                    If PONO.Contains(CStr(dsetM.Tables(0).Rows(l4ctr).Item("CdIndNo")) & "-" & Format(dsetM.Tables(0).Rows(l4ctr).Item("IndDate"), "dd/MM")) Then
+                    If ("," & PONO).Contains("," & CStr(dsetM.Tables(0).Rows(l4ctr).Item("CdIndNo")) & "-" & Format(dsetM.Tables(0).Rows(l4ctr).Item("IndDate"), "dd/MM") & ",") Then
                     Else
 
                         ' Indent references are packed into three printed rows: C4(1) takes the
@@ -561,7 +561,7 @@ Partial Public Class Frm_PurchaseOrder
 
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(2) P &amp; F : " & ds.Tables(0).Rows(0).ItemArray(5).ToString & " </td>")
-                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(7) Insurance :" & ds.Tables(0).Rows(0).ItemArray(10).ToString & " <td></tr>")
+                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(7) Insurance :" & ds.Tables(0).Rows(0).ItemArray(10).ToString & " </td></tr>")
 
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(3) SGST        :" & ds.Tables(0).Rows(0).ItemArray(6).ToString & " </td>")
@@ -569,7 +569,7 @@ Partial Public Class Frm_PurchaseOrder
 
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(4) CGST    :" & ds.Tables(0).Rows(0).ItemArray(7).ToString & " </td>")
-                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(9) Freight :" & ds.Tables(0).Rows(0).ItemArray(12).ToString & " </td</tr>")
+                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(9) Freight :" & ds.Tables(0).Rows(0).ItemArray(12).ToString & " </td></tr>")
 
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(5) IGST   :" & ds.Tables(0).Rows(0).ItemArray(8).ToString & "</td>")
@@ -581,7 +581,7 @@ Partial Public Class Frm_PurchaseOrder
 
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(2) P &amp; F : " & ds.Tables(0).Rows(0).ItemArray(5).ToString & " </td>")
-                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(7) Insurance :" & ds.Tables(0).Rows(0).ItemArray(10).ToString & " <td></tr>")
+                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(7) Insurance :" & ds.Tables(0).Rows(0).ItemArray(10).ToString & " </td></tr>")
 
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(3) Excise Duty :" & ds.Tables(0).Rows(0).ItemArray(6).ToString & " </td>")
@@ -589,7 +589,7 @@ Partial Public Class Frm_PurchaseOrder
 
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(4) CST/VAT :" & ds.Tables(0).Rows(0).ItemArray(7).ToString & " </td>")
-                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(9) The Above Prices are :" & ds.Tables(0).Rows(0).ItemArray(12).ToString & " </td</tr>")
+                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(9) The Above Prices are :" & ds.Tables(0).Rows(0).ItemArray(12).ToString & " </td></tr>")
 
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">" & "(5) Freight:" & ds.Tables(0).Rows(0).ItemArray(8).ToString & "</td>")
