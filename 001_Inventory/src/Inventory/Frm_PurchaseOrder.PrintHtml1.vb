@@ -344,13 +344,13 @@ Partial Public Class Frm_PurchaseOrder
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">(6) Payment Terms : " + ds.Tables(0).Rows(0).ItemArray(9).ToString + "</td></tr>")
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">(2) P &amp; F : " + ds.Tables(0).Rows(0).ItemArray(5).ToString + " </td>")
-                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">(7) Insurance :" + ds.Tables(0).Rows(0).ItemArray(10).ToString + " <td></tr>")
+                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">(7) Insurance :" + ds.Tables(0).Rows(0).ItemArray(10).ToString + " </td></tr>")
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">(3) Excise Duty :" + ds.Tables(0).Rows(0).ItemArray(6).ToString + " </td>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">(8) Despatch Instruction :" + ds.Tables(0).Rows(0).ItemArray(11).ToString + " </td></tr>")
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">(4) CST/VAT :" + ds.Tables(0).Rows(0).ItemArray(7).ToString + " </td>")
-                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">(9) The Above Prices are :" + ds.Tables(0).Rows(0).ItemArray(12).ToString + " </td</tr>")
+                f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">(9) The Above Prices are :" + ds.Tables(0).Rows(0).ItemArray(12).ToString + " </td></tr>")
                 f1.WriteLine("<tr>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">(5) Fright :" + ds.Tables(0).Rows(0).ItemArray(8).ToString + "</td>")
                 f1.WriteLine("<td class =""lblHead""  align =""left"" style="" height: 8px; width: 317px;"">(10) Other :" + ds.Tables(0).Rows(0).ItemArray(13).ToString + "</td></tr>")
@@ -386,6 +386,8 @@ Partial Public Class Frm_PurchaseOrder
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Sub
 #End Region
