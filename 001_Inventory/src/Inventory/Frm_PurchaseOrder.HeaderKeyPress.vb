@@ -25,7 +25,7 @@ Partial Public Class Frm_PurchaseOrder
             End If
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, MsgTitle)
         End Try
         cn.Close()
     End Sub
