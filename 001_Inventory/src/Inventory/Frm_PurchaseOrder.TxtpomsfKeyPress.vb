@@ -77,6 +77,8 @@ Partial Public Class Frm_PurchaseOrder
                                             If RateIn1 >= MIN_RATE1 And RateIn1 <= MAX_RATE1 Then
                                             Else
                                                 MsgBox("PO Rate Must Be Between Then " & MIN_RATE1.ToString & " And " & MAX_RATE1.ToString & " Or Equal To " & MIN_RATE1.ToString & " Or " & MAX_RATE1.ToString & "", MsgBoxStyle.Information, MsgTitle)
+                                                txtpomsf.Text = ""
+                                                msf.TextMatrix(msf.Row, 16) = ""
                                                 Exit Sub
                                             End If
 
@@ -134,11 +136,12 @@ Partial Public Class Frm_PurchaseOrder
                         remqty = Val(msf.TextMatrix(msf.Row, 12)) + poqty
                     End If
 
-                    ' An over-cap quantity clears the edit box and exits before the pack and
-                    ' spread steps, leaving the cursor in column 14.
+                    ' An over-cap quantity clears the edit box, sets the cell to 0 and exits before
+                    ' the pack and spread steps, leaving the cursor in column 14.
                     If Val(msf.TextMatrix(msf.Row, 14)) > remqty Then
                         MsgBox("You Can Enter Qty Less Then Or Equal " & remqty.ToString & "", vbOKOnly, MsgTitle)
                         txtpomsf.Text = ""
+                        msf.TextMatrix(msf.Row, 14) = 0
                         Exit Sub
                     End If
 
