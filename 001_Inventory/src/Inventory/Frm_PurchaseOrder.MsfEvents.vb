@@ -83,9 +83,9 @@ Partial Public Class Frm_PurchaseOrder
             ' Indent orders get no item code or name editor here. Columns 2 and 4 fall through to
             ' hiding them.
             If cmbpotype.Text = "Indent" Then
-                ' Column 5 is edited in txtdesc rather than a grid editor. The click handler
-                ' copies the cell text in first, but this one does not.
-                If msf.Col = 5 Then txtdesc.Focus()
+                ' Column 5 is edited in txtdesc rather than a grid editor. Like the click handler,
+                ' this one copies the cell text in first.
+                If msf.Col = 5 Then txtdesc.Text = msf.get_TextMatrix(msf.Row, 5) : txtdesc.Focus()
                 If msf.Col = 14 Or msf.Col = 16 Or msf.Col = 20 Then
                     SetTextBox()
                 ElseIf msf.Col = 17 Then
@@ -115,7 +115,7 @@ Partial Public Class Frm_PurchaseOrder
                 End If
 
             ElseIf cmbpotype.Text = "Direct" Then
-                If msf.Col = 5 Then txtdesc.Focus()
+                If msf.Col = 5 Then txtdesc.Text = msf.get_TextMatrix(msf.Row, 5) : txtdesc.Focus()
                 If msf.Col = 14 Or msf.Col = 16 Or msf.Col = 20 Then
                     SetTextBox()
                 ElseIf msf.Col = 17 Then
