@@ -57,11 +57,11 @@ Partial Public Class Frm_PurchaseOrder
                 If hfqry1 = "" Then
 
 
-                    str = "  WHERE dbo.TrnIndent.CdIndNo in("
+                    str = "  WHERE RTRIM(dbo.TrnIndent.Series) + '|' + CAST(dbo.TrnIndent.CdIndNo AS varchar(20)) in("
 
                 Else
 
-                    str = "  WHERE dbo.TrnIndent.CdIndNo in("
+                    str = "  WHERE RTRIM(dbo.TrnIndent.Series) + '|' + CAST(dbo.TrnIndent.CdIndNo AS varchar(20)) in("
 
                 End If
 
@@ -84,11 +84,11 @@ Partial Public Class Frm_PurchaseOrder
                             If hfqry1 = "" Then
                                 ' Quotes are doubled because the value goes into the SQL text
                                 ' itself, not into a parameter.
-                                str = str & "'" & Replace(Trim(k), "'", "''") & "',"
+                                str = str & "'" & Replace(Trim(inseri) & "|" & Trim(k), "'", "''") & "',"
 
                             Else
 
-                                str = str & "'" & Replace(Trim(k), "'", "''") & "',"
+                                str = str & "'" & Replace(Trim(inseri) & "|" & Trim(k), "'", "''") & "',"
 
                             End If
 
@@ -116,9 +116,8 @@ Partial Public Class Frm_PurchaseOrder
 
                 Else
 
-                    ' Indent numbers and series form two separate IN lists, so a row matches when
-                    ' its number is in one list and its series in the other, whatever pairs were
-                    ' ticked.
+                    ' The series list repeats a condition already covered by the series and
+                    ' number pairs matched above.
                     str = "  and  dbo.TrnIndent.Series in("
 
                 End If
@@ -418,8 +417,9 @@ Partial Public Class Frm_PurchaseOrder
 
                 msf2.Rows = 1
                 msf2.Rows = 2
+                msf.Row = 1
                 Dim str5 As String
-                ' Only the item in the current msf row is distributed, matched through its CdItem
+                ' Only the item in the first msf row is distributed, matched through its CdItem
                 ' in column 24.
                 str5 = msf.get_TextMatrix(msf.Row, 24)
                 Dim newrowms As Integer = 1
