@@ -125,7 +125,7 @@ er1:
         Dim ServerTime As String
 
         ' The header, lines and indent updates all go through CmdCommit on ConCommit inside Trans.
-        ' The lookups use cn and are not part of the transaction.
+        ' The lookups use cn and are not part of the transaction, except the TrnPOL1 check.
         If ConCommit.State = ConnectionState.Closed Then
             ConCommit.Open()
         End If
@@ -202,7 +202,8 @@ er1:
                 ' MSF3 loops below follow the same rule.
                 d = msf.Rows
                 d = d - 2
-                Dim flag, pp, tqty, pqty As Integer
+                Dim flag, pp As Integer
+                Dim tqty, pqty As Double
                 Dim PR As Double
                 Dim ik As Integer
                 Dim ppp As Integer
@@ -212,6 +213,8 @@ er1:
                 While d > 0
                     ps = 0
                     IPQ = 0
+                    cdind = ""
+                    ssere = ""
                     pp = Val(msf.TextMatrix(flag, 24))
                     PR = msf.TextMatrix(flag, 14)
                     ppp = MSF3.Rows
@@ -221,13 +224,12 @@ er1:
                     While ppp > 0
                         ' Every indent line in MSF3 with this item code is visited. cdind, ssere,
                         ' ps and IPQ keep the values of the last match, and those go into TrnPOL
-                        ' below. With no match, ps and IPQ stay 0, and cdind and ssere keep
-                        ' whatever the previous grid row left in them.
+                        ' below. With no match, ps and IPQ stay 0, and cdind and ssere stay
+                        ' empty.
                         If pp = MSF3.TextMatrix(ik, 2) Then
                             pqty = Val(MSF3.TextMatrix(ik, 3))
-                            ' pqty and tqty are Integers, so fractional indent quantities are
-                            ' rounded to whole numbers (to even on .5) before ps and IPQ are
-                            ' worked out.
+                            ' pqty and tqty are Doubles, so fractional indent quantities are
+                            ' kept as they are when ps and IPQ are worked out.
                             tqty = MSF3.TextMatrix(ik, 4)
                             cdind = MSF3.TextMatrix(ik, 1)
                             ssere = MSF3.TextMatrix(ik, 6)
@@ -332,12 +334,14 @@ er1:
                     flag1 = flag1 + 1
                 End While
                 sql = "select entno from trnpol1 where entno=@entno"
-                cmd = New SqlCommand(sql, cn)
+                cmd = New SqlCommand(sql, ConCommit, Trans)
                 cmd.Parameters.AddWithValue("@entno", txtpocode.Text)
                 cn.Close()
                 cn.Open()
                 dr = cmd.ExecuteReader
-                If dr.Read Then
+                Dim hasPol1 As Boolean = dr.Read
+                dr.Close()
+                If hasPol1 Then
 
                 Else
                     MsgBox("data not updated...")
