@@ -293,6 +293,8 @@ Partial Public Class Frm_PurchaseOrder
         Do While dr.Read
             DGV.Rows.Add()
             tmp = 0
+            PO_No = ""
+            PO_Series = ""
 
             ' GetInt64 and GetDouble below require the query columns to be bigint and float.
             ' Changing those column types makes these reads throw.
