@@ -326,7 +326,9 @@ Partial Public Class Frm_Purchasereport
             chkremarks.Checked = False
             chkaccounthead.Checked = False
 
-            Clb.CheckedItems.Contains(False)
+            For n As Integer = 0 To Clb.Items.Count - 1
+                Clb.SetItemChecked(n, False)
+            Next
 
             chkbillno.Enabled = False
             chkbilldt.Enabled = False
@@ -355,6 +357,7 @@ Partial Public Class Frm_Purchasereport
             rdbtnmonthdetail.Checked = False
             rdbtnmonthsumm.Checked = False
             rdbtnheadwise.Checked = False
+            rdbtnitemwise.Checked = False
 
             rdbtnparty.Enabled = False
             rdbtndtwise.Enabled = False
@@ -383,6 +386,7 @@ Partial Public Class Frm_Purchasereport
             chkitemdesc.Enabled = True
             chkremarks.Enabled = True
             chkaccounthead.Enabled = True
+            chkntamount.Enabled = True
 
             Clb.Enabled = True
 
@@ -539,7 +543,9 @@ Partial Public Class Frm_Purchasereport
             chkremarks.Checked = False
             chkaccounthead.Checked = False
 
-            Clb.CheckedItems.Contains(False)
+            For n As Integer = 0 To Clb.Items.Count - 1
+                Clb.SetItemChecked(n, False)
+            Next
 
         End If
     End Sub
@@ -587,7 +593,9 @@ Partial Public Class Frm_Purchasereport
         chkremarks.Checked = False
         chkaccounthead.Checked = False
 
-        Clb.CheckedItems.Contains(False)
+        For n As Integer = 0 To Clb.Items.Count - 1
+            Clb.SetItemChecked(n, False)
+        Next
 
     End Sub
 
@@ -684,7 +692,9 @@ Partial Public Class Frm_Purchasereport
             chkremarks.Checked = False
             chkaccounthead.Checked = False
 
-            Clb.CheckedItems.Contains(False)
+            For n As Integer = 0 To Clb.Items.Count - 1
+                Clb.SetItemChecked(n, False)
+            Next
 
         End If
     End Sub
@@ -731,7 +741,9 @@ Partial Public Class Frm_Purchasereport
             chkremarks.Checked = False
             chkaccounthead.Checked = False
 
-            Clb.CheckedItems.Contains(False)
+            For n As Integer = 0 To Clb.Items.Count - 1
+                Clb.SetItemChecked(n, False)
+            Next
 
         End If
     End Sub
@@ -781,7 +793,9 @@ Partial Public Class Frm_Purchasereport
             chkamount.Checked = True
             chkremarks.Checked = False
             chkaccounthead.Checked = False
-            Clb.CheckedItems.Contains(False)
+            For n As Integer = 0 To Clb.Items.Count - 1
+                Clb.SetItemChecked(n, False)
+            Next
 
         End If
     End Sub
