@@ -25,6 +25,8 @@ Partial Public Class Frm_Purchasereport
         If dr.Read Then
             ' GetInt32 throws unless Entno is an int column.
             COMM_TYPE = dr.GetInt32(0)
+            dr.Close()
+            cn.Close()
         Else
             COMM_TYPE = 0
             cn.Close()
