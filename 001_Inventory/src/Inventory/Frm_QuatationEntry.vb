@@ -56,8 +56,8 @@ Public Class Frm_QuatationEntry
     End Sub
 
     Private Sub btnsearch1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsearch1.Click
-        Panel1.Left = PnlSearch.Left
-        Panel1.Top = PnlSearch.Top
+        PnlSearch.Left = Panel1.Left
+        PnlSearch.Top = Panel1.Top
         PnlSearch.Show()
     End Sub
 
