@@ -131,12 +131,13 @@ Public Class Frm_ReferenceSearch
 
     ''' <summary>
     ''' Clears every list, then puts the typed number into the list for the chosen document type.
-    ''' Nothing is added when Indent is chosen.
+    ''' Indent is handled the same way as the other types.
     ''' </summary>
     Private Sub btnprint1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnprint1.Click
         Dim z As String = ""
         Cler()
         If RbIndNo.Checked = True Then
+            ListBoxIndNo.Items.Add(gridtxtIndNo.TextBox1.Text)
         ElseIf RbPONo.Checked = True Then
             ListBoxPoNo.Items.Add(GridtxtPoNo.TextBox1.Text)
         ElseIf RbMinNo.Checked = True Then
@@ -324,12 +325,14 @@ Public Class Frm_ReferenceSearch
             MsgBox("Please Checked any one Indent No.", MsgBoxStyle.Information, devlop)
             Exit Sub
         End If
-        ' When the query returns no rows, ChkListPoNo keeps its previous items.
+        ' When the query returns no rows, ChkListPoNo is emptied.
         If dr5.HasRows = True Then
             ChkListPoNo.Items.Clear()
             While dr5.Read = True
                 ChkListPoNo.Items.Add(dr5.Item(0))
             End While
+        Else
+            ChkListPoNo.Items.Clear()
         End If
 
     End Sub
@@ -441,12 +444,14 @@ Public Class Frm_ReferenceSearch
                 MsgBox("Please Checked any one Indent No.", MsgBoxStyle.Information, devlop)
                 Exit Sub
             End If
-            ' With no rows, ListBoxPoNo keeps what it showed before.
+            ' With no rows, ListBoxPoNo is emptied.
             If dr5.HasRows = True Then
                 ListBoxPoNo.Items.Clear()
                 While dr5.Read = True
                     ListBoxPoNo.Items.Add(dr5.Item(0))
                 End While
+            Else
+                ListBoxPoNo.Items.Clear()
             End If
         End If
     End Sub
@@ -782,8 +787,8 @@ Public Class Frm_ReferenceSearch
     End Sub
 
     ''' <summary>
-    ''' Clicking an issue lists the MINs issued against it. With no rows, ListBoxMinNo keeps its old
-    ''' items.
+    ''' Clicking an issue lists the MINs issued against it. With no rows, ListBoxMinNo is
+    ''' emptied.
     ''' </summary>
     Private Sub ListBoxIssue_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListBoxIssue.MouseClick
         Dim SelInd As String = ""
@@ -806,6 +811,8 @@ Public Class Frm_ReferenceSearch
                 While dr5.Read = True
                     ListBoxMinNo.Items.Add(dr5.Item(0))
                 End While
+            Else
+                ListBoxMinNo.Items.Clear()
             End If
 
         End If
