@@ -41,10 +41,6 @@ Partial Public Class Frm_SaleEntry
         Else
             btnsave.Enabled = True
         End If
-        ' This test reads cmbEntryType before the header below sets it from the record.
-        If cmbEntryType.Text = "Work Order" And lblmode.Text = "Edit Mode" Then
-            btnsave.Enabled = False
-        End If
 
         btndelete.Enabled = IIf(URights.Del = False, False, True)
         str2 = ""
@@ -210,6 +206,10 @@ Partial Public Class Frm_SaleEntry
                     cmbEntryType.SelectedItem = "Direct"
                 End If
             End If
+            ' This test reads cmbEntryType after the header above sets it from the record.
+            If cmbEntryType.Text = "Work Order" And lblmode.Text = "Edit Mode" Then
+                btnsave.Enabled = False
+            End If
             AgId = ""
             AgNm = ""
             accode1 = ""
@@ -362,7 +362,7 @@ Partial Public Class Frm_SaleEntry
              "ORDER BY TrnSaleL.Autono"
         CheckedListBox1.Items.Clear()
         cmd1 = New SqlCommand(rs, cn)
-        cmd1.Parameters.AddWithValue("@EntNo", Me.txtcode.Text)
+        cmd1.Parameters.AddWithValue("@EntNo", l)
         cn.Open()
         dr1 = cmd1.ExecuteReader
         Dim MyStr As String
@@ -449,8 +449,8 @@ Partial Public Class Frm_SaleEntry
                 Me.MSF.set_TextMatrix(Me.MSF.Row, 14, MyStr.ToString)
             End If
             If Convert.ToString(dr1.GetValue(17)) <> "" And Not dr1.IsDBNull(17) Then
-                i = dr1.GetValue(17)
-                Me.MSF.set_TextMatrix(Me.MSF.Row, 16, i.ToString)
+                MyStr = Convert.ToString(dr1.GetValue(17))
+                Me.MSF.set_TextMatrix(Me.MSF.Row, 16, MyStr)
             End If
             If Convert.ToString(dr1.GetValue(18)) <> "" And Not dr1.IsDBNull(18) Then
                 If dr1.GetValue(18) = "" Then
