@@ -118,7 +118,7 @@ Partial Public Class Frm_SaleEntry
             tot1 = Format(tot1, "0.00")
             MSF.TextMatrix(MSF.Row, 38) = tot1.ToString
 
-        ElseIf ChkVatAmt.Checked Then
+        ElseIf ChkVatAmt.Checked AndAlso Val(MSF.TextMatrix(MSF.Row, 26)) < 100 AndAlso Val(MSF.TextMatrix(MSF.Row, 30)) < 100 Then
             ' Quantity defaults to 1 so the per-unit division below has a divisor.
             If Val(MSF.TextMatrix(MSF.Row, 22)) = 0 Then
                 MSF.TextMatrix(MSF.Row, 22) = Convert.ToDouble("1")
@@ -130,10 +130,10 @@ Partial Public Class Frm_SaleEntry
             ' at 5 percent on 1 unit gives 105 / 1.05 = 100.
             Dim rt As Double = ((Val(MSF.TextMatrix(MSF.Row, 38))) / ((VatPerc / 100) + 1)) / (Val(MSF.TextMatrix(MSF.Row, 22)))
 
-            ' Takes the discount percent back out, then the scheme percent, to reach the rate
+            ' Takes the scheme percent back out, then the discount percent, to reach the rate
             ' before either was applied.
-            Dim rd As Double = Convert.ToDouble(CDec(rt) * 100) / (100 - Val(MSF.TextMatrix(MSF.Row, 26)))
-            Dim Rate As Double = Convert.ToDouble(CDec(rd) * 100) / (100 - Val(MSF.TextMatrix(MSF.Row, 30)))
+            Dim rd As Double = Convert.ToDouble(CDec(rt) * 100) / (100 - Val(MSF.TextMatrix(MSF.Row, 30)))
+            Dim Rate As Double = Convert.ToDouble(CDec(rd) * 100) / (100 - Val(MSF.TextMatrix(MSF.Row, 26)))
             Rate = Format(Rate, "0.00")
             MSF.TextMatrix(MSF.Row, 24) = Rate.ToString
 
@@ -181,6 +181,7 @@ Partial Public Class Frm_SaleEntry
         If cmbcomd.Text = "" Then
             ' Decimal.Round with no digits rounds to the nearest whole number, sending .5 to the
             ' even neighbour.
+            netamt = Convert.ToDecimal(txtamt.Text)
             txtnetamt.Text = Decimal.Round(txtamt.Text)
         Else
             If Not chkimtoimvat.Checked Then
@@ -189,7 +190,6 @@ Partial Public Class Frm_SaleEntry
             netamt = Val(txtnetamt.Text)
             Tot_Amt(Val(txtassval.Text))
         End If
-        netamt = Convert.ToDecimal(txtnetamt.Text)
         txtrndoff.Text = netamt - Convert.ToDecimal(txtnetamt.Text)
     End Sub
 
@@ -415,7 +415,6 @@ Partial Public Class Frm_SaleEntry
                         SetTextBox()
                     End If
                 Else
-                    MsgBox(Asc(e.KeyChar))
                     SetATextBox()
                 End If
             End If
