@@ -638,24 +638,24 @@ Partial Public Class Frm_SaleEntry
             MSF1.TextMatrix(MSF1.Row, 0) = rVal.ToString
             ' Reader ordinals count through MstTaxFeild.* and then tname and ReportString. Adding,
             ' removing or reordering MstTaxFeild columns shifts every value read here.
-            rVal = IIf(dr.IsDBNull(10), "", dr.GetString(10))
+            rVal = If(dr.IsDBNull(10), "", dr.GetString(10))
             MSF1.TextMatrix(MSF1.Row, 1) = rVal.ToString
-            rVal = IIf(dr.IsDBNull(3), "+", dr.GetString(3))
+            rVal = If(dr.IsDBNull(3), "+", dr.GetString(3))
             MSF1.TextMatrix(MSF1.Row, 2) = rVal.ToString
             ' Format rounds to two places, but storing the result back into a Double drops
             ' trailing zeros: 5.126 shows as "5.13" and 12.5 as "12.5". A NULL adjustment shows
             ' "0".
-            Adj = IIf(dr.IsDBNull(4), "0.00", Format(dr.GetDouble(4), "0.00"))
+            Adj = If(dr.IsDBNull(4), "0.00", Format(dr.GetDouble(4), "0.00"))
             MSF1.TextMatrix(MSF1.Row, 3) = Adj.ToString
             rVal = ""
             MSF1.TextMatrix(MSF1.Row, 4) = rVal.ToString
-            rVal = IIf(dr.IsDBNull(5), "", dr.GetString(5))
+            rVal = If(dr.IsDBNull(5), "", dr.GetString(5))
             MSF1.TextMatrix(MSF1.Row, 5) = rVal.ToString
-            Tex = IIf(dr.IsDBNull(7), "", dr.GetByte(7))
+            Tex = If(dr.IsDBNull(7), CByte(0), dr.GetByte(7))
             MSF1.TextMatrix(MSF1.Row, 6) = Tex.ToString
-            Tex = IIf(dr.IsDBNull(6), "", dr.GetByte(6))
+            Tex = If(dr.IsDBNull(6), CByte(0), dr.GetByte(6))
             MSF1.TextMatrix(MSF1.Row, 7) = Tex.ToString
-            Tex = IIf(dr.IsDBNull(9), "", dr.GetByte(9))
+            Tex = If(dr.IsDBNull(9), CByte(0), dr.GetByte(9))
             MSF1.TextMatrix(MSF1.Row, 8) = Tex.ToString
 
             ' Lines are matched on column 11 without regard to case, and if several lines match,
