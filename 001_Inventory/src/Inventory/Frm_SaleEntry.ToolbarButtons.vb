@@ -211,11 +211,13 @@ loop1:
                             Dim qty As Double = Val(MSF.TextMatrix(f, 22))
                             Dim entno As Integer = MSF.TextMatrix(f, 42)
 
+                            If itemcd <> "" Then
                             sql = "Update TrnWorkOrderL set PendQty = (PendQty+" & qty & ") " + _
                             "WHERE Entno = " & entno & " AND CdItem = " & itemcd & ""
                             CmdCommit.CommandText = sql
                             CmdCommit.Connection = ConCommit
                             CmdCommit.ExecuteNonQuery()
+                            End If
                         End If
 
                     Next
@@ -291,8 +293,8 @@ loop1:
 
     Private Sub finddata()
         Dim s As String
-        Dim frmDate As String = VB6.Format(Convert.ToString(dtpfrom.Value).Substring(0, 10), "dd/mmm/yyyy")
-        Dim toDate As String = VB6.Format(Convert.ToString(dtpto.Value).Substring(0, 10), "dd/mmm/yyyy")
+        Dim frmDate As String = VB6.Format(dtpfrom.Value.Date, "dd/mmm/yyyy")
+        Dim toDate As String = VB6.Format(dtpto.Value.Date, "dd/mmm/yyyy")
         Dim ssal As String = ""
         Dim amtOp As String = "="
         Dim amtValue As Decimal = 0
