@@ -120,7 +120,7 @@ Partial Public Class Frm_SaleEntry
     End Sub
 
     Private Sub cmbEntryType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbEntryType.SelectedIndexChanged
-        If (cmbtype.Text = "") Then
+        If (cmbEntryType.Text = "") Then
             ' The entry type is stored in the INI file under section SAL_Type, key Type.
             INIWrite(sPath, "SAL_Type", "Type", "Direct")
         Else
@@ -206,7 +206,8 @@ Partial Public Class Frm_SaleEntry
             OrderQty = 0
             sComCd = ""
             ' This needs a current row in the pending order grid; with none, CurrentRow is Nothing
-            ' and this line throws.
+            ' and there is nothing to load.
+            If dgvPendingOrder.CurrentRow Is Nothing Then Return
             RowNo = dgvPendingOrder.CurrentRow.Index
             OrdNo = dgvPendingOrder.Item("Order No.", RowNo).Value
             itmnm = dgvPendingOrder.Item("Item Name", RowNo).Value
