@@ -11,6 +11,7 @@ Partial Public Class Frm_SaleEntry
 ''' method early.
 ''' </summary>
 Sub PrintPreviewHtml()
+        Dim strw As System.IO.StreamWriter = Nothing
         Try
             'Build report
             Dim j, TCh As Integer
@@ -27,7 +28,7 @@ Sub PrintPreviewHtml()
             sqlInd = ""
             ' The report file is opened before any check, and it replaces the previous preview.
             ' Every early exit below closes it before leaving.
-            Dim strw As New System.IO.StreamWriter("C:\Temp1\GRN1.html")
+            strw = New System.IO.StreamWriter("C:\Temp1\GRN1.html")
             adp = New SqlDataAdapter("SELECT CmpNme, Add1, add2, city, Phone, Mobile, Email, Per1, Per2 FROM MstCmp where CmpNo=@CmpNo", cn)
             adp.SelectCommand.Parameters.AddWithValue("@CmpNo", branchno)
             ' Reset clears tables left by an earlier preview. The code always reads Tables(0), so
@@ -69,7 +70,7 @@ Sub PrintPreviewHtml()
 
             sqlInd = ""
 
-            If sqlInd = "" Then sqlItem = "  where dbo.TrnInspection.CdICNo in(" Else sqlItem = "  where dbo.TrnInspection.CdICNo in("
+            If sqlInd = "" Then sqlItem = "  where (" Else sqlItem = "  where ("
 
             For i = 0 To j - 1
                 If i <= j Then
@@ -84,25 +85,27 @@ Sub PrintPreviewHtml()
 
                         If sqlInd = "" Then
                             ' Placeholders are numbered by the current size of inValues, so each
-                            ' name lines up with the value added right after it. With two ticked
-                            ' entries this loop writes "@p0,@p1".
-                            sqlItem = sqlItem & "@p" & inValues.Count & ","
+                            ' pair of names lines up with the number and series added right after
+                            ' it. With two ticked entries this loop writes one pair for @p0,@p1
+                            ' and one for @p2,@p3.
+                            sqlItem = sqlItem & "(dbo.TrnInspection.CdICNo = @p" & inValues.Count & " AND dbo.TrnInspection.ICSeries = @p" & (inValues.Count + 1) & ") OR "
                         Else
-                            sqlItem = sqlItem & "@p" & inValues.Count & ","
+                            sqlItem = sqlItem & "(dbo.TrnInspection.CdICNo = @p" & inValues.Count & " AND dbo.TrnInspection.ICSeries = @p" & (inValues.Count + 1) & ") OR "
                         End If
                         inValues.Add(Trim(itm))
+                        inValues.Add(Trim(arrIt(0)))
                     End If
                 End If
             Next
             If CheckedListBox1.CheckedItems.Count > 0 Then
-                ' This drops the trailing comma from the last placeholder. It is only reached with
+                ' This drops the trailing " OR " after the last pair. It is only reached with
                 ' at least one ticked item, which the TCh check above guarantees.
-                sqlItem = Microsoft.VisualBasic.Left(sqlItem, Len(sqlItem) - 1)
+                sqlItem = Microsoft.VisualBasic.Left(sqlItem, Len(sqlItem) - 4)
                 sqlItem = sqlItem & " )"
                 sqlInd = sqlInd & sqlItem
             End If
 
-            ' sqlInd already holds the number filter at this point, so this branch starts with
+            ' sqlInd already holds the number and series filter at this point, so this branch starts with
             ' "AND" instead of a second "where".
             If sqlInd = "" Then sqlItem = "  where dbo.TrnInspection.ICSeries in(" Else sqlItem = "  AND dbo.TrnInspection.ICSeries in("
 
@@ -115,10 +118,9 @@ Sub PrintPreviewHtml()
                         itemser = ser
                         If sqlInd = "" Then
                             ' Numbering continues from where the first loop stopped. With two
-                            ' ticked entries this gives "@p2,@p3", so the finished filter reads
-                            ' "where ... CdICNo in(@p0,@p1 ) AND ... ICSeries in(@p2,@p3 )". A row
-                            ' matches when its number is in the first set and its series is in the
-                            ' second.
+                            ' ticked entries this gives "@p4,@p5", so the finished filter ends
+                            ' with "AND ... ICSeries in(@p4,@p5 )". A row matches only when its
+                            ' number and series form one ticked pair.
                             sqlItem = sqlItem & "@p" & inValues.Count & ","
                         Else
                             sqlItem = sqlItem & "@p" & inValues.Count & ","
@@ -170,6 +172,8 @@ Sub PrintPreviewHtml()
             If dr.Read() Then
                 MstId = dr.GetInt32(0)
             Else
+                dr.Close()
+                cn.Close()
                 strw.Close()
                 Exit Sub
             End If
@@ -329,7 +333,7 @@ Sub PrintPreviewHtml()
             End If
 
             ' The bill row is left out only when both the bill date and the bill number are empty.
-            If sDDT1 = "" And ds.Tables(0).Rows(0).ItemArray(3) = "" Then
+            If sDDT1 = "" And ds.Tables(0).Rows(0).ItemArray(3).ToString = "" Then
             Else
                 strw.WriteLine(" <tr>")
                 strw.WriteLine(" <td class =""lblHead"" align=""left"" style=""width: 435px"">")
@@ -457,7 +461,7 @@ Sub PrintPreviewHtml()
                         sDDT1 = Format(ds.Tables(0).Rows(0).ItemArray(4), "dd/MM/yyyy")
                     End If
 
-                    If sDDT1 = "" And ds.Tables(0).Rows(0).ItemArray(3) = "" Then
+                    If sDDT1 = "" And ds.Tables(0).Rows(0).ItemArray(3).ToString = "" Then
                     Else
                         strw.WriteLine(" <tr>")
                         strw.WriteLine(" <td  class =""lblHead"" align=""left"" style=""width: 435px"">")
@@ -901,6 +905,7 @@ Sub PrintPreviewHtml()
         Catch ex As Exception
             ' Any failure lands here, including index errors from unexpected list text or a
             ' missing header or tax row, and the method ends after the message.
+            If strw IsNot Nothing Then strw.Close()
             MsgBox(ex.ToString)
         End Try
 
