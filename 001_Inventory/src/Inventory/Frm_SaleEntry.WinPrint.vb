@@ -66,8 +66,9 @@ Partial Public Class Frm_SaleEntry
 
         If ds5.Tables("ItmDtl").Rows.Count = 0 Then
             MsgBox("No Data Found.")
+            Exit Sub
         Else
-            linecount = ds5.Tables(0).Rows.Count
+            linecount = ds5.Tables("ItmDtl").Rows.Count
             faclas = CStr(ds5.Tables("PrtyDtl").Rows.Count + linesInNewpage) / 60
             If CDbl(faclas) > 1 Then
                 faclasWhole = Mid(faclas, 1, InStr(".", faclas).ToString.Length)
@@ -81,6 +82,7 @@ Partial Public Class Frm_SaleEntry
         ' StreamWriter replaces any existing file at this path. If C:\Temp1 does not exist, the
         ' constructor throws and nothing is shown.
         htmlFile = New System.IO.StreamWriter("C:\Temp1\Inv001.html")
+        Try
         htmlFile.WriteLine("<html>")
         i += 1
         Pline += 1
@@ -364,8 +366,10 @@ Partial Public Class Frm_SaleEntry
         htmlFile.WriteLine("&nbsp; &nbsp; (Authorised Sign.)</td> </tr>")
 
         htmlFile.WriteLine("</table><Center></Center></body></html>")
+        Finally
         ' Close flushes the writer, so the file is complete before the browser form is shown.
         htmlFile.Close()
+        End Try
         ds5.Dispose()
         ds5.Reset()
         ' Same path as the file written above.
