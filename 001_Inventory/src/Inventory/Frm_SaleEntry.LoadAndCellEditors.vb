@@ -65,7 +65,7 @@ Partial Public Class Frm_SaleEntry
                         TxtSet.Text = "0" & TxtSet.Text.Substring(0, 1) & TxtSet.Text.Substring(1, 1) & TxtSet.Text.Substring(2, txtLen)
                     End If
                 ElseIf Asc(TxtSet.Text.Substring(i, 1)) >= 48 And Asc(TxtSet.Text.Substring(i, 1)) <= 57 Then
-                    If TxtSet.Text.Substring(i, 1) = 1 Or TxtSet.Text.Substring(i, 1) = 2 Then
+                    If (TxtSet.Text.Substring(0, 1) = "0" And TxtSet.Text.Substring(i, 1) <> "0") Or (TxtSet.Text.Substring(0, 1) = "1" And TxtSet.Text.Substring(i, 1) <= "2") Then
                         'Do Nothing
                     Else
                         MsgBox("Please Check The Date", MsgBoxStyle.OkOnly, MsgTitle)
@@ -81,9 +81,9 @@ Partial Public Class Frm_SaleEntry
                     MsgBox("Please Check The Date", MsgBoxStyle.OkOnly, MsgTitle)
                 End If
             Else
-                ' From position 3 on, the part after the first "/" must be exactly four
+                ' From position 3 on, the part after the first separator must be exactly four
                 ' characters, as in "01/2024".
-                Dim len() As String = TxtSet.Text.Split("/")
+                Dim len() As String = TxtSet.Text.Split("/"c, "\"c, "-"c)
                 If len(1).Length = 4 Then
                     If Asc(TxtSet.Text.Substring(i, 1)) >= 48 And Asc(TxtSet.Text.Substring(i, 1)) <= 57 Then
                         If TxtSet.Text.Substring(i, 1) >= 0 And TxtSet.Text.Substring(i, 1) <= 9 Then
@@ -185,7 +185,7 @@ Partial Public Class Frm_SaleEntry
             dr = cmd.ExecuteReader
             If dr.Read = True Then
                 ' A null, blank or zero tax code is stored as blank.
-                If IsDBNull(dr.Item(0)) = True Or dr.Item(0).ToString = "" Or dr.Item(0).ToString = 0 Then
+                If IsDBNull(dr.Item(0)) = True OrElse dr.Item(0).ToString = "" OrElse dr.Item(0).ToString = 0 Then
                     itcd = ""
                 Else
                     itcd = dr.Item(0).ToString
@@ -262,9 +262,9 @@ Partial Public Class Frm_SaleEntry
         cmd = New SqlCommand(sql, cn)
         cmd.Parameters.AddWithValue("@name", cmbunit.Text)
         dr = cmd.ExecuteReader
-        ' This first Read only tells whether the unit exists. That row is consumed, so the loop
-        ' starts from the next row.
-        none = dr.Read
+        ' This first check only tells whether the unit exists. No row is consumed, so the loop
+        ' starts from the first row.
+        none = dr.HasRows
         If none = False Then
             MsgBox("Invalid Unit Name , Unit Name Not In Database Check It Out The Unit Name !!!", MsgBoxStyle.OkOnly, MsgTitle)
 
