@@ -286,6 +286,7 @@ Partial Public Class Frm_SaleEntry
 
                         Else
                             MsgBox("Please Enter Valid JV Account !!", , MsgTitle)
+                            cn.Close()
                             gridtxtJVAc.Focus()
                             Exit Sub
                         End If
