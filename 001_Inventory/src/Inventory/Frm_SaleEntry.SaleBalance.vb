@@ -109,9 +109,9 @@ Partial Public Class Frm_SaleEntry
 
         ' A row with column 22 empty leaves the stock unchanged.
         If MSF.TextMatrix(i, 22) <> "" Then
-            ' For example, column 41 = 100, column 40 = 5 and column 22 = 8 give 100 - 5 + 8 =
-            ' 103.
-            newcurstock = CDbl(MSF.TextMatrix(i, 41)) - oldstock + CDbl(MSF.TextMatrix(i, 22))
+            ' For example, column 41 = 100, column 40 = 5 and column 22 = 8 give 100 + 5 - 8 =
+            ' 97.
+            newcurstock = CDbl(MSF.TextMatrix(i, 41)) + oldstock - CDbl(MSF.TextMatrix(i, 22))
 
             sql = "update mstitm set CurrStock='" + newcurstock.ToString + _
                 "' where cditem='" + itmcd.ToString + "'"
