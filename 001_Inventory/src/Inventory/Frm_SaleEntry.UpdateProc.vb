@@ -441,6 +441,7 @@ Partial Public Class Frm_SaleEntry
                                 ' When no equipment row matches, this returns Nothing, and the If
                                 ' at 430 stores an empty string instead.
                                 cdEqp = cmd.ExecuteScalar
+                                cn.Close()
 
 
                             End If
