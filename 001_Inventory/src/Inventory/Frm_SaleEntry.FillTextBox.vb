@@ -36,6 +36,7 @@ Partial Public Class Frm_SaleEntry
             ' The connection must be closed on entry, since Open on an open connection throws.
             ' Each branch closes it again before the tax query reopens it.
             cn.Open()
+            Try
             dr1 = cmd1.ExecuteReader()
             snt = 0
             Do While dr1.Read = True
@@ -156,7 +157,9 @@ Partial Public Class Frm_SaleEntry
                 ' decimals.
                 txtrndoff.Text = Format(netamt - Convert.ToDecimal(txtnetamt.Text), "0.00")
             End If
-            cn.Close()
+            Finally
+                cn.Close()
+            End Try
         ElseIf cbSaletype.Text = "PESTISIDE" Then
             ' The pesticide query inserts MfgComp, BatchNo and ExpDt at indices 14 to 16. This
             ' shifts Frpieces, AVatPer and AVatAmt to 17 to 19, unlike the other two queries.
@@ -430,6 +433,8 @@ Partial Public Class Frm_SaleEntry
             cn.Close()
 
 
+        Else
+            cn.Close()
         End If
 
 
