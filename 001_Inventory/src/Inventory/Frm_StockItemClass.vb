@@ -78,7 +78,7 @@ Public Class Frm_StockItemClass
         End If
         LblRight.Text = Str
         ' A missing or empty setting falls back to WIN.
-        sValue = INIRead(sPath, "ABC_RPT_Type", "ABC_RPT_Type", "")
+        sValue = INIRead(sPath, "ABC_RPT_Type", "ABC RPT Type", "")
         If sValue = "WIN" Then
             ComboBox1.Text = "WIN"
         ElseIf sValue = "" Then
@@ -118,7 +118,7 @@ Public Class Frm_StockItemClass
         ' MstCmp has no rows.
         If rs.EOF = True Then
             MsgBox("Recored Not Found", MsgBoxStyle.Critical)
-            rs.Clone(-1)
+            rs.Close()
             Exit Sub
         End If
         t1 = rs.Fields("CmpNmE").Value
@@ -128,7 +128,7 @@ Public Class Frm_StockItemClass
             ' A blank threshold defaults to 15. Non-numeric text or zero gives Val = 0 and is
             ' rejected.
             If Txtval.Text.Trim = "" Then Txtval.Text = "15"
-            If Val(Txtval.Text) = 0 Then MsgBox("Please Enter valid value") : Exit Sub
+            If Val(Txtval.Text) = 0 Then MsgBox("Please Enter valid value") : rs.Close() : Exit Sub
 
             Call FSN_Report()
         Else
