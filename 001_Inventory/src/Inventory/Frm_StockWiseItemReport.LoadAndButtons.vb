@@ -160,8 +160,8 @@ Partial Public Class Frm_StockWiseItemReport
         ' This looks up the TrnMINL row with iseditdel 'c' whose autono and cditem match the issue
         ' line, and only touches issue lines whose rate is 0.
         sql = "update trnsubissuel set rate= "
-        sql = sql + "(select newrate from trnminl where iseditdel='c' and trnsubissuel.atonominl=trnminl.autono "
-        sql = sql + " and trnminl.cditem=trnsubissuel.cditem) where trnsubissuel.rate=0 "
+        sql = sql + "isnull((select newrate from trnminl where iseditdel='c' and trnsubissuel.atonominl=trnminl.autono "
+        sql = sql + " and trnminl.cditem=trnsubissuel.cditem),0) where trnsubissuel.rate=0 "
         cn1.Execute(sql)
         cn1.Execute("update trnsubissuel set prate=rate where prate = 0")
         ' The daily transaction option uses the same statement routine as the stock statement.
