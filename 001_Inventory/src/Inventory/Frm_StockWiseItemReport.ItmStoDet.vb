@@ -73,12 +73,12 @@ Partial Public Class Frm_StockWiseItemReport
                 ' later receipt query makes the same choice, and issues switch between Issue and
                 ' PQty, so one report uses one measure throughout. This first sum has no date
                 ' condition, and it matches the branch through EntNo rather than BranchNo.
-                sql = " SELECT SUM(TrnMINL.AppUnitqty) + SUM(TrnMINL.PreYearReturn)-SUM(TrnMINL.PreYearIssue) AS qty " & _
+                sql = " SELECT SUM(TrnMINL.AppUnitqty) + SUM(isNULL(TrnMINL.PreYearReturn,0))-SUM(isNULL(TrnMINL.PreYearIssue,0)) AS qty " & _
                "FROM TrnMINL INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem AND TrnMINL.CdItem = MstItm.CdItem " & _
                "WHERE TrnMINL.IsEditDel = 'C' AND MstItm.Data = 'ITM' AND TrnMINL.CdItem = '" & L_ItmCd.ToString & "' AND TrnMINL.EntNo / 1000000 * - 1 = '" & branch.ToString & "'"
 
             Else
-                sql = " SELECT SUM(TrnMINL.Approvedqty) + SUM(TrnMINL.PreYearReturn)-SUM(TrnMINL.PreYearIssue) AS qty " & _
+                sql = " SELECT SUM(TrnMINL.Approvedqty) + SUM(isNULL(TrnMINL.PreYearReturn,0))-SUM(isNULL(TrnMINL.PreYearIssue,0)) AS qty " & _
               "FROM TrnMINL INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem AND TrnMINL.CdItem = MstItm.CdItem " & _
               "WHERE TrnMINL.IsEditDel = 'C' AND MstItm.Data = 'ITM' AND TrnMINL.CdItem = '" & L_ItmCd.ToString & "' AND TrnMINL.EntNo / 1000000 * - 1 = '" & branch.ToString & "'"
 
@@ -121,7 +121,7 @@ Partial Public Class Frm_StockWiseItemReport
             "FROM TrnReturn INNER JOIN  " & _
               "TrnReturnL ON TrnReturn.EntNo = TrnReturnL.EntNo INNER JOIN  " & _
               "MstItm ON TrnReturnL.CdItem = MstItm.CdItem  " & _
-            "WHERE TrnReturn.RetDt < '" & DT1S & "' AND (TrnReturn.IsEditDel = 'c') and TrnReturnL.CdItem = " & L_ItmCd
+            "WHERE TrnReturn.RetDt < '" & DT1S & "' AND (TrnReturn.IsEditDel = 'c') and TrnReturnL.CdItem = " & L_ItmCd & " AND TrnReturn.Branch = '" & branchno.ToString & "'"
             rs.Open(sql, cn1, 1, 1)
             If rs.AbsolutePosition <> -1 Then
                 L_Clo_Qty = L_Clo_Qty + Val(IIf(IsDBNull(rs.Fields("Qty").Value) = True, 0, rs.Fields("Qty").Value))
