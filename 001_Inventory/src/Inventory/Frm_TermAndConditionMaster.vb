@@ -134,6 +134,10 @@ Public Class Frm_TermAndConditionMaster
     End Sub
 
     Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
+        If URights.Add <> 1 Then
+            MsgBox("You Have No Rights To Add", MsgBoxStyle.OkOnly, MsgTitle)
+            Exit Sub
+        End If
         Dim insexpr As String
         insexpr = "INSERT INTO MstInq (Title, EntTyp, Condition, Status) VALUES (@Title, @EntTyp, @Condition, @Status)"
         Dim cmd As New SqlCommand(insexpr, cn)
@@ -143,8 +147,11 @@ Public Class Frm_TermAndConditionMaster
         cmd.Parameters.AddWithValue("@Condition", TxtCondition.Text)
         cmd.Parameters.AddWithValue("@Status", TxtStatus.Text)
         cn.Open()
-        cmd.ExecuteNonQuery()
-        cn.Close()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            cn.Close()
+        End Try
         clear()
         FillGridView()
     End Sub
@@ -159,6 +166,10 @@ Public Class Frm_TermAndConditionMaster
     End Sub
 
     Private Sub AxMSFlexGrid1_ClickEvent(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxMSFlexGrid1.ClickEvent
+        If URights.Edit <> 1 Then
+            MsgBox("You Have No Rights To Edit", MsgBoxStyle.OkOnly, MsgTitle)
+            Exit Sub
+        End If
         If AxMSFlexGrid1.Col = 5 Then
             ' The cell back colour is the only record of a row's state: (255,192,255) means YES
             ' and (192,192,255) means NO. These must match the colours set in FillGridView.
@@ -181,9 +192,9 @@ Public Class Frm_TermAndConditionMaster
             cn.Open()
             cmd.ExecuteNonQuery()
             cn.Close()
-            BtnSave_Click(sender, e)
+            FillGridView()
         Else
-            BtnSave_Click(sender, e)
+            FillGridView()
         End If
     End Sub
 
