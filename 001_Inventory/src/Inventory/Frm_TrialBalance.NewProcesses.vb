@@ -23,6 +23,7 @@ Partial Public Class Frm_TrialBalance
         Dim book As Excel.Workbook = Nothing
         sheet = Nothing
         app = New Excel.Application
+        Try
         ' Alerts are off so that Save and Close run without Excel prompts holding up this thread.
         app.AlertBeforeOverwriting = False
         app.DisplayAlerts = False
@@ -47,10 +48,12 @@ Partial Public Class Frm_TrialBalance
                     If Convert.ToString(dr.Item(2)) <> " " And Not IsDBNull(dr.Item(2)) Then
                         opbal = dr.Item(2)
                     Else
-
+                        opbal = 0
                     End If
                     If Convert.ToString(dr.Item(3)) <> " " And Not IsDBNull(dr.Item(3)) Then
                         crdr = dr.Item(3)
+                    Else
+                        crdr = ""
                     End If
                     ' Only "C" counts as credit; any other value, including a blank, goes to the
                     ' debit columns.
@@ -104,6 +107,20 @@ Partial Public Class Frm_TrialBalance
                 End If
             End If
         Next
+        If Not dr Is Nothing Then
+            dr.Close()
+        End If
+        cn.Close()
+        Catch
+            Try
+                If Not book Is Nothing Then
+                    book.Close(False)
+                End If
+                app.Quit()
+            Catch
+            End Try
+            Throw
+        End Try
         book.Save()
         Me.Cursor = Cursors.Default
         NewFile = True
@@ -169,10 +186,12 @@ Partial Public Class Frm_TrialBalance
                     If Convert.ToString(dr.Item(2)) <> " " And Not IsDBNull(dr.Item(2)) Then
                         opbal = dr.Item(2)
                     Else
-
+                        opbal = 0
                     End If
                     If Convert.ToString(dr.Item(3)) <> " " And Not IsDBNull(dr.Item(3)) Then
                         crdr = dr.Item(3)
+                    Else
+                        crdr = ""
                     End If
                     If crdr = "C" Then
                         sheet.Cells(i, 9).value = opbal.ToString
@@ -216,6 +235,10 @@ Partial Public Class Frm_TrialBalance
                 End If
             End If
         Next
+        If Not dr Is Nothing Then
+            dr.Close()
+        End If
+        cn.Close()
         book.Save()
         Me.Cursor = Cursors.Default
         NewFile = True
@@ -278,10 +301,12 @@ Partial Public Class Frm_TrialBalance
                     If Convert.ToString(dr.Item(2)) <> " " And Not IsDBNull(dr.Item(2)) Then
                         opbal = dr.Item(2)
                     Else
-
+                        opbal = 0
                     End If
                     If Convert.ToString(dr.Item(3)) <> " " And Not IsDBNull(dr.Item(3)) Then
                         crdr = dr.Item(3)
+                    Else
+                        crdr = ""
                     End If
                     If crdr = "C" Then
                         sheet.Cells(i, 8).value = opbal.ToString
@@ -327,6 +352,10 @@ Partial Public Class Frm_TrialBalance
                 End If
             End If
         Next
+        If Not dr Is Nothing Then
+            dr.Close()
+        End If
+        cn.Close()
         book.Save()
         Me.Cursor = Cursors.Default
         NewFile = True
