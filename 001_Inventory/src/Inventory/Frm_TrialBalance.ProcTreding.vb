@@ -19,6 +19,7 @@ Partial Public Class Frm_TrialBalance
         Dim gtr As Double
         Dim gbl As Double
         Dim rs1 As ADODB.Recordset
+        Dim uh As String = " AND userhost = '" & Replace(iUser_Host, "'", "''") & "'"
 
 
         ' Each run rebuilds only this user's rows in the shared temp table.
@@ -111,7 +112,7 @@ Partial Public Class Frm_TrialBalance
                 ' Blank rows are pre-inserted so that the later updates by autono have a row to
                 ' land on. RecordCount is only known because the recordset uses a keyset cursor; a
                 ' forward-only cursor would report -1.
-                For i = 1 To .RecordCount + 10
+                For i = 1 To .RecordCount * 3 + 10
                     cn1.Execute(" insert into tempdb.dbo.Rpt_TredingAc (autono,userhost) values (" & i.ToString & ",'" & Replace(iUser_Host, "'", "''") & "')")
                 Next
             ElseIf Typ = "PL" Then
@@ -124,7 +125,7 @@ Partial Public Class Frm_TrialBalance
                     cn1.Execute(" insert into tempdb.dbo.Rpt_TredingAc (drlednm,dr,autono,userhost) values ('<b>Gross Loss  From Trading A/C</b>'," & iLoss.ToString & ",1,'" & Replace(iUser_Host, "'", "''") & "')")
                         iProfit = 0
                 End If
-                    For i = 2 To .RecordCount + 10
+                    For i = 2 To .RecordCount * 3 + 10
                         cn1.Execute(" insert into tempdb.dbo.Rpt_TredingAc (autono,userhost) values (" & i.ToString & ",'" & Replace(iUser_Host, "'", "''") & "')")
                     Next
             ElseIf Typ = "BL" Then
@@ -133,7 +134,7 @@ Partial Public Class Frm_TrialBalance
                 Else
                     cn1.Execute(" insert into tempdb.dbo.Rpt_TredingAc (crlednm,cr,autono,userhost) values ('<b>Net Loss  From PL A/C</b>'," & iLoss.ToString & ",1,'" & Replace(iUser_Host, "'", "''") & "')")
                 End If
-                For i = 2 To .RecordCount + 10
+                For i = 2 To .RecordCount * 3 + 10
                     cn1.Execute(" insert into tempdb.dbo.Rpt_TredingAc (autono,userhost) values (" & i.ToString & ",'" & Replace(iUser_Host, "'", "''") & "')")
                 Next
             End If
@@ -164,17 +165,17 @@ Partial Public Class Frm_TrialBalance
                         ' HAVING clause drops zero balances, so every started group has a nonzero
                         ' subtotal.
                         If veAmt1 <> 0 Then
-                            sql = " update tempdb.dbo.Rpt_TredingAc set dr = '<b>" & VB6.Format(veAmt1, "0.00") & "</b>' where autono = " & k.ToString
+                            sql = " update tempdb.dbo.Rpt_TredingAc set dr = '<b>" & VB6.Format(veAmt1, "0.00") & "</b>' where autono = " & k.ToString & uh
                             cn1.Execute(sql)
                             k = k + 1
                         End If
-                        sql = " update tempdb.dbo.Rpt_TredingAc set drlednm = '<b>" + Replace(.Fields("GrpNmE").Value & "", "'", "''") + "</b>' where autono = " + k.ToString
+                        sql = " update tempdb.dbo.Rpt_TredingAc set drlednm = '<b>" + Replace(.Fields("GrpNmE").Value & "", "'", "''") + "</b>' where autono = " + k.ToString & uh
                         cn1.Execute(sql)
                         k = k + 1
                         veAmt1 = 0
                     End If
                     VeName1 = .Fields("GrpNmE").Value
-                    sql = " update tempdb.dbo.Rpt_TredingAc set drlednm = '" + Replace(.Fields("LedNmE").Value & "", "'", "''") + "',dr = " + Abs(.Fields("AMT").Value).ToString + " where autono = " + k.ToString
+                    sql = " update tempdb.dbo.Rpt_TredingAc set drlednm = '" + Replace(.Fields("LedNmE").Value & "", "'", "''") + "',dr = " + Abs(.Fields("AMT").Value).ToString + " where autono = " + k.ToString & uh
                     cn1.Execute(sql)
                     k = k + 1
                     veAmt1 = veAmt1 + Abs(.Fields("AMT").Value)
@@ -182,17 +183,17 @@ Partial Public Class Frm_TrialBalance
                 Else
                     If veName <> .Fields("GrpNmE").Value Then
                         If VeAmt <> 0 Then
-                            sql = " update tempdb.dbo.Rpt_TredingAc set cr = '<b>" & VB6.Format(veAmt, "0.00") & "</b>' where autono = " & i.ToString
+                            sql = " update tempdb.dbo.Rpt_TredingAc set cr = '<b>" & VB6.Format(veAmt, "0.00") & "</b>' where autono = " & i.ToString & uh
                             cn1.Execute(sql)
                             i = i + 1
                         End If
-                        sql = " update tempdb.dbo.Rpt_TredingAc set crlednm = '<b>" + Replace(.Fields("GrpNmE").Value & "", "'", "''") + "</b>' where autono = " + i.ToString
+                        sql = " update tempdb.dbo.Rpt_TredingAc set crlednm = '<b>" + Replace(.Fields("GrpNmE").Value & "", "'", "''") + "</b>' where autono = " + i.ToString & uh
                         cn1.Execute(sql)
                         i = i + 1
                         VeAmt = 0
                     End If
                     veName = .Fields("GrpNmE").Value
-                    sql = " update tempdb.dbo.Rpt_TredingAc set crlednm = '" + Replace(.Fields("LedNmE").Value & "", "'", "''") + "',cr = " + Abs(.Fields("AMT").Value).ToString + " where autono = " + i.ToString
+                    sql = " update tempdb.dbo.Rpt_TredingAc set crlednm = '" + Replace(.Fields("LedNmE").Value & "", "'", "''") + "',cr = " + Abs(.Fields("AMT").Value).ToString + " where autono = " + i.ToString & uh
                     cn1.Execute(sql)
                     veAmt = veAmt + Abs(.Fields("AMT").Value)
                     gtr = gtr + Abs(.Fields("AMT").Value)
@@ -201,15 +202,16 @@ Partial Public Class Frm_TrialBalance
                 .MoveNext()
             Loop
         End With
+        rs1.Close()
         ' The last group on each side has no following header to trigger its subtotal, so it is
         ' written here.
         If veAmt1 <> 0 Then
-            sql = " update tempdb.dbo.Rpt_TredingAc set dr = '<b>" & VB6.Format(veAmt1, "0.00") & "</b>' where autono = " & k.ToString
+            sql = " update tempdb.dbo.Rpt_TredingAc set dr = '<b>" & VB6.Format(veAmt1, "0.00") & "</b>' where autono = " & k.ToString & uh
             cn1.Execute(sql)
             k = k + 1
         End If
         If VeAmt <> 0 Then
-            sql = " update tempdb.dbo.Rpt_TredingAc set cr = '<b>" & VB6.Format(veAmt, "0.00") & "</b>' where autono = " & i.ToString
+            sql = " update tempdb.dbo.Rpt_TredingAc set cr = '<b>" & VB6.Format(veAmt, "0.00") & "</b>' where autono = " & i.ToString & uh
             cn1.Execute(sql)
             i = i + 1
         End If
@@ -217,7 +219,7 @@ Partial Public Class Frm_TrialBalance
         ' Rows past the longer column are cleared, keeping two. Row max(k,i) is left blank as a
         ' separator and row max(k,i)+1 gets the closing line written below. The other padding rows
         ' are dropped.
-        sql = " DELETE  from tempdb.dbo.Rpt_TredingAc WHERE autono > " & IIf(k > i, k + 2, i + 2).ToString
+        sql = " DELETE  from tempdb.dbo.Rpt_TredingAc WHERE autono > " & IIf(k > i, k + 2, i + 2).ToString & uh
         cn1.Execute(sql)
         If Typ = "TR" Then
             ' gbl totals the left column and gtr the right. The balancing figure goes on the
@@ -226,12 +228,12 @@ Partial Public Class Frm_TrialBalance
             If gbl > gtr Then
                 iLoss = gbl - gtr
                 iProfit = 0
-                sql = " update tempdb.dbo.Rpt_TredingAc  set crlednm = '<b>Gross Loss</b>',cr = '" & VB6.Format(iLoss, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString
+                sql = " update tempdb.dbo.Rpt_TredingAc  set crlednm = '<b>Gross Loss</b>',cr = '" & VB6.Format(iLoss, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString & uh
                 cn1.Execute(sql)
             Else
                 iLoss = 0
                 iProfit = gtr - gbl
-                sql = " update tempdb.dbo.Rpt_TredingAc set drlednm = '<b>Gross Profit</b>',dr = '" & VB6.Format(iProfit, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString
+                sql = " update tempdb.dbo.Rpt_TredingAc set drlednm = '<b>Gross Profit</b>',dr = '" & VB6.Format(iProfit, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString & uh
                 cn1.Execute(sql)
             End If
         End If
@@ -242,12 +244,12 @@ Partial Public Class Frm_TrialBalance
             If gbl + iLoss > gtr + iProfit Then
                 iLoss = gbl + iLoss - (gtr + iProfit)
                 iProfit = 0
-                sql = " update tempdb.dbo.Rpt_TredingAc  set crlednm = '<b>Net Loss</b>',cr = '" & VB6.Format(iLoss, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString
+                sql = " update tempdb.dbo.Rpt_TredingAc  set crlednm = '<b>Net Loss</b>',cr = '" & VB6.Format(iLoss, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString & uh
                 cn1.Execute(sql)
             Else
                     iProfit = gtr + iProfit - (gbl + iLoss)
                     iLoss = 0
-                    sql = " update tempdb.dbo.Rpt_TredingAc set drlednm = '<b>Net Profit</b>',dr = '" & VB6.Format(iProfit, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString
+                    sql = " update tempdb.dbo.Rpt_TredingAc set drlednm = '<b>Net Profit</b>',dr = '" & VB6.Format(iProfit, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString & uh
                     cn1.Execute(sql)
             End If
         End If
@@ -257,12 +259,12 @@ Partial Public Class Frm_TrialBalance
             ' or iLoss holds that difference, not the net result.
             If gbl + iProfit > gtr + iLoss Then
                 iLoss = gbl + iProfit - (gtr + iLoss)
-                sql = " update tempdb.dbo.Rpt_TredingAc  set crlednm = '<b>Diffrence</b>',cr = '" & VB6.Format(iLoss, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString
+                sql = " update tempdb.dbo.Rpt_TredingAc  set crlednm = '<b>Diffrence</b>',cr = '" & VB6.Format(iLoss, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString & uh
                 cn1.Execute(sql)
             Else
                 If gbl + iProfit <> gtr + iLoss Then
                     iProfit = gtr + iLoss - (gbl + iProfit)
-                    sql = " update tempdb.dbo.Rpt_TredingAc set drlednm = '<b>Diffrence</b>',dr = '" & VB6.Format(iProfit, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString
+                    sql = " update tempdb.dbo.Rpt_TredingAc set drlednm = '<b>Diffrence</b>',dr = '" & VB6.Format(iProfit, "0.00") & "' where autono = " & IIf(k > i, k + 1, i + 1).ToString & uh
                     cn1.Execute(sql)
                 End If
             End If
