@@ -31,6 +31,7 @@ Partial Public Class Frm_TrialBalance
         Dim worksheetexe As excel.Worksheet = Nothing
 
         appexcel = New excel.Application
+        Try
 
         ' Both flags are off so that Save overwrites the template without a prompt that would
         ' stall the hidden Excel instance.
@@ -116,19 +117,21 @@ Partial Public Class Frm_TrialBalance
                         ' GetChar is 1-based, so a label counts only when its third character is
                         ' ")". For example, "01) Cash" splits into "01" and "Cash", and only the
                         ' trimmed name after ")" is compared with the ledger name.
-                        varData = (GetChar(bal, 3))
-                        If varData = ")" Then
-                            Dim s As String = bal
-                            Dim c() As Char = {")"}
-                            Dim split As String() = s.Split(c)
-                            DrLed = split(0).ToString()
-                            DrNme = split(1).ToString.Trim
-                            varData = 0
+                        If bal.ToString.Length > 3 Then
+                            varData = (GetChar(bal, 3))
+                            If varData = ")" Then
+                                Dim s As String = bal
+                                Dim c() As Char = {")"}
+                                Dim split As String() = s.Split(c)
+                                DrLed = split(0).ToString()
+                                DrNme = split(1).ToString.Trim
+                                varData = 0
+                                If DrNme = CrLedNme Then
+                                    worksheetexe.Cells(rowNo, 4).value = Cr1
+                                    worksheetexe.Cells(rowNo, 8).value = Cr
+                                End If
+                            End If
                         End If
-                    End If
-                    If DrNme = CrLedNme Then
-                        worksheetexe.Cells(rowNo, 4).value = Cr1
-                        worksheetexe.Cells(rowNo, 8).value = Cr
                     End If
                     rowNo += 1
                 Loop Until rowNo > 100
@@ -323,12 +326,12 @@ Partial Public Class Frm_TrialBalance
                             BalNme = split(0).ToString()
                             BalNme2 = split(1).ToString.Trim
                             varData = 0
+                            If BalNme2 = CrLedNme Then
+                                worksheetexe.Cells(rowNo, 4).value = DrLedNme
+                                worksheetexe.Cells(rowNo, 9).value = Dr1
+                            End If
                         End If
                     End If
-                End If
-                If BalNme2 = CrLedNme Then
-                    worksheetexe.Cells(rowNo, 4).value = DrLedNme
-                    worksheetexe.Cells(rowNo, 9).value = Dr1
                 End If
 
                 rowNo += 1
@@ -448,9 +451,9 @@ Partial Public Class Frm_TrialBalance
         End While
         TmpCr = 0
         TmpCr = 0
-        ' Only Total rows from row 25 to 100 get a column 11 sum, but each sum still scans upward
+        ' Total rows from row 1 to 100 get a column 11 sum, and each sum scans upward
         ' from row 1.
-        row1 = 25
+        row1 = 1
         Do
             TmpCr = 0
             bal = worksheetexe.Cells(row1, 2).value
@@ -502,6 +505,7 @@ Partial Public Class Frm_TrialBalance
 
         Cursor = Cursors.Default
         Ret = True
+        Finally
         ' Errors while closing are swallowed so that the references below are still released.
         Try
             If Not (workbookexe Is Nothing) Then
@@ -518,6 +522,7 @@ Partial Public Class Frm_TrialBalance
         ' process can exit.
         GC.Collect()
         GC.WaitForPendingFinalizers()
+        End Try
     End Sub
 
 End Class
