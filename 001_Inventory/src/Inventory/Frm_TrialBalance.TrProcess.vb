@@ -37,6 +37,7 @@ Partial Public Class Frm_TrialBalance
         Dim mySheet As Excel.Worksheet
         mySheet = Nothing
         myExcel = New Excel.Application
+        Try
         myExcel.AlertBeforeOverwriting = False
         ' Without these, Excel dialogs during Save and Close would block this unattended run.
         myExcel.DisplayAlerts = False
@@ -88,12 +89,11 @@ Partial Public Class Frm_TrialBalance
                             v = xlnm.Split(") ")
                             Dr1 = v(0).ToString
                             c = xlnm.ToString.Trim
+                            If c = lnm Then
+                                mySheet.Cells(i, 3).value = credit
+                                mySheet.Cells(i, 8).value = Cr
+                            End If
                         End If
-                    End If
-
-                    If c = lnm Then
-                        mySheet.Cells(i, 3).value = credit
-                        mySheet.Cells(i, 8).value = Cr
                     End If
                 End If
             Next i
@@ -114,7 +114,6 @@ Partial Public Class Frm_TrialBalance
                     If (xlCrDr = "Total") Then
 
                     Else
-                        totcr = totcr + Val(mySheet.Cells(p, 3).value)
                         totcr = totcr + Val(mySheet.Cells(p, 8).value)
                     End If
                 Next
@@ -168,7 +167,7 @@ Partial Public Class Frm_TrialBalance
                         Cr3 = xlnm.ToString.Trim
                     End If
 
-                    If Cr3 = lnm Then
+                    If xlnm <> "" AndAlso Cr3 = lnm Then
                         If d > 0 Then
                             db = ""
                             db = "" & d.ToString & e3
@@ -234,8 +233,8 @@ Partial Public Class Frm_TrialBalance
             If Not Convert.ToString(dr3.GetValue(1)) = " " And Not (IsDBNull(dr3.GetValue(1))) Then
                 lnm = dr3.GetString(1)
             Else
-                ' An empty name is avoided here because LedNmdr stays "" until the first non-empty
-                ' cell in column 2, so an empty lnm would match those leading blank rows.
+                ' A placeholder name is used here so that an empty ledger name matches no row in
+                ' column 2.
                 lnm = "0"
             End If
 
@@ -257,7 +256,7 @@ Partial Public Class Frm_TrialBalance
                 Else
                     LedNmdr = xlnm.ToString.Trim
                 End If
-                If LedNmdr = lnm Then
+                If xlnm <> "" AndAlso LedNmdr = lnm Then
                     ' The debit text goes into the same column 3 as the credit text, so it
                     ' overwrites the credit text for a ledger that has both.
                     mySheet.Cells(i, 3).value = debit
@@ -355,7 +354,7 @@ Partial Public Class Frm_TrialBalance
                         LedNm1 = xlnm.ToString.Trim
                     End If
 
-                    If LedNm1 = lnm Then
+                    If xlnm <> "" AndAlso LedNm1 = lnm Then
                         If e > 0 Then
                             db1 = ""
                             db1 = "" & e.ToString & f
@@ -395,7 +394,7 @@ Partial Public Class Frm_TrialBalance
 
                             If gtot1 = 0 Then
 
-                                mySheet.Cells(i, 3).value = gtot1
+                                mySheet.Cells(i, 4).value = gtot1
                             ElseIf Val(mySheet.Cells(i, 10).value) > Val(mySheet.Cells(i, 11).value) Then
                                 strgtot1 = "" & gtot1.ToString & "Cr"
                                 mySheet.Cells(i, 4).value = strgtot1
@@ -416,6 +415,7 @@ Partial Public Class Frm_TrialBalance
         myWorkBook.Save()
         Me.Cursor = System.Windows.Forms.Cursors.Default
         blnFileOpen = True
+        Finally
         Try
             If (Not myWorkBook Is Nothing) Then myWorkBook.Close(Nothing, Nothing, Nothing)
             myExcel.Workbooks.Close()
@@ -439,6 +439,7 @@ Partial Public Class Frm_TrialBalance
 
         GC.Collect()
         GC.WaitForPendingFinalizers()
+        End Try
     End Sub
 
 End Class
