@@ -60,7 +60,7 @@ Public Class Frm_UserRights
 
     ''' <summary>
     ''' Entries end with the company code formatted to three digits. For example, code 7 gives
-    ''' "007". Elsewhere the company id is taken from Right(text, 1), the final character only.
+    ''' "007". Elsewhere the company id is taken from Right(text, 3), the three-digit suffix.
     ''' </summary>
     Sub FillCompanyName()
         sql = "SELECT CmpNmE, CdCmp FROM MstCmp"
@@ -133,6 +133,7 @@ Public Class Frm_UserRights
 
     Private Sub cmbusername_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbusername.SelectedIndexChanged
         SendKeys.Send("{HOME}")
+        txtappcreditlimit.Text = " "
         Call MenData()
         SendKeys.Send("{HOME}")
     End Sub
@@ -176,7 +177,7 @@ Public Class Frm_UserRights
                 & " Where YearId   = " & YearId & "" _
                 & " And   BranchID = '" & branch & "' " _
                 & " And   UserID   = " & Str(Val(Microsoft.VisualBasic.Right(cmbusername.Text, 5))) & " " _
-                & " And   cmpID   = " & Str(Val(Microsoft.VisualBasic.Right(cmbcmpname.Text, 1))) & ""
+                & " And   cmpID   = " & Str(Val(Microsoft.VisualBasic.Right(cmbcmpname.Text, 3))) & ""
             ' A keyset cursor is used so RecordCount returns a real count.
             T1.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             ' If any saved row exists, MenItmE merges the saved rights into the full menu list.
@@ -243,7 +244,7 @@ Public Class Frm_UserRights
                 sql = sql & " Where YearId   = " & YearId & ""
                 sql = sql & " And   BranchID = '" & branch & "' "
                 sql = sql & " And   UserID   = " & Str(Val(Microsoft.VisualBasic.Right(cmbusername.Text, 5))) & ""
-                sql = sql & " And   cmpID   = " & Str(Val(Microsoft.VisualBasic.Right(cmbcmpname.Text, 1))) & ""
+                sql = sql & " And   cmpID   = " & Str(Val(Microsoft.VisualBasic.Right(cmbcmpname.Text, 3))) & ""
                 sql = sql & " And  menuId  =" & MSF.TextMatrix(MSF.Row, 8)
                 T2.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                 If Not T2.EOF Then
@@ -306,7 +307,7 @@ Public Class Frm_UserRights
                                 & " Where YearId   = " & YearId & "" _
                                 & " And   BranchID = '" & branch & "' " _
                                 & " And   UserID   = " & Str(Val(Microsoft.VisualBasic.Right(cmbusername.Text, 5))) & "" _
-                                & " And   CmpID   = " & Str(Val(Microsoft.VisualBasic.Right(cmbcmpname.Text, 1))) & "" _
+                                & " And   CmpID   = " & Str(Val(Microsoft.VisualBasic.Right(cmbcmpname.Text, 3))) & "" _
                                 & " And   menuid   = " & MSF.TextMatrix(r_valid, 8)
                             T1.Open(sql, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                             T1.Fields("Fshow").Value = IIf(MSF.TextMatrix(r_valid, 2) = "YES", "true", "False")
@@ -315,9 +316,9 @@ Public Class Frm_UserRights
                             T1.Fields("uDelete").Value = IIf(MSF.TextMatrix(r_valid, 5) = "YES", "true", "False")
                             T1.Fields("uView").Value = IIf(MSF.TextMatrix(r_valid, 6) = "YES", "true", "False")
                             T1.Fields("uprinting").Value = IIf(MSF.TextMatrix(r_valid, 7) = "YES", "true", "False")
-                            ' A single space means no limit was entered, so POAppLim is not
-                            ' written.
-                            If txtappcreditlimit.Text = " " Then
+                            ' Empty or a single space means no limit was entered, so POAppLim
+                            ' is not written.
+                            If txtappcreditlimit.Text = "" Or txtappcreditlimit.Text = " " Then
                             Else
                                 T1.Fields("POAppLim").Value = txtappcreditlimit.Text
                             End If
@@ -329,9 +330,9 @@ Public Class Frm_UserRights
                             T1.Close()
                             cn1.Execute("update URights set moduletype = 0 where moduletype is null")
                         ElseIf MSF.TextMatrix(r_valid, 9) = "A" Then
-                            ' Any existing row for this user and menu is removed before the
-                            ' insert, so only one row remains.
-                            cn1.Execute("delete From URights where USerID = " & Str(Val(Microsoft.VisualBasic.Right(cmbusername.Text, 5))) & " and MenuID =  " & MSF.TextMatrix(r_valid, 8))
+                            ' Any existing row for this user, menu, company, year and branch is
+                            ' removed before the insert, so only one row remains.
+                            cn1.Execute("delete From URights where USerID = " & Str(Val(Microsoft.VisualBasic.Right(cmbusername.Text, 5))) & " and MenuID =  " & MSF.TextMatrix(r_valid, 8) & " and YearId = " & YearId & " and BranchID = '" & branch & "' and CmpID = " & Str(Val(Microsoft.VisualBasic.Right(cmbcmpname.Text, 3))))
                             ' The 1=2 condition opens an empty recordset that has the table's
                             ' columns, which AddNew needs.
                             sql = "Select * from URights Where 1=2"
@@ -354,7 +355,7 @@ Public Class Frm_UserRights
                             Else
                                 T1.Fields("POAppLim").Value = txtappcreditlimit.Text
                             End If
-                            T1.Fields("CmpID").Value = Microsoft.VisualBasic.Right(cmbcmpname.Text, 1)
+                            T1.Fields("CmpID").Value = Val(Microsoft.VisualBasic.Right(cmbcmpname.Text, 3))
                             T1.Update()
                             T1.Close()
                             cn1.Execute("update URights set moduletype = 0 where moduletype is null")
