@@ -306,6 +306,7 @@ Partial Class Frm_WOReport
         Me.TabPage2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.TabPage2.CausesValidation = False
         Me.TabPage2.Controls.Add(Me.gridtxtPartnm)
+        Me.TabPage2.Controls.Add(Me.gridtxtitemnm)
         Me.TabPage2.Controls.Add(Me.Panel3)
         Me.TabPage2.Controls.Add(Me.Panel6)
         Me.TabPage2.Controls.Add(Me.chkitemnm)
@@ -340,7 +341,7 @@ Partial Class Frm_WOReport
         Me.gridtxtitemnm.CheckValue = False
         Me.gridtxtitemnm.DbQuery = Nothing
         Me.gridtxtitemnm.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.gridtxtitemnm.Location = New System.Drawing.Point(123, 82)
+        Me.gridtxtitemnm.Location = New System.Drawing.Point(114, 26)
         Me.gridtxtitemnm.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.gridtxtitemnm.Name = "gridtxtitemnm"
         Me.gridtxtitemnm.Size = New System.Drawing.Size(290, 24)
@@ -702,7 +703,6 @@ Partial Class Frm_WOReport
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(637, 403)
         Me.Controls.Add(Me.LblRight)
-        Me.Controls.Add(Me.gridtxtitemnm)
         Me.Controls.Add(Me.ComboBox1)
         Me.Controls.Add(Me.Panel4)
         Me.Controls.Add(Me.TabControl1)
