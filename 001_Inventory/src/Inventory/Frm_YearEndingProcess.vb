@@ -68,6 +68,11 @@ Public Class Frm_YearEndingProcess
         DBOk = False
         ' Only letters, digits and underscore are accepted, because the name is joined directly
         ' into the BACKUP, RESTORE and DELETE text.
+        If Trim(txtNewDB.Text) = "" Then
+            MsgBox("Invalid Database Name", , MsgTitle)
+            txtNewDB.Focus()
+            Exit Sub
+        End If
         For Each ch As Char In Trim(txtNewDB.Text)
             If Not (Char.IsLetterOrDigit(ch) OrElse ch = "_"c) Then
                 MsgBox("Invalid Database Name", , MsgTitle)
@@ -82,11 +87,13 @@ Public Class Frm_YearEndingProcess
         If cn.State = ConnectionState.Closed Then cn.Open()
         dr = cmd.ExecuteReader
         If dr.Read() = True Then
+            dr.Close()
             MsgBox("Given Database Exist", , MsgTitle)
             btnProcess.Enabled = True
             txtNewDB.Focus()
             Exit Sub
         End If
+        dr.Close()
         dbNew = Trim(txtNewDB.Text)
         dfNew = dbNew & "_Data"
         dlNew = dbNew & "_Log"
@@ -107,9 +114,15 @@ Public Class Frm_YearEndingProcess
              & " FROM DISK = 'C:\temp1\" & dbCur & ".bak' With Move '" & dfCur & "' TO '" & dbpth & dfNew & "', Move '" & dlCur & "' TO '" & dbpth & dlNew & "'"
 
         CmdCommit = New SqlClient.SqlCommand(Sql, ConCommit)
-        If ConCommit.State = ConnectionState.Closed Then ConCommit.Open()
-        RecAffct = CmdCommit.ExecuteNonQuery()
-        ConCommit.Close()
+        Try
+            If ConCommit.State = ConnectionState.Closed Then ConCommit.Open()
+            RecAffct = CmdCommit.ExecuteNonQuery()
+        Catch
+            btnProcess.Enabled = True
+            Throw
+        Finally
+            ConCommit.Close()
+        End Try
         ' Old key lists in TempDb are dropped and recreated, so only keys gathered in this run
         ' decide what survives.
         DropTempdb("TrnIndent")
@@ -314,10 +327,10 @@ Public Class Frm_YearEndingProcess
         Dim tmpStr As String = ""
         Dim tmpval As Double
 
-        If Cod > 99 Then
+        If Cod > 98 Then
             tmpval = Trim(Cod) + 1
             NewCd = tmpval.ToString
-        ElseIf Cod > 9 Then
+        ElseIf Cod > 8 Then
             tmpStr = "0"
             tmpval = Trim(Cod) + 1
             NewCd = tmpStr & tmpval.ToString
