@@ -131,9 +131,8 @@ Public Class Frm_target
     End Sub
 
     Private Sub btnsave1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave1.Click
-        ' If the total is over the net value, this clears the boxes, and the update below then
-        ' writes 0 to all twelve months.
-        totaltarget(total)
+        ' If the total is over the net value, this clears the boxes and the save stops here.
+        If totaltarget(total) > Val(lblval.Text) Then Exit Sub
         ' Each month goes through Val, so a blank box is saved as 0. Only the order number is
         ' passed as a parameter.
         Dim sql As String = "Update Trnworkorder set T1 = " & Val(txtfirst.Text).ToString & ", T2=" & Val(txtsecond.Text).ToString & ", T3=" & Val(txtthird.Text).ToString & ", T4=" & Val(txtfourth.Text).ToString & ", T5=" & Val(txtfifth.Text).ToString & ", T6=" & Val(txtsixth.Text).ToString & ", T7=" & Val(txtseventh.Text).ToString & ", T8=" & Val(txteight.Text).ToString & ", T9=" & Val(txtnineth.Text).ToString & ", T10=" & Val(txttenth.Text).ToString & ", T11=" & Val(txteleventh.Text).ToString & ", T12=" & Val(txt12.Text).ToString & " where orderno =@orderno"
@@ -203,13 +202,18 @@ Public Class Frm_target
                 txtsixth.KeyPress, txtseventh.KeyPress, txteight.KeyPress, txtnineth.KeyPress, txttenth.KeyPress, txteleventh.KeyPress, txt12.KeyPress, txttotal.KeyPress
         ' onlynum decides which key survives, and its result replaces the typed character.
         e.KeyChar = Chr(onlynum(Asc(e.KeyChar)))
-        totaltarget(total)
         ' Enter moves focus to the next box, so the amounts can be keyed in tab order.
         If Asc(e.KeyChar) = Keys.Enter Then
             SendKeys.Send("{tab}")
         End If
     End Sub
 
+
+    Private Sub txtfirst_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtfirst.KeyUp, txtsecond.KeyUp, txtthird.KeyUp, txtfourth.KeyUp, txtfifth.KeyUp, _
+                txtsixth.KeyUp, txtseventh.KeyUp, txteight.KeyUp, txtnineth.KeyUp, txttenth.KeyUp, txteleventh.KeyUp, txt12.KeyUp, txttotal.KeyUp
+        ' The key has reached the box by now, so the total includes it.
+        totaltarget(total)
+    End Sub
 
     Private Sub Gridwo_TKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Gridwo.TKeyPress
         ' 13 is Enter. A blank order number hides the date and value labels, and anything else
