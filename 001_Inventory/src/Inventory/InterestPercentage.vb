@@ -18,7 +18,7 @@ Public Class InterestPercentage
 
     End Sub
     Public Sub code()
-        ' Any failure is caught and ignored, so txtcode keeps whatever text it had before.
+        ' Any failure is caught and reported, and txtcode is cleared so no earlier number remains.
         Try
             Dim temp As String
             ' The connection is shared, so it is closed first because Open would throw if it were
@@ -41,7 +41,8 @@ Public Class InterestPercentage
 
             cn.Close()
         Catch ex As Exception
-            ex.ToString()
+            Me.txtcode.Text = ""
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, MsgTitle)
         End Try
     End Sub
 
@@ -63,9 +64,14 @@ Public Class InterestPercentage
         cmd.Parameters.AddWithValue("@per4", txtpercentage4.Text)
         cmd.Parameters.AddWithValue("@entno", txtcode.Text)
         cn.Close()
-        cn.Open()
-        recupd = cmd.ExecuteNonQuery
-        cn.Close()
+        Try
+            cn.Open()
+            recupd = cmd.ExecuteNonQuery
+        Catch ex As SqlException
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, MsgTitle)
+        Finally
+            cn.Close()
+        End Try
         If recupd > 0 Then
             MsgBox("Record Updated Sucessfully !!!", MsgBoxStyle.OkOnly, MsgTitle)
             cn.Close()
