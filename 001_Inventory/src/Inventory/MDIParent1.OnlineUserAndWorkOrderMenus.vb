@@ -111,6 +111,8 @@ Partial Public Class MDIParent1
 
     Private Sub TenderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TenderToolStripMenuItem.Click
         Frm_NewWorkOrder.MdiParent = Me
+        Get_Right(UserCode, NewWorkOrderToolStripMenuItem1.Tag, branch, 1, URights)
+        If URights.Fshow = 0 Then Exit Sub
         Frm_NewWorkOrder.Show()
     End Sub
 
