@@ -60,7 +60,7 @@ Partial Public Class MDIParent1
         sql = sql & vbCrLf & " FROM MstItm, TrnMINL, TrnMIN"
         sql = sql & vbCrLf & " where  MstItm.CdItem = TrnMINL.CdItem and TrnMINL.data<>'OPN' and TrnMINL.entno=TrnMIN.entno and mindt <= @dt"
         sql = sql & vbCrLf & " and   (TrnMINL.IsEditDel = 'c') and tempdb.dbo.Rpt_Stock.CdItem = MstItm.CdItem  and "
-        sql = sql & vbCrLf & " tempdb.dbo.Rpt_Stock.host =host_name() )"
+        sql = sql & vbCrLf & " tempdb.dbo.Rpt_Stock.host =host_name() ) where host =host_name()"
         sql = sql & vbCrLf & " "
         ' Opening ('OPN') rows are added with no date filter, net of their prior-year issue and
         ' return columns.
@@ -73,12 +73,12 @@ Partial Public Class MDIParent1
         sql = sql & vbCrLf & " FROM         TrnSubIssueL INNER JOIN"
         sql = sql & vbCrLf & " TrnIssue ON TrnSubIssueL.EntNo = TrnIssue.EntNo"
         sql = sql & vbCrLf & " WHERE     (TrnIssue.IsEditDel = 'c') and tempdb.dbo.Rpt_Stock.CdItem =  TrnSubIssueL.CdItem"
-        sql = sql & vbCrLf & " and issuedt <=@dt and tempdb.dbo.Rpt_Stock.host =host_name() )"
+        sql = sql & vbCrLf & " and issuedt <=@dt and tempdb.dbo.Rpt_Stock.host =host_name() ) where host =host_name()"
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Stock set issret =(SELECT     isnull(SUM(TrnReturnL.RetQty),0)"
         sql = sql & vbCrLf & " FROM  TrnReturn INNER JOIN"
         sql = sql & vbCrLf & " TrnReturnL ON TrnReturn.EntNo = TrnReturnL.EntNo"
         sql = sql & vbCrLf & " WHERE (TrnReturn.IsEditDel = 'c') and tempdb.dbo.Rpt_Stock.CdItem =  TrnReturnL.CdItem"
-        sql = sql & vbCrLf & " and retdt <= @dt and tempdb.dbo.Rpt_Stock.host =host_name() )"
+        sql = sql & vbCrLf & " and retdt <= @dt and tempdb.dbo.Rpt_Stock.host =host_name() ) where host =host_name()"
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Stock set Inword = 0 where  Inword is null"
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Stock set issue  = 0 where  issue  is null"
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Stock set issret = 0 where  issret is null"
@@ -104,7 +104,7 @@ Partial Public Class MDIParent1
         ' Newest receipts come first, so stock is matched to the latest receipts. Each line's
         ' quantity is net of prior-year issues and returns, the same net used for opening rows in
         ' Inword.
-        sql = sql & vbCrLf & " SELECT     EntNo, CdItem, Approvedqty-preyearissue+preyearreturn as Approvedqty FROM TrnMINL WHERE  iseditdel='C' and  (CdItem = @item) ORDER BY autono DESC"
+        sql = sql & vbCrLf & " SELECT     EntNo, CdItem, Approvedqty-preyearissue+preyearreturn as Approvedqty FROM TrnMINL WHERE  iseditdel='C' and isnull((select top 1 M.MINDt from TrnMIN M where M.EntNo = TrnMINL.EntNo),'2011-04-01')<=@dt and  (CdItem = @item) ORDER BY autono DESC"
         sql = sql & vbCrLf & " "
         sql = sql & vbCrLf & " OPEN Entno_Min;"
         sql = sql & vbCrLf & " FETCH NEXT FROM Entno_Min into @Min,@item01,@AppQty"
@@ -174,7 +174,7 @@ Partial Public Class MDIParent1
         sql = sql & vbCrLf & " (SELECT top 1  newrate"
         sql = sql & vbCrLf & " FROM        TrnMINL  L where  tempdb.dbo.Rpt_Age.minentno=L.EntNo  and tempdb.dbo.Rpt_Age.cditem = l.cditem)"
         ' Rows dated after @dt are removed only after ages and rates have been set.
-        sql = sql & vbCrLf & " delete from tempdb.dbo.Rpt_Age where date > @dt"
+        sql = sql & vbCrLf & " delete from tempdb.dbo.Rpt_Age where date > @dt and host =host_name()"
         sql = sql & vbCrLf & " "
         ' miniss sums issueunitqty over all dates; @dt does not limit it.
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Stock set miniss=(select sum(trnminl.issueunitqty) from trnminl where trnminl.iseditdel='c' and trnminl.cditem=tempdb.dbo.Rpt_Stock.cditem)"
@@ -244,7 +244,7 @@ Partial Public Class MDIParent1
         sql = sql & vbCrLf & " FROM MstItm, TrnMINL, TrnMIN "
         sql = sql & vbCrLf & " where  MstItm.CdItem = TrnMINL.CdItem and TrnMINL.data<>'OPN' and TrnMINL.entno=TrnMIN.entno and mindt <= @dt"
         sql = sql & vbCrLf & " and   (TrnMINL.IsEditDel = 'c') and tempdb.dbo.Rpt_Stock.CdItem = MstItm.CdItem  and "
-        sql = sql & vbCrLf & " tempdb.dbo.Rpt_Stock.host =host_name() )"
+        sql = sql & vbCrLf & " tempdb.dbo.Rpt_Stock.host =host_name() ) where host =host_name()"
         sql = sql & vbCrLf & " "
         ' Opening ('OPN') rows are added with no date filter, net of their prior-year issue and
         ' return columns.
@@ -257,12 +257,12 @@ Partial Public Class MDIParent1
         sql = sql & vbCrLf & " FROM         TrnSubIssueL INNER JOIN"
         sql = sql & vbCrLf & " TrnIssue ON TrnSubIssueL.EntNo = TrnIssue.EntNo"
         sql = sql & vbCrLf & " WHERE     (TrnIssue.IsEditDel = 'c') and tempdb.dbo.Rpt_Stock.CdItem =  TrnSubIssueL.CdItem"
-        sql = sql & vbCrLf & " and issuedt <=@dt and tempdb.dbo.Rpt_Stock.host =host_name() )"
+        sql = sql & vbCrLf & " and issuedt <=@dt and tempdb.dbo.Rpt_Stock.host =host_name() ) where host =host_name()"
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Stock set issret =(SELECT     isnull(SUM(TrnReturnL.RetQty),0)"
         sql = sql & vbCrLf & " FROM  TrnReturn INNER JOIN"
         sql = sql & vbCrLf & " TrnReturnL ON TrnReturn.EntNo = TrnReturnL.EntNo"
         sql = sql & vbCrLf & " WHERE (TrnReturn.IsEditDel = 'c') and tempdb.dbo.Rpt_Stock.CdItem =  TrnReturnL.CdItem"
-        sql = sql & vbCrLf & " and retdt <= @dt and tempdb.dbo.Rpt_Stock.host =host_name() )"
+        sql = sql & vbCrLf & " and retdt <= @dt and tempdb.dbo.Rpt_Stock.host =host_name() ) where host =host_name()"
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Stock set Inword = 0 where  Inword is null"
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Stock set issue  = 0 where  issue  is null"
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Stock set issret = 0 where  issret is null"
@@ -284,10 +284,10 @@ Partial Public Class MDIParent1
         sql = sql & vbCrLf & " "
         sql = sql & vbCrLf & " DECLARE Entno_Min CURSOR FOR"
         sql = sql & vbCrLf & " "
-        ' Only receipt lines dated strictly before @dt are allocated, and a null min_dt counts as
-        ' the fixed fallback date. Lines dated on @dt itself are skipped here, even though the
-        ' stock totals above include them.
-        sql = sql & vbCrLf & " SELECT     Autono,EntNo, CdItem, Approvedqty-preyearissue+preyearreturn as Approvedqty FROM TrnMINL WHERE  iseditdel='C' and isnull(min_dt,'2011-04-01')<@dt and  (CdItem = @item) ORDER BY autono DESC"
+        ' Only receipt lines dated on or before @dt are allocated, and a null min_dt counts as
+        ' the fixed fallback date. Lines dated on @dt itself are included, as in the
+        ' stock totals above.
+        sql = sql & vbCrLf & " SELECT     Autono,EntNo, CdItem, Approvedqty-preyearissue+preyearreturn as Approvedqty FROM TrnMINL WHERE  iseditdel='C' and isnull(min_dt,'2011-04-01')<=@dt and  (CdItem = @item) ORDER BY autono DESC"
         sql = sql & vbCrLf & " "
         sql = sql & vbCrLf & " OPEN Entno_Min;"
         sql = sql & vbCrLf & " FETCH NEXT FROM Entno_Min into @MinAuto, @Min,@item01,@AppQty"
@@ -338,19 +338,19 @@ Partial Public Class MDIParent1
         sql = sql & vbCrLf & " "
         ' Rows dated after @dt are removed before ages are worked out, so the age steps below only
         ' see receipts up to @dt.
-        sql = sql & vbCrLf & " delete from tempdb.dbo.Rpt_Age where date > @dt"
+        sql = sql & vbCrLf & " delete from tempdb.dbo.Rpt_Age where date > @dt and host =host_name()"
         sql = sql & vbCrLf & " "
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Age set tempdb.dbo.Rpt_Age.age  ="
         ' Age is counted in whole days up to @dt. Example: a receipt dated 10 days before @dt has
         ' age 10.
         sql = sql & vbCrLf & " (SELECT top 1    DATEDIFF(d, M.MINDt, @dt) AS Age"
-        sql = sql & vbCrLf & " FROM         TrnMIN   M ,TrnMINL  L where M.EntNo = L.EntNo and tempdb.dbo.Rpt_Age.minentno=L.EntNo )"
+        sql = sql & vbCrLf & " FROM         TrnMIN   M ,TrnMINL  L where M.EntNo = L.EntNo and tempdb.dbo.Rpt_Age.minentno=L.EntNo ) where host =host_name()"
         sql = sql & vbCrLf & " "
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Age set tempdb.dbo.Rpt_Age.age  ="
         sql = sql & vbCrLf & " (select top 1 datediff(d,l.min_dt,@dt) as age"
-        sql = sql & vbCrLf & " from trnminl as l where tempdb.dbo.Rpt_Age.minentno=l.EntNo and tempdb.dbo.Rpt_Age.age  is null)where tempdb.dbo.Rpt_Age.age  is null"
+        sql = sql & vbCrLf & " from trnminl as l where tempdb.dbo.Rpt_Age.minentno=l.EntNo and tempdb.dbo.Rpt_Age.age  is null)where tempdb.dbo.Rpt_Age.age  is null and host =host_name()"
         sql = sql & vbCrLf & " "
-        sql = sql & vbCrLf & " update  tempdb.dbo.Rpt_Age set tempdb.dbo.Rpt_Age.age  = DATEDIFF(d, '2011-04-01', @dt) where  tempdb.dbo.Rpt_Age.age  is null"
+        sql = sql & vbCrLf & " update  tempdb.dbo.Rpt_Age set tempdb.dbo.Rpt_Age.age  = DATEDIFF(d, '2011-04-01', @dt) where  tempdb.dbo.Rpt_Age.age  is null and host =host_name()"
         sql = sql & vbCrLf & " "
         sql = sql & vbCrLf & " ---Update Rate"
         sql = sql & vbCrLf & " update tempdb.dbo.Rpt_Age set tempdb.dbo.Rpt_Age.rate  ="
