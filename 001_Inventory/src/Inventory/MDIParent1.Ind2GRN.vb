@@ -182,7 +182,7 @@ Partial Public Class MDIParent1
         ' GRNs are reached through inspection and intimation records matched to receipt header
         ' @mano and the item. Every document in that chain must be marked 'c'.
         sql = sql + vbCrLf + " WHERE     (TrnMINL.CdItem = @cditem) AND (TrnGRN.IsEditDel = 'c') AND (TrnInspection.IsEditDel = 'c') AND (TrnIntimation.IsEditDel = 'c') AND (TrnMIN.IsEditDel = 'c') AND "
-        sql = sql + vbCrLf + " (TrnInspection.MinEntNo = @mano)"
+        sql = sql + vbCrLf + " (TrnInspection.MinEntNo = @mano) AND (TrnMINL.AutoNo = @MLANO)"
         sql = sql + vbCrLf + " ORDER BY TrnGRN.Series, TrnGRN.CdGRNNo"
         sql = sql + vbCrLf + " OPEN GRN"
         sql = sql + vbCrLf + " FETCH NEXT FROM GRN INTO @GRNENTNO,@GRNSER,@GRNNO,@GRNDT, @GRNQTY, @GRNRATE, @GRNAMT,@BILLNO,@BILLDATE"
@@ -221,9 +221,11 @@ Partial Public Class MDIParent1
         ' nothing. Closing first lets Open succeed from either state.
         cn.Close()
         cn.Open()
+        ' An existing IND2GRN is dropped first, so CREATE PROCEDURE installs the current text on
+        ' every run.
+        Dim dropCmd As New SqlClient.SqlCommand("IF OBJECT_ID('dbo.IND2GRN', 'P') IS NOT NULL DROP PROCEDURE [dbo].[IND2GRN]", cn)
+        dropCmd.ExecuteNonQuery()
         cmd = New SqlClient.SqlCommand(sql, cn)
-        ' There is no existence check, so CREATE PROCEDURE raises an error once IND2GRN is already
-        ' in the database. ExecuteNonQuery surfaces that as a SqlException.
         cmd.ExecuteNonQuery()
 
     End Sub
