@@ -20,7 +20,7 @@ Partial Public Class MDIParent1
         sql &= "[PoEntNo] [bigint] NULL,"
         sql &= "[PoSeries] [varchar](50)   NULL,"
         sql &= "[PoNo] [int] NULL,"
-        sql &= "[PoPartyNme] [int] NULL,"
+        sql &= "[PoPartyNme] [varchar](50)  NULL,"
         sql &= "[PoDate] [datetime] NULL,"
         sql &= "[PoQty] [float] NULL,"
         sql &= "[PoRate] [float] NULL,"
@@ -201,7 +201,7 @@ Partial Public Class MDIParent1
         sql &= vbCrLf & "                      TrnMIN M ON L.EntNo = M.EntNo"
         ' Receipt lines with no header or no date are compared using the fixed default date
         ' instead of being dropped.
-        sql &= vbCrLf & "WHERE     (ISNULL(M.MINDt, '01/04/2010') <= @dt) and l.iseditdel='C' and l.CdItem = @item ORDER BY l.EntNo DESC"
+        sql &= vbCrLf & "WHERE     (ISNULL(M.MINDt, '2011-04-01') <= @dt) and l.iseditdel='C' and l.CdItem = @item ORDER BY l.EntNo DESC"
         sql &= vbCrLf & " OPEN Entno_Min;"
         sql &= vbCrLf & " FETCH NEXT FROM Entno_Min into @Min,@item01,@AppQty"
         sql &= vbCrLf & " WHILE @@FETCH_STATUS = 0"
@@ -350,10 +350,10 @@ Partial Public Class MDIParent1
         sql &= "@Tm_CusAmt float" & vbCrLf
         sql &= "as" & vbCrLf
         sql &= "IF @etyp = 'I' " & vbCrLf
+        sql &= " begin" & vbCrLf
         ' The new entry number is one above the current highest, or 1 when TrnPur is empty. With a
         ' highest of 41, the new row gets 42.
         sql &= "SELECT @Entno = isnull(max(Entno),0) +1 FROM TrnPur " & vbCrLf
-        sql &= " begin" & vbCrLf
         sql &= "INSERT INTO TrnPur ( EntNo, InvNo, InvDT, ItoI, BtoB, AllBox, CdComi, PTyp,CCtyp, PurHead, CdLed, PartyNm, Add1, Add2, Area, Oth1, Oth2, Oth3, RegCol, NtWt, Rate, AssVal, Tp1, Ta1, Tp2, Ta2, Tp3, Ta3, Tp4, Ta4, Tp5, Ta5, Tp6, Ta6, Tp7, Ta7, Tp8, Ta8, Tp9, Ta9, Tp10, Ta10, Tp11, Ta11, Tp12, Ta12, Tp13, Ta13, Tp14, Ta14, Tp15, Ta15, PayTerm, RecPayemt, PenPayment, Status, CdUser, UserDT, Remk, PurTyp, Manual, CdLedC, Hostid, IntSta, IntAmt, DisAmt, CusAmt, Tm_RecPayemt, Tm_DisAmt, Tm_CusAmt )" & vbCrLf
         sql &= "VALUES( @EntNo, @InvNo, @InvDT, @ItoI, @BtoB, @AllBox, @CdComi, @PTyp,@CCtyp, @PurHead, @CdLed, @PartyNm, @Add1, @Add2, @Area, @Oth1, @Oth2, @Oth3, @RegCol, @NtWt, @Rate, @AssVal, @Tp1, @Ta1, @Tp2, @Ta2, @Tp3, @Ta3, @Tp4, @Ta4, @Tp5, @Ta5, @Tp6, @Ta6, @Tp7, @Ta7, @Tp8, @Ta8, @Tp9, @Ta9, @Tp10, @Ta10, @Tp11, @Ta11, @Tp12, @Ta12, @Tp13, @Ta13, @Tp14, @Ta14, @Tp15, @Ta15, @PayTerm, @RecPayemt, @PenPayment, @Status, @CdUser, @UserDT, @Remk, @PurTyp, @Manual, @CdLedC, @Hostid, @IntSta, @IntAmt, @DisAmt, @CusAmt, @Tm_RecPayemt, @Tm_DisAmt, @Tm_CusAmt )" & vbCrLf
         sql &= "End" & vbCrLf
