@@ -60,16 +60,20 @@ Partial Module Module1
         ' Closing first lets Open succeed whether or not the connection was left open.
         cn.Close()
         cn.Open()
-        Dim dr101 As SqlClient.SqlDataReader
-        dr101 = cmd.ExecuteReader
-        If dr101.HasRows Then
-            While dr101.Read
-                branch = dr101.GetString(0)
-                branchcd = dr101.GetString(1)
-                CrNote_Cd = dr101.GetString(2)
-            End While
-        End If
-        cn.Close()
+        Dim dr101 As SqlClient.SqlDataReader = Nothing
+        Try
+            dr101 = cmd.ExecuteReader
+            If dr101.HasRows Then
+                While dr101.Read
+                    branch = dr101.GetString(0)
+                    branchcd = dr101.GetString(1)
+                    CrNote_Cd = dr101.GetString(2)
+                End While
+            End If
+        Finally
+            If dr101 IsNot Nothing Then dr101.Close()
+            cn.Close()
+        End Try
     End Sub
     Public go_cd As Object, lo_cd As Object
     Public go_GrdBkColor As Object, lo_GrdBkColor As Object
