@@ -339,6 +339,8 @@ Public Class NEWRep
             dr = CMD4.ExecuteReader
             If dr.Read Then
                 rsetnm = dr.GetString(0)
+            Else
+                rsetnm = ""
             End If
             '-----------------------------
 
@@ -502,7 +504,7 @@ Public Class NEWRep
     End Sub
 
 
-    Private Sub R1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles R1.CheckedChanged, R2.CheckedChanged, R3.CheckedChanged
+    Private Sub R1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles R1.CheckedChanged, R2.CheckedChanged, R3.CheckedChanged, R4.CheckedChanged, R5.CheckedChanged, R6.CheckedChanged, R7.CheckedChanged, R8.CheckedChanged, R9.CheckedChanged, R10.CheckedChanged
 
         'FOR CONTROLS
         Dim FINDSTRING As String
