@@ -150,6 +150,7 @@ Public Class PurchaseSaleStatus
         ' would throw.
         cn.Close()
         cn.Open()
+        Try
         k = 1
         dr = cmd.ExecuteReader
         ' Setting Rows to 1 drops all old data rows, then Rows is set to 2. Each record adds one
@@ -221,6 +222,10 @@ Public Class PurchaseSaleStatus
             k = k + 1
         End While
         AxMSFlexGrid2.Visible = True
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cn.Close()
+        End Try
     End Sub
 
     Private Sub AxMSFlexGrid2_ClickEvent(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxMSFlexGrid2.ClickEvent
