@@ -161,6 +161,7 @@ Public Class TaxSetMst
                 MSF.set_TextMatrix(MSF.Row, 8, recent)
 
             Else
+                cn.Close()
                 MsgBox("Please Checked The TaxFeild Name !....", MsgBoxStyle.Information, MsgTitle)
                 AtxtSet.Focus()
                 Exit Sub
@@ -257,21 +258,21 @@ Public Class TaxSetMst
             Dim Find_Txt As String
 
             MSF.set_TextMatrix(MSF.Rows - 1, 0, recent.ToString())
-            Find_Txt = IIf(IsDBNull(dr.GetString(11)), "", dr.GetString(11))
+            Find_Txt = If(dr.IsDBNull(11), "", dr.GetString(11))
             MSF.set_TextMatrix(MSF.Rows - 1, 1, Find_Txt.ToString())
-            Find_Txt = IIf(IsDBNull(dr.GetString(3)), "+", dr.GetString(3))
+            Find_Txt = If(dr.IsDBNull(3), "+", dr.GetString(3))
             MSF.set_TextMatrix(MSF.Rows - 1, 2, Find_Txt.ToString)
             Dim Find_Val As Double
-            Find_Val = IIf(IsDBNull(dr.GetDouble(4)), "0.00", Format(dr.GetDouble(4), "0.00"))
+            Find_Val = If(dr.IsDBNull(4), "0.00", Format(dr.GetDouble(4), "0.00"))
             MSF.set_TextMatrix(MSF.Rows - 1, 3, Find_Val)
-            Find_Txt = IIf(IsDBNull(dr.GetString(5)), "", dr.GetString(5))
+            Find_Txt = If(dr.IsDBNull(5), "", dr.GetString(5))
             MSF.set_TextMatrix(MSF.Rows - 1, 4, Find_Txt.ToString)
-            Find_Txt = IIf(IsDBNull(dr.GetByte(8)), "", dr.GetByte(8))
+            Find_Txt = If(dr.IsDBNull(8), "", dr.GetByte(8).ToString())
             MSF.set_TextMatrix(MSF.Rows - 1, 5, Find_Txt.ToString)
             Dim Find_Int As Integer
-            Find_Int = IIf(IsDBNull(dr.GetByte(7)), "", dr.GetByte(7))
+            Find_Int = If(dr.IsDBNull(7), 0, CInt(dr.GetByte(7)))
             MSF.set_TextMatrix(MSF.Rows - 1, 6, Find_Int)
-            Find_Int = IIf(IsDBNull(dr.GetByte(9)), "", dr.GetByte(9))
+            Find_Int = If(dr.IsDBNull(9), 0, CInt(dr.GetByte(9)))
             MSF.set_TextMatrix(MSF.Rows - 1, 7, Find_Int)
 
             Find_Int = dr.GetByte(6)
@@ -309,9 +310,10 @@ Public Class TaxSetMst
             cmd.Parameters.AddWithValue("@Entno", txtcode.Text)
             cn.Open()
 
-            cmd.ExecuteReader()
+            cmd.ExecuteNonQuery()
+            cn.Close()
             MsgBox("Record Is Deleted !....", MsgBoxStyle.OkOnly, MsgTitle)
-            Call btndelete_Click(sender, e)
+            cmbcomd_SelectedIndexChanged(sender, e)
         End If
     End Sub
 
