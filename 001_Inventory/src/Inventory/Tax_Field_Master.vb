@@ -134,12 +134,12 @@ Public Class Tax_Field_Master
         If Asc(e.KeyChar) = 13 Then
             MSFTAXMASTER.Text = txtsettaxfeildmaster.Text
             If txtsettaxfeildmaster.Text <> "" Then
-                ' Rows-2 leaves out the last row. The check covers every column of every other
-                ' row, ignoring case, so a value that matches a rate or label also counts. The
+                ' Rows-2 leaves out the last row. The check covers the name column of every other
+                ' row, ignoring case, and only when a name is being entered. The
                 ' cell was already written at 241, so a duplicate only blocks the move to the next
                 ' cell.
                 For k = 1 To MSFTAXMASTER.Rows - 2
-                    For j = 1 To MSFTAXMASTER.Cols - 1
+                    For j = 1 To IIf(MSFTAXMASTER.Col = 1, 1, 0)
                         If k <> MSFTAXMASTER.Row Then
                             If txtsettaxfeildmaster.Text.ToUpper = MSFTAXMASTER.TextMatrix(k, j).ToUpper Then
                                 MsgBox("TaxName Is Already Exits")
@@ -186,8 +186,8 @@ Public Class Tax_Field_Master
             j = 1
 
             While k > 0
-                ' Saving stops at the first row with an empty name; later rows are not stored.
-                If MSFTAXMASTER.TextMatrix(j, 1) = "" Then GoTo okk
+                ' Rows with an empty name are skipped; later rows are still stored.
+                If MSFTAXMASTER.TextMatrix(j, 1) <> "" Then
                 ' Right after the delete, MAX is DBNull, which becomes "", so EntNo restarts at 1
                 ' and follows the grid order.
                 cmd = New SqlClient.SqlCommand("select MAX(Entno) from MstTaxFeildM", cn)
@@ -205,6 +205,7 @@ Public Class Tax_Field_Master
                 cmd.Parameters.AddWithValue("@Gujarati", MSFTAXMASTER.TextMatrix(j, 3))
                 If cn.State = ConnectionState.Closed Then cn.Open()
                 n = cmd.ExecuteNonQuery
+                End If
                 k = k - 1
                 j = j + 1
             End While
