@@ -355,7 +355,7 @@ Partial Public Class frm103_LedgerMaster
                 ElseIf cmbAPA.Text = "Pending" Then
                     sql = "select lednme [Ledger Name]  from mstledger where Approve='0' and deactive='N' order by lednme "
                     btndelete1.Enabled = False
-                    btnsave1.Enabled = IIf(URights.Del = "1", True, False)
+                    btnsave1.Enabled = IIf(URights.Add = "1", True, False)
                 Else
                     sql = "select LedNme from MstLedger where tablename='Ledger' order by LedNme"
                     btndelete1.Enabled = False
@@ -364,6 +364,7 @@ Partial Public Class frm103_LedgerMaster
             End If
 
 
+            cn.Close()
             cn.Open()
             Dim cm As New SqlCommand(sql, cn)
             Dim reader As SqlDataReader = cm.ExecuteReader
