@@ -166,7 +166,7 @@ Partial Public Class frm103_LedgerMaster
             cmd.Parameters.AddWithValue("@Purlimit", Lcpur)
             cmd.Parameters.AddWithValue("@tablename", "Ledger")
             cmd.Parameters.AddWithValue("@CdUser", Convert.ToString(UserCode))
-            Dim userdate As String = VB6.Format(Convert.ToString(System.DateTime.Now).Substring(0, 18), "dd-mmm-yyyy hh:mm:ss")
+            Dim userdate As String = VB6.Format(System.DateTime.Now, "dd-mmm-yyyy hh:mm:ss")
             cmd.Parameters.AddWithValue("@UserDt", userdate)
             cmd.Parameters.AddWithValue("@Host", Convert.ToString(host1))
             cmd.Parameters.AddWithValue("@check", "update")
@@ -327,7 +327,7 @@ Partial Public Class frm103_LedgerMaster
     ''' caller, which continues either way.
     ''' </summary>
     Private Sub checkLed()
-        sql = "select lednme from Mstledger where ledmne=@LedNme"
+        sql = "select lednme from Mstledger where lednme=@LedNme"
         cn.Close()
         cn.Open()
         cmd = New SqlClient.SqlCommand(sql, cn)
