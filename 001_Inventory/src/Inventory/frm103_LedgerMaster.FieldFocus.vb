@@ -88,8 +88,8 @@ Partial Public Class frm103_LedgerMaster
                 cn.Open()
 
                 dr = cmd.ExecuteReader
-                ' The list is cleared only after ExecuteReader succeeds, so a failed query leaves
-                ' the previous matches on screen.
+                ' The list is cleared only after ExecuteReader succeeds. A failed query clears it
+                ' in the handler below.
                 lboxledger.Items.Clear()
                 Do While dr.Read = True
                     lboxledger.Items.Add(dr.GetString(0))
@@ -97,7 +97,9 @@ Partial Public Class frm103_LedgerMaster
                 cn.Close()
             End If
         Catch ex As Exception
-            ex.ToString()
+            cn.Close()
+            lboxledger.Items.Clear()
+            LBMessage.Text = ex.Message
         End Try
 
     End Sub
