@@ -62,7 +62,6 @@ Partial Public Class frm103_LedgerMaster
     End Sub
     Private Sub txtcreditlimit_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtcreditlimit.Leave
         txtcreditlimit.BackColor = lo_txt
-        btnsave1.Focus()
     End Sub
     Private Sub txtexppercentage_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtExpPercentage.Enter
         txtExpPercentage.BackColor = go_txt
