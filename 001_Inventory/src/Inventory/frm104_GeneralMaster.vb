@@ -162,7 +162,7 @@ Public Class frm104_GeneralMaster
             ' InsertLog works on ConCommit, which is opened just for the call and closed after it.
             ' "C" marks a creation.
             ConCommit.Close() : ConCommit.Open()
-            InsertLog(cbmaster.SelectedItem, txtnameeng.Text, Val(txtmstid.Text), 0, "C")
+            InsertLog(cbmaster.SelectedItem, txtnameeng.Text, n, 0, "C")
             ConCommit.Close()
 
             If i > 0 Then
@@ -401,6 +401,9 @@ Public Class frm104_GeneralMaster
         Loop
         cn.Close()
 
+        btnsave1.Enabled = IIf((URights.Edit = 0), False, True)
+        btndelete1.Enabled = IIf((URights.Del = 0), False, True)
+
         ' Each block disables delete when the MstID appears in a referencing table. A test runs
         ' only while delete is still enabled, so the first hit decides.
         If LbMStNm.Text = "DEPARTMENT" Then
@@ -510,8 +513,8 @@ Public Class frm104_GeneralMaster
         End If
         fl = True
 
-        btnsave1.Enabled = IIf((URights.Edit = 0), False, True)
-        btndelete1.Enabled = IIf((URights.Del = 0), False, True)
+        btnsave1.Enabled = btnsave1.Enabled And URights.Edit <> 0
+        btndelete1.Enabled = btndelete1.Enabled And URights.Del <> 0
 
     End Sub
 
@@ -688,6 +691,7 @@ Public Class frm104_GeneralMaster
         txtdet2eng.Text = ""
         txtdet3eng.Text = ""
         txtmstid.Text = ""
+        lblcheckname.Text = ""
         txtnameeng.Focus()
         fl = True
     End Sub
@@ -721,12 +725,12 @@ Public Class frm104_GeneralMaster
 
         If txtdet2eng.Text <> "" Then
             ' Duplicate1 "N" or "n" means Det2 values must not repeat within this master; any
-            ' other value allows repeats. The check blocks only when more than one existing row
-            ' has the same Det2.
+            ' other value allows repeats. A new entry is blocked when any existing row has the
+            ' same Det2; a loaded entry when another row besides its own one has it.
             If d1 = "n" Or d1 = "N" Then
 
 
-                If chkdup1() > 1 Then
+                If chkdup1() > IIf(txtmstid.TextLength > 0, 1, 0) Then
                     MsgBox("Duplicate Detail", MsgBoxStyle.OkOnly, MsgTitle)
                     e1 = False
                 Else
