@@ -263,7 +263,7 @@ Partial Public Class MDIParent1
         sql &= vbCrLf & " FROM        TrnMINL  L where  tempdb.dbo.Rpt_Age.minentno=L.EntNo  and tempdb.dbo.Rpt_Age.cditem = l.cditem)"
         ' This runs after the default date is filled, so rows carrying the default are also
         ' removed when it is later than @dt.
-        sql &= vbCrLf & " delete from tempdb.dbo.Rpt_Age where date > @dt"
+        sql &= vbCrLf & " delete from tempdb.dbo.Rpt_Age where date > @dt and host =host_name()"
         cn.Close()
         cn.Open()
         cmd = New SqlCommand(sql, cn)
