@@ -283,4 +283,29 @@ Public Class StoreReportTests
                    LogOff(main)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Multi_report_prints_the_fourth_report_of_a_tab()
+        ' Three more reports on the first tab; the fourth lists only the spring.
+        host.Exec("insert into R_Set_H (RptNm, formNM, TabNm, ctnm, sql, ordby, rptnmrset, t1) values " &
+                  "('NR TWO', 'NewRep', 'TabPage1', 'R2', 'select ItemNo, ItemNmE, Unit from MstItm where Data = ''ITM''', ' order by ItemNo', 'NRItemList', 'Two'), " &
+                  "('NR THREE', 'NewRep', 'TabPage1', 'R3', 'select ItemNo, ItemNmE, Unit from MstItm where Data = ''ITM''', ' order by ItemNo', 'NRItemList', 'Three'), " &
+                  "('NR SPRINGS', 'NewRep', 'TabPage1', 'R4', 'select ItemNo, ItemNmE, Unit from MstItm where ItemNo = ''I602''', ' order by ItemNo', 'NRItemList', 'Springs')")
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim html = Print(main, main.MultiReportToolStripMenuItem, Sub(f)
+                                                                                    Dim r = CType(f, NEWRep)
+                                                                                    Assert.Equal("NR SPRINGS", r.R4.Text)
+                                                                                    r.R4.Select()
+                                                                                    r.R4.Checked = True
+                                                                                End Sub)
+                       Assert.Contains("SPRING M8", html)
+                       Assert.DoesNotContain("WASHER M8", html)
+                       LogOff(main)
+                   End Sub)
+        Finally
+            host.Exec("delete from R_Set_H where RptNm in ('NR TWO', 'NR THREE', 'NR SPRINGS')")
+        End Try
+    End Sub
 End Class
