@@ -148,12 +148,9 @@ x:
                 cn.Open()
                 dr = cmd.ExecuteReader()
                 If (dr.Read()) Then
-                    ' Another ledger holds the name, whatever its letter case.
-                    If String.Compare(txtlegnme.Text, dr.GetString(0), True) = 0 Then
-                        MsgBox("This ledger name is already exists in database", , MsgTitle)
-                        txtlegnme.Focus()
-                        code()
-                    End If
+                    ' Another ledger holds the name, whatever its letter case or trailing spaces.
+                    MsgBox("This ledger name is already exists in database", , MsgTitle)
+                    txtlegnme.Focus()
                 Else
                     updateproc()
                 End If
@@ -165,11 +162,9 @@ x:
             cn.Open()
             dr = cmd.ExecuteReader()
             If (dr.Read()) Then
-                If String.Compare(txtlegnme.Text, dr.GetString(0), True) = 0 Then
-                    MsgBox("This ledger name is already exists in database", , MsgTitle)
-                    txtlegnme.Focus()
-                    code()
-                End If
+                MsgBox("This ledger name is already exists in database", , MsgTitle)
+                txtlegnme.Focus()
+                code()
             Else
                 ' Counts failed code reservations. Three attempts are made in total (n1 = 0, 1, 2)
                 ' before giving up.
@@ -243,6 +238,9 @@ l1:
                     cmd.Parameters.AddWithValue("@code", Convert.ToString(txtledgercode.Text))
                     cn.Close() : cn.Open() : cmd.ExecuteNonQuery()
                     cn.Close()
+                    ' The log is written through ConCommit, a separate connection from cn.
+                    ConCommit.Close() : ConCommit.Open()
+                    InsertLog("Ledger Master", txtlegnme.Text.Trim, Convert.ToString(txtledgercode.Text), 0, "D") : ConCommit.Close()
                     MsgBox("Data Is Deleted Sucessfully", , MsgTitle) : clear() : btndelete1.Enabled = False : btnsave1.Enabled = False
                     Gridtxt12.gridvis()
                     Gridtxt13.gridvis()
@@ -250,11 +248,8 @@ l1:
                     clear() : code() : Gridtxt12.gridvis() : Gridtxt13.gridvis() : btndelete1.Enabled = False : btnsave1.Enabled = False
                 End If
             End If
-            ' The log is written through ConCommit, a separate connection from cn.
-            ConCommit.Close() : ConCommit.Open()
-            InsertLog("Ledger Master", txtlegnme.Text.Trim, Convert.ToString(txtledgercode.Text), 0, "D") : ConCommit.Close()
         Catch ex As Exception
-            ex.ToString()
+            MsgBox(ex.Message, , MsgTitle)
         End Try
         ' This runs even after an exception, so the form always returns to INSERT MODE with a
         ' refreshed list.
@@ -391,6 +386,9 @@ l1:
                 CmdCommit.CommandText = "UPDATE MstLedger set Approve='0' where LedNme=@name"
                 CmdCommit.Parameters.Clear()
                 CmdCommit.Parameters.AddWithValue("@name", If(kj, ""))
+            Else
+                ConCommit.Close()
+                Exit Sub
             End If
 
             CmdCommit.Connection = ConCommit
