@@ -233,7 +233,7 @@ Partial Public Class frm103_LedgerMaster
                 cmd.Parameters.AddWithValue("@CdUser", Convert.ToString(UserCode))
                 ' The user stamp is text taken from the local clock and reformatted as dd-mmm-yyyy
                 ' hh:mm:ss.
-                Dim sqldateTime As String = VB6.Format(Convert.ToString(DateTime.Now).Substring(0, 18), "dd-mmm-yyyy hh:mm:ss")
+                Dim sqldateTime As String = VB6.Format(DateTime.Now, "dd-mmm-yyyy hh:mm:ss")
                 cmd.Parameters.AddWithValue("@UserDt", sqldateTime)
                 cmd.Parameters.AddWithValue("@Host", Convert.ToString(host1))
                 cmd.Parameters.AddWithValue("@check", "insert")
