@@ -354,7 +354,7 @@ Partial Public Class Frm106_Itemmaster
                 ' A NULL Approve counts as pending, not approved.
                 sql = "select ItemNo,ItemNme,cditem  from MstItm where isnull(Approve,0)<>1  and   Data='ITM' order by ItemNme "
                 btndelete1.Enabled = False
-                btnsave1.Enabled = IIf(URights.Del = "1", True, False)
+                btnsave1.Enabled = IIf(URights.Add = "1", True, False)
             Else
                 btndelete1.Enabled = False
                 btnsave1.Enabled = False
