@@ -748,7 +748,7 @@ Public Class frm104_GeneralMaster
             If d2 = "n" Or d2 = "N" Then
 
 
-                If chkdup2() > 1 Then
+                If chkdup2() > IIf(txtmstid.TextLength > 0, 1, 0) Then
                     MsgBox("Duplicate Detail", MsgBoxStyle.OkOnly, MsgTitle)
                     e2 = False
                 Else
