@@ -174,4 +174,27 @@ Public Class AdminTests
                    LogOff(main)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub User_rights_of_a_user_without_rights_do_not_take_the_limit_of_the_user_shown_before()
+        host.Exec("insert into MstAddUser (CdUser, UserNm, Pwd, UserTy, Host) values (19501, 'limited', '', 'User', 1), (19502, 'fresh', '', 'User', 1)")
+        host.Exec("insert into URights (UserID, MenuID, YearID, BranchID, CmpID, Fshow, UAdd, UModify, UDelete, UView, Uprinting, POAppLim, moduletype) values (19501, 101, 1, '1', 1, 1, 1, 0, 0, 1, 0, 5000, 1)")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = OpenScreen(Of Frm_UserRights)(main, main.UserToolStripMenuItem1)
+                   f.cmbusername.SelectedItem = f.cmbusername.Items.Cast(Of String)().First(Function(i) i.StartsWith("limited"))
+                   Assert.Equal("5000", f.txtappcreditlimit.Text)
+                   f.cmbusername.SelectedItem = f.cmbusername.Items.Cast(Of String)().First(Function(i) i.StartsWith("fresh"))
+                   Dim row As Integer = Enumerable.Range(1, f.MSF.Rows - 1).First(Function(r) f.MSF.TextMatrix(r, 8) = CStr(main.GroupToolStripMenuItem1.Tag))
+                   Dim grid As Control = f.MSF.Controls.OfType(Of DataGridView)().First()
+                   f.MSF.Row = row
+                   f.MSF.Col = 2
+                   Raise(grid, "OnClick", EventArgs.Empty)
+                   Assert.Contains("Data Saved Sucessful !!", Answering(Sub() f.btnsave1.PerformClick()))
+                   CloseScreen(f)
+                   Assert.Equal(1, CInt(host.Scalar("select count(*) from URights where UserID=19502")))
+                   Assert.True(IsDBNull(host.Scalar("select POAppLim from URights where UserID=19502")))
+                   LogOff(main)
+               End Sub)
+    End Sub
 End Class
