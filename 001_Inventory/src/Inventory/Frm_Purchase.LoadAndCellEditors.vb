@@ -609,7 +609,7 @@ Partial Public Class Frm_Purchase
     End Sub
 
     Function changecheck(ByVal check As String) As String
-        Dim Value As String = ""
+        Dim Value As String = "0"
         cmd = New SqlCommand("select ProValN from MstProperty where ProNm=@check and ProForm='PURCHASE' and ProDsp='LN'", cn)
         cmd.Parameters.AddWithValue("@check", If(check, ""))
         cn.Close()
@@ -617,7 +617,7 @@ Partial Public Class Frm_Purchase
         dr = cmd.ExecuteReader
         If dr.Read Then
             ' The double is stored as text, so a stored 1 returns "1". With no row the result is
-            ' an empty string.
+            ' "0", so the column stays hidden.
             Value = dr.GetDouble(0)
         End If
         cn.Close()
