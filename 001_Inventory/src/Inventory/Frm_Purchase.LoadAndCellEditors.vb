@@ -480,7 +480,7 @@ Partial Public Class Frm_Purchase
         Else
             chkdate.Checked = False
         End If
-        sValue = INIRead(sPath, "Asc/Desc", "Pur_ASC", "False")
+        sValue = INIRead(sPath, "Asc/Desc", "Pur_ASC", "True")
         If CBool(sValue) = True Then
             rbasc.Checked = True
         Else
