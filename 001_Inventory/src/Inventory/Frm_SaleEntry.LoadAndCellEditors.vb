@@ -527,7 +527,7 @@ Partial Public Class Frm_SaleEntry
             rbparty.Checked = False
         End If
 
-        sValue = INIRead(sPath, "OrderBy", "Sal_billdate", "False")
+        sValue = INIRead(sPath, "OrderBy", "Sal_billdate", CStr(Not rbparty.Checked))
         If CBool(sValue) = True Then
             rbbilldate.Checked = True
         Else
@@ -555,7 +555,7 @@ Partial Public Class Frm_SaleEntry
             chkdate.Checked = False
         End If
 
-        sValue = INIRead(sPath, "Asc/Desc", "Sal_ASC", "False")
+        sValue = INIRead(sPath, "Asc/Desc", "Sal_ASC", "True")
         If CBool(sValue) = True Then
             rbasc.Checked = True
         Else
