@@ -18,6 +18,7 @@ Public Sub findrecords()
         DGV.RowHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         While dr.Read()
             j = 0
+            subtotal = 0
             DGV.Rows.Add()
             DGV.Rows(k).HeaderCell.Value = (k + 1).ToString
             If Convert.ToString(dr.GetValue(0)) <> " " And dr.IsDBNull(0) = False Then DGV.Rows(k).Cells(j).Value = dr.GetInt64(0)
@@ -37,7 +38,7 @@ Public Sub findrecords()
             j += 2
             If Convert.ToString(dr.GetValue(2)) <> " " And dr.IsDBNull(2) = False Then DGV.Rows(k).Cells(j).Value = dr.GetString(2)
             j += 2
-            If Convert.ToString(dr.GetValue(3)) <> " " And dr.IsDBNull(3) = False Then DGV.Rows(k).Cells(j).Value = Convert.ToString(dr.GetDateTime(3)).Substring(0, 10)
+            If Convert.ToString(dr.GetValue(3)) <> " " And dr.IsDBNull(3) = False Then DGV.Rows(k).Cells(j).Value = dr.GetDateTime(3).ToShortDateString()
             j += 2
             If Convert.ToString(dr.GetValue(4)) <> " " And dr.IsDBNull(4) = False Then DGV.Rows(k).Cells(j).Value = dr.GetString(4)
             j += 2
