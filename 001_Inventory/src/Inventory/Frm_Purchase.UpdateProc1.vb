@@ -282,8 +282,9 @@ Partial Public Class Frm_Purchase
             CmdCommit.ExecuteNonQuery()
             ' Row 0 is the header. Rows with an empty item column are skipped.
             For i = 1 To MSF.Rows - 1
-                ' A blank unit stores 0. An unmatched unit name leaves cdunit at its value from
-                ' the previous row.
+                ' A blank or unmatched unit stores 0, and so does a blank or unmatched company.
+                cdunit = 0
+                CdComp = 0
                 If MSF.get_TextMatrix(i, 8) = "" Then
                     cdunit = 0
                 Else
@@ -300,7 +301,6 @@ Partial Public Class Frm_Purchase
                     End If
                     cn.Close()
                 End If
-                ' A blank company stores 0. An unmatched name keeps the previous row's CdComp.
                 If MSF.get_TextMatrix(i, 14) = "" Then
                     CdComp = 0
                 Else
