@@ -396,6 +396,7 @@ Partial Public Class Frm_Purchase
             ' next save.
             CmdCommit.Dispose()
             ConCommit.Close()
+            cn.Close()
             Trans.Dispose()
         End Try
     End Sub
