@@ -32,7 +32,9 @@ Partial Public Class Frm_GRNReport
             chksuppliername.Checked = False
             chkrate.Checked = False
             chkunit.Checked = False
-            Clb.CheckedItems.Contains(False)
+            For n As Integer = 0 To Clb.Items.Count - 1
+                Clb.SetItemChecked(n, False)
+            Next
 
 
         End If
@@ -70,7 +72,9 @@ Partial Public Class Frm_GRNReport
         chksuppliername.Checked = False
         chkrate.Checked = False
         chkunit.Checked = False
-        Clb.CheckedItems.Contains(False)
+        For n As Integer = 0 To Clb.Items.Count - 1
+            Clb.SetItemChecked(n, False)
+        Next
 
     End Sub
     Private Sub rdbtnmonthdetail_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbtnmonthdetail.CheckedChanged
@@ -139,7 +143,9 @@ Partial Public Class Frm_GRNReport
             chksuppliername.Checked = False
             chkrate.Checked = False
             chkunit.Checked = False
-            Clb.CheckedItems.Contains(False)
+            For n As Integer = 0 To Clb.Items.Count - 1
+                Clb.SetItemChecked(n, False)
+            Next
         End If
 
     End Sub
@@ -173,7 +179,9 @@ Partial Public Class Frm_GRNReport
             chksuppliername.Checked = False
             chkrate.Checked = False
             chkunit.Checked = False
-            Clb.CheckedItems.Contains(False)
+            For n As Integer = 0 To Clb.Items.Count - 1
+                Clb.SetItemChecked(n, False)
+            Next
 
         End If
 
