@@ -107,4 +107,20 @@ Public Class ReportTests
         ' Nothing before the period, 10 bought in it, none used in manufacture: 10 in stock.
         Assert.Contains("<tr><td>S1</td><td>STOCK SPANNER</td><td>MAIN STORE</td><td>NOS</td><td class=""r"">0.00</td><td class=""r"">10.00</td><td class=""r"">0.00</td><td class=""r"">10.00</td></tr>", File.ReadAllText(Path.Combine(host.AppDir, "C:\temp1\2.html")))
     End Sub
+    <Fact>
+    Public Sub Purchase_report_summary_choices_clear_the_ticked_register_columns()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Purchasereport)(main, main.PurchaseReportToolStripMenuItem)
+                   f.Clb.Items.Add("REGISTER COLUMN")
+                   f.Clb.SetItemChecked(f.Clb.Items.Count - 1, True)
+                   f.chksummary.Checked = True
+                   Assert.Empty(f.Clb.CheckedItems)
+                   f.Clb.SetItemChecked(f.Clb.Items.Count - 1, True)
+                   f.rdbtnmonthsumm.Checked = True
+                   Assert.Empty(f.Clb.CheckedItems)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
 End Class
