@@ -539,4 +539,65 @@ Public Class PurchaseTests
                    LogOff(main)
                End Sub)
     End Sub
+    <Fact>
+    Public Sub Purchase_bill_passed_above_its_total_posts_the_difference_as_positive_amounts()
+        Dim bill As String = "PJ-" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Purchase)(main, main.PurchaseEntryToolStripMenuItem)
+                   f.cmbtype.SelectedItem = "CREDIT"
+                   f.GridtxtPartyNm.TextBox1.Text = "STEEL TRADERS"
+                   KeyPress(f.GridtxtPartyNm.TextBox1, ChrW(13))
+                   f.txtbillno.Text = bill
+                   f.MSF.Row = 1 : f.MSF.Col = 4
+                   f.AtxtSet.TextBox1.Text = "BOLT M8"
+                   KeyPress(f.AtxtSet.TextBox1, ChrW(13))
+                   KeyPress(f.TxtSet, ChrW(13))
+                   f.cmbunit.Text = "NOS"
+                   KeyPress(f.cmbunit, ChrW(13))
+                   f.TxtSet.Text = "15"
+                   KeyPress(f.TxtSet, ChrW(13))
+                   f.TxtSet.Text = "10"
+                   KeyPress(f.TxtSet, ChrW(13))
+                   KeyPress(f.TxtSet, ChrW(13))
+                   f.cmbcomd.SelectedItem = "GENERAL"
+                   f.MSF1.Row = 1 : f.MSF1.Col = 3
+                   f.TxtSet1.Text = f.MSF1.TextMatrix(1, 3)
+                   KeyPress(f.TxtSet1, ChrW(13))
+                   f.GridtxtPurHead.TextBox1.Text = "PURCHASE ACCOUNT"
+                   KeyPress(f.GridtxtPurHead.TextBox1, ChrW(13))
+                   ' The bill totals 158; the supplier is passed 160, the 2 going to IRON HOUSE.
+                   f.txtPassingAmt.Text = "160"
+                   f.gridtxtJVAc.TextBox1.Text = "IRON HOUSE"
+                   Assert.Equal({"Record Is Successfully Inserted !!"}, Answering(Sub() f.btnsave.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Dim pur As String = "(select EntNo from TrnPur where InvNo = '" & bill & "')"
+        Assert.Equal(2.0, CDbl(host.Scalar("select DrAmt from TrnLedger where Data = 'PUR' and Etyp = 'Pcr' and EntNo = " & pur & " and CdAcc = 8002")))
+        Assert.Equal(160.0, CDbl(host.Scalar("select sum(CrAmt) - sum(DrAmt) from TrnLedger where Data = 'PUR' and EntNo = " & pur & " and CdAcc = 8001")))
+    End Sub
+    <Fact>
+    Public Sub Purchase_line_without_a_commodity_shows_the_round_off_of_its_total()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Purchase)(main, main.PurchaseEntryToolStripMenuItem)
+                   f.GridtxtPartyNm.TextBox1.Text = "STEEL TRADERS"
+                   KeyPress(f.GridtxtPartyNm.TextBox1, ChrW(13))
+                   f.MSF.Row = 1 : f.MSF.Col = 4
+                   f.AtxtSet.TextBox1.Text = "BOLT M8"
+                   KeyPress(f.AtxtSet.TextBox1, ChrW(13))
+                   KeyPress(f.TxtSet, ChrW(13))
+                   f.cmbunit.Text = "NOS"
+                   KeyPress(f.cmbunit, ChrW(13))
+                   f.TxtSet.Text = "5"
+                   KeyPress(f.TxtSet, ChrW(13))
+                   f.TxtSet.Text = "10.15"
+                   ' 5 x 10.15 = 50.75, rounded to 51.
+                   Assert.Equal("51", f.txtnetamt.Text)
+                   Assert.Equal(0.25, Val(f.txtrndoff.Text))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
 End Class
