@@ -223,10 +223,10 @@ Partial Public Class Frm_SaleEntry
                                         Exit Sub
                                     End If
                                 Else
-                                    ' The year is the part after "/" and must be exactly four
+                                    ' The year is the part after the separator and must be exactly four
                                     ' characters and at least 1900; each of its characters must
                                     ' also be a digit.
-                                    Dim bchno1() As String = TxtSet.Text.Split("/"c)
+                                    Dim bchno1() As String = TxtSet.Text.Split("/"c, "\"c, "-"c)
                                     If bchno1(1).Length <> 4 Then
                                         MsgBox("Enter The Only Month And Year", , MsgTitle)
                                         MSF.Col = 18
