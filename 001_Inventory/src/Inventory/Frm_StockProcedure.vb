@@ -339,6 +339,7 @@ Public Class Frm_StockProcedure
             MINRS.MoveNext()
         End While
         MINRS.Close()
+        cn2.Close()
 
         MsgBox("Min Date Updated ! ! ! ")
 
