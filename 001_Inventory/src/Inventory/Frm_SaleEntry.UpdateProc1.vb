@@ -385,6 +385,7 @@ Partial Public Class Frm_SaleEntry
                                 ' This returns Nothing when no equipment row matches. The insert
                                 ' below then stores an empty string.
                                 EQPDetailCode = cmd.ExecuteScalar()
+                                cn.Close()
                             End If
                         End If
 
