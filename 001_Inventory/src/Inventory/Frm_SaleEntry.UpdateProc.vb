@@ -199,6 +199,7 @@ Partial Public Class Frm_SaleEntry
 
                     Else
                         MsgBox("Please Enter Valid JV Account !!", MsgBoxStyle.OkOnly, MsgTitle)
+                        cn.Close()
                         gridtxtJVAc.Focus()
                         ' Leaving here still runs the Finally block, which closes ConCommit and
                         ' disposes Trans before anything has been written.

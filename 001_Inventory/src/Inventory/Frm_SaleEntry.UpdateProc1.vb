@@ -163,6 +163,7 @@ Partial Public Class Frm_SaleEntry
                             CdDebit = dr.GetInt64(0)
                         Else
                             MsgBox("Please Enter Valid JV Account !!", MsgBoxStyle.OkOnly, MsgTitle)
+                            cn.Close()
                             gridtxtJVAc.Focus()
                             ' Nothing has been written through Trans yet at this point. Exit Sub
                             ' still runs the Finally block, which closes ConCommit and disposes
