@@ -530,4 +530,25 @@ Public Class SalesTests
                    End Sub)
         End Sub)
     End Sub
+    <Fact>
+    Public Sub Sale_entry_opened_from_the_search_on_a_work_order_bill_keeps_save_off()
+        SaleMasters()
+        host.Exec("if not exists (select * from TrnSale where EntNo=9003031) insert into TrnSale (EntNo, InvNo, InvDT, PTyp, CCtyp, cbSalTyp, SALHead, CdLed, RegCol, NtWt, Ta15, OrderType, IsEditDel) values (9003031, '9061', @p0, 'T', 'R', 'RL', '9501', 9502, 10001, 35, 37, 'W', 'C')", Date.Today)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_SaleEntry)(main, main.SaleEntryToolStripMenuItem)
+                   f.cmbEntryType.SelectedItem = "Direct"
+                   Answering(Sub() f.btnsearch.PerformClick(), "OK")
+                   Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(4).Value) = "9061")
+                   f.DGV.ClearSelection()
+                   row.Selected = True
+                   Answering(Sub() Raise(f.DGV, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)), "OK")
+                   Assert.Equal("Work Order", f.cmbEntryType.Text)
+                   ' A work order bill is not saved again from this screen.
+                   Assert.False(f.btnsave.Enabled)
+                   f.cmbEntryType.SelectedItem = "Direct"
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
 End Class
