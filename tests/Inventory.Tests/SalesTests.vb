@@ -551,4 +551,19 @@ Public Class SalesTests
                    LogOff(main)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Sale_report_summary_clears_the_region_columns_ticked_for_the_detail()
+        host.Exec("if not exists (select * from TrnSale where EntNo=9003032) insert into TrnSale (EntNo, InvNo, InvDT, PTyp, CCtyp, cbSalTyp, RegCol, NtWt, Ta15, IsEditDel) values (9003032, '9062', @p0, 'T', 'R', 'RL', 10001, 10, 10, 'C')", Date.Today)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Salereport)(main, main.SaleReportToolStripMenuItem)
+                   f.chksummary.Checked = False
+                   f.Clb.SetItemChecked(f.Clb.Items.IndexOf("REGULAR"), True)
+                   f.chksummary.Checked = True
+                   Assert.Empty(f.Clb.CheckedItems)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
 End Class
