@@ -209,4 +209,21 @@ Public Class AccountReportTests
                       "delete from TrnSubIssueL where EntNo = 1000994; delete from TrnIssue where EntNo = 1000994; delete from TrnReturnL where EntNo = 1000995; delete from TrnReturn where EntNo = 1000995")
         End Try
     End Sub
+    <Fact>
+    Public Sub ABC_analysis_opens_with_the_output_type_chosen_last_time()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_StockItemClass)(main, main.ABCAnalysisReportToolStripMenuItem)
+                   Try
+                       f.ComboBox1.Text = "DOS"
+                       f.Close()
+                       f = Open(Of Frm_StockItemClass)(main, main.ABCAnalysisReportToolStripMenuItem)
+                       Assert.Equal("DOS", f.ComboBox1.Text)
+                   Finally
+                       f.ComboBox1.Text = "WIN"
+                       f.Close()
+                   End Try
+                   LogOff(main)
+               End Sub)
+    End Sub
 End Class
