@@ -44,9 +44,9 @@ Partial Public Class Frm_TrialBalance
         If URights.Printing = 1 Then rights = rights & "P"
         LblRight.Text = rights
         btnprint1.Enabled = IIf(URights.Printing = 0, False, True)
-        ' This last check decides the button state on load: it is enabled when the user has either
-        ' the add or the edit right.
-        If URights.Edit = 0 And URights.Add = 0 Then
+        ' This last check decides the button state on load: it is enabled when the user has the
+        ' printing, add or edit right.
+        If URights.Printing = 0 And URights.Edit = 0 And URights.Add = 0 Then
             btnprint1.Enabled = False
         Else
             btnprint1.Enabled = True
