@@ -166,6 +166,7 @@ Partial Public Class Frm_TrialBalance
         Dim book As Excel.Workbook = Nothing
         sheet = Nothing
         app = New Excel.Application
+        Try
         app.AlertBeforeOverwriting = False
         app.DisplayAlerts = False
         book = app.Workbooks.Open(strFolder)
@@ -239,6 +240,16 @@ Partial Public Class Frm_TrialBalance
             dr.Close()
         End If
         cn.Close()
+        Catch
+            Try
+                If Not book Is Nothing Then
+                    book.Close(False)
+                End If
+                app.Quit()
+            Catch
+            End Try
+            Throw
+        End Try
         book.Save()
         Me.Cursor = Cursors.Default
         NewFile = True
@@ -281,6 +292,7 @@ Partial Public Class Frm_TrialBalance
         Dim book As Excel.Workbook = Nothing
         sheet = Nothing
         app = New Excel.Application
+        Try
         app.AlertBeforeOverwriting = False
         app.DisplayAlerts = False
         book = app.Workbooks.Open(strFolder)
@@ -356,6 +368,16 @@ Partial Public Class Frm_TrialBalance
             dr.Close()
         End If
         cn.Close()
+        Catch
+            Try
+                If Not book Is Nothing Then
+                    book.Close(False)
+                End If
+                app.Quit()
+            Catch
+            End Try
+            Throw
+        End Try
         book.Save()
         Me.Cursor = Cursors.Default
         NewFile = True
