@@ -225,16 +225,16 @@ Partial Public Class Frm_TrialBalance
                                 BalNme = split(0).ToString()
                                 BalNme2 = split(1).ToString.Trim
                                 varData = 0
-                            End If
-                        End If
-                        If BalNme2 = LedNmE Then
-                            If opr > 0 Then
-                                closingType = ""
-                                ' The opening is written as text, for example "1200Cr", into
-                                ' column 5 for display and into column 10 for the group totals.
-                                closingType = "" & opr.ToString & crdr
-                                worksheetexe.Cells(rowNo, 5).value = closingType.ToString
-                                worksheetexe.Cells(rowNo, 10).value = closingType.ToString
+                                If BalNme2 = LedNmE Then
+                                    If opr > 0 Then
+                                        closingType = ""
+                                        ' The opening is written as text, for example "1200Cr", into
+                                        ' column 5 for display and into column 10 for the group totals.
+                                        closingType = "" & opr.ToString & crdr
+                                        worksheetexe.Cells(rowNo, 5).value = closingType.ToString
+                                        worksheetexe.Cells(rowNo, 10).value = closingType.ToString
+                                    End If
+                                End If
                             End If
                         End If
                     End If
@@ -433,14 +433,14 @@ Partial Public Class Frm_TrialBalance
                                 BalNme = split(0).ToString()
                                 BalNme2 = split(1).ToString.Trim
                                 varData = 0
-                            End If
-                        End If
-                        If BalNme2 = LedNmE Then
-                            If ActiveOpr > 0 Then
-                                closingType = ""
-                                closingType = "" & ActiveOpr.ToString & crdr2
-                                worksheetexe.Cells(rowNo, 5).value = closingType.ToString
-                                worksheetexe.Cells(rowNo, 11).value = closingType.ToString
+                                If BalNme2 = LedNmE Then
+                                    If ActiveOpr > 0 Then
+                                        closingType = ""
+                                        closingType = "" & ActiveOpr.ToString & crdr2
+                                        worksheetexe.Cells(rowNo, 5).value = closingType.ToString
+                                        worksheetexe.Cells(rowNo, 11).value = closingType.ToString
+                                    End If
+                                End If
                             End If
                         End If
                     End If
