@@ -71,10 +71,10 @@ Partial Public Class Frm_IssueReport
         cn1.Execute(sql)
         ' Lines with Rate 0 take NewRate from the confirmed TrnMINL row with the same AutoNo and
         ' item. The subquery must return at most one row per line, or the UPDATE fails. Where none
-        ' matches, Rate becomes NULL instead of staying 0.
+        ' matches, Rate stays 0.
         sql = "update trnsubissuel set rate="
-        sql &= "(select newrate from trnminl where iseditdel='c' and trnsubissuel.atonominl=trnminl.autono "
-        sql &= " and trnminl.cditem=trnsubissuel.cditem) where trnsubissuel.rate=0 "
+        sql &= "isnull((select newrate from trnminl where iseditdel='c' and trnsubissuel.atonominl=trnminl.autono "
+        sql &= " and trnminl.cditem=trnsubissuel.cditem),0) where trnsubissuel.rate=0 "
         cn1.Execute(sql)
         ' Runs after the rate fill, so a PRate of 0 picks up the rate just filled in rather than
         ' the old 0.
