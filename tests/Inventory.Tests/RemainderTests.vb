@@ -215,4 +215,20 @@ Public Class RemainderTests
         ' Three BOLT M8 issued at their lots' rates (earlier tests' lots may have no GRN rate): issue quantity and amount go up, closing quantity and amount down.
         Assert.Equal({before(4) + 3, before(5) + amount, before(6) - 3, before(7) - amount}, {after(4), after(5), after(6), after(7)})
     End Sub
+
+    <Fact>
+    Public Sub Stock_wise_item_report_leaves_rate_0_on_an_issue_line_with_no_receipt_line()
+        host.Exec("insert into TrnSubIssueL (EntNo, CdItem, Issue, Rate, Prate, AtoNoMinl, IssReturn) values (1000997, 501, 1, 0, 0, '0', 0)")
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       StockRow(main, "I501")
+                       LogOff(main)
+                   End Sub)
+            ' No confirmed receipt line gives a rate, so the line keeps its stored 0 in both rates.
+            Assert.Equal(1, CInt(host.Scalar("select count(*) from TrnSubIssueL where EntNo = 1000997 and Rate = 0 and Prate = 0")))
+        Finally
+            host.Exec("delete from TrnSubIssueL where EntNo = 1000997")
+        End Try
+    End Sub
 End Class
