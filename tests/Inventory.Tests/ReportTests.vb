@@ -123,4 +123,35 @@ Public Class ReportTests
                    LogOff(main)
                End Sub)
     End Sub
+    <Fact>
+    Public Sub Trial_balance_of_many_groups_lists_the_last_ledger_and_leaves_another_users_lines()
+        ' Thirty debit ledgers, each in a group of its own at the end of the group order: a header, a line and a subtotal each.
+        For n = 1 To 30
+            host.Exec("insert into MstGrp (AccTyp, GrpNmE, CdGrp, Order1) values ('BL', @p0, @p1, 99)", "ZZ GROUP " & n.ToString("00"), 9300 + n)
+            host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values (@p0, @p1, @p2, '1', 'SD', 'Ledger', 'N')", "ZZ LEDGER " & n.ToString("00"), 9400 + n, 9300 + n)
+            host.Exec("insert into TrnLedger (CdAcc, DrAmt, CrAmt, EntNo, Etyp, LedDt, Data) values (@p0, 10, 0, 5, 'JV', @p1, 'JV')", 9400 + n, Date.Today)
+        Next
+        Dim html As String = Nothing
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_TrialBalance)(main, main.TrialBalanceToolStripMenuItem)
+                       ' Another user's report lines in the shared work table.
+                       host.Exec("insert into tempdb.dbo.Rpt_TredingAc (autono, drlednm, userhost) values (2, 'OTHER LINE', 'OTHERPC'), (3, 'OTHER LINE', 'OTHERPC'), (500, 'OTHER LINE', 'OTHERPC')")
+                       f.RBTrial.Checked = True
+                       f.ComboBox1.Text = "WIN"
+                       If File.Exists("C:\temp1\5.html") Then File.Delete("C:\temp1\5.html")
+                       Answering(Sub() f.btnprint1.PerformClick(), "OK")
+                       For Each br In Application.OpenForms.OfType(Of FrmBrowser)().ToList() : br.Close() : Next
+                       f.Close()
+                       html = File.ReadAllText("C:\temp1\5.html")
+                       LogOff(main)
+                   End Sub)
+            Assert.Contains("ZZ LEDGER 30", html)
+            Assert.Equal(3, CInt(host.Scalar("select count(*) from tempdb.dbo.Rpt_TredingAc where userhost = 'OTHERPC' and drlednm = 'OTHER LINE'")))
+        Finally
+            host.Exec("delete from tempdb.dbo.Rpt_TredingAc where userhost = 'OTHERPC'")
+            host.Exec("delete from TrnLedger where CdAcc between 9401 and 9430; delete from MstLedger where CdLed between 9401 and 9430; delete from MstGrp where CdGrp between 9301 and 9330")
+        End Try
+    End Sub
 End Class
