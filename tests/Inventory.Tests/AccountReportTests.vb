@@ -226,4 +226,38 @@ Public Class AccountReportTests
                    LogOff(main)
                End Sub)
     End Sub
+    <Fact>
+    Public Sub Trial_balance_Excel_button_gives_a_ledger_without_opening_no_opening_of_the_ledger_above()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive, OpeBal, CrDr) values ('XL CAPITAL', 9862, 9860, '1', 'CA', 'Ledger', 'N', 100, 'C'), ('XL BANK', 9863, 9860, '1', 'BA', 'Ledger', 'N', NULL, NULL)")
+        Dim shipped As String = AppDomain.CurrentDomain.BaseDirectory.Replace(Path.Combine("tests", "Inventory.Tests"), Path.Combine("001_Inventory", "src")).TrimEnd("/"c) & "\Balance1.xls"
+        Dim startup As String = Application.StartupPath & "\Balance1.xls"
+        Dim desktop As String = Get_Desktop_Path() & "\Balance1.xls"
+        File.Copy(shipped, startup, True)
+        Try
+            Dim xl As New Microsoft.Office.Interop.Excel.Application()
+            Dim book = xl.Workbooks.Open(startup)
+            For Each n In {1, 2, 3}
+                CType(book.Worksheets(n), Microsoft.Office.Interop.Excel.Worksheet).Cells(9, 18).Value = 9862
+                CType(book.Worksheets(n), Microsoft.Office.Interop.Excel.Worksheet).Cells(10, 18).Value = 9863
+            Next
+            book.Close(True)
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_TrialBalance)(main, main.TrialBalanceToolStripMenuItem)
+                       Answering(Sub() f.btnExcel.PerformClick(), "OK")
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+        Finally
+            File.Delete(startup)
+            host.Exec("delete from MstLedger where CdLed in (9862, 9863)")
+        End Try
+        Dim filled = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(desktop)
+        Dim trial = CType(filled.Worksheets(3), Microsoft.Office.Interop.Excel.Worksheet)
+        ' The capital's opening 100 Cr in row 9; the bank, with no opening in its master, shows 0 Dr and none of the capital's credit.
+        Dim cells = {trial.Cells(9, 7).Value, trial.Cells(9, 8).Value, trial.Cells(10, 7).Value, trial.Cells(10, 8).Value, trial.Cells(10, 9).Value, trial.Cells(10, 10).Value}.Select(Function(v) Convert.ToString(v)).ToArray()
+        filled.Close()
+        File.Delete(desktop)
+        Assert.Equal({"100", "Cr", "", "", "0", "Dr"}, cells)
+    End Sub
 End Class
