@@ -154,4 +154,28 @@ Public Class ReportTests
             host.Exec("delete from TrnLedger where CdAcc between 9401 and 9430; delete from MstLedger where CdLed between 9401 and 9430; delete from MstGrp where CdGrp between 9301 and 9330")
         End Try
     End Sub
+    <Fact>
+    Public Sub Trial_balance_print_is_open_to_a_user_with_the_printing_right_alone()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim a = OpenScreen(Of Frm_AddUser)(main, main.AddNewUserToolStripMenuItem)
+                   a.btnnew1.PerformClick()
+                   a.txtusernm.Text = "tbprinter"
+                   a.cmbusertype.Text = "User"
+                   a.txtpassword.Text = "t1"
+                   a.txtconfirm.Text = "t1"
+                   Assert.Contains("Record Is Successfully Inserted !! ", Answering(Sub() a.btnsave1.PerformClick()))
+                   CloseScreen(a)
+                   ' The trial balance may be shown and printed, not added to or edited.
+                   host.Exec("insert into URights (CmpID, UserID, YearId, BranchID, MenuID, Fshow, UAdd, UModify, UDelete, UView, Uprinting) values (1, @p0, 1, '1', @p1, 1, 0, 0, 0, 0, 1)",
+                             CInt(host.Scalar("select CdUser from MstAddUser where UserNm='tbprinter'")), CInt(main.TrialBalanceToolStripMenuItem.Tag))
+                   LogOff(main)
+                   main = AdminTests.LogInAs("tbprinter", "t1")
+                   Dim f = Open(Of Frm_TrialBalance)(main, main.TrialBalanceToolStripMenuItem)
+                   Assert.Equal("FP", f.LblRight.Text)
+                   Assert.True(f.btnprint1.Enabled)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
 End Class
