@@ -239,6 +239,10 @@ Public Class Frm_RowMaterialStatment
             dr5.Read()
             MstID = dr5(0)
         End If
+        If MstID = "" Then
+            MsgBox("Please Select Item Group", vbInformation, devlop)
+            Exit Sub
+        End If
 
         ' SELECT ... INTO fails if the target exists, so any table left by an earlier run is
         ' dropped first. A run that exits early leaves the table behind and relies on this drop.
@@ -333,7 +337,7 @@ Public Class Frm_RowMaterialStatment
 
 
         If chkitemcate.Checked Then
-            orderstr = "M.ItCate, " & orderstr
+            orderstr = " M.ItCate, " & orderstr
         End If
 
         If Qrystr <> "" Then
@@ -345,7 +349,7 @@ Public Class Frm_RowMaterialStatment
         End If
         ' TodayInv is closing quantity times the item's Rate. Blank is an empty column that feeds
         ' both the TRANSIT and REMARKS report columns.
-        commonqry = "select M.itgrp,M.itemnme,M.ItCate,M.opqtymonth,M.opqty,M.inwupdate,M.inwqty,M.issupdate,M.issqty,M.cloqty ,(M.CloQty * Rate) AS TodayInv, '' as Blank  from tempdb.dbo.TempMstItm as M " & Qrystr & " order by M.itemnme"
+        commonqry = "select M.itgrp,M.itemnme,M.ItCate,M.opqtymonth,M.opqty,M.inwupdate,M.inwqty,M.issupdate,M.issqty,M.cloqty ,(M.CloQty * Rate) AS TodayInv, '' as Blank  from tempdb.dbo.TempMstItm as M " & Qrystr & " " & orderstr
         rsrpt.Open(commonqry, cn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
         If rsrpt.EOF = True Then
@@ -362,11 +366,13 @@ Public Class Frm_RowMaterialStatment
 
         ''For Report Set
 
-        Inst_RSet1("itemnme", "ITEM NAME", CInt(Convert.ToInt64(ItmSZ.Text)), 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "SWIR", "N", "")
+        Dim itmWidth As Integer
+        If Not Integer.TryParse(ItmSZ.Text, itmWidth) Then itmWidth = 25
+        Inst_RSet1("itemnme", "ITEM NAME", itmWidth, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "SWIR", "N", "")
 
         ' The category column takes the same user-set width as the item name column.
         If chkitemcate.Checked Then
-            Inst_RSet1("itcate", "ITEM CATEGORY", CInt(Convert.ToInt64(ItmSZ.Text)), 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "SWIR", "N", "")
+            Inst_RSet1("itcate", "ITEM CATEGORY", itmWidth, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "SWIR", "N", "")
         End If
 
         Inst_RSet1("opqtymonth", "OPENING STOCK ON MONTH", 8, 2, "N", "R", 1, "0.00", "", "", "", "", "Y", "", "", "SWIR", "N", "")
