@@ -140,8 +140,9 @@ Partial Public Class Frm_PurchaseOrder
 
             rowfile(i) = ""
             i += 1
-            ' Pline counts lines on the current page and is not reset here. It starts from the
-            ' value the previous call left, which is 0 after a completed run.
+            ' Pline counts lines on the current page and is reset here, so a run that ended
+            ' early does not affect this one.
+            Pline = 0
             Pline += 1
             ' The width given to StrCenter goes with the control code sent before it: 40, 48 or 80
             ' characters, by name length.
@@ -250,7 +251,7 @@ Partial Public Class Frm_PurchaseOrder
                     Pline = 0
                     rowfile(i) = "P.O. No. : " + ds.Tables(0).Rows(0).ItemArray(0).ToString _
                                     & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString _
-                                   & "  Date : " + Format(ds.Tables(0).Rows(0).ItemArray(2).ToString, "dd/MM/yyyy")
+                                   & "  Date : " + Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
                     i += 1
                     Pline += 1
                     rowfile(i) = "-------------------------------------------------------------------------------------------------------"
