@@ -230,7 +230,7 @@ Partial Public Class Frm_PurchaseOrder
                         Plines(i) = rrr.TxtR("Print-Out Date Time : " & ServerDateTime.ToString, 30)
                         i = i + 1
                         Pline = Pline + 1
-                        Plines(i) = "P.O. No. : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString & "  Date : " & Format(ds.Tables(0).Rows(0).ItemArray(2).ToString, "dd/MM/yyyy")
+                        Plines(i) = "P.O. No. : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString & "  Date : " & Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
                         i = i + 1
                         Pline = Pline + 1
                         Plines(i) = "-----------------------------------------------------------------------------------------------"
@@ -366,6 +366,10 @@ Partial Public Class Frm_PurchaseOrder
             ' Any failure, including SQL, missing rows or file errors, shows the full exception
             ' text, and nothing is printed.
             MsgBox(ex.ToString)
+        Finally
+            If cn.State = ConnectionState.Open Then
+                cn.Close()
+            End If
         End Try
     End Sub
 End Class
