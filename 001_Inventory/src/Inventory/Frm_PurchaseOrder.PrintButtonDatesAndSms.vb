@@ -184,9 +184,9 @@ Partial Public Class Frm_PurchaseOrder
     ''' trailing space that the Integer conversion ignores.
     ''' </summary>
     Private Sub Pri1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pri1.Click
-        ' Fixed size 51, so at most 51 selected rows can be printed at once.
-        Dim ST_OF_ROWS(50) As Integer
-        Dim ST_OF_ROWSS(50) As Integer
+        ' Sized to the selection plus one spare slot.
+        Dim ST_OF_ROWS(DGV.SelectedRows.Count) As Integer
+        Dim ST_OF_ROWSS(DGV.SelectedRows.Count) As Integer
         Dim j, k As Integer
         j = 1
         For i = 0 To (DGV.SelectedRows.Count - 1)
@@ -259,6 +259,8 @@ Partial Public Class Frm_PurchaseOrder
             Else
                 datestate = 2
             End If
+        Else
+            datestate = 2
         End If
     End Sub
     Private Sub lblmode_DoubleClick(sender As Object, e As EventArgs) Handles lblmode.DoubleClick
@@ -300,6 +302,8 @@ Partial Public Class Frm_PurchaseOrder
         cmd.Parameters.AddWithValue("@lednme", gridpartynm.TextBox1.Text.Trim)
         dr = cmd.ExecuteReader
 
+        SMSMobileNumber = ""
+        SMSApprovalName = ""
         If dr.Read Then
             SMSMobileNumber = dr.Item(0).ToString
         End If
