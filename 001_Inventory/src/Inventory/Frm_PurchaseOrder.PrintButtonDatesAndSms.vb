@@ -181,7 +181,7 @@ Partial Public Class Frm_PurchaseOrder
     ''' <summary>
     ''' Batch print. The row index is read from each selected row's text, e.g. "DataGridViewRow {
     ''' Index=7 }" is 27 chars with the index at position 24; longer text holds more digits plus a
-    ''' trailing space that the Integer conversion ignores.
+    ''' trailing space that the Integer conversion ignores; any other text gives the row's Index.
     ''' </summary>
     Private Sub Pri1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pri1.Click
         ' Sized to the selection plus one spare slot.
@@ -195,14 +195,14 @@ Partial Public Class Frm_PurchaseOrder
             ElseIf Convert.ToString(DGV.SelectedRows(i)).Length = 28 Then
                 ST_OF_ROWS(i) = Convert.ToString(DGV.SelectedRows(i)).Substring(24, 3)
             Else
-                ST_OF_ROWS(i) = Convert.ToString(DGV.SelectedRows(i)).Substring(24, 4)
+                ST_OF_ROWS(i) = DGV.SelectedRows(i).Index
             End If
         Next
         ' After the loop i equals the selected count, so the array keeps one spare slot; e.g. 3
         ' rows give length 4, and the loops below stop at Length - 2.
         ReDim Preserve ST_OF_ROWS(i)
         For j = 0 To ST_OF_ROWS.Length - 2
-            ST_OF_ROWS(j) = Convert.ToString(Convert.ToInt16(ST_OF_ROWS(j)))
+            ST_OF_ROWS(j) = Convert.ToString(Convert.ToInt32(ST_OF_ROWS(j)))
             ' Column 4 of the list holds the order code passed to Printhtml1.
             ST_OF_ROWSS(j) = DGV.Rows(ST_OF_ROWS(j)).Cells(4).Value
         Next
