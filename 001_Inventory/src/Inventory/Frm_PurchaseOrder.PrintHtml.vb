@@ -677,6 +677,8 @@ Partial Public Class Frm_PurchaseOrder
             End Try
             ' Shows the full exception text, including the stack trace.
             MsgBox(ex.ToString)
+        Finally
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Sub
 #End Region
