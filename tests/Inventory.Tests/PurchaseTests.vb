@@ -600,4 +600,82 @@ Public Class PurchaseTests
                    LogOff(main)
                End Sub)
     End Sub
+    <Fact>
+    Public Sub PO_search_list_double_click_loads_the_order()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   Entries.PurchaseOrder(main)
+                   Dim po As String = CStr(host.Scalar("select max(EntNo) from TrnPurchaseOrder"))
+                   Dim f = Open(Of Frm_PurchaseOrder)(main, main.PurchaseOrderToolStripMenuItem1)
+                   Messages(Sub() f.btnsearch1.PerformClick())
+                   Dim found = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(4).Value) = po)
+                   f.DGV.CurrentCell = found.Cells(0)
+                   found.Selected = True
+                   Messages(Sub() Raise(f.DGV, "OnDoubleClick", EventArgs.Empty))
+                   Assert.Equal(po, f.txtpocode.Text)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    ''' <summary>The last purchase order, approved and lengthened to 42 lines (the copies are marked Status X); returns its EntNo.</summary>
+    Private Function LongApprovedPO(main As MDIParent1) As String
+        Entries.Indent(main)
+        Entries.ApproveIndent(main)
+        Entries.PurchaseOrder(main)
+        Dim po As String = CStr(host.Scalar("select max(EntNo) from TrnPurchaseOrder"))
+        For k = 1 To 20
+            host.Exec("insert into TrnPOL (EntNo, CdItem, POQty, Rate, Disc, Amt, Descript, AppQty, RemainPO, indentno, indseries, PendMIN1, Unit, UnitQty, DiffPOqty, PrePOQty, PrePOAmt, DisPer, Status) " &
+                      "select EntNo, CdItem, POQty, Rate, Disc, Amt, Descript, AppQty, RemainPO, indentno, indseries, PendMIN1, Unit, UnitQty, DiffPOqty, PrePOQty, PrePOAmt, DisPer, 'X' from TrnPOL where EntNo = @p0 and (Status is null or Status <> 'X')", po)
+        Next
+        host.Exec("update TrnPurchaseOrder set ApproveStatus = 'A' where EntNo = @p0", po)
+        Return po
+    End Function
+    Private Sub ShortenAgain(po As String)
+        host.Exec("delete from TrnPOL where EntNo = @p0 and Status = 'X'", po)
+        host.Exec("update TrnPurchaseOrder set ApproveStatus = 'P' where EntNo = @p0", po)
+    End Sub
+    <Fact>
+    Public Sub PO_print_of_a_long_order_dates_each_next_page()
+        Dim printed As String = IO.Path.Combine(host.AppDir, "C:\Temp1\PO.txt")
+        Dim po As String = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   po = LongApprovedPO(main)
+                   If IO.File.Exists(printed) Then IO.File.Delete(printed)
+                   Dim f = Open(Of Frm_PurchaseOrder)(main, main.PurchaseOrderToolStripMenuItem1)
+                   f.txtpocode.Text = po
+                   f.cmbprint.Text = "2"
+                   ' The text goes to dpnt.exe, which is not here: its failure is the message.
+                   Answering(Sub() f.btnprint1.PerformClick())
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Dim day As String = CDate(host.Scalar("select PODate from TrnPurchaseOrder where EntNo = @p0", po)).ToString("dd/MM/yyyy")
+        ShortenAgain(po)
+        Assert.Contains("  Date : " & day, IO.File.ReadAllText(printed))
+    End Sub
+    <Fact>
+    Public Sub PO_plain_text_print_of_a_long_order_is_written()
+        Dim printed As String = IO.Path.Combine(host.AppDir, "C:\Temp1\PO.txt")
+        Dim po As String = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   po = LongApprovedPO(main)
+                   If IO.File.Exists(printed) Then IO.File.Delete(printed)
+                   Dim f = Open(Of Frm_PurchaseOrder)(main, main.PurchaseOrderToolStripMenuItem1)
+                   f.txtpocode.Text = po
+                   f.cmbprint.Text = "4"
+                   ' The text goes to dpnt.exe, which is not here: starting it fails after the file is written.
+                   Try
+                       Answering(Sub() f.btnprint1.PerformClick())
+                   Catch ex As ComponentModel.Win32Exception
+                   End Try
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        ShortenAgain(po)
+        Assert.Contains("In Words (", IO.File.ReadAllText(printed))
+    End Sub
 End Class
