@@ -678,4 +678,22 @@ Public Class PurchaseTests
         ShortenAgain(po)
         Assert.Contains("In Words (", IO.File.ReadAllText(printed))
     End Sub
+    <Fact>
+    Public Sub PO_of_part_of_an_indent_line_keeps_a_fractional_remainder()
+        Dim po As String = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   ' 2.5 of the first line's 4 is ordered.
+                   Entries.PurchaseOrder(main, Sub(f) f.msf.TextMatrix(1, 14) = "2.5")
+                   LogOff(main)
+               End Sub)
+        po = CStr(host.Scalar("select max(EntNo) from TrnPurchaseOrder"))
+        Dim remain As Double = CDbl(host.Scalar("select RemainPO from TrnPOL where EntNo = @p0 and CdItem = 501", po))
+        ' The indent's remainder and the order are set aside, so that other cases find whole indents and orders.
+        host.Exec("update TrnIndentL set AppqtyPo = 0, PendPOQty = 0 where EntNo in (select IndentEntno from TrnPOL1 where EntNo = @p0)", po)
+        host.Exec("update TrnPurchaseOrder set IsEditDel = 'E' where EntNo = @p0", po)
+        Assert.Equal(1.5, remain)
+    End Sub
 End Class
