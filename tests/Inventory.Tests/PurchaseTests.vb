@@ -614,12 +614,14 @@ Public Class PurchaseTests
                    f.DGV.CurrentCell = found.Cells(0)
                    found.Selected = True
                    Messages(Sub() Raise(f.DGV, "OnDoubleClick", EventArgs.Empty))
-                   Assert.Equal(po, f.txtpocode.Text)
+                   Dim loaded As String = f.txtpocode.Text
                    f.Close()
                    LogOff(main)
+                   DropPO(po)
+                   Assert.Equal(po, loaded)
                End Sub)
     End Sub
-    ''' <summary>The last purchase order, approved and lengthened to 42 lines (the copies are marked Status X); returns its EntNo.</summary>
+    ''' <summary>The last purchase order, approved and lengthened to 42 lines; returns its EntNo.</summary>
     Private Function LongApprovedPO(main As MDIParent1) As String
         Entries.Indent(main)
         Entries.ApproveIndent(main)
@@ -632,9 +634,11 @@ Public Class PurchaseTests
         host.Exec("update TrnPurchaseOrder set ApproveStatus = 'A' where EntNo = @p0", po)
         Return po
     End Function
-    Private Sub ShortenAgain(po As String)
-        host.Exec("delete from TrnPOL where EntNo = @p0 and Status = 'X'", po)
-        host.Exec("update TrnPurchaseOrder set ApproveStatus = 'P' where EntNo = @p0", po)
+    ''' <summary>Deletes a purchase order these cases made, so that the other cases find only their own orders pending.</summary>
+    Private Sub DropPO(po As String)
+        host.Exec("delete from TrnPOL1 where EntNo = @p0", po)
+        host.Exec("delete from TrnPOL where EntNo = @p0", po)
+        host.Exec("delete from TrnPurchaseOrder where EntNo = @p0", po)
     End Sub
     <Fact>
     Public Sub PO_print_of_a_long_order_dates_each_next_page()
@@ -653,7 +657,7 @@ Public Class PurchaseTests
                    LogOff(main)
                End Sub)
         Dim day As String = CDate(host.Scalar("select PODate from TrnPurchaseOrder where EntNo = @p0", po)).ToString("dd/MM/yyyy")
-        ShortenAgain(po)
+        DropPO(po)
         Assert.Contains("  Date : " & day, IO.File.ReadAllText(printed))
     End Sub
     <Fact>
@@ -675,7 +679,7 @@ Public Class PurchaseTests
                    f.Close()
                    LogOff(main)
                End Sub)
-        ShortenAgain(po)
+        DropPO(po)
         Assert.Contains("In Words (", IO.File.ReadAllText(printed))
     End Sub
     <Fact>
@@ -691,9 +695,9 @@ Public Class PurchaseTests
                End Sub)
         po = CStr(host.Scalar("select max(EntNo) from TrnPurchaseOrder"))
         Dim remain As Double = CDbl(host.Scalar("select RemainPO from TrnPOL where EntNo = @p0 and CdItem = 501", po))
-        ' The indent's remainder and the order are set aside, so that other cases find whole indents and orders.
+        ' The indent's remainder is set aside, so that other cases find whole indents.
         host.Exec("update TrnIndentL set AppqtyPo = 0, PendPOQty = 0 where EntNo in (select IndentEntno from TrnPOL1 where EntNo = @p0)", po)
-        host.Exec("update TrnPurchaseOrder set IsEditDel = 'E' where EntNo = @p0", po)
+        DropPO(po)
         Assert.Equal(1.5, remain)
     End Sub
 End Class
