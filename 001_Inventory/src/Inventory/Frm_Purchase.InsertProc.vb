@@ -257,6 +257,7 @@ Partial Public Class Frm_Purchase
                             CdCredit = dr.GetInt64(0)
                             CdDebit = dr.GetInt64(0)
                         Else
+                            cn.Close()
                             MsgBox("Please Enter Valid JV Account !!", , MsgTitle)
                             gridtxtJVAc.Focus()
                             Exit Sub
