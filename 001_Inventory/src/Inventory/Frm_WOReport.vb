@@ -259,7 +259,7 @@ Public Class Frm_WOReport
                         ' to the order through TrnSaleL.CdWONo equal to the order's EntNo.
                         sql = "Select LedNme,Entno,AgreementNo, OrderNo,ISNULL(WoAmt,0) WoAmt ,ISNULL(SaleAmt,0) SaleAmt,ISNULL(Balance,0) Balance ,ISNULL(Per40,0) Per40,ISNULL(Per60,0) Per60,ISNULL(RecAmt,0) RecAmt,ISNULL(Per40,0)+ISNULL(Per60,0) as BalDue,ISNULL(Per40,0)+ISNULL(Per60,0)-ISNULL(RecAmt,0) as BalPayable,ISNULL(WoAmt,0)-ISNULL(RecAmt,0) as BalWO From (Select  LedNme,WO.Entno, " & " WO.OrderNo,WO.AgreementNo,ISNULL(WOAmt,0) WoAmt,ISNULL(SaleAmt,0) SaleAmt,ISNULL(WOAMT,0)-ISNULL(SaleAmt,0) as Balance, ISNULL(WOAmt,0)*40/100 As Per40, ISNULL(SaleAmt,0)*60/100 As Per60,ISNULL(Sale.RecAmt,0)+ISNULL(WO.Advance,0) as RecAmt " & " From (SELECT MstLedger.LedNmE , TrnWorkOrder.EntNo,TrnWorkOrder.AgreementNo, TrnWorkOrder.OrderNo,ISNULL(SUM(TrnWorkOrder.Ta15),0) WOAmt ,ISNULL(Sum(TrnPayRec.Amt),0) As Advance " & _
                                   " FROM TrnWorkOrder Left Outer JOIN " & _
-                                  " MstLedger ON TrnWorkOrder.CdLed = MstLedger.CdLed Left Outer Join (Select * From TrnPayRec Where IsEditDel='C') TrnPayRec On TrnWorkOrder.AgreementNo= TrnPayRec.AgreementNo WHERE (TrnWorkOrder.IsEditDel = 'C') GROUP BY MstLedger.LedNmE, TrnWorkOrder.EntNo,TrnWorkOrder.AgreementNo, TrnWorkOrder.OrderNo, TrnWorkOrder.OrderDT   HAVING (TrnWorkOrder.OrderDT >= CONVERT(DATETIME, '" & fdate & " 00:00:00', 106)) AND (TrnWorkOrder.OrderDT <= Convert(DateTime,'" & tdate & " 23:59:59', 106)))  WO " & " left outer join " & _
+                                  " MstLedger ON TrnWorkOrder.CdLed = MstLedger.CdLed Left Outer Join (Select AgreementNo, Sum(Amt) Amt From TrnPayRec Where IsEditDel='C' Group By AgreementNo) TrnPayRec On TrnWorkOrder.AgreementNo= TrnPayRec.AgreementNo WHERE (TrnWorkOrder.IsEditDel = 'C') GROUP BY MstLedger.LedNmE, TrnWorkOrder.EntNo,TrnWorkOrder.AgreementNo, TrnWorkOrder.OrderNo, TrnWorkOrder.OrderDT   HAVING (TrnWorkOrder.OrderDT >= CONVERT(DATETIME, '" & fdate & " 00:00:00', 106)) AND (TrnWorkOrder.OrderDT <= Convert(DateTime,'" & tdate & " 23:59:59', 106)))  WO " & " left outer join " & _
                                   " (Select Salel.CdWoNo, ISNULL(Sum(TrnSale.Ta15),0) SaleAmt,ISNULL(Sum(RecAmt),0) as RecAmt   From " & _
                                   "(Select * from TrnSale Where IsEditDel='C') TrnSale left outer join (SELECT DISTINCT TrnSaleL.Entno, TrnSalel.CdWONo,ISNULL(Sum(TotAmt),0) RecAmt " & _
                                   "  FROM TrnSaleL Left Outer Join (Select * from TrnBilToBil Where IsEditDel='C') TrnBilToBil  On  TrnSalel.Entno=TrnBilToBil.PurSalEntno Group By TrnSaleL.Entno, TrnSalel.CdWONo ) " & _
@@ -729,7 +729,7 @@ Public Class Frm_WOReport
                     sql = "SELECT  LTRIM(STR(TrnWorkOrderL.CdWONo)) AS CdWONo, TrnWorkOrder.OrderDT, MstLedger.LedNmE AS PartyName, MstItm.ItemNo, " & _
                           "MstItm.ItemNmE AS ItemName, MstItm.Unit, TrnWorkOrderL.WOQty, TrnWorkOrderL.RSalQty As SalQty, " & _
                           "TrnWorkOrderL.PendQty AS BalQty, TrnWorkOrderL.EntNo " & _
-                          " FROM TrnWorkOrderL INNER JOIN TrnWorkOrderL ON TrnWorkOrderL.EntNo = TrnWorkOrderL.EntNo" & _
+                          " FROM TrnWorkOrderL INNER JOIN TrnWorkOrder ON TrnWorkOrderL.EntNo = TrnWorkOrder.EntNo" & _
                           " INNER JOIN MstLedger ON TrnWorkOrderL.CdPartyNm = MstLedger.CdLed" & _
                           " INNER JOIN MstItm ON TrnWorkOrderL.CdItem = MstItm.CdItem " & hfqry & " AND MstItm.Data = 'ITM' AND TrnWorkOrderL.IsEditDel = 'C' AND " & _
                           " TrnWorkOrderL.Branchno = '" & branchno.ToString & "'" & _
@@ -742,7 +742,7 @@ Public Class Frm_WOReport
                     sql = "SELECT  LTRIM(STR(TrnWorkOrderL.CdWONo)) AS CdWONo, TrnWorkOrder.OrderDT, MstLedger.LedNmE AS PartyName, MstItm.ItemNo, " & _
                           "MstItm.ItemNmE AS ItemName, MstItm.Unit, TrnWorkOrderL.WOQty, TrnWorkOrderL.RSalQty As SalQty, " & _
                           "TrnWorkOrderL.PendQty AS BalQty, TrnWorkOrderL.EntNo " & _
-                          " FROM TrnWorkOrderL INNER JOIN TrnWorkOrderL ON TrnWorkOrderL.EntNo = TrnWorkOrderL.EntNo" & _
+                          " FROM TrnWorkOrderL INNER JOIN TrnWorkOrder ON TrnWorkOrderL.EntNo = TrnWorkOrder.EntNo" & _
                           " INNER JOIN MstLedger ON TrnWorkOrderL.CdPartyNm = MstLedger.CdLed" & _
                           " INNER JOIN MstItm ON TrnWorkOrderL.CdItem = MstItm.CdItem " & hfqry & " AND MstItm.Data = 'ITM' AND TrnWorkOrderL.IsEditDel = 'C' AND " & _
                           " TrnWorkOrderL.Branchno = '" & branchno.ToString & "'" & _
@@ -756,7 +756,7 @@ Public Class Frm_WOReport
                          "TrnWorkOrderL.Amt As Amount, TrnWorkOrderL.TotAmt As TotalAmount, TrnWorkOrderL.RefNo " & _
                          "FROM MstLedger INNER JOIN " & _
                          "TrnWorkOrderL ON MstLedger.CdLed = TrnWorkOrderL.CdPartyNm INNER JOIN " & _
-                         "TrnWorkOrderL ON TrnWorkOrderL.EntNo = TrnWorkOrderL.EntNo INNER JOIN " & _
+                         "TrnWorkOrder ON TrnWorkOrderL.EntNo = TrnWorkOrder.EntNo INNER JOIN " & _
                          "MstItm ON TrnWorkOrderL.CdItem = MstItm.CdItem " & hfqry & " And MstItm.Data = 'ITM' AND TrnWorkOrderL.IsEditDel = 'C' AND TrnWorkOrderL.Branchno = '" & branchno.ToString & "'" & _
                          " ORDER BY MstLedger.LedNmE , TrnWorkOrder.OrderDT, TrnWorkOrderL.CdWONo, TrnWorkOrderL.AutoNo"
                 ElseIf rbworegitem.Checked = True Then
@@ -766,9 +766,12 @@ Public Class Frm_WOReport
                          "TrnWorkOrderL.Amt As Amount, TrnWorkOrderL.TotAmt As TotalAmount, TrnWorkOrderL.RefNo " & _
                          "FROM MstLedger INNER JOIN " & _
                          "TrnWorkOrderL ON MstLedger.CdLed = TrnWorkOrderL.CdPartyNm INNER JOIN " & _
-                         "TrnWorkOrderL ON TrnWorkOrderL.EntNo = TrnWorkOrderL.EntNo INNER JOIN " & _
+                         "TrnWorkOrder ON TrnWorkOrderL.EntNo = TrnWorkOrder.EntNo INNER JOIN " & _
                          "MstItm ON TrnWorkOrderL.CdItem = MstItm.CdItem " & hfqry & " And MstItm.Data = 'ITM' AND TrnWorkOrderL.IsEditDel = 'C' AND TrnWorkOrderL.Branchno = '" & branchno.ToString & "'" & _
                          " ORDER BY MstItm.ItemNmE , TrnWorkOrder.OrderDT, TrnWorkOrderL.CdWONo, TrnWorkOrderL.AutoNo"
+                Else
+                    MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
+                    Exit Sub
                 End If
 
                 rsrpt.Open(sql, cn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
@@ -1067,10 +1070,11 @@ Public Class Frm_WOReport
 
         ' Only orders with at least one sale line appear, because sale lines, sales and work
         ' orders are joined with INNER JOINs. The insert makes one row per order number, capacity,
-        ' start date and sale party. TotOrder and TotSal are sums over those joined sale lines.
+        ' start date and sale party. TotSal is a sum over those joined sale lines, and TotOrder
+        ' takes the order amount once.
         sql = "INSERT INTO tempdb.dbo.Rpt_Target   " & _
               "(orderNo,  Capacity, Partynm, TotOrder, TotSal, dt1) SELECT " & _
-              "TrnWorkOrder.OrderNo, TrnWorkOrder.Capacity, TrnSale.PartyNm, SUM(TrnWorkOrder.Ta15) AS TotOrder, " & _
+              "TrnWorkOrder.OrderNo, TrnWorkOrder.Capacity, TrnSale.PartyNm, MAX(TrnWorkOrder.Ta15) AS TotOrder, " & _
               "SUM(TrnSale.Ta15) AS Totsal, Trnworkorder.startdt  FROM TrnSaleL INNER JOIN TrnSale ON TrnSaleL.Entno = TrnSale.EntNo " & _
               "INNER JOIN  TrnWorkOrder ON TrnSaleL.CdWONo = TrnWorkOrder.EntNo " & _
               " GROUP BY TrnWorkOrder.OrderNo, TrnWorkOrder.Capacity, TrnWorkOrder.StartDt, TrnSale.PartyNm  " & _
@@ -1129,7 +1133,7 @@ Public Class Frm_WOReport
                     cn1.Execute(sql)
                     ' Achieved amounts follow the same shift as targets: calendar column
                     ' A(monthno) takes TrnWorkOrder.A(k).
-                    sql = "update TempDB.dbo.Rpt_Target set TempDB.dbo.Rpt_Target." & aname & "= (select Trnworkorder." & acol & " from Trnworkorder where Trnworkorder.orderno=" & orderno & "and Trnworkorder.startdt=" & VB6.Format(DT1, "yyyy/mm/dd") & "and Trnworkorder.Iseditdel='C') where TempDB.dbo.Rpt_Target.orderno=" & orderno & ""
+                    sql = "update TempDB.dbo.Rpt_Target set TempDB.dbo.Rpt_Target." & aname & "= (select Trnworkorder." & acol & " from Trnworkorder where Trnworkorder.orderno=" & orderno & "and Trnworkorder.startdt='" & VB6.Format(DT1, "yyyymmdd") & "' and Trnworkorder.Iseditdel='C') where TempDB.dbo.Rpt_Target.orderno=" & orderno & ""
                     cn1.Execute(sql)
                     k = k + 1
                     Exit While
