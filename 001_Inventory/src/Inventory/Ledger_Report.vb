@@ -253,7 +253,7 @@ Public Class Ledger_Report
             i = cmd.ExecuteNonQuery
             cn.Close()
 
-            sql = " "
+            sql = "update Balance set pay = (SELECT ABC = CASE   WHEN  SUM(TrnPayRec.Amt) IS NULL THEN  0 ELSE SUM(TrnPayRec.Amt) END  FROM dbo.TrnPayRec where  TrnPayRec.TrnDt < '" & frdate & "' and TrnPayRec.IsEditDel='C' and ((TrnPayRec.CdPty = Balance.ledcd and TrnPayRec.Etyp='Pay') or (TrnPayRec.CdAcc = Balance.ledcd and TrnPayRec.Etyp='Rec')))"
             cn.Open()
             cmd = New SqlClient.SqlCommand(sql, cn)
             i = cmd.ExecuteNonQuery
@@ -287,7 +287,7 @@ Public Class Ledger_Report
             ' This rolls every transaction before frdate into the opening balance. For example,
             ' opening 1000, earlier purchases 300 and earlier receipts 200 give 900. sale is never
             ' set above zero in this branch, so it adds nothing.
-            sql = "update Balance set balop =Balop + sale - pur - pay + rec"
+            sql = "update Balance set balop = CASE WHEN opcrdr = 'C' THEN -Balop ELSE Balop END + sale - pur - pay + rec"
             cn.Open()
             cmd = New SqlClient.SqlCommand(sql, cn)
             i = cmd.ExecuteNonQuery
@@ -423,7 +423,7 @@ Public Class Ledger_Report
                 If chksrno.Checked = True Then
                     rrr.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 Else
-                    rrr.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    rrr.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
                 End If
                 System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\3.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
@@ -431,7 +431,7 @@ Public Class Ledger_Report
                 If chksrno.Checked = True Then
                     rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 Else
-                    rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
 
             End If
@@ -485,6 +485,9 @@ Public Class Ledger_Report
             cn.Open()
             cmd = New SqlClient.SqlCommand(sql, cn)
             dr = cmd.ExecuteReader
+            ReDim nm(1000)
+            ReDim bal(1000)
+            ReDim type(1000)
             j = 0
             While dr.Read
                 ' A NULL name, balance or CrDr becomes an empty string or 0.
@@ -572,7 +575,7 @@ Public Class Ledger_Report
                     If hfqry <> "0" Then
                         sql = "INSERT INTO tempdb.dbo.oneacc(temdt,DT,Lednm,Typ1,Typ,vov,bilchq,DR,CR,CL,Rmk,SRNO,TTT,CON,CC,CASH) SELECT TrnPayRec.TrnDt AS tempDt, TrnPayRec.TrnDt, MstLedger_1.LedNmE , TrnPayRec.ETyp, 'Rec' AS Expr1,TrnPayRec.VouNo, TrnPayRec.CheNo, TrnPayRec.Amt AS dr,0 AS cr, 0 AS CL, TrnPayRec.Descr, 0 AS SRNO, 0 AS TTT, 0 AS CON,0 AS CC, 0 AS CASH FROM TrnPayRec INNER JOIN MstLedger ON TrnPayRec.CdPty = MstLedger.CdLed INNER JOIN MstLedger MstLedger_1 ON TrnPayRec.CdAcc = MstLedger_1.CdLed and TrnPayRec.CdPty = " & hfqry & " AND TrnPayRec.ETyp = 'Pay' AND TrnPayRec.TrnDt <= '" & todate & "' and TrnPayRec.CdPty= " & hfqry & "and TrnPayRec.IsEditDel='C'"
                     Else
-                        sql = "INSERT INTO tempdb.dbo.oneacc(temdt,DT,Lednm,Typ1,Typ,vov,bilchq,DR,CR,CL,Rmk,SRNO,TTT,CON,CC,CASH) SELECT TrnPayRec.TrnDt AS tempDt, TrnPayRec.TrnDt, MstLedger_1.LedNmE , TrnPayRec.ETyp, 'Rec' AS Expr1,TrnPayRec.VouNo, TrnPayRec.CheNo, 0 AS dr, TrnPayRec.Amt AS cr, 0 AS CL, TrnPayRec.Descr, 0 AS SRNO, 0 AS TTT, 0 AS CON,0 AS CC, 0 AS CASH FROM TrnPayRec INNER JOIN MstLedger ON TrnPayRec.CdPty = MstLedger.CdLed INNER JOIN MstLedger MstLedger_1 ON TrnPayRec.CdAcc = MstLedger_1.CdLed AND TrnPayRec.ETyp = 'Pay' AND TrnPayRec.TrnDt <= '" & todate & "' and TrnPayRec.IsEditDel='C'"
+                        sql = "INSERT INTO tempdb.dbo.oneacc(temdt,DT,Lednm,Typ1,Typ,vov,bilchq,DR,CR,CL,Rmk,SRNO,TTT,CON,CC,CASH) SELECT TrnPayRec.TrnDt AS tempDt, TrnPayRec.TrnDt, MstLedger_1.LedNmE , TrnPayRec.ETyp, 'Rec' AS Expr1,TrnPayRec.VouNo, TrnPayRec.CheNo, TrnPayRec.Amt AS dr, 0 AS cr, 0 AS CL, TrnPayRec.Descr, 0 AS SRNO, 0 AS TTT, 0 AS CON,0 AS CC, 0 AS CASH FROM TrnPayRec INNER JOIN MstLedger ON TrnPayRec.CdPty = MstLedger.CdLed INNER JOIN MstLedger MstLedger_1 ON TrnPayRec.CdAcc = MstLedger_1.CdLed AND TrnPayRec.ETyp = 'Pay' AND TrnPayRec.TrnDt <= '" & todate & "' and TrnPayRec.IsEditDel='C'"
                     End If
                     cn.Open()
                     cmd = New SqlClient.SqlCommand(sql, cn)
@@ -617,13 +620,13 @@ Public Class Ledger_Report
                     cn.Close()
                     If hfqry <> "0" Then
                         sql = "INSERT INTO tempdb.dbo.oneacc(temdt,DT,Lednm,Typ1,Typ,vov,bilchq,DR,CR,CL,Rmk,SRNO,TTT,CON,CC,CASH) SELECT     dbo.TrnPayRec.TrnDt AS tempdt, dbo.TrnPayRec.TrnDt, MstLedger_1.LedNmE AS receiptnm, dbo.TrnPayRec.ETyp, 'Pay' AS Expr1,dbo.TrnPayRec.VouNo AS VOV, dbo.TrnPayRec.CheNo, 0 AS dr, dbo.TrnPayRec.Amt AS cr, 0 AS CL, dbo.TrnPayRec.Descr, 0 AS SRNO, 0 AS TTT,0 AS CON, 0 AS CC, 0 AS CASH FROM dbo.MstLedger INNER JOIN dbo.TrnPayRec ON dbo.MstLedger.CdLed = dbo.TrnPayRec.CdPty INNER JOIN dbo.MstLedger MstLedger_1 ON dbo.TrnPayRec.CdPty = " & hfqry & " AND dbo.TrnPayRec.ETyp = 'Rec' AND dbo.TrnPayRec.TrnDt <= '" & todate & "' AND dbo.TrnPayRec.CdAcc = MstLedger_1.CdLed and TrnPayRec.IsEditDel='C'  and TrnPayRec.CdPty= " & hfqry & ""
+                        cn.Open()
+                        cmd = New SqlClient.SqlCommand(sql, cn)
+                        i = cmd.ExecuteNonQuery
+                        cn.Close()
                     Else
 
                     End If
-                    cn.Open()
-                    cmd = New SqlClient.SqlCommand(sql, cn)
-                    i = cmd.ExecuteNonQuery
-                    cn.Close()
                 End If
             End If
 
@@ -641,7 +644,7 @@ Public Class Ledger_Report
             cmd = New SqlClient.SqlCommand(sql, cn)
             cn.Open()
             dr = cmd.ExecuteReader
-            If dr.Read() Then
+            If dr.Read() AndAlso Not dr.IsDBNull(0) Then
                 Lastbal = dr.GetDouble(0)
             End If
             cn.Close()
@@ -793,8 +796,8 @@ Public Class Ledger_Report
             End If
             cn1.Execute("Delete From R_Set1 where reportname='LedRPT'")
             Inst_RSet1("DT", "Date", 12, 1, "D", "R", 1, "DD-mm-yyyy", "", "", "", "", "N", "", "", "LedRPT", "N", "")
-            ' ItmSZ must hold digits here. Its MaxLength of 2 keeps the value at 99 or below.
-            Inst_RSet1("lednm", "Ledger Name", CLng(ItmSZ.Text), 2, "T", "L", 1, "", "", "", "", "", "N", "", "", "LedRPT", "N", "")
+            ' ItmSZ must hold digits here, or be empty, which uses 25. Its MaxLength of 2 keeps the value at 99 or below.
+            Inst_RSet1("lednm", "Ledger Name", CLng(IIf(ItmSZ.Text = "", "25", ItmSZ.Text)), 2, "T", "L", 1, "", "", "", "", "", "N", "", "", "LedRPT", "N", "")
             If chktype.Checked = True Then
                 Inst_RSet1("Typ1", "Type", 5, 3, "T", "L", 1, "", "", "", "", "", "N", "", "", "LedRPT", "N", "")
             End If
@@ -993,7 +996,6 @@ Public Class Ledger_Report
     End Sub
     Private Sub Ledger_Report_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         FormRePaint(Me)
-        Ledger_Report_Load(Me, e)
     End Sub
     Public Sub New()
 
