@@ -814,8 +814,8 @@ Public Class Ledger_Report
                 Inst_RSet1("CLOSING", "Closing", 15, 8, "N", "R", 1, "0.00", "", "", "", "", "N", "", "", "LedRPT", "N", "")
             End If
             If chkdesc.Checked = True Then
-                ' txtDescSZ must hold digits. Its MaxLength of 3 keeps the value at 999 or below.
-                Inst_RSet1("RMK", "Description", CLng(txtDescSZ.Text), 9, "T", "L", 1, "", "", "", "", "", "N", "", "", "LedRPT", "N", "")
+                ' txtDescSZ must hold digits, or be empty, which uses 25. Its MaxLength of 3 keeps the value at 999 or below.
+                Inst_RSet1("RMK", "Description", CLng(IIf(txtDescSZ.Text = "", "25", txtDescSZ.Text)), 9, "T", "L", 1, "", "", "", "", "", "N", "", "", "LedRPT", "N", "")
             End If
             sql = "select * from R_Set1 where reportname='LedRPT' Order By AutoNo"
             rselq.Open(sql, cn1)
