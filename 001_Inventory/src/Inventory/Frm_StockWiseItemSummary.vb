@@ -113,9 +113,9 @@ Public Class Frm_StockWiseItemSummary
         ' prate. The subquery must match at most one TrnMINL row per issue line.
         sql = "update trnsubissuel set prate=rate where prate = 0"
         cn1.Execute(sql)
-        sql = "update trnsubissuel set rate= "
+        sql = "update trnsubissuel set rate= ISNULL("
         sql = sql & "(select newrate from trnminl where iseditdel='c' and trnsubissuel.atonominl=trnminl.autono "
-        sql = sql & " and trnminl.cditem=trnsubissuel.cditem) where trnsubissuel.rate=0 "
+        sql = sql & " and trnminl.cditem=trnsubissuel.cditem), 0) where trnsubissuel.rate=0 "
         cn1.Execute(sql)
 
         cn1.Execute("update trnsubissuel set prate=rate where prate = 0")
@@ -498,9 +498,9 @@ Public Class Frm_StockWiseItemSummary
             ' 10 + 2 = 57.
             sql = sql & " (SELECT   Dept.Name As Dep,MstGen.Name AS GRP, MstItm.ItCate AS CAT,   MstItm.CdItem, MstItm.ItemNmE, SUM(ISNULL(TrnMINL.approvedqty, '0') - ISNULL(TrnMINL.Issueunitqty, '0') + ISNULL(TrnMINL.IssRQty, '0') "
             sql = sql & " - ISNULL(TrnMINL.PreYearIssue, 0) + ISNULL(TrnMINL.PreYearReturn, 0)) AS Qty,MstItm.Unit,TrnMINL.Entno,  "
-            ' Age is counted in days up to GETDATE(), not up to the To date. It uses the MIN
+            ' Age is counted in days up to the To date. It uses the MIN
             ' header date, then the line's min_dt, then a fixed default date.
-            sql = sql & "  DATEDIFF(day, ISNULL(TrnMIN.MINDt, ISNULL(TrnMINL.min_dt,'2011-04-01')), GETDATE()) AS Age,TrnMINL.NewRate AS Rate, Trnmin.mindt as dt, host_name() as host "
+            sql = sql & "  DATEDIFF(day, ISNULL(TrnMIN.MINDt, ISNULL(TrnMINL.min_dt,'2011-04-01')), '" & td & "') AS Age,TrnMINL.NewRate AS Rate, Trnmin.mindt as dt, host_name() as host "
             sql = sql & " FROM         TrnMINL INNER JOIN"
             sql = sql & " MstItm ON TrnMINL.CdItem = MstItm.CdItem INNER JOIN"
             sql = sql & " MstGen ON MstItm.ItGrCd = MstGen.MstID LEFT OUTER JOIN"
@@ -509,22 +509,24 @@ Public Class Frm_StockWiseItemSummary
             ' The WHERE test on Dept.MstName means an item with no department never reaches
             ' Rpt_Age, even though Dept is outer-joined.
             sql = sql & " WHERE     (TrnMINL.IsEditDel = 'C') AND (MstGen.MstName = 'ITEM GROUP')  AND (DEPT.MstName='DEPARTMENT') "
+            sql = sql & " AND ISNULL(TrnMIN.MINDt, ISNULL(TrnMINL.min_dt,'2011-04-01')) <= '" & td & "' "
             ' Grouping includes Entno, NewRate and age, so each item gives one row per receipt
             ' entry and rate rather than one row per item.
-            sql = sql & " GROUP BY Dept.Name,MstItm.CdItem, MstItm.ItemNmE, MstItm.Unit, TrnMINL.NewRate, DATEDIFF(day, ISNULL(TrnMIN.MINDt, ISNULL(TrnMINL.min_dt, '2011-04-01')), GETDATE()), MstItm.ItCate,MstGen.Name,TrnMINL.Entno,TrnMIN.MINdt )"
+            sql = sql & " GROUP BY Dept.Name,MstItm.CdItem, MstItm.ItemNmE, MstItm.Unit, TrnMINL.NewRate, DATEDIFF(day, ISNULL(TrnMIN.MINDt, ISNULL(TrnMINL.min_dt, '2011-04-01')), '" & td & "'), MstItm.ItCate,MstGen.Name,TrnMINL.Entno,TrnMIN.MINdt )"
         Else
             cn1.Execute("delete from [tempdb].[dbo].[Rpt_Age] where host='" & HostNm.ToString.Replace("'", "''") & "'")
             sql = " INSERT INTO [tempdb].[dbo].[Rpt_Age]"
             sql = sql & " ([Grp], [Cat], [cditem],[ItemName],[Qty],[Units],[MinEntno],[Age],[Rate],[date],[Host])"
             sql = sql & " (SELECT   MstGen.Name AS GRP, MstItm.ItCate AS CAT,   MstItm.CdItem, MstItm.ItemNmE, SUM(ISNULL(TrnMINL.approvedqty, '0') - ISNULL(TrnMINL.Issueunitqty, '0') + ISNULL(TrnMINL.IssRQty, '0') "
             sql = sql & " - ISNULL(TrnMINL.PreYearIssue, 0) + ISNULL(TrnMINL.PreYearReturn, 0)) AS Qty,MstItm.Unit,TrnMINL.Entno,  "
-            sql = sql & "  DATEDIFF(day, ISNULL(TrnMIN.MINDt, ISNULL(TrnMINL.min_dt,'2011-04-01')), GETDATE()) AS Age,TrnMINL.NewRate AS Rate, Trnmin.mindt as dt, host_name() as host "
+            sql = sql & "  DATEDIFF(day, ISNULL(TrnMIN.MINDt, ISNULL(TrnMINL.min_dt,'2011-04-01')), '" & td & "') AS Age,TrnMINL.NewRate AS Rate, Trnmin.mindt as dt, host_name() as host "
             sql = sql & " FROM         TrnMINL INNER JOIN"
             sql = sql & " MstItm ON TrnMINL.CdItem = MstItm.CdItem INNER JOIN"
             sql = sql & " MstGen ON MstItm.ItGrCd = MstGen.MstID LEFT OUTER JOIN"
             sql = sql & " TrnMIN ON TrnMINL.EntNo = TrnMIN.EntNo"
             sql = sql & " WHERE     (TrnMINL.IsEditDel = 'C') AND (MstGen.MstName = 'ITEM GROUP')"
-            sql = sql & " GROUP BY MstItm.CdItem, MstItm.ItemNmE, MstItm.Unit, TrnMINL.NewRate, DATEDIFF(day, ISNULL(TrnMIN.MINDt, ISNULL(TrnMINL.min_dt, '2011-04-01')), GETDATE()), MstItm.ItCate,MstGen.Name,TrnMINL.Entno,TrnMIN.MINdt )"
+            sql = sql & " AND ISNULL(TrnMIN.MINDt, ISNULL(TrnMINL.min_dt,'2011-04-01')) <= '" & td & "' "
+            sql = sql & " GROUP BY MstItm.CdItem, MstItm.ItemNmE, MstItm.Unit, TrnMINL.NewRate, DATEDIFF(day, ISNULL(TrnMIN.MINDt, ISNULL(TrnMINL.min_dt, '2011-04-01')), '" & td & "'), MstItm.ItCate,MstGen.Name,TrnMINL.Entno,TrnMIN.MINdt )"
         End If
         cn1.Execute(sql)
 
