@@ -126,7 +126,7 @@ Public Class Frm_WorkOrderClearence
             sql = sql & " MstLedger ON TrnTender.CdLed = MstLedger.CdLed INNER JOIN"
             sql = sql & " MstGen ON TrnTender.CdDepartment = MstGen.MstID"
             ' An order is found only if its department row in MstGen is named 'DEPARTMENT'. If
-            ' none is found, the fields stay as CLR left them, and any error is swallowed.
+            ' none is found, the fields stay as CLR left them, and any error is shown in a message.
             sql = sql & " WHERE MstGen.MstName = 'DEPARTMENT' AND TRNTENDER.ENTNO=" & kk.ToString & ""
             cmd = New SqlClient.SqlCommand(sql, cn)
             cn.Close()
@@ -143,6 +143,7 @@ Public Class Frm_WorkOrderClearence
             End If
             AActualSDt.Focus()
         Catch ex As Exception
+            MsgBox(ex.ToString)
         End Try
     End Sub
     Private Sub BtnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExit.Click
