@@ -330,7 +330,7 @@ Public Class Frm_AccountReport
                 Else
 
 
-                    rrr.Text_Rpt(Rssub, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    rrr.Text_Rpt(Rssub, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
                 End If
                 ' DOS mode writes a text file and hands it to dpnt.exe for printing.
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\3.txt,,,0")
@@ -340,7 +340,7 @@ Public Class Frm_AccountReport
                     rrr.Excel_Export(Rssub, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 Else
 
-                    rrr.Excel_Export(Rssub, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    rrr.Excel_Export(Rssub, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
             End If
 
