@@ -308,4 +308,71 @@ Public Class StoreReportTests
             host.Exec("delete from R_Set_H where RptNm in ('NR TWO', 'NR THREE', 'NR SPRINGS')")
         End Try
     End Sub
+    <Fact>
+    Public Sub Work_order_report_multi_tab_lists_the_pending_and_party_wise_registers()
+        ' An order of STEEL TRADERS for 5 WASHER M8, 2 of them sold.
+        host.Exec("insert into TrnWorkOrder (EntNo, OrderNo, OrderDT, CdLed, IsEditDel, Ta15) values (-1000401, 1, convert(datetime, convert(varchar(10), getdate(), 120)), 8001, 'C', 10)")
+        Dim pending As String = "", party As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   host.Exec("insert into TrnWorkOrderL (EntNo, CdItem, CdWONo, WOQty, RSalQty, PendQty, Rate, Amt, TotAmt, CdPartyNm, IsEditDel, Branchno) values (-1000401, 601, 1, 5, 2, 3, 2, 10, 10, 8001, 'C', @p0)", branchno)
+                   pending = Print(main, main.WorkOrderReportToolStripMenuItem, Sub(f)
+                                                                                   Dim r = CType(f, Frm_WOReport)
+                                                                                   r.TabControl1.SelectedIndex = 1
+                                                                                   r.rbpendworeg.Checked = True
+                                                                               End Sub)
+                   party = Print(main, main.WorkOrderReportToolStripMenuItem, Sub(f)
+                                                                                 Dim r = CType(f, Frm_WOReport)
+                                                                                 r.TabControl1.SelectedIndex = 1
+                                                                                 r.rbworegparty.Checked = True
+                                                                             End Sub)
+                   LogOff(main)
+               End Sub)
+        Assert.Contains("Pending WO Register Report", pending)
+        Assert.Contains("<td>WASHER M8</td>", pending)
+        Assert.Contains("WO Register Party Wise Report", party)
+        Assert.Contains("<td>STEEL TRADERS</td>", party)
+    End Sub
+    <Fact>
+    Public Sub Work_order_payment_report_counts_the_order_once_whatever_its_advances()
+        ' An order of 1000 on agreement 9401, with two advances of 100 and 200 against it.
+        host.Exec("insert into TrnWorkOrder (EntNo, OrderNo, OrderDT, CdLed, IsEditDel, Ta15, AgreementNo) values (-1000401, 1, convert(datetime, convert(varchar(10), getdate(), 120)), 8001, 'C', 1000, 9401)")
+        host.Exec("insert into TrnPayRec (EntNo, Etyp, AgreementNo, Amt, IsEditDel) values (-1000402, 'Rec', 9401, 100, 'C'), (-1000403, 'Rec', 9401, 200, 'C')")
+        Dim html As String = ""
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       html = Print(main, main.WorkOrderReportToolStripMenuItem, Sub(f) CType(f, Frm_WOReport).rborderpaymt.Checked = True)
+                       LogOff(main)
+                   End Sub)
+        Finally
+            host.Exec("delete from TrnPayRec where EntNo in (-1000402, -1000403)")
+        End Try
+        ' Order 1000, advances 300: 40% is 400 and 700 of the order is still to be paid.
+        Dim row As String = html.Substring(html.IndexOf("<td>STEEL TRADERS</td>"))
+        row = row.Substring(0, row.IndexOf("</tr>"))
+        Assert.Matches(">\s*1000(\.00)?<", row)
+        Assert.Matches(">\s*400(\.00)?<", row)
+        Assert.Matches(">\s*700(\.00)?<", row)
+        Assert.DoesNotMatch(">\s*2000(\.00)?<", row)
+    End Sub
+    <Fact>
+    Public Sub Work_order_monthly_target_takes_the_order_once_and_fills_its_achieved_months()
+        ' An order of 1000 started on 15 April 2024, 50 targeted and 40 achieved in its first month, sold on two lines of one sale.
+        host.Exec("insert into TrnWorkOrder (EntNo, OrderNo, OrderDT, StartDt, CdLed, IsEditDel, Ta15, Capacity, t1, A1) values (-1000401, 9402, '2024-04-15', '2024-04-15', 8001, 'C', 1000, '5', 50, 40)")
+        host.Exec("insert into TrnSale (EntNo, PartyNm, Ta15, IsEditDel) values (-1000404, 'STEEL TRADERS', 300, 'C')")
+        host.Exec("insert into TrnSaleL (Entno, CdWONo, CdItem) values (-1000404, -1000401, 601), (-1000404, -1000401, 602)")
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Print(main, main.WorkOrderReportToolStripMenuItem, Sub(f) CType(f, Frm_WOReport).rbmonthlytarget.Checked = True)
+                       LogOff(main)
+                   End Sub)
+            Assert.Equal(1000.0, CDbl(host.Scalar("select TotOrder from tempdb.dbo.Rpt_Target where orderNo = 9402")))
+            Assert.Equal(50.0, CDbl(host.Scalar("select T4 from tempdb.dbo.Rpt_Target where orderNo = 9402")))
+            Assert.Equal(40.0, CDbl(host.Scalar("select A4 from tempdb.dbo.Rpt_Target where orderNo = 9402")))
+        Finally
+            host.Exec("delete from TrnSale where EntNo = -1000404; delete from TrnSaleL where Entno = -1000404")
+        End Try
+    End Sub
 End Class
