@@ -375,4 +375,24 @@ Public Class StoreReportTests
             host.Exec("delete from TrnSale where EntNo = -1000404; delete from TrnSaleL where Entno = -1000404")
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Stock_summary_print_keeps_a_zero_rate_issue_line_without_its_receipt_at_zero()
+        ' An issue line of WASHER M8 at rate 0 whose receipt line is not on record.
+        host.Exec("insert into TrnSubIssueL (EntNo, CdItem, Rate, Prate, AtoNoMinl, IssReturn) values (-1000721, 601, 0, 0, '-1000721', 0)")
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_StockWiseItemSummary)(main, main.ToolStripItemStSumm)
+                       Answering(Sub() f.btnprint1.PerformClick(), "OK")
+                       For Each br In Application.OpenForms.OfType(Of FrmBrowser)().ToList() : br.Close() : Next
+                       f.Close()
+                       LogOff(main)
+                   End Sub)
+            Assert.Equal(0.0, CDbl(host.Scalar("select Rate from TrnSubIssueL where EntNo = -1000721")))
+            Assert.Equal(0.0, CDbl(host.Scalar("select Prate from TrnSubIssueL where EntNo = -1000721")))
+        Finally
+            host.Exec("delete from TrnSubIssueL where EntNo = -1000721")
+        End Try
+    End Sub
 End Class
