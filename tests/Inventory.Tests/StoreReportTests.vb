@@ -395,4 +395,26 @@ Public Class StoreReportTests
             host.Exec("delete from TrnSubIssueL where EntNo = -1000721")
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Stock_age_report_to_a_past_date_leaves_out_later_receipts_and_ages_to_that_date()
+        ' 5 WASHER M8 received 20 days ago and 3 SPRING M8 received today.
+        host.Exec("insert into TrnMIN (EntNo, Series, CdMINNo, MINDt, IsEditDel) values (-1000711, 'GM', 21, convert(datetime, convert(varchar(10), getdate() - 20, 120)), 'C'), (-1000712, 'GM', 22, convert(datetime, convert(varchar(10), getdate(), 120)), 'C')")
+        host.Exec("insert into TrnMINL (EntNo, CdItem, approvedqty, NewRate, IsEditDel) values (-1000711, 601, 5, 3, 'C'), (-1000712, 602, 3, 4, 'C')")
+        Dim html As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   html = Print(main, main.ToolStripItemStSumm, Sub(f)
+                                                                    Dim r = CType(f, Frm_StockWiseItemSummary)
+                                                                    r.RbItemAge.Checked = True
+                                                                    r.dtpickerto.Value = Date.Today.AddDays(-10)
+                                                                End Sub)
+                   LogOff(main)
+               End Sub)
+        ' Till ten days ago: the washers are 10 days old and the springs not yet received.
+        Assert.Contains("WASHER M8", html)
+        Assert.DoesNotContain("SPRING M8", html)
+        Dim row As String = html.Substring(html.IndexOf("WASHER M8"))
+        Assert.Matches("^[^\n]*?>\s*10<", row.Substring(0, row.IndexOf("</tr>")))
+    End Sub
 End Class
