@@ -539,4 +539,165 @@ Public Class PurchaseTests
                    LogOff(main)
                End Sub)
     End Sub
+    <Fact>
+    Public Sub Purchase_bill_passed_above_its_total_posts_the_difference_as_positive_amounts()
+        Dim bill As String = "PJ-" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Purchase)(main, main.PurchaseEntryToolStripMenuItem)
+                   f.cmbtype.SelectedItem = "CREDIT"
+                   f.GridtxtPartyNm.TextBox1.Text = "STEEL TRADERS"
+                   KeyPress(f.GridtxtPartyNm.TextBox1, ChrW(13))
+                   f.txtbillno.Text = bill
+                   f.MSF.Row = 1 : f.MSF.Col = 4
+                   f.AtxtSet.TextBox1.Text = "BOLT M8"
+                   KeyPress(f.AtxtSet.TextBox1, ChrW(13))
+                   KeyPress(f.TxtSet, ChrW(13))
+                   f.cmbunit.Text = "NOS"
+                   KeyPress(f.cmbunit, ChrW(13))
+                   f.TxtSet.Text = "15"
+                   KeyPress(f.TxtSet, ChrW(13))
+                   f.TxtSet.Text = "10"
+                   KeyPress(f.TxtSet, ChrW(13))
+                   KeyPress(f.TxtSet, ChrW(13))
+                   f.cmbcomd.SelectedItem = "GENERAL"
+                   f.MSF1.Row = 1 : f.MSF1.Col = 3
+                   f.TxtSet1.Text = f.MSF1.TextMatrix(1, 3)
+                   KeyPress(f.TxtSet1, ChrW(13))
+                   f.GridtxtPurHead.TextBox1.Text = "PURCHASE ACCOUNT"
+                   KeyPress(f.GridtxtPurHead.TextBox1, ChrW(13))
+                   ' The bill totals 158; the supplier is passed 160, the 2 going to IRON HOUSE.
+                   f.txtPassingAmt.Text = "160"
+                   f.gridtxtJVAc.TextBox1.Text = "IRON HOUSE"
+                   Assert.Equal({"Record Is Successfully Inserted !!"}, Answering(Sub() f.btnsave.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Dim pur As String = "(select EntNo from TrnPur where InvNo = '" & bill & "')"
+        Assert.Equal(2.0, CDbl(host.Scalar("select DrAmt from TrnLedger where Data = 'PUR' and Etyp = 'Pcr' and EntNo = " & pur & " and CdAcc = 8002")))
+        Assert.Equal(160.0, CDbl(host.Scalar("select sum(CrAmt) - sum(DrAmt) from TrnLedger where Data = 'PUR' and EntNo = " & pur & " and CdAcc = 8001")))
+    End Sub
+    <Fact>
+    Public Sub Purchase_line_without_a_commodity_shows_the_round_off_of_its_total()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Purchase)(main, main.PurchaseEntryToolStripMenuItem)
+                   f.GridtxtPartyNm.TextBox1.Text = "STEEL TRADERS"
+                   KeyPress(f.GridtxtPartyNm.TextBox1, ChrW(13))
+                   f.MSF.Row = 1 : f.MSF.Col = 4
+                   f.AtxtSet.TextBox1.Text = "BOLT M8"
+                   KeyPress(f.AtxtSet.TextBox1, ChrW(13))
+                   KeyPress(f.TxtSet, ChrW(13))
+                   f.cmbunit.Text = "NOS"
+                   KeyPress(f.cmbunit, ChrW(13))
+                   f.TxtSet.Text = "5"
+                   KeyPress(f.TxtSet, ChrW(13))
+                   f.TxtSet.Text = "10.15"
+                   ' 5 x 10.15 = 50.75, rounded to 51.
+                   Assert.Equal("51", f.txtnetamt.Text)
+                   Assert.Equal(0.25, Val(f.txtrndoff.Text))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub PO_search_list_double_click_loads_the_order()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   Entries.PurchaseOrder(main)
+                   Dim po As String = CStr(host.Scalar("select max(EntNo) from TrnPurchaseOrder"))
+                   Dim f = Open(Of Frm_PurchaseOrder)(main, main.PurchaseOrderToolStripMenuItem1)
+                   Messages(Sub() f.btnsearch1.PerformClick())
+                   Dim found = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(4).Value) = po)
+                   f.DGV.CurrentCell = found.Cells(0)
+                   found.Selected = True
+                   Messages(Sub() Raise(f.DGV, "OnDoubleClick", EventArgs.Empty))
+                   Dim loaded As String = f.txtpocode.Text
+                   f.Close()
+                   LogOff(main)
+                   DropPO(po)
+                   Assert.Equal(po, loaded)
+               End Sub)
+    End Sub
+    ''' <summary>The last purchase order, approved and lengthened to 42 lines; returns its EntNo.</summary>
+    Private Function LongApprovedPO(main As MDIParent1) As String
+        Entries.Indent(main)
+        Entries.ApproveIndent(main)
+        Entries.PurchaseOrder(main)
+        Dim po As String = CStr(host.Scalar("select max(EntNo) from TrnPurchaseOrder"))
+        For k = 1 To 20
+            host.Exec("insert into TrnPOL (EntNo, CdItem, POQty, Rate, Disc, Amt, Descript, AppQty, RemainPO, indentno, indseries, PendMIN1, Unit, UnitQty, DiffPOqty, PrePOQty, PrePOAmt, DisPer, Status) " &
+                      "select EntNo, CdItem, POQty, Rate, Disc, Amt, Descript, AppQty, RemainPO, indentno, indseries, PendMIN1, Unit, UnitQty, DiffPOqty, PrePOQty, PrePOAmt, DisPer, 'X' from TrnPOL where EntNo = @p0 and (Status is null or Status <> 'X')", po)
+        Next
+        host.Exec("update TrnPurchaseOrder set ApproveStatus = 'A' where EntNo = @p0", po)
+        Return po
+    End Function
+    ''' <summary>Deletes a purchase order these cases made, so that the other cases find only their own orders pending.</summary>
+    Private Sub DropPO(po As String)
+        host.Exec("delete from TrnPOL1 where EntNo = @p0", po)
+        host.Exec("delete from TrnPOL where EntNo = @p0", po)
+        host.Exec("delete from TrnPurchaseOrder where EntNo = @p0", po)
+    End Sub
+    <Fact>
+    Public Sub PO_print_of_a_long_order_dates_each_next_page()
+        Dim printed As String = IO.Path.Combine(host.AppDir, "C:\Temp1\PO.txt")
+        Dim po As String = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   po = LongApprovedPO(main)
+                   If IO.File.Exists(printed) Then IO.File.Delete(printed)
+                   Dim f = Open(Of Frm_PurchaseOrder)(main, main.PurchaseOrderToolStripMenuItem1)
+                   f.txtpocode.Text = po
+                   f.cmbprint.Text = "2"
+                   ' The text goes to dpnt.exe, which is not here: its failure is the message.
+                   Answering(Sub() f.btnprint1.PerformClick())
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Dim day As String = CDate(host.Scalar("select PODate from TrnPurchaseOrder where EntNo = @p0", po)).ToString("dd/MM/yyyy")
+        DropPO(po)
+        Assert.Contains("  Date : " & day, IO.File.ReadAllText(printed))
+    End Sub
+    <Fact>
+    Public Sub PO_plain_text_print_of_a_long_order_is_written()
+        Dim printed As String = IO.Path.Combine(host.AppDir, "C:\Temp1\PO.txt")
+        Dim po As String = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   po = LongApprovedPO(main)
+                   If IO.File.Exists(printed) Then IO.File.Delete(printed)
+                   Dim f = Open(Of Frm_PurchaseOrder)(main, main.PurchaseOrderToolStripMenuItem1)
+                   f.txtpocode.Text = po
+                   f.cmbprint.Text = "4"
+                   ' The text goes to dpnt.exe, which is not here: starting it fails after the file is written.
+                   Try
+                       Answering(Sub() f.btnprint1.PerformClick())
+                   Catch ex As ComponentModel.Win32Exception
+                   End Try
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        DropPO(po)
+        Assert.Contains("In Words (", IO.File.ReadAllText(printed))
+    End Sub
+    <Fact>
+    Public Sub PO_of_part_of_an_indent_line_keeps_a_fractional_remainder()
+        Dim po As String = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   ' 2.5 of the first line's 4 is ordered.
+                   Entries.PurchaseOrder(main, Sub(f) f.msf.TextMatrix(1, 14) = "2.5")
+                   LogOff(main)
+               End Sub)
+        po = CStr(host.Scalar("select max(EntNo) from TrnPurchaseOrder"))
+        Dim remain As Double = CDbl(host.Scalar("select RemainPO from TrnPOL where EntNo = @p0 and CdItem = 501", po))
+        ' The indent's remainder is set aside, so that other cases find whole indents.
+        host.Exec("update TrnIndentL set AppqtyPo = 0, PendPOQty = 0 where EntNo in (select IndentEntno from TrnPOL1 where EntNo = @p0)", po)
+        DropPO(po)
+        Assert.Equal(1.5, remain)
+    End Sub
 End Class

@@ -107,4 +107,75 @@ Public Class ReportTests
         ' Nothing before the period, 10 bought in it, none used in manufacture: 10 in stock.
         Assert.Contains("<tr><td>S1</td><td>STOCK SPANNER</td><td>MAIN STORE</td><td>NOS</td><td class=""r"">0.00</td><td class=""r"">10.00</td><td class=""r"">0.00</td><td class=""r"">10.00</td></tr>", File.ReadAllText(Path.Combine(host.AppDir, "C:\temp1\2.html")))
     End Sub
+    <Fact>
+    Public Sub Purchase_report_summary_choices_clear_the_ticked_register_columns()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_Purchasereport)(main, main.PurchaseReportToolStripMenuItem)
+                   f.Clb.Items.Add("REGISTER COLUMN")
+                   f.Clb.SetItemChecked(f.Clb.Items.Count - 1, True)
+                   f.chksummary.Checked = True
+                   Assert.Empty(f.Clb.CheckedItems)
+                   f.Clb.SetItemChecked(f.Clb.Items.Count - 1, True)
+                   f.rdbtnmonthsumm.Checked = True
+                   Assert.Empty(f.Clb.CheckedItems)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub Trial_balance_of_many_groups_lists_the_last_ledger_and_leaves_another_users_lines()
+        ' Thirty debit ledgers, each in a group of its own at the end of the group order: a header, a line and a subtotal each.
+        For n = 1 To 30
+            host.Exec("insert into MstGrp (AccTyp, GrpNmE, CdGrp, Order1) values ('BL', @p0, @p1, 99)", "ZZ GROUP " & n.ToString("00"), 9300 + n)
+            host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive) values (@p0, @p1, @p2, '1', 'SD', 'Ledger', 'N')", "ZZ LEDGER " & n.ToString("00"), 9400 + n, 9300 + n)
+            host.Exec("insert into TrnLedger (CdAcc, DrAmt, CrAmt, EntNo, Etyp, LedDt, Data) values (@p0, 10, 0, 5, 'JV', @p1, 'JV')", 9400 + n, Date.Today)
+        Next
+        Dim html As String = Nothing
+        Try
+            Ui.Run(Sub()
+                       Dim main As MDIParent1 = LogIn()
+                       Dim f = Open(Of Frm_TrialBalance)(main, main.TrialBalanceToolStripMenuItem)
+                       ' Another user's report lines in the shared work table.
+                       host.Exec("insert into tempdb.dbo.Rpt_TredingAc (autono, drlednm, userhost) values (2, 'OTHER LINE', 'OTHERPC'), (3, 'OTHER LINE', 'OTHERPC'), (500, 'OTHER LINE', 'OTHERPC')")
+                       f.RBTrial.Checked = True
+                       f.ComboBox1.Text = "WIN"
+                       If File.Exists("C:\temp1\5.html") Then File.Delete("C:\temp1\5.html")
+                       Answering(Sub() f.btnprint1.PerformClick(), "OK")
+                       For Each br In Application.OpenForms.OfType(Of FrmBrowser)().ToList() : br.Close() : Next
+                       f.Close()
+                       html = File.ReadAllText("C:\temp1\5.html")
+                       LogOff(main)
+                   End Sub)
+            Assert.Contains("ZZ LEDGER 30", html)
+            Assert.Equal(3, CInt(host.Scalar("select count(*) from tempdb.dbo.Rpt_TredingAc where userhost = 'OTHERPC' and drlednm = 'OTHER LINE'")))
+        Finally
+            host.Exec("delete from tempdb.dbo.Rpt_TredingAc where userhost = 'OTHERPC'")
+            host.Exec("delete from TrnLedger where CdAcc between 9401 and 9430; delete from MstLedger where CdLed between 9401 and 9430; delete from MstGrp where CdGrp between 9301 and 9330")
+        End Try
+    End Sub
+    <Fact>
+    Public Sub Trial_balance_print_is_open_to_a_user_with_the_printing_right_alone()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim a = OpenScreen(Of Frm_AddUser)(main, main.AddNewUserToolStripMenuItem)
+                   a.btnnew1.PerformClick()
+                   a.txtusernm.Text = "tbprinter"
+                   a.cmbusertype.Text = "User"
+                   a.txtpassword.Text = "t1"
+                   a.txtconfirm.Text = "t1"
+                   Assert.Contains("Record Is Successfully Inserted !! ", Answering(Sub() a.btnsave1.PerformClick()))
+                   CloseScreen(a)
+                   ' The trial balance may be shown and printed, not added to or edited.
+                   host.Exec("insert into URights (CmpID, UserID, YearId, BranchID, MenuID, Fshow, UAdd, UModify, UDelete, UView, Uprinting) values (1, @p0, 1, '1', @p1, 1, 0, 0, 0, 0, 1)",
+                             CInt(host.Scalar("select CdUser from MstAddUser where UserNm='tbprinter'")), CInt(main.TrialBalanceToolStripMenuItem.Tag))
+                   LogOff(main)
+                   main = AdminTests.LogInAs("tbprinter", "t1")
+                   Dim f = Open(Of Frm_TrialBalance)(main, main.TrialBalanceToolStripMenuItem)
+                   Assert.Equal("FP", f.LblRight.Text)
+                   Assert.True(f.btnprint1.Enabled)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
 End Class

@@ -199,6 +199,7 @@ Partial Public Class Frm_SaleEntry
 
                     Else
                         MsgBox("Please Enter Valid JV Account !!", MsgBoxStyle.OkOnly, MsgTitle)
+                        cn.Close()
                         gridtxtJVAc.Focus()
                         ' Leaving here still runs the Finally block, which closes ConCommit and
                         ' disposes Trans before anything has been written.
@@ -441,6 +442,7 @@ Partial Public Class Frm_SaleEntry
                                 ' When no equipment row matches, this returns Nothing, and the If
                                 ' at 430 stores an empty string instead.
                                 cdEqp = cmd.ExecuteScalar
+                                cn.Close()
 
 
                             End If
