@@ -32,9 +32,7 @@ Partial Public Class Frm_GRNReport
             chksuppliername.Checked = False
             chkrate.Checked = False
             chkunit.Checked = False
-            For n As Integer = 0 To Clb.Items.Count - 1
-                Clb.SetItemChecked(n, False)
-            Next
+            UncheckAll(Clb)
 
 
         End If
@@ -72,9 +70,7 @@ Partial Public Class Frm_GRNReport
         chksuppliername.Checked = False
         chkrate.Checked = False
         chkunit.Checked = False
-        For n As Integer = 0 To Clb.Items.Count - 1
-            Clb.SetItemChecked(n, False)
-        Next
+        UncheckAll(Clb)
 
     End Sub
     Private Sub rdbtnmonthdetail_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbtnmonthdetail.CheckedChanged
@@ -143,9 +139,7 @@ Partial Public Class Frm_GRNReport
             chksuppliername.Checked = False
             chkrate.Checked = False
             chkunit.Checked = False
-            For n As Integer = 0 To Clb.Items.Count - 1
-                Clb.SetItemChecked(n, False)
-            Next
+            UncheckAll(Clb)
         End If
 
     End Sub
@@ -179,9 +173,7 @@ Partial Public Class Frm_GRNReport
             chksuppliername.Checked = False
             chkrate.Checked = False
             chkunit.Checked = False
-            For n As Integer = 0 To Clb.Items.Count - 1
-                Clb.SetItemChecked(n, False)
-            Next
+            UncheckAll(Clb)
 
         End If
 

@@ -326,9 +326,7 @@ Partial Public Class Frm_Purchasereport
             chkremarks.Checked = False
             chkaccounthead.Checked = False
 
-            For n As Integer = 0 To Clb.Items.Count - 1
-                Clb.SetItemChecked(n, False)
-            Next
+            UncheckAll(Clb)
 
             chkbillno.Enabled = False
             chkbilldt.Enabled = False
@@ -543,9 +541,7 @@ Partial Public Class Frm_Purchasereport
             chkremarks.Checked = False
             chkaccounthead.Checked = False
 
-            For n As Integer = 0 To Clb.Items.Count - 1
-                Clb.SetItemChecked(n, False)
-            Next
+            UncheckAll(Clb)
 
         End If
     End Sub
@@ -593,9 +589,7 @@ Partial Public Class Frm_Purchasereport
         chkremarks.Checked = False
         chkaccounthead.Checked = False
 
-        For n As Integer = 0 To Clb.Items.Count - 1
-            Clb.SetItemChecked(n, False)
-        Next
+        UncheckAll(Clb)
 
     End Sub
 
@@ -692,9 +686,7 @@ Partial Public Class Frm_Purchasereport
             chkremarks.Checked = False
             chkaccounthead.Checked = False
 
-            For n As Integer = 0 To Clb.Items.Count - 1
-                Clb.SetItemChecked(n, False)
-            Next
+            UncheckAll(Clb)
 
         End If
     End Sub
@@ -741,9 +733,7 @@ Partial Public Class Frm_Purchasereport
             chkremarks.Checked = False
             chkaccounthead.Checked = False
 
-            For n As Integer = 0 To Clb.Items.Count - 1
-                Clb.SetItemChecked(n, False)
-            Next
+            UncheckAll(Clb)
 
         End If
     End Sub
@@ -793,9 +783,7 @@ Partial Public Class Frm_Purchasereport
             chkamount.Checked = True
             chkremarks.Checked = False
             chkaccounthead.Checked = False
-            For n As Integer = 0 To Clb.Items.Count - 1
-                Clb.SetItemChecked(n, False)
-            Next
+            UncheckAll(Clb)
 
         End If
     End Sub

@@ -253,7 +253,7 @@ Partial Public Class Frm_Salereport
             chkitemdesc.Checked = False
             chkremarks.Checked = False
             chkaccounthead.Checked = False
-            For k As Integer = 0 To Clb.Items.Count - 1 : Clb.SetItemChecked(k, False) : Next
+            UncheckAll(Clb)
             chkbillno.Enabled = False
             chkbilldt.Enabled = False
             chkchallno.Enabled = False
@@ -412,7 +412,7 @@ Partial Public Class Frm_Salereport
             chkitemdesc.Checked = False
             chkremarks.Checked = False
             chkaccounthead.Checked = False
-            For k As Integer = 0 To Clb.Items.Count - 1 : Clb.SetItemChecked(k, False) : Next
+            UncheckAll(Clb)
         End If
     End Sub
 
@@ -450,7 +450,7 @@ Partial Public Class Frm_Salereport
         chkitemdesc.Checked = False
         chkremarks.Checked = False
         chkaccounthead.Checked = False
-        For k As Integer = 0 To Clb.Items.Count - 1 : Clb.SetItemChecked(k, False) : Next
+        UncheckAll(Clb)
     End Sub
 
     Private Sub rdbtnmonthdetail_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbtnmonthdetail.CheckedChanged
@@ -528,7 +528,7 @@ Partial Public Class Frm_Salereport
             chkitemdesc.Checked = False
             chkremarks.Checked = False
             chkaccounthead.Checked = False
-            For k As Integer = 0 To Clb.Items.Count - 1 : Clb.SetItemChecked(k, False) : Next
+            UncheckAll(Clb)
         End If
     End Sub
 
@@ -567,7 +567,7 @@ Partial Public Class Frm_Salereport
             chkitemdesc.Checked = False
             chkremarks.Checked = False
             chkaccounthead.Checked = False
-            For k As Integer = 0 To Clb.Items.Count - 1 : Clb.SetItemChecked(k, False) : Next
+            UncheckAll(Clb)
         End If
     End Sub
 
@@ -607,7 +607,7 @@ Partial Public Class Frm_Salereport
             chkamount.Checked = True
             chkremarks.Checked = False
             chkaccounthead.Checked = False
-            For k As Integer = 0 To Clb.Items.Count - 1 : Clb.SetItemChecked(k, False) : Next
+            UncheckAll(Clb)
         End If
     End Sub
 

@@ -1727,5 +1727,12 @@ Partial Module Module1
         End If
     End Function
 
+    ''' <summary>Unticks every item of a checked list, as the report options do when a choice clears the register columns.</summary>
+    Public Sub UncheckAll(ByVal clb As CheckedListBox)
+        For n As Integer = 0 To clb.Items.Count - 1
+            clb.SetItemChecked(n, False)
+        Next
+    End Sub
+
 End Module
 End Namespace
