@@ -174,11 +174,11 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                     ' Column 12 holds the item code from CdITEM, and GetInt64 requires that column
                     ' to be bigint.
                     MSF4.TextMatrix(MSF4.Row, 12) = dr.GetInt64(2)
+                    ' After a successful lookup the cursor is set to column 6, so the step below lands
+                    ' on column 8 and skips the name and unit columns that were just filled.
+                    MSF4.Col = 6
                 End If
                 cn.Close()
-                ' After a successful lookup the cursor is set to column 6, so the step below lands
-                ' on column 8 and skips the name and unit columns that were just filled.
-                MSF4.Col = 6
             End If
             ' MSF4 columns run 2, 4, 6, 8 and then 14, the date column, which uses the masked box;
             ' Enter on column 14 adds a row when on the last one.
@@ -288,10 +288,11 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             MSF4.Text = mtbdate.Text
             ' An entered date earlier than the equipment start date keeps the cursor on the date
             ' column and does not advance.
-            If mtbdate.Text < mtbmestartdate.Text Then
+            Dim entDate, startDate As Date
+            If Date.TryParse(mtbdate.Text, entDate) AndAlso Date.TryParse(mtbmestartdate.Text, startDate) AndAlso entDate < startDate Then
                 MsgBox("MEStartDate is smaller Then Date, so Enter Date Must Be Greter MEStartDate")
-                MSF.Row = MSF.Row
-                MSF.Col = 14
+                MSF4.Row = MSF4.Row
+                MSF4.Col = 14
                 SetMaskTextBox1()
                 Exit Sub
             End If
