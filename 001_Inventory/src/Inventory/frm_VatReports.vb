@@ -37,7 +37,8 @@ Public Class frm_VatReports
         t2 = "DATE : " & frstr & " TO " & tocre & ""
         hfqry = ""
         Rs.Close()
-        sql = "SELECT TrnPur.AssVal,trnpur." & FM & " ,TrnPur.NtWt,TrnPur.CdLed,TrnPur.InvDt, MstLedger.LedNmE ,MstLedger.GstNo FROM MstLedger INNER JOIN TrnPur ON MstLedger.CdLed = TrnPur.CdLed"
+        sql = "SELECT TrnPur.AssVal,trnpur." & FM & " ,TrnPur.NtWt,TrnPur.CdLed,TrnPur.InvDt, MstLedger.LedNmE ,MstLedger.GstNo FROM MstLedger INNER JOIN TrnPur ON MstLedger.CdLed = TrnPur.CdLed" & _
+            " WHERE TrnPur.InvDt >= '" & VB6.Format(CDate(dtpickerfrom.Text), "yyyymmdd") & "' AND TrnPur.InvDt < '" & VB6.Format(DateAdd(DateInterval.Day, 1, CDate(dtpickerto.Text)), "yyyymmdd") & "'"
         Rs.Open(sql, cn1, 1, 1)
         If Rs.EOF Then MsgBox(" Record Not Found ", MsgBoxStyle.Critical) : Rs.Close() : Exit Sub
 
