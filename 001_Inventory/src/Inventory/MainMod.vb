@@ -292,7 +292,7 @@ Module MainMod
                     CType(cntrl, DataGridView).ColumnHeadersDefaultCellStyle.Font = New Font("Times Roman", 8, FontStyle.Bold)
                     CType(cntrl, DataGridView).ColumnHeadersHeight = 22
                 End If
-                If TypeOf cntrl Is ComboBox Then
+                If TypeOf cntrl Is ComboBox AndAlso cntrl.Name <> "cmbunit" Then
                     cntrl.BackColor = Color.FromArgb(250, 250, 250)
                     cntrl.ForeColor = Color.Black
                     cntrl.Font = New Font("Arial", 9)
@@ -385,8 +385,8 @@ Module MainMod
 
 
             mystr = mystr & "Rupees and "
-            str = str1.Substring(str1.IndexOf(".") + 1, str1.Length - str1.IndexOf(".") - 1)
-            mystr += num(str1.Substring(str1.IndexOf(".") + 1, str1.Length - str1.IndexOf(".") - 1).Length, str)
+            str = str1.Substring(str1.IndexOf(".") + 1, str1.Length - str1.IndexOf(".") - 1).PadRight(2, "0"c)
+            mystr += num(str.Length, str)
             mystr = mystr & "Paise "
         Else
             str = str1
@@ -649,6 +649,8 @@ Module MainMod
             p.Color = Color.FromArgb(r + 120, gg + 120, b + 120)
             g.DrawLine(p, 0, i, 4000, i)
         Next
+        g.Dispose()
+        p.Dispose()
 
     End Sub
 
@@ -669,6 +671,8 @@ Module MainMod
             p.Color = Color.FromArgb(r + 120, gg + 120, b + 120)
             g.DrawLine(p, 0, i, 4000, i)
         Next
+        g.Dispose()
+        p.Dispose()
 
     End Sub
     ''' <summary>
