@@ -82,8 +82,8 @@ Public Class Frm_Budget
             End If
             cn.Close()
         Catch ex As Exception
-            ' On any failure entno is emptied so an earlier number is not reused.
-            entno = ""
+            ' On any failure entno is set to 0, and saving is held until a number is read.
+            entno = 0
             MsgBox(ex.Message)
         End Try
         cn.Close()
@@ -181,6 +181,8 @@ Public Class Frm_Budget
         If Val(txtAmt.Text) <= 0 Then
             MsgBox("You can't enter Amount Less Then '0' or Equal '0'", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, devlop) : txtAmt.SelectAll() : txtAmt.Focus() : Exit Sub
         End If
+        If entno = 0 Then Call codegenerate()
+        If entno = 0 Then Exit Sub
         If lblmode.Text = "INSERT MODE" Then
             If MsgBox("Are U Sure Want To Insert", MsgBoxStyle.YesNo, devlop) = MsgBoxResult.Yes Then
                 Insertproc()
@@ -196,10 +198,22 @@ Public Class Frm_Budget
 
     Private Sub Updateproc()
         Dim a As Integer
+        monthyr01 = VB6.Format(MonthYr.Text, "dd/MMM/yyyy")
+        str01 = "select mstid from mstgen where mstname='department' and name='" & gridtxtDept.TextBox1.Text.Replace("'", "''") & "'"
+        deptid = CmdExeScalar(str01)
+        ' One current row is allowed per department, type and month, not counting the row being edited.
+        str01 = "select distinct dept,type,[mnth/yr] from trnbudget where iseditdel='C' and entno<>" & OldEntno
+        fillreder(str01)
+        If dr5.HasRows Then
+            While dr5.Read()
+                If deptid = dr5.Item(0) And CmbType.SelectedItem = dr5.Item(1) And monthyr01 = (VB6.Format(dr5.Item(2), "dd/MMM/yyyy")) Then
+                    MsgBox("This Month and Year, Department: " & gridtxtDept.TextBox1.Text & " and Type: " & CmbType.SelectedItem & " Already Exist")
+                    gridtxtDept.Focus()
+                    Exit Sub
+                End If
+            End While
+        End If
         Try
-            monthyr01 = VB6.Format(MonthYr.Text, "dd/MMM/yyyy")
-            str01 = "select mstid from mstgen where mstname='department' and name='" & gridtxtDept.TextBox1.Text.Replace("'", "''") & "'"
-            deptid = CmdExeScalar(str01)
 
 
             If ConCommit.State = ConnectionState.Closed Then ConCommit.Open()
@@ -335,6 +349,7 @@ Public Class Frm_Budget
         If e.keyAscii = Keys.Enter Then FillTaxtBox()
     End Sub
     Sub FillTaxtBox()
+        If MSF.TextMatrix(MSF.Row, 10).Trim().Length = 0 Then Exit Sub
         lblmode.Text = "EDIT MODE"
         ' OldEntno is the row that Updateproc and Delete will retire.
         OldEntno = MSF.TextMatrix(MSF.Row, 10)
