@@ -377,4 +377,29 @@ Public Class StoresTests
         Assert.Equal({"Are U Sure Want To Insert", "Item Name is Not Match With DataBase, So Enter Correct Item Name !!"}, said)
         Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnEQP where Series = 'A' and DocNo = @p0", no)))
     End Sub
+
+    <Fact>
+    Public Sub Manufacturing_equipment_consumables_take_a_later_date_of_a_smaller_day_and_an_unknown_number_goes_to_the_name()
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
+                   f.MSF4.Row = 1 : f.MSF4.Col = 2
+                   f.AtxtsetPINo.TextBox1.Text = "NO SUCH NO"
+                   KeyPress(f.AtxtsetPINo.TextBox1, ChrW(13))
+                   Assert.Equal(4, f.MSF4.Col)
+                   f.mtbmestartdate.Text = "15/01/2026"
+                   f.MSF4.Col = 14
+                   f.mtbdate.Text = "02/02/2026"
+                   said.AddRange(Answering(Sub() MaskedKeyPress(f.mtbdate, ChrW(13))))
+                   Assert.Equal(2, f.MSF4.Row)
+                   f.MSF4.Col = 14
+                   f.mtbdate.Text = "10/01/2026"
+                   said.AddRange(Answering(Sub() MaskedKeyPress(f.mtbdate, ChrW(13))))
+                   Assert.Equal(2, f.MSF4.Row)
+                   Answering(Sub() f.Close())
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"MEStartDate is smaller Then Date, so Enter Date Must Be Greter MEStartDate"}, said)
+    End Sub
 End Class
