@@ -260,4 +260,23 @@ Public Class AccountReportTests
         File.Delete(desktop)
         Assert.Equal({"100", "Cr", "", "", "0", "Dr"}, cells)
     End Sub
+
+    <Fact>
+    Public Sub VAT_report_lists_only_the_purchases_of_the_chosen_dates()
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive, GstNo) values ('TODAY SUPPLIER', 9871, 0, '1', 'SC', 'Ledger', 'N', '24BBB'), ('LAST YEAR SUPPLIER', 9872, 0, '1', 'SC', 'Ledger', 'N', '24CCC')")
+        host.Exec("insert into TrnPur (EntNo, InvNo, InvDT, PTyp, PurHead, CdLed, PartyNm, AssVal, Ta1, Ta7, NtWt, Ta15, Status, IsEditDel) values " &
+                  "(1000991, '9111', @p0, 'T', '8100', 9871, 'TODAY SUPPLIER', 100, 5, 5, 105, 105, 'N', 'C'), (1000992, '9112', @p1, 'T', '8100', 9872, 'LAST YEAR SUPPLIER', 300, 15, 15, 315, 315, 'N', 'C')", Date.Today, Date.Today.AddYears(-1))
+        Dim vat As String = ""
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   vat = Report(main, main.VatReportToolStripMenuItem, "C:\temp1\5.html", Sub(f)
+                                                                                             CType(f, frm_VatReports).dtpickerfrom.Value = Date.Today
+                                                                                             CType(f, frm_VatReports).dtpickerto.Value = Date.Today
+                                                                                         End Sub)
+                   LogOff(main)
+               End Sub)
+        host.Exec("delete from TrnPur where EntNo in (1000991, 1000992); delete from MstLedger where CdLed in (9871, 9872)")
+        Assert.Contains("TODAY SUPPLIER", vat)
+        Assert.DoesNotContain("LAST YEAR SUPPLIER", vat)
+    End Sub
 End Class
