@@ -187,15 +187,7 @@ es:
                 bal = dr.GetDouble(0)
             End If
             cn.Close()
-            Dim oldled As String = ""
-            cmd = New SqlCommand("select CdLed from TrnPur where EntNo=@EntNo", cn)
-            cmd.Parameters.AddWithValue("@EntNo", CStr(CdNo))
-            cn.Open()
-            dr = cmd.ExecuteReader
-            If dr.Read Then
-                oldled = dr.GetValue(0).ToString
-            End If
-            cn.Close()
+            Dim oldled As String = StoredParty()
             If oldled = "" Or oldled = codeled.ToString Then
                 bal = bal - CType(finalamt, Double)
             End If
@@ -326,13 +318,7 @@ es:
                 CmdCommit.Parameters.AddWithValue("@CdLed", codeled.ToString)
                 CmdCommit.ExecuteNonQuery()
 
-                If oldled <> "" And oldled <> codeled.ToString Then
-                    CmdCommit.CommandText = "Update MstLedger set Purbal=Purbal-@Amt where CdLed=@CdLed"
-                    CmdCommit.Parameters.Clear()
-                    CmdCommit.Parameters.AddWithValue("@Amt", CType(finalamt, Double))
-                    CmdCommit.Parameters.AddWithValue("@CdLed", oldled)
-                    CmdCommit.ExecuteNonQuery()
-                End If
+                TakeOffOldParty(oldled)
 
 
                 ' Old line items are removed by CdNo before the grid rows are written again.
@@ -481,6 +467,35 @@ es:
             Trans.Dispose()
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' The party that the stored bill CdNo was posted to, or "" when no bill is stored.
+    ''' </summary>
+    Private Function StoredParty() As String
+        StoredParty = ""
+        cmd = New SqlCommand("select CdLed from TrnPur where EntNo=@EntNo", cn)
+        cmd.Parameters.AddWithValue("@EntNo", CStr(CdNo))
+        cn.Open()
+        dr = cmd.ExecuteReader
+        If dr.Read Then
+            StoredParty = dr.GetValue(0).ToString
+        End If
+        cn.Close()
+    End Function
+
+    ''' <summary>
+    ''' When an edit moved the bill to another party, the old amount finalamt comes off the old
+    ''' party's balance, inside the edit's transaction.
+    ''' </summary>
+    Private Sub TakeOffOldParty(ByVal oldled As String)
+        If oldled = "" Or oldled = codeled.ToString Then Exit Sub
+        CmdCommit.CommandText = "Update MstLedger set Purbal=Purbal-@Amt where CdLed=@CdLed"
+        CmdCommit.Parameters.Clear()
+        CmdCommit.Parameters.AddWithValue("@Amt", CType(finalamt, Double))
+        CmdCommit.Parameters.AddWithValue("@CdLed", oldled)
+        CmdCommit.ExecuteNonQuery()
+        CmdCommit.Parameters.Clear()
     End Sub
 
     Private Sub btnsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -161,15 +161,7 @@ Partial Public Class Frm_Purchase
                 End If
             End If
             cn.Close()
-            Dim oldled As String = ""
-            cmd = New SqlCommand("select CdLed from TrnPur where EntNo=@EntNo", cn)
-            cmd.Parameters.AddWithValue("@EntNo", CStr(CdNo))
-            cn.Open()
-            dr = cmd.ExecuteReader
-            If dr.Read Then
-                oldled = dr.GetValue(0).ToString
-            End If
-            cn.Close()
+            Dim oldled As String = StoredParty()
             ' The balance is adjusted by difference. finalamt is subtracted here and the new net
             ' amount is added back before the update. For example, PurBal 10000, finalamt 2500 and
             ' net 3000 store 10500. When the party changed, finalamt comes off the old party below.
@@ -266,13 +258,7 @@ Partial Public Class Frm_Purchase
             CmdCommit.CommandText = sql
             CmdCommit.Connection = ConCommit
             CmdCommit.ExecuteNonQuery()
-            If oldled <> "" And oldled <> codeled.ToString Then
-                CmdCommit.CommandText = "Update MstLedger set Purbal=Purbal-@Amt where CdLed=@CdLed"
-                CmdCommit.Parameters.AddWithValue("@Amt", CType(finalamt, Double))
-                CmdCommit.Parameters.AddWithValue("@CdLed", oldled)
-                CmdCommit.ExecuteNonQuery()
-                CmdCommit.Parameters.Clear()
-            End If
+            TakeOffOldParty(oldled)
 
             ' All old lines are removed by CdNo and rebuilt from MSF under txtcode.Text, so grid
             ' rows that were removed leave no lines behind.
