@@ -142,21 +142,8 @@ Public Class Frm_Budget
         ' Quotes are doubled so department names with an apostrophe still match.
         str01 = "select mstid from mstgen where mstname='department' and name='" & gridtxtDept.TextBox1.Text.Replace("'", "''") & "'"
         deptid = CmdExeScalar(str01)
-        ' The duplicate check is done here rather than in the insert. One current row is allowed
-        ' per department, type and month.
-        str01 = "select distinct dept,type,[mnth/yr] from trnbudget where iseditdel='C'"
-        fillreder(str01)
-        If dr5.HasRows Then
-            While dr5.Read()
-                ' Both dates are formatted to dd/MMM/yyyy, so only day, month and year are
-                ' compared.
-                If deptid = dr5.Item(0) And CmbType.SelectedItem = dr5.Item(1) And monthyr01 = (VB6.Format(dr5.Item(2), "dd/MMM/yyyy")) Then
-                    MsgBox("This Month and Year, Department: " & gridtxtDept.TextBox1.Text & " and Type: " & CmbType.SelectedItem & " Already Exist")
-                    gridtxtDept.Focus()
-                    Exit Sub
-                End If
-            End While
-        End If
+        ' The duplicate check is done here rather than in the insert.
+        If AlreadyBudgeted(0) Then Exit Sub
 
         ' The amount is written with the invariant culture, so the decimal separator is always a
         ' point. Val reads only the leading number: "12abc" gives 12.
@@ -169,6 +156,28 @@ Public Class Frm_Budget
         Call codegenerate()
 
     End Sub
+
+    ''' <summary>
+    ''' One current row is allowed per department, type and month. A nonzero exceptEntno leaves
+    ''' out that row, the one being edited. A duplicate is reported and gives True.
+    ''' </summary>
+    Private Function AlreadyBudgeted(ByVal exceptEntno As Integer) As Boolean
+        str01 = "select distinct dept,type,[mnth/yr] from trnbudget where iseditdel='C'"
+        If exceptEntno <> 0 Then str01 = str01 & " and entno<>" & exceptEntno
+        fillreder(str01)
+        If dr5.HasRows Then
+            While dr5.Read()
+                ' Both dates are formatted to dd/MMM/yyyy, so only day, month and year are
+                ' compared.
+                If deptid = dr5.Item(0) And CmbType.SelectedItem = dr5.Item(1) And monthyr01 = (VB6.Format(dr5.Item(2), "dd/MMM/yyyy")) Then
+                    MsgBox("This Month and Year, Department: " & gridtxtDept.TextBox1.Text & " and Type: " & CmbType.SelectedItem & " Already Exist")
+                    gridtxtDept.Focus()
+                    Return True
+                End If
+            End While
+        End If
+        Return False
+    End Function
     Private Sub btnsave1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave1.Click
         ' Rights are checked again for the current mode. Insert needs Add and edit needs Edit.
         If lblmode.Text.ToUpper = "INSERT MODE" Then btnsave1.Enabled = IIf(URights.Add = 0, False, True) Else btnsave1.Enabled = IIf(URights.Edit = 0, False, True)
@@ -201,18 +210,7 @@ Public Class Frm_Budget
         monthyr01 = VB6.Format(MonthYr.Text, "dd/MMM/yyyy")
         str01 = "select mstid from mstgen where mstname='department' and name='" & gridtxtDept.TextBox1.Text.Replace("'", "''") & "'"
         deptid = CmdExeScalar(str01)
-        ' One current row is allowed per department, type and month, not counting the row being edited.
-        str01 = "select distinct dept,type,[mnth/yr] from trnbudget where iseditdel='C' and entno<>" & OldEntno
-        fillreder(str01)
-        If dr5.HasRows Then
-            While dr5.Read()
-                If deptid = dr5.Item(0) And CmbType.SelectedItem = dr5.Item(1) And monthyr01 = (VB6.Format(dr5.Item(2), "dd/MMM/yyyy")) Then
-                    MsgBox("This Month and Year, Department: " & gridtxtDept.TextBox1.Text & " and Type: " & CmbType.SelectedItem & " Already Exist")
-                    gridtxtDept.Focus()
-                    Exit Sub
-                End If
-            End While
-        End If
+        If AlreadyBudgeted(OldEntno) Then Exit Sub
         Try
 
 
