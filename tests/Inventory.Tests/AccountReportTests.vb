@@ -108,24 +108,20 @@ Public Class AccountReportTests
         Assert.Equal({"Select Proper Item Category"}, said)
     End Sub
 
-    <Fact>
-    Public Sub Trial_balance_Excel_button_fills_the_shipped_Balance1_template_with_each_ledgers_balances()
-        host.Exec("insert into MstGrp (AccTyp, GrpNmE, CdGrp, Order1) values ('A', 'XL ASSETS', 9860, 1)")
-        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive, OpeBal, CrDr) values ('XL CASH', 9861, 9860, '1', 'CB', 'Ledger', 'N', 100, 'D')")
-        host.Exec("insert into TrnLedger (CdAcc, DrAmt, CrAmt, EntNo, Etyp, LedDt, Data) values (9861, 250, 0, 7, 'JV', '2012-06-01', 'JV')")
+    ''' <summary>Puts the ledger codes into column R of the shipped Balance1 template from row 9 down, presses the Trial Balance Excel button and gives what it said.</summary>
+    Function TrialBalanceExcel(ParamArray codes() As Integer) As List(Of String)
         Dim said As New List(Of String)
         ' The template as the build ships it beside Inventory.exe, where the button's line looks (on Mono "net48\Balance1.xls" beside the exe folder).
         Dim shipped As String = AppDomain.CurrentDomain.BaseDirectory.Replace(Path.Combine("tests", "Inventory.Tests"), Path.Combine("001_Inventory", "src")).TrimEnd("/"c) & "\Balance1.xls"
         ' This host's StartupPath is the test host's folder: the shipped template goes where the line looks here, with the user's ledger code in column R.
         Dim startup As String = Application.StartupPath & "\Balance1.xls"
-        ' The program's own name for the desktop copy (on Mono a literal "Desktop\Balance1.xls" in the home folder).
-        Dim desktop As String = Get_Desktop_Path() & "\Balance1.xls"
         File.Copy(shipped, startup, True)
         Try
-            Dim xl As New Microsoft.Office.Interop.Excel.Application()
-            Dim book = xl.Workbooks.Open(startup)
+            Dim book = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(startup)
             For Each n In {1, 2, 3}
-                CType(book.Worksheets(n), Microsoft.Office.Interop.Excel.Worksheet).Cells(9, 18).Value = 9861
+                For r = 0 To codes.Length - 1
+                    CType(book.Worksheets(n), Microsoft.Office.Interop.Excel.Worksheet).Cells(9 + r, 18).Value = codes(r)
+                Next
             Next
             book.Close(True)
             Ui.Run(Sub()
@@ -138,6 +134,17 @@ Public Class AccountReportTests
         Finally
             File.Delete(startup)
         End Try
+        Return said
+    End Function
+
+    <Fact>
+    Public Sub Trial_balance_Excel_button_fills_the_shipped_Balance1_template_with_each_ledgers_balances()
+        host.Exec("insert into MstGrp (AccTyp, GrpNmE, CdGrp, Order1) values ('A', 'XL ASSETS', 9860, 1)")
+        host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive, OpeBal, CrDr) values ('XL CASH', 9861, 9860, '1', 'CB', 'Ledger', 'N', 100, 'D')")
+        host.Exec("insert into TrnLedger (CdAcc, DrAmt, CrAmt, EntNo, Etyp, LedDt, Data) values (9861, 250, 0, 7, 'JV', '2012-06-01', 'JV')")
+        Dim said = TrialBalanceExcel(9861)
+        ' The program's own name for the desktop copy (on Mono a literal "Desktop\Balance1.xls" in the home folder).
+        Dim desktop As String = Get_Desktop_Path() & "\Balance1.xls"
         Dim filled = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(desktop)
         Dim trial = CType(filled.Worksheets(3), Microsoft.Office.Interop.Excel.Worksheet)
         ' Opening 100 Dr from the ledger master; closing 250 Dr from the 2012 entries the code reads.
@@ -229,27 +236,10 @@ Public Class AccountReportTests
     <Fact>
     Public Sub Trial_balance_Excel_button_gives_a_ledger_without_opening_no_opening_of_the_ledger_above()
         host.Exec("insert into MstLedger (LedNmE, CdLed, CdGrp, Approve, AccTy, TableName, Deactive, OpeBal, CrDr) values ('XL CAPITAL', 9862, 9860, '1', 'CA', 'Ledger', 'N', 100, 'C'), ('XL BANK', 9863, 9860, '1', 'BA', 'Ledger', 'N', NULL, NULL)")
-        Dim shipped As String = AppDomain.CurrentDomain.BaseDirectory.Replace(Path.Combine("tests", "Inventory.Tests"), Path.Combine("001_Inventory", "src")).TrimEnd("/"c) & "\Balance1.xls"
-        Dim startup As String = Application.StartupPath & "\Balance1.xls"
         Dim desktop As String = Get_Desktop_Path() & "\Balance1.xls"
-        File.Copy(shipped, startup, True)
         Try
-            Dim xl As New Microsoft.Office.Interop.Excel.Application()
-            Dim book = xl.Workbooks.Open(startup)
-            For Each n In {1, 2, 3}
-                CType(book.Worksheets(n), Microsoft.Office.Interop.Excel.Worksheet).Cells(9, 18).Value = 9862
-                CType(book.Worksheets(n), Microsoft.Office.Interop.Excel.Worksheet).Cells(10, 18).Value = 9863
-            Next
-            book.Close(True)
-            Ui.Run(Sub()
-                       Dim main As MDIParent1 = LogIn()
-                       Dim f = Open(Of Frm_TrialBalance)(main, main.TrialBalanceToolStripMenuItem)
-                       Answering(Sub() f.btnExcel.PerformClick(), "OK")
-                       f.Close()
-                       LogOff(main)
-                   End Sub)
+            TrialBalanceExcel(9862, 9863)
         Finally
-            File.Delete(startup)
             host.Exec("delete from MstLedger where CdLed in (9862, 9863)")
         End Try
         Dim filled = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(desktop)
