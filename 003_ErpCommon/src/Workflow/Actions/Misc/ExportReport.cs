@@ -83,8 +83,7 @@ namespace Erp.Common.Workflow.Actions.Misc
                 r.ReportID = ReportIDString.Get(context).IsBlank() ? ReportID.Get(context) : ReportIDString.Get(context);
                 r.ReportFilter = ReportFilter.Get(context);
                 r.AppUrl = ai.AbsoluteUrl;
-                ApplicationInfo appInfo = Core.Util.GetApplicationInfo(context);
-                r.CompanyIds = appInfo.CompanyID.C2Str();
+                r.CompanyIds = Core.Util.GetApplicationInfo(context).CompanyID.C2Str();
                 r.QS = WF.Get(context).GetQueryStringCollection();
                 XmlDocument xd = new XmlDocument();
                 xd.XmlResolver = null;

@@ -72,8 +72,7 @@ namespace Erp.Common.Workflow.Actions.Misc
                 ent.QS = Core.Util.GetQueryString(context);
                 ent.WfContext = context;
                 ent.FromWorkflow = true;
-                HelperLib.Data.LiteSet metaData = ai.GetMetaData(context);
-                ent.MetaData = metaData;
+                ent.MetaData = ai.GetMetaData(context);
                 ent.ReplaceLetterTokens(ref subject, ref body, false, "", "", "", context, ent.MetaData, runTimeParams);
                 Result.Set(context,body);
             }
