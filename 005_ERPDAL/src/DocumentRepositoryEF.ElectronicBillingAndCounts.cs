@@ -127,7 +127,7 @@ namespace ERP.DAL
                                  DocRela1Fecha = d.documento2.fecha,
                                  DocNoAceptado = d.documento2.docnoaceptado,
                                  DocRela1Id = d.docrela1id,
-                                 DocNomiContratoId = (int?)n.id,
+                                 DocNomiContratoId = n.id,
                                  DocNomiContratoObservac = n.observac,
                                  DocNomiContratoDynamicLinkOptionalValue = n.DynamicLinkOptionalValue,
                                  Obsfe = d.obsfe,

@@ -189,7 +189,7 @@ namespace ERP.DAL
                                     join em in DC.tercero on d.empleado equals em.id
                                     join c in DC.itcomprobante on d.id equals c.documentoID into compb
                                     from c in compb.Take(1).DefaultIfEmpty()
-                                    where d.claseID == clasedoc && d.FechaDocu >= fechaini && d.FechaDocu <= fechafin && d.anulado == false && (d.docValidacionStateID == (int)DocSalesOrderValidationState.Aprobado || d.docValidacionStateID == (int)DocSalesOrderValidationState.NoAprobado)
+                                    where d.claseID == clasedoc && d.FechaDocu >= fechaini && d.FechaDocu <= fechafin && d.anulado == false && (d.docValidacionStateID == DocSalesOrderValidationState.Aprobado || d.docValidacionStateID == DocSalesOrderValidationState.NoAprobado)
                                     orderby d.fecha
                                     select new
                                     {

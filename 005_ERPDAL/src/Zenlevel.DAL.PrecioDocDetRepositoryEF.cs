@@ -181,7 +181,7 @@ namespace ERP.DAL
             {
                 var preResFil = art.presentaciones.Where(pres => pres.nombrepres == (string)_Presentacion).FirstOrDefault();
 
-                presentacionID = preResFil == null ? (int?)null : preResFil.id;
+                presentacionID = preResFil == null ? null : preResFil.id;
             }
             else
             {

@@ -20,6 +20,6 @@ namespace ERP.DAL.Core
         public object Create(DbContext context, bool designTime)
             => context is ERPContext erp
                 ? (context.GetType(), erp.ModelForLocalPOS, erp.ModelForAX, designTime)
-                : (object)(context.GetType(), designTime);
+                : (context.GetType(), designTime);
     }
 }
