@@ -978,7 +978,7 @@ namespace ERP.DAL
 						pago = 30 + pago;
 					}
 					documentForElectronicPayRollResult.diasTrabajados = (int)pago - (int)ingreso + 1;
-					int? year = Math.Abs((int)documentForElectronicPayRollResult.docnomiFechaIngreso.Value.Subtract(documentForElectronicPayRollResult.fechapago).Days / 365);
+					int? year = Math.Abs(documentForElectronicPayRollResult.docnomiFechaIngreso.Value.Subtract(documentForElectronicPayRollResult.fechapago).Days / 365);
 					if (year <= 1)
 					{
 						documentForElectronicPayRollResult.diasTrabajados = documentForElectronicPayRollResult.diasTrabajados + Convert.ToInt32(Convert.ToDateTime(documentForElectronicPayRollResult.docnomiFechaInicioVacacion).ToString("dd/MM/yyyy").Substring(0, 2));
