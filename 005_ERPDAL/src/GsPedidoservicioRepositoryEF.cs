@@ -31,11 +31,11 @@ namespace ERP.DAL
 
         public async Task<int> DeleteAllServiceOrderWithDetails()
         {
-            var query = await DC.Database.ExecuteSqlRawAsync("Delete from gsitpedidoservicio;\r\n" +
+            var rows = await DC.Database.ExecuteSqlRawAsync("Delete from gsitpedidoservicio;\r\n" +
                 "                                      Delete from gsitreparapedidoservicio; \r\n" +
                 "                                      Delete from gspedidoServicio;");
 
-            return query;
+            return rows;
         }
 
         public gspedidoservicio GetWithDetails(long id, bool LoadNavigationProperties = true)
