@@ -118,8 +118,8 @@ namespace Erp.ViewModels
             try
             {
                 IsBusy = true;
-                var userTaskEquipmentsResult = await DataService.GetUserTaskComponentsAsync(UserTask.Id);
-                UserTaskComponents.ReplaceRange(userTaskEquipmentsResult);
+                var userTaskComponents = await DataService.GetUserTaskComponentsAsync(UserTask.Id);
+                UserTaskComponents.ReplaceRange(userTaskComponents);
             }
             catch (Exception ex)
             {
