@@ -297,7 +297,7 @@ namespace Erp.ViewModels
 
             if (!IsInternetOk) return; //no internet connectivity to synchronize, no need for any else
 
-            bool needsToUpdate; //validate if each catalog needs an update from the API
+            bool isUpToDate; //validate if each catalog needs an update from the API
             ShowSuccessMessage = false;
             try
             {
@@ -309,8 +309,8 @@ namespace Erp.ViewModels
                 #region Survey
                 if (CheckIfTableNeedsAPIUpdate(nameof(Survey), 1))
                 {
-                    needsToUpdate = await DataService.GetSurveyDataAsync();
-                    SurveyIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetSurveyDataAsync();
+                    SurveyIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -323,8 +323,8 @@ namespace Erp.ViewModels
                 #region Question
                 if (CheckIfTableNeedsAPIUpdate(nameof(Question), 1))
                 {
-                    needsToUpdate = await DataService.GetQuestionDataAsync();
-                    QuestionIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetQuestionDataAsync();
+                    QuestionIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -335,8 +335,8 @@ namespace Erp.ViewModels
                 #region AnswerOption
                 if (CheckIfTableNeedsAPIUpdate(nameof(AnswerOption), 1))
                 {
-                    needsToUpdate = await DataService.GetAnswerOptionDataAsync();
-                    AnswerOptionIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetAnswerOptionDataAsync();
+                    AnswerOptionIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -347,8 +347,8 @@ namespace Erp.ViewModels
                 #region Brand
                 if (CheckIfTableNeedsAPIUpdate(nameof(Brand), 1))
                 {
-                    needsToUpdate = await DataService.GetBrandDataAsync();
-                    BrandIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetBrandDataAsync();
+                    BrandIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -359,8 +359,8 @@ namespace Erp.ViewModels
                 #region Model
                 if (CheckIfTableNeedsAPIUpdate(nameof(Model), 1))
                 {
-                    needsToUpdate = await DataService.GetModelDataAsync();
-                    ModelIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetModelDataAsync();
+                    ModelIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -371,8 +371,8 @@ namespace Erp.ViewModels
                 #region EquipmentFamily
                 if (CheckIfTableNeedsAPIUpdate(nameof(EquipmentFamily), 1))
                 {
-                    needsToUpdate = await DataService.GetEquipmentFamilyDataAsync();
-                    EquipmentFamilyIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetEquipmentFamilyDataAsync();
+                    EquipmentFamilyIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -383,8 +383,8 @@ namespace Erp.ViewModels
                 #region EquipmentType
                 if (CheckIfTableNeedsAPIUpdate(nameof(EquipmentType), 1))
                 {
-                    needsToUpdate = await DataService.GetEquipmentTypeDataAsync();
-                    EquipmentTypeIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetEquipmentTypeDataAsync();
+                    EquipmentTypeIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -395,8 +395,8 @@ namespace Erp.ViewModels
                 #region Zone
                 if (CheckIfTableNeedsAPIUpdate(nameof(Zone), 1))
                 {
-                    needsToUpdate = await DataService.GetClientZoneDataAsync();
-                    ZoneIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetClientZoneDataAsync();
+                    ZoneIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -407,8 +407,8 @@ namespace Erp.ViewModels
                 #region Equipment
                 if (CheckIfTableNeedsAPIUpdate(nameof(Equipment), 1))
                 {
-                    needsToUpdate = await DataService.GetEquipmentDataAsync();
-                    EquipmentIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetEquipmentDataAsync();
+                    EquipmentIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -423,8 +423,8 @@ namespace Erp.ViewModels
                 #region UserClient
                 if (CheckIfTableNeedsAPIUpdate(nameof(UserClient), 1))
                 {
-                    needsToUpdate = await DataService.GetAllClientsDataAsync();
-                    ClientIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetAllClientsDataAsync();
+                    ClientIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -439,8 +439,8 @@ namespace Erp.ViewModels
                 #region UserTask
                 if (CheckIfTableNeedsAPIUpdate(nameof(UserTask), 1))
                 {
-                    needsToUpdate = await DataService.GetUserTasksAsync();
-                    UserTaskIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetUserTasksAsync();
+                    UserTaskIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -451,8 +451,8 @@ namespace Erp.ViewModels
                 #region UserTaskEquipment
                 if (CheckIfTableNeedsAPIUpdate(nameof(UserTaskEquipment), 1))
                 {
-                    needsToUpdate = await DataService.GetAllUTEquipmentsDataAsync();
-                    UserTaskEquipmentIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetAllUTEquipmentsDataAsync();
+                    UserTaskEquipmentIsUpToDate = isUpToDate;
                 }
                 else
                 {
@@ -463,8 +463,8 @@ namespace Erp.ViewModels
                 #region UserTaskComponent
                 if (CheckIfTableNeedsAPIUpdate(nameof(UserTaskComponent), 1))
                 {
-                    needsToUpdate = await DataService.GetAllUTComponentsDataAsync();
-                    UserTaskComponentIsUpToDate = needsToUpdate;
+                    isUpToDate = await DataService.GetAllUTComponentsDataAsync();
+                    UserTaskComponentIsUpToDate = isUpToDate;
                 }
                 else
                 {
