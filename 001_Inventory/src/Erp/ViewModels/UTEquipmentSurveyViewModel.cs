@@ -63,7 +63,7 @@ namespace Erp.ViewModels
             try
             {
                 IsBusy = true;
-                Answer[] answerList = PrepareSurveyAnswersToSaveAsync();
+                Answer[] answerList = PrepareSurveyAnswersToSave();
                 foreach (Answer answer in answerList)
                 {
                     if (await DbConnection.UpdateAsync(answer) == 0)
@@ -209,7 +209,7 @@ namespace Erp.ViewModels
         #endregion
 
         #region Get answer list from ui inputs to save
-        private Answer[] PrepareSurveyAnswersToSaveAsync()
+        private Answer[] PrepareSurveyAnswersToSave()
         {
             List<Answer> list = new List<Answer>();
             foreach (SurveyItem q in this.SurveyItems)
