@@ -17,9 +17,9 @@ namespace Erp.Views
             InitializeComponent();
         }
 
-        public UTEquipmentReplaceDetailsPage(UserTaskEquipment userTaskEquipment, bool userTaskIsFinished, int idCliente, EquipmentFamily equipmentFamily, bool isEditModeOne, UserTaskEquipment userTaskEquipmentOriginal) : this()
+        public UTEquipmentReplaceDetailsPage(UserTaskEquipment userTaskEquipment, bool userTaskIsFinished, int idCliente, EquipmentFamily equipmentFamily, bool isEditModeOn, UserTaskEquipment userTaskEquipmentOriginal) : this()
         {
-            ViewModel = new UTEquipmentReplaceDetailsViewModel(userTaskEquipment, userTaskIsFinished, idCliente, equipmentFamily, isEditModeOne, userTaskEquipmentOriginal);
+            ViewModel = new UTEquipmentReplaceDetailsViewModel(userTaskEquipment, userTaskIsFinished, idCliente, equipmentFamily, isEditModeOn, userTaskEquipmentOriginal);
             // The view model uses this page's navigation stack.
             ViewModel.Navigation = Navigation;
 
