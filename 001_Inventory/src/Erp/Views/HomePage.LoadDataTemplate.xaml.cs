@@ -38,10 +38,10 @@ namespace Erp.Views
 
 
             orderNoStackLayout.Children.Add(orderLabel);
-            Label orderNoLabel = new Label();
-            orderNoLabel.SetBinding(Label.TextProperty, "SerieDocumentoNombre");
+            Label seriesLabel = new Label();
+            seriesLabel.SetBinding(Label.TextProperty, "SerieDocumentoNombre");
 
-            orderNoStackLayout.Children.Add(orderNoLabel);
+            orderNoStackLayout.Children.Add(seriesLabel);
 
 
             // This layout has no column set by default, so placing it in column 0 is what keeps it
@@ -54,14 +54,14 @@ namespace Erp.Views
             // a Color.
             nameLabel.TextColor = (Color)Application.Current.Resources["Primary"];
             contentLayout.Children.Add(nameLabel);
-            Label customerLabel = new Label();
-            customerLabel.SetBinding(Label.TextProperty, "TipoTareaNombre");
-            customerLabel.SetValue(Grid.ColumnProperty, 2);
-            contentLayout.Children.Add(customerLabel);
-            Label quantityLabel = new Label();
-            quantityLabel.SetBinding(Label.TextProperty, "EstadoNombre");
-            quantityLabel.SetValue(Grid.ColumnProperty, 3);
-            contentLayout.Children.Add(quantityLabel);
+            Label taskTypeLabel = new Label();
+            taskTypeLabel.SetBinding(Label.TextProperty, "TipoTareaNombre");
+            taskTypeLabel.SetValue(Grid.ColumnProperty, 2);
+            contentLayout.Children.Add(taskTypeLabel);
+            Label stateLabel = new Label();
+            stateLabel.SetBinding(Label.TextProperty, "EstadoNombre");
+            stateLabel.SetValue(Grid.ColumnProperty, 3);
+            contentLayout.Children.Add(stateLabel);
 
             mainStackLayout.Children.Add(contentLayout);
 
