@@ -166,9 +166,9 @@ namespace Erp.Views
             if (e.Value is Models.GetCatGenericListDTO)
             {
                 // Throws if the page's BindingContext is not a UTEquipmentsViewModel.
-                var newUTE = (UTEquipmentsViewModel)BindingContext;
-                newUTE.NewUTEquipment.IdFamiliaTipoEquipo = ((Models.GetCatGenericListDTO)e.Value).Id;
-                newUTE.NewUTEquipment.FamiliaTipoEquipoNombre = ((Models.GetCatGenericListDTO)e.Value).Nombre;
+                var viewModel = (UTEquipmentsViewModel)BindingContext;
+                viewModel.NewUTEquipment.IdFamiliaTipoEquipo = ((Models.GetCatGenericListDTO)e.Value).Id;
+                viewModel.NewUTEquipment.FamiliaTipoEquipoNombre = ((Models.GetCatGenericListDTO)e.Value).Nombre;
             }
         }
 
@@ -185,9 +185,9 @@ namespace Erp.Views
         {
             if (e.Value is Models.GetCatGenericListDTO)
             {
-                var newUTE = (UTEquipmentsViewModel)BindingContext;
-                newUTE.NewUTEquipment.IdTipoEquipo = ((Models.GetCatGenericListDTO)e.Value).Id;
-                newUTE.NewUTEquipment.TipoEquipoNombre = ((Models.GetCatGenericListDTO)e.Value).Nombre;
+                var viewModel = (UTEquipmentsViewModel)BindingContext;
+                viewModel.NewUTEquipment.IdTipoEquipo = ((Models.GetCatGenericListDTO)e.Value).Id;
+                viewModel.NewUTEquipment.TipoEquipoNombre = ((Models.GetCatGenericListDTO)e.Value).Nombre;
             }
         }
 
@@ -204,9 +204,9 @@ namespace Erp.Views
         {
             if (e.Value is Models.GetCatGenericListDTO)
             {
-                var newUTE = (UTEquipmentsViewModel)BindingContext;
-                newUTE.NewUTEquipment.IdEquipo = ((Models.GetCatGenericListDTO)e.Value).Id;
-                newUTE.NewUTEquipment.EquipoNombre = ((Models.GetCatGenericListDTO)e.Value).Nombre;
+                var viewModel = (UTEquipmentsViewModel)BindingContext;
+                viewModel.NewUTEquipment.IdEquipo = ((Models.GetCatGenericListDTO)e.Value).Id;
+                viewModel.NewUTEquipment.EquipoNombre = ((Models.GetCatGenericListDTO)e.Value).Nombre;
             }
         }
     }
