@@ -35,7 +35,7 @@ namespace ERP.API
                     HttpResponseMessage response = await client.PostAsync(this.BaseAddress + "getOutlookReport", content);
                     // A 401 status is checked before the body is read, so an expired session
                     // raises TokenExpiredException rather than parsing the body.
-                    if ((int)response.StatusCode == 401) {
+                    if (response.StatusCode == System.Net.HttpStatusCode.Unauthorized) {
                         throw new TokenExpiredException("Authentication Failed");
                     }
                     var stringContent = await response.Content.ReadAsStringAsync();

@@ -25,7 +25,7 @@ namespace ERP.API
                     contentparams.Add("po_num", po_num ?? "");
                     FormUrlEncodedContent content = this.FormContent(contentparams);
                     HttpResponseMessage response = await client.PostAsync(this.BaseAddress + "getSalesOrders", content);
-                    if ((int)response.StatusCode == 401)
+                    if (response.StatusCode == System.Net.HttpStatusCode.Unauthorized)
                     {
                         throw new TokenExpiredException("Authentication Failed");
                     }

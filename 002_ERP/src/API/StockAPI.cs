@@ -24,7 +24,7 @@ namespace ERP.API
                     contentparams.Add("crn", CRN ?? "");
                     FormUrlEncodedContent content = this.FormContent(contentparams);
                     HttpResponseMessage response = await client.PostAsync(this.BaseAddress + "getStockReport", content);
-                    if ((int)response.StatusCode == 401)
+                    if (response.StatusCode == System.Net.HttpStatusCode.Unauthorized)
                     {
                         throw new TokenExpiredException("Authentication Failed");
                     }

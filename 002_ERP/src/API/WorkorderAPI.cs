@@ -26,7 +26,7 @@ namespace ERP.API
                     contentparams.Add("page", page.ToString());
                     FormUrlEncodedContent content = this.FormContent(contentparams);
                     HttpResponseMessage response = await client.PostAsync(this.BaseAddress + "getWorkOrders", content);
-                    if ((int)response.StatusCode == 401)
+                    if (response.StatusCode == System.Net.HttpStatusCode.Unauthorized)
                     {
                         throw new TokenExpiredException("Authentication Failed");
                     }
