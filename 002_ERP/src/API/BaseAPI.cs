@@ -87,9 +87,7 @@ namespace ERP.API
             {
                 formdictionary.Add(item.Key, item.Value);
             }
-            HttpContent formcontent = new FormUrlEncodedContent(formdictionary);
-
-            return formcontent as FormUrlEncodedContent;
+            return new FormUrlEncodedContent(formdictionary);
         }
     }
 
