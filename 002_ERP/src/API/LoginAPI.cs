@@ -27,8 +27,7 @@ namespace ERP.API
                 });
                     HttpResponseMessage response = await client.PostAsync(this.BaseAddress + "login", content);
                     var stringContent = await response.Content.ReadAsStringAsync();
-                    LoginCredential credential = JsonConvert.DeserializeObject<LoginCredential>(stringContent);
-                    return credential;
+                    return JsonConvert.DeserializeObject<LoginCredential>(stringContent);
                 }
             }
             catch (Exception ex)

@@ -39,8 +39,7 @@ namespace ERP.API
                         throw new TokenExpiredException("Authentication Failed");
                     }
                     var stringContent = await response.Content.ReadAsStringAsync();
-                    Outlook customer = JsonConvert.DeserializeObject<Outlook>(stringContent, JSONSettings);
-                    return customer;
+                    return JsonConvert.DeserializeObject<Outlook>(stringContent, JSONSettings);
                 }
             }
             catch (Exception ex)

@@ -20,9 +20,7 @@ namespace ERP.Services
         public async Task<CheckInOut> CheckInOut(int Status)
         {
 
-            CheckInOut chk = await checkinapi.CheckInCheckOut(Status);
-
-            return chk;
+            return await checkinapi.CheckInCheckOut(Status);
         }
 
 
@@ -31,9 +29,7 @@ namespace ERP.Services
         /// </summary>
         internal async Task<CheckInOut> CheckStatusAsync()
         {
-            CheckInOut chk = await checkinapi.CheckStatusAsync();
-
-            return chk;
+            return await checkinapi.CheckStatusAsync();
         }
     }
 }

@@ -33,8 +33,7 @@ namespace ERP.Services
 
         public async Task<LoginCredential> LoginAsync(string username, string password)
         {
-            Models.LoginCredential _login = await lapi.Login(username,password);
-            return _login;
+            return await lapi.Login(username,password);
         }
     }
 }

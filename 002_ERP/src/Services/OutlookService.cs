@@ -13,9 +13,7 @@ namespace ERP.Services
         OutlookAPI outlookAPI = new OutlookAPI();
         internal async Task<Models.Outlook> GetOutlookReport(string prn, string trigger)
         {
-            Models.Outlook outlook = await outlookAPI.GetOutlookReport(prn, trigger);
-
-            return outlook;
+            return await outlookAPI.GetOutlookReport(prn, trigger);
         }
     }
 }

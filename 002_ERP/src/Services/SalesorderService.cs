@@ -15,9 +15,7 @@ namespace ERP.Services
         public SalesorderAPI sapi = new SalesorderAPI();
         public async Task<List<Salesorder>> GetSalesOrders(string cname, string po_num)
         {
-            List<Salesorder> salesordersresp = await sapi.GetSalesOrders(cname,po_num);
-
-            return salesordersresp;
+            return await sapi.GetSalesOrders(cname,po_num);
 
         }
     }

@@ -18,10 +18,7 @@ namespace ERP.Services
 
         public async Task<List<string>> GetCompanyNames()
         {
-            List<string> sites = await sapi.GetSiteNames();
-
-
-            return sites;
+            return await sapi.GetSiteNames();
         }
 
         /// <summary>
@@ -29,9 +26,7 @@ namespace ERP.Services
         /// </summary>
         internal async  Task<bool> Register(RegistrationViewModel rvm)
         {
-          bool isRegistered = await sapi.Register(rvm);
-
-            return isRegistered;
+            return await sapi.Register(rvm);
             
         }
     }

@@ -15,9 +15,7 @@ namespace ERP.Services
         
         public async Task <StockReport> GetStockReport(string CRN)
         {
-            StockReport Stocksreport = await stapi.GetStockReport(CRN);
-
-            return Stocksreport;
+            return await stapi.GetStockReport(CRN);
 
 
         }

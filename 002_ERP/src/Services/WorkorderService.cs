@@ -16,10 +16,7 @@ namespace ERP.Services
 
         public async Task <List<Workorder>> GetWorkOrder(string crn_num, string CName,int pagenumber)
         {
-            List<Workorder> response = await woapi.GetWorkOrder(crn_num,CName,pagenumber);
-
-
-            return response;
+            return await woapi.GetWorkOrder(crn_num,CName,pagenumber);
 
         }
     }

@@ -54,10 +54,7 @@ namespace ERP.ViewModels
         /// </summary>
         internal async Task <bool> Register()
         {
-         var isRegistered =  await ss.Register(this);
-
-
-            return isRegistered;
+            return await ss.Register(this);
 
         }
     }
