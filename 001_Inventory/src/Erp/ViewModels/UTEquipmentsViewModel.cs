@@ -322,20 +322,17 @@ namespace Erp.ViewModels
 
         public List<EquipmentFamily> GetEquipmentFamilies()
         {
-            List<EquipmentFamily> list = DbConnection.Table<EquipmentFamily>().ToListAsync().Result;
-            return list;
+            return DbConnection.Table<EquipmentFamily>().ToListAsync().Result;
         }
 
         public List<EquipmentType> GetEquipmentTypes(int idFamiliaTipoEquipo)
         {
-            List<EquipmentType> list = DbConnection.Table<EquipmentType>().Where(eT => eT.IdFamiliaTipoEquipo == idFamiliaTipoEquipo).ToListAsync().Result;
-            return list;
+            return DbConnection.Table<EquipmentType>().Where(eT => eT.IdFamiliaTipoEquipo == idFamiliaTipoEquipo).ToListAsync().Result;
         }
 
         public List<Equipment> GetEquipments(int idTipoEquipo)
         {
-            var list = DbConnection.QueryAsync<Equipment>("select * from Equipment EQ where (EQ.IdCliente == 1 or EQ.IdCliente == ? ) and EQ.Id not in (select EQ.Id from Equipment EQ inner join UserTaskEquipment UTE on EQ.Id = UTE.IdEquipo where EQ.IdCliente == ?) and EQ.IdTipoEquipo == ?", UserTask.IdCliente, UserTask.IdCliente, idTipoEquipo).Result;
-            return list;
+            return DbConnection.QueryAsync<Equipment>("select * from Equipment EQ where (EQ.IdCliente == 1 or EQ.IdCliente == ? ) and EQ.Id not in (select EQ.Id from Equipment EQ inner join UserTaskEquipment UTE on EQ.Id = UTE.IdEquipo where EQ.IdCliente == ?) and EQ.IdTipoEquipo == ?", UserTask.IdCliente, UserTask.IdCliente, idTipoEquipo).Result;
         }
 
         public void LoadEquipmentData(int idEquipment)
