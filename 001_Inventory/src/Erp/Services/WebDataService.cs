@@ -265,8 +265,7 @@ namespace Erp.Services
             //Añadir autentificación BEARER con token de login
             Client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Bearer", this.App.Token);
 
-            var dataJson = Serialize.ToJson(incidence);
-            var data = Convert.ToString(dataJson);
+            var data = Serialize.ToJson(incidence);
 
             int idIncidencia = 0;
 
@@ -461,8 +460,7 @@ namespace Erp.Services
             //Añadir autentificación BEARER con token de login
             Client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Bearer", this.App.Token);
 
-            var dataJson = Serialize.ToJson(userTask);
-            var data = Convert.ToString(dataJson);
+            var data = Serialize.ToJson(userTask);
 
             int idUserTask = 0;
 
@@ -515,8 +513,7 @@ namespace Erp.Services
             //Añadir autentificación BEARER con token de login
             Client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Bearer", this.App.Token);
 
-            var dataJson = Serialize.ToJson(userTaskHours);
-            var data = Convert.ToString(dataJson);
+            var data = Serialize.ToJson(userTaskHours);
 
             int idUserTaskHours = 0;
 
@@ -563,8 +560,7 @@ namespace Erp.Services
             //Añadir autentificación BEARER con token de login
             Client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Bearer", this.App.Token);
 
-            var dataJson = Serialize.ToJson(currentWorkingHours);
-            var data = Convert.ToString(dataJson);
+            var data = Serialize.ToJson(currentWorkingHours);
 
             int idWorkingHours = 0;
 
@@ -608,8 +604,7 @@ namespace Erp.Services
             //Añadir autentificación BEARER con token de login
             Client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Bearer", this.App.Token);
 
-            var dataJson = Serialize.ToJson(userTaskEquipment);
-            var data = Convert.ToString(dataJson);
+            var data = Serialize.ToJson(userTaskEquipment);
 
             UserTaskEquipment savedUTE = new UserTaskEquipment();
 
@@ -665,8 +660,7 @@ namespace Erp.Services
             //Añadir autentificación BEARER con token de login
             Client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Bearer", this.App.Token);
 
-            var dataJson = Serialize.ToJson(answers);
-            var data = Convert.ToString(dataJson);
+            var data = Serialize.ToJson(answers);
 
             Answer[] answersUpdated = new Answer[answers.Length];
 
