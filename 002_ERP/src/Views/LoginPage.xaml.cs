@@ -74,7 +74,7 @@ namespace ERP.Views
             messageLabel.IsVisible = false;
             LoginActivityStack.IsVisible = true;
             LoginActivity.IsRunning = true;
-            // -1 lets the indicator size itself; line 81 sets 0 to collapse it again.
+            // -1 lets the indicator size itself; after the login, 0 collapses it again.
             LoginActivity.HeightRequest = -1;
 
             LoginService loginService = new LoginService();
