@@ -44,10 +44,7 @@ namespace ERP.Views
         async void Button_Clicked(Object sender, EventArgs e)
         {
             wovm.WorkOrders.Clear();
-            var crn_num = CRNNumber.Text;
-            var CN = CName.Text;
-
-            await GetWOAsync(crn_num, CN);
+            await GetWOAsync(CRNNumber.Text, CName.Text);
         }
 
         void filter_Clicked(Object sender, EventArgs e)
