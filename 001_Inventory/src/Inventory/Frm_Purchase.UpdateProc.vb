@@ -23,14 +23,14 @@ Partial Public Class Frm_Purchase
         Dim bal As Double
         Dim comid As Integer
         Dim gn As String
-        Dim caaa As String = ""
+        Dim cashbook As String = ""
         ITI = ""
         gn = ""
         Dim it As String
         Dim ct As Integer
         it = ""
         a = ""
-        caaa = "NULL"
+        cashbook = "NULL"
 
         ' f is a field, so it must be cleared here or a duplicate found on an earlier save would
         ' block this one.
@@ -77,9 +77,9 @@ Partial Public Class Frm_Purchase
 
             ' For CREDIT the cash book parameter is the text NULL, not a database null.
             If cmbtype.Text = "CREDIT" Then
-                caaa = "NULL"
+                cashbook = "NULL"
             ElseIf cmbtype.Text = "CASH" Then
-                caaa = cbcashbook.Text
+                cashbook = cbcashbook.Text
             End If
 
             ' With no party name the lookup is skipped and pl stays 0.
@@ -287,7 +287,7 @@ es:
                 CmdCommit.Parameters.AddWithValue("@PartyNm", GridtxtPartyNm.TextBox1.Text)
                 CmdCommit.Parameters.AddWithValue("@Add1", txtadd1.Text)
                 CmdCommit.Parameters.AddWithValue("@Book", txtbook.Text)
-                CmdCommit.Parameters.AddWithValue("@CshBk", caaa)
+                CmdCommit.Parameters.AddWithValue("@CshBk", cashbook)
                 CmdCommit.Parameters.AddWithValue("@Oth1", txtother1.Text)
                 CmdCommit.Parameters.AddWithValue("@Oth2", txtother2.Text)
                 CmdCommit.Parameters.AddWithValue("@RegCol", reg.ToString())

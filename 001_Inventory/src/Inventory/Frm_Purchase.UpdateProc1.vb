@@ -27,7 +27,7 @@ Partial Public Class Frm_Purchase
         Dim Btyp As String = ""
         Dim Styp As String = ""
         Dim Sstam As String = ""
-        Dim MMw As String = "NULL"
+        Dim cashbook As String = "NULL"
         Dim i As Integer
         Dim K As Integer
         Dim item As Integer
@@ -71,9 +71,9 @@ Partial Public Class Frm_Purchase
             ' For CREDIT, and for any other type text, @CshBk receives the four-letter string
             ' NULL. It is a parameter value, not SQL NULL.
             If cmbtype.Text = "CREDIT" Then
-                MMw = "NULL"
+                cashbook = "NULL"
             ElseIf cmbtype.Text = "CASH" Then
-                MMw = cbcashbook.Text
+                cashbook = cbcashbook.Text
             End If
             ' A blank party name leaves CdCus at 0, and that value is passed to Insert_TrnLed.
             If GridtxtPartyNm.TextBox1.Text = "" Then
@@ -238,7 +238,7 @@ Partial Public Class Frm_Purchase
             CmdCommit.Parameters.AddWithValue("@PartyNm", GridtxtPartyNm.TextBox1.Text)
             CmdCommit.Parameters.AddWithValue("@Add1", txtadd1.Text)
             CmdCommit.Parameters.AddWithValue("@Book", txtbook.Text)
-            CmdCommit.Parameters.AddWithValue("@CshBk", MMw)
+            CmdCommit.Parameters.AddWithValue("@CshBk", cashbook)
             CmdCommit.Parameters.AddWithValue("@Oth1", txtother1.Text)
             CmdCommit.Parameters.AddWithValue("@Oth2", txtother2.Text)
             CmdCommit.Parameters.AddWithValue("@NtWt", txtamt.Text)
