@@ -31,7 +31,7 @@ Partial Public Class Frm_Purchase
         f = 0
 
         Dim j As Integer
-        Dim ityt As Integer
+        Dim slab As Integer
         Dim cm As Integer
         Dim CdParty As Integer
         Dim mk As Integer
@@ -184,13 +184,13 @@ Partial Public Class Frm_Purchase
 
                 ' Row 0 of MSF1 is the header, so slab rows start at 1.
                 For i = 1 To MSF1.Rows - 1
-                    ityt = MSF1.TextMatrix(i, 7)
+                    slab = MSF1.TextMatrix(i, 7)
                     ' Column 7 holds a 1-based tax slab number that is used as an array index, so
                     ' it must lie between 1 and 21 or the save fails and rolls back. Example: slab
                     ' 3 fills TP(2) and Ta(2), which are saved as Tp3 and Ta3. When two rows share
                     ' a slab, only the later row's values are kept.
-                    TP(ityt - 1) = Val(MSF1.TextMatrix(i, 3))
-                    Ta(ityt - 1) = Val(MSF1.TextMatrix(i, 4))
+                    TP(slab - 1) = Val(MSF1.TextMatrix(i, 3))
+                    Ta(slab - 1) = Val(MSF1.TextMatrix(i, 4))
                 Next
 
                 If GridtxtPurHead.TextBox1.Text = "" Then

@@ -245,11 +245,11 @@ Partial Public Class Frm_SaleEntry
                 ' ReDim already fills the arrays with zeros. Index i holds tax slot i + 1.
                 ReDim TaxP(20)
                 ReDim TaxA(20)
-                Dim ZZ As Integer = 0
+                Dim slot As Integer = 0
                 For row = 1 To 14
-                    TaxP(ZZ) = 0
-                    TaxA(ZZ) = 0
-                    ZZ = ZZ + 1
+                    TaxP(slot) = 0
+                    TaxA(slot) = 0
+                    slot = slot + 1
                 Next
 
                 Dim atest As Integer = 1
@@ -258,9 +258,9 @@ Partial Public Class Frm_SaleEntry
                     ' Column 7 holds a 1-based tax slot from 1 to 21, and any other value throws.
                     ' Only slots 1 to 14 are saved as Tp1..Tp14 and Ta1..Ta14. When two rows share
                     ' a slot, the later row overwrites the earlier one.
-                    ZZ = MSF1.TextMatrix(row, 7)
-                    TaxP(ZZ - 1) = MSF1.TextMatrix(row, 3)
-                    TaxA(ZZ - 1) = MSF1.TextMatrix(row, 4)
+                    slot = MSF1.TextMatrix(row, 7)
+                    TaxP(slot - 1) = MSF1.TextMatrix(row, 3)
+                    TaxA(slot - 1) = MSF1.TextMatrix(row, 4)
                 Next
                 'ENTRY FOR TRNSALE TABLE FOR UPDATE
 

@@ -201,15 +201,15 @@ Partial Public Class Frm_SaleEntry
                 ' Tp1..Ta14.
                 ReDim ItemRate(20)
                 ReDim ItemVatAmt(20)
-                Dim ze, pIdx As Integer
-                ze = 0
+                Dim slot, pIdx As Integer
+                slot = 0
                 i = 1
 
                 Do While (i <= 14)
 
-                    ItemRate(ze) = 0
-                    ItemVatAmt(ze) = 0
-                    ze = ze + 1
+                    ItemRate(slot) = 0
+                    ItemVatAmt(slot) = 0
+                    slot = slot + 1
                     i = i + 1
                 Loop
 
@@ -217,9 +217,9 @@ Partial Public Class Frm_SaleEntry
                     ' Column 7 holds a 1-based slot, so slot 3 fills ItemRate(2) and is saved as
                     ' Tp3/Ta3. A slot outside 1-21 throws. Slots 15-21 are never saved. A repeated
                     ' slot keeps the last row's values.
-                    ze = MSF1.TextMatrix(i, 7)
-                    ItemRate(ze - 1) = MSF1.TextMatrix(i, 3)
-                    ItemVatAmt(ze - 1) = MSF1.TextMatrix(i, 4)
+                    slot = MSF1.TextMatrix(i, 7)
+                    ItemRate(slot - 1) = MSF1.TextMatrix(i, 3)
+                    ItemVatAmt(slot - 1) = MSF1.TextMatrix(i, 4)
                 Next
 
                 With CmdCommit
