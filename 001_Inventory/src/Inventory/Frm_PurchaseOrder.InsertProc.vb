@@ -206,7 +206,7 @@ er1:
                 Dim tqty, pqty As Double
                 Dim PR As Double
                 Dim ik As Integer
-                Dim ppp As Integer
+                Dim rowsLeft As Integer
                 Dim ps As Double = 0.0
                 Dim IPQ As Double = 0.0
                 flag = 1
@@ -214,17 +214,17 @@ er1:
                     ps = 0
                     IPQ = 0
                     cdind = ""
-                    ssere = ""
+                    indentSeries = ""
                     pp = Val(msf.TextMatrix(flag, 24))
                     PR = msf.TextMatrix(flag, 14)
-                    ppp = MSF3.Rows
-                    ppp = ppp - 2
+                    rowsLeft = MSF3.Rows
+                    rowsLeft = rowsLeft - 2
                     ik = 1
                     pqty = 0.0
-                    While ppp > 0
-                        ' Every indent line in MSF3 with this item code is visited. cdind, ssere,
+                    While rowsLeft > 0
+                        ' Every indent line in MSF3 with this item code is visited. cdind, indentSeries,
                         ' ps and IPQ keep the values of the last match, and those go into TrnPOL
-                        ' below. With no match, ps and IPQ stay 0, and cdind and ssere stay
+                        ' below. With no match, ps and IPQ stay 0, and cdind and indentSeries stay
                         ' empty.
                         If pp = MSF3.TextMatrix(ik, 2) Then
                             pqty = Val(MSF3.TextMatrix(ik, 3))
@@ -232,7 +232,7 @@ er1:
                             ' kept as they are when ps and IPQ are worked out.
                             tqty = MSF3.TextMatrix(ik, 4)
                             cdind = MSF3.TextMatrix(ik, 1)
-                            ssere = MSF3.TextMatrix(ik, 6)
+                            indentSeries = MSF3.TextMatrix(ik, 6)
                             ps = 0.0
                             IPQ = 0.0
                             ' Pending quantity is approved minus already ordered. IPQ is this
@@ -250,7 +250,7 @@ er1:
 "dbo.TrnIndent ON " & _
 "dbo.TrnIndentL.EntNo = dbo.TrnIndent.EntNo where cdindno=@cdindno and series=@series and dbo.TrnIndentL.CdItem = @CdItem", cn)
                             cmd.Parameters.AddWithValue("@cdindno", cdind.ToString)
-                            cmd.Parameters.AddWithValue("@series", ssere.ToString)
+                            cmd.Parameters.AddWithValue("@series", indentSeries.ToString)
                             cmd.Parameters.AddWithValue("@CdItem", pp.ToString)
                             cn.Close()
                             cn.Open()
@@ -277,7 +277,7 @@ er1:
                             End While
                             cn.Close()
                         End If
-                        ppp = ppp - 1
+                        rowsLeft = rowsLeft - 1
                         ik = ik + 1
                     End While
                     CmdCommit.Parameters.Clear()
@@ -294,7 +294,7 @@ er1:
                     CmdCommit.Parameters.AddWithValue("@AppQty", IPQ.ToString)
                     CmdCommit.Parameters.AddWithValue("@RemainPO", ps.ToString)
                     CmdCommit.Parameters.AddWithValue("@indentno", cdind.ToString)
-                    CmdCommit.Parameters.AddWithValue("@indseries", ssere)
+                    CmdCommit.Parameters.AddWithValue("@indseries", indentSeries)
                     CmdCommit.Parameters.AddWithValue("@PendMIN1", msf.TextMatrix(flag, 14))
                     CmdCommit.Parameters.AddWithValue("@unit", msf.TextMatrix(flag, 6))
                     CmdCommit.Parameters.AddWithValue("@Unitqty", msf.TextMatrix(flag, 7))
@@ -352,10 +352,10 @@ er1:
                 Dim fl, tt As Integer
                 fl = MSF3.Rows
                 fl = fl - 2
-                Dim gg As Double
+                Dim approvedQty As Double
                 tt = 1
                 While fl > 0
-                    gg = MSF3.TextMatrix(tt, 4)
+                    approvedQty = MSF3.TextMatrix(tt, 4)
                     If Len(Trim(MSF3.TextMatrix(tt, 3))) = 0 Then
 
                     End If

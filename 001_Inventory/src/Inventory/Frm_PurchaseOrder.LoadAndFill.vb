@@ -16,7 +16,7 @@ Partial Public Class Frm_PurchaseOrder
     Dim cdind As String = ""
     Dim inseri As String = ""
     Dim insdept As String = ""
-    Dim ssere As String = ""
+    Dim indentSeries As String = ""
     Dim dispamt As Double = 0
     Dim dispamt1 As Double = 0
     Private saveit As Integer = 0

@@ -150,7 +150,7 @@ Partial Public Class Frm_PurchaseOrder
             cn.Close()
 
             Dim kgc1 As String = VB6.Format(Module1.ServerDateTime, "dd-mmm-yyyy hh:mm:ss")
-            Dim kgc As String = VB6.Format(mktextboxdt.Text, "dd/mmm/yyyy")
+            Dim entrydate As String = VB6.Format(mktextboxdt.Text, "dd/mmm/yyyy")
             ' The current entry number is captured before codegenerate replaces txtpocode. The
             ' UPDATE below must mark this old entry, while the inserts use the new one.
             Dim pocode1 As String = txtpocode.Text
@@ -197,7 +197,7 @@ Partial Public Class Frm_PurchaseOrder
                 CmdCommit.Parameters.AddWithValue("@Series", gridtxtseries.TextBox1.Text)
                 CmdCommit.Parameters.AddWithValue("@CdPoNo", txtpono.Text)
                 CmdCommit.Parameters.AddWithValue("@PoTyp", cmbpotype.Text)
-                CmdCommit.Parameters.AddWithValue("@PoDate", kgc)
+                CmdCommit.Parameters.AddWithValue("@PoDate", entrydate)
                 CmdCommit.Parameters.AddWithValue("@RefNo", txtrefno.Text)
                 CmdCommit.Parameters.AddWithValue("@CdPartyNm", kgst)
                 CmdCommit.Parameters.AddWithValue("@CdUser", System.Convert.ToString(UserCode))
@@ -227,11 +227,11 @@ Partial Public Class Frm_PurchaseOrder
                     PoRemQty = 0
                     rt = 0
                     cdind = ""
-                    ssere = ""
+                    indentSeries = ""
                     itemcd = Val(msf.get_TextMatrix(r, 24))
-                    ' Every MSF3 indent row for this item is processed. cdind, ssere and PoRemQty
+                    ' Every MSF3 indent row for this item is processed. cdind, indentSeries and PoRemQty
                     ' keep the values of the last matching row, and those are written to TrnPOL.
-                    ' If no row matches, PoRemQty is 0, and cdind and ssere are empty.
+                    ' If no row matches, PoRemQty is 0, and cdind and indentSeries are empty.
                     For ctr = 1 To MSF3.Rows - 2 Step 1
                         If itemcd = CType(MSF3.get_TextMatrix(ctr, 2), Double) Then
 
@@ -240,7 +240,7 @@ Partial Public Class Frm_PurchaseOrder
                             PRPOQty = CDbl(MSF3.get_TextMatrix(ctr, 3).ToString)
                             PRInQty = CDbl(MSF3.get_TextMatrix(ctr, 4).ToString)
                             cdind = MSF3.get_TextMatrix(ctr, 1).ToString
-                            ssere = MSF3.get_TextMatrix(ctr, 6).ToString
+                            indentSeries = MSF3.get_TextMatrix(ctr, 6).ToString
                             PoRemQty = 0
                             ' Remaining quantity is column 4 minus column 3, e.g. 10 - 6 = 4.
                             PoRemQty = PRInQty - PRPOQty
@@ -251,7 +251,7 @@ Partial Public Class Frm_PurchaseOrder
                             ' UNCOMMITTED lets it read past those locks instead of waiting on
                             ' them.
                             cmd = New SqlCommand("SET TRANSACTION ISOLATION LEVEL READ UNCOMMITTED SELECT dbo.TrnIndentL.AutoNo" _
-                                 & " FROM dbo.TrnIndentL INNER JOIN dbo.TrnIndent ON dbo.TrnIndentL.EntNo = dbo.TrnIndent.EntNo where cdindno='" & cdind.ToString.Replace("'", "''") & "' and series='" & ssere.ToString.Replace("'", "''") & "' and dbo.TrnIndentL.CdItem = '" & itemcd.ToString & "'", cn)
+                                 & " FROM dbo.TrnIndentL INNER JOIN dbo.TrnIndent ON dbo.TrnIndentL.EntNo = dbo.TrnIndent.EntNo where cdindno='" & cdind.ToString.Replace("'", "''") & "' and series='" & indentSeries.ToString.Replace("'", "''") & "' and dbo.TrnIndentL.CdItem = '" & itemcd.ToString & "'", cn)
                             cn.Close()
                             cn.Open()
                             dr = cmd.ExecuteReader
@@ -306,7 +306,7 @@ Partial Public Class Frm_PurchaseOrder
                     CmdCommit.Parameters.AddWithValue("@AppQty", amnt.ToString)
                     CmdCommit.Parameters.AddWithValue("@RemainPO", PoRemQty.ToString)
                     CmdCommit.Parameters.AddWithValue("@indentno", cdind.ToString)
-                    CmdCommit.Parameters.AddWithValue("@indseries", ssere.ToString)
+                    CmdCommit.Parameters.AddWithValue("@indseries", indentSeries.ToString)
                     CmdCommit.Parameters.AddWithValue("@PendMIN1", msf.get_TextMatrix(r, 14).ToString)
                     CmdCommit.Parameters.AddWithValue("@unit", msf.get_TextMatrix(r, 6).ToString)
                     CmdCommit.Parameters.AddWithValue("@Unitqty", msf.get_TextMatrix(r, 7).ToString)
@@ -393,7 +393,7 @@ Partial Public Class Frm_PurchaseOrder
                 CmdCommit.Parameters.AddWithValue("@Series", gridtxtseries.TextBox1.Text)
                 CmdCommit.Parameters.AddWithValue("@CdPoNo", txtpono.Text)
                 CmdCommit.Parameters.AddWithValue("@PoTyp", cmbpotype.Text)
-                CmdCommit.Parameters.AddWithValue("@PoDate", kgc)
+                CmdCommit.Parameters.AddWithValue("@PoDate", entrydate)
                 CmdCommit.Parameters.AddWithValue("@RefNo", txtrefno.Text)
                 CmdCommit.Parameters.AddWithValue("@CdPartyNm", kgst)
                 CmdCommit.Parameters.AddWithValue("@CdUser", System.Convert.ToString(UserCode))
