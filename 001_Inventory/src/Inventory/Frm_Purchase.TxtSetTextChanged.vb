@@ -147,14 +147,14 @@ Partial Public Class Frm_Purchase
         If MSF.TextMatrix(MSF.Row, 22) = "" Or MSF.TextMatrix(MSF.Row, 24) = "0.00" Then Exit Sub
 
         Dim dd As Decimal
-        Dim dkrt As Decimal
+        Dim rate As Decimal
         dd = CDec(Val(MSF.TextMatrix(MSF.Row, 22)))
-        dkrt = CDec(Val(MSF.TextMatrix(MSF.Row, 24)))
+        rate = CDec(Val(MSF.TextMatrix(MSF.Row, 24)))
         ' Quantity keeps three decimals and rate keeps two.
         dd = CDec(Format(dd, "0.000"))
         MSF.TextMatrix(MSF.Row, 22) = CStr(dd)
-        dkrt = CDec(Format(dkrt, "0.00"))
-        MSF.TextMatrix(MSF.Row, 24) = CStr(dkrt)
+        rate = CDec(Format(rate, "0.00"))
+        MSF.TextMatrix(MSF.Row, 24) = CStr(rate)
         Dim sumtot1 As Double = 0
         Dim k As Long
 

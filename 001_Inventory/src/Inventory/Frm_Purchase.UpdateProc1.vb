@@ -26,7 +26,7 @@ Partial Public Class Frm_Purchase
         Dim CdColm As Integer
         Dim Btyp As String = ""
         Dim Styp As String = ""
-        Dim Sstam As String = ""
+        Dim dateStamp As String = ""
         Dim cashbook As String = "NULL"
         Dim i As Integer
         Dim K As Integer
@@ -45,7 +45,7 @@ Partial Public Class Frm_Purchase
 
 
             Nam2 = VB6.Format(Convert.ToString(Date.Now()).Substring(0, 18), "dd-mmm-yyyy hh:mm:ss")
-            Sstam = VB6.Format(Convert.ToString(Date.Now()).Substring(0, 18), "dd-mmm-yyyy")
+            dateStamp = VB6.Format(Convert.ToString(Date.Now()).Substring(0, 18), "dd-mmm-yyyy")
             Dt = VB6.Format(dtpbilldt.Text, "dd/mmm/yyyy")
 
             If cbimtoimvat.Checked = True Then

@@ -181,7 +181,7 @@ Partial Public Class Frm_PurchaseOrder
         Dim points() As Char
         Dim pInd
         Dim sr_ind() As String
-        Dim inoa As String
+        Dim indentQty As String
         Dim complettrnno1, complettrnno2 As String
         Dim namedate1 As Date
 
@@ -209,30 +209,30 @@ Partial Public Class Frm_PurchaseOrder
                     k = MSF3.get_TextMatrix(i, 0)
                     j = MSF3.get_TextMatrix(i, 1)
                     h = MSF3.get_TextMatrix(i, 5)
-                    inoa = MSF3.get_TextMatrix(i, 4)
+                    indentQty = MSF3.get_TextMatrix(i, 4)
                     l = MSF3.get_TextMatrix(i, 2)
                     msf2.set_TextMatrix(msf2.Row, 2, j.ToString)
                     msf2.set_TextMatrix(msf2.Row, 4, h.ToString)
-                    msf2.set_TextMatrix(msf2.Row, 6, inoa.ToString)
+                    msf2.set_TextMatrix(msf2.Row, 6, indentQty.ToString)
                     '-------------------------------------------------
                     msf2.set_TextMatrix(msf2.Row, 10, l.ToString)
                     msf2.set_TextMatrix(msf2.Row, 0, k.ToString)
 
-                    ' inoa is a String, so it is converted to Double here; a blank or non-numeric
+                    ' indentQty is a String, so it is converted to Double here; a blank or non-numeric
                     ' MSF3 column 4 throws InvalidCastException. Example with quantity 150 over
                     ' lines of 100 and 80: the first line leaves 0 in column 8 and carries 50. The
                     ' second takes the else branch, leaves 80 - 50 = 30 in column 8 and sets qty
                     ' to 0.
-                    If qty >= inoa Then
-                        qty = qty - inoa
-                        inoa = 0
-                        msf2.set_TextMatrix(msf2.Row, 8, inoa.ToString)
+                    If qty >= indentQty Then
+                        qty = qty - indentQty
+                        indentQty = 0
+                        msf2.set_TextMatrix(msf2.Row, 8, indentQty.ToString)
                     Else
                         ' Once qty has reached 0, every later line takes this branch and keeps its
                         ' full quantity in column 8.
-                        qty = inoa - qty
-                        inoa = qty
-                        msf2.set_TextMatrix(msf2.Row, 8, inoa.ToString)
+                        qty = indentQty - qty
+                        indentQty = qty
+                        msf2.set_TextMatrix(msf2.Row, 8, indentQty.ToString)
 
                         qty = 0
                     End If
@@ -504,23 +504,23 @@ Partial Public Class Frm_PurchaseOrder
                             k = MSF3.get_TextMatrix(i, 0)
                             j = MSF3.get_TextMatrix(i, 1)
                             h = MSF3.get_TextMatrix(i, 5)
-                            inoa = MSF3.get_TextMatrix(i, 4)
+                            indentQty = MSF3.get_TextMatrix(i, 4)
                             l = MSF3.get_TextMatrix(i, 2)
                             msf2.set_TextMatrix(msf2.Row, 2, j.ToString)
                             msf2.set_TextMatrix(msf2.Row, 4, h.ToString)
-                            msf2.set_TextMatrix(msf2.Row, 6, inoa.ToString)
+                            msf2.set_TextMatrix(msf2.Row, 6, indentQty.ToString)
                             '-------------------------------------------------
                             msf2.set_TextMatrix(msf2.Row, 10, l.ToString)
                             msf2.set_TextMatrix(msf2.Row, 0, k.ToString)
 
-                            If qty >= inoa Then
-                                qty = qty - inoa
-                                inoa = 0
-                                msf2.set_TextMatrix(msf2.Row, 8, inoa.ToString)
+                            If qty >= indentQty Then
+                                qty = qty - indentQty
+                                indentQty = 0
+                                msf2.set_TextMatrix(msf2.Row, 8, indentQty.ToString)
                             Else
-                                qty = inoa - qty
-                                inoa = qty
-                                msf2.set_TextMatrix(msf2.Row, 8, inoa.ToString)
+                                qty = indentQty - qty
+                                indentQty = qty
+                                msf2.set_TextMatrix(msf2.Row, 8, indentQty.ToString)
 
                                 qty = 0
                             End If

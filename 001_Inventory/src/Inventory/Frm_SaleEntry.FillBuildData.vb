@@ -17,7 +17,7 @@ Partial Public Class Frm_SaleEntry
         Dim i As Integer, j As Integer
         Dim vrnt As Double
         Dim str1 As String
-        Dim Hv As Double
+        Dim pendingQty As Double
         Dim frpc As String = ""
         Dim inval As String
         Dim accode1 As String
@@ -389,11 +389,11 @@ Partial Public Class Frm_SaleEntry
             ' pending quantity with this line's own quantity added back: 5 pending and 3 on the
             ' line gives 8.
             If Convert.ToString(dr1.GetValue(19)) <> "" And Not dr1.IsDBNull(19) Then
-                Hv = dr1.GetDouble(19)
+                pendingQty = dr1.GetDouble(19)
                 If Convert.ToString(dr1.GetValue(4)) <> "" And Not dr1.IsDBNull(4) Then
-                    Hv = Hv + dr1.GetDouble(4)
+                    pendingQty = pendingQty + dr1.GetDouble(4)
                 End If
-                Me.MSF.set_TextMatrix(Me.MSF.Row, 21, Hv.ToString)
+                Me.MSF.set_TextMatrix(Me.MSF.Row, 21, pendingQty.ToString)
             End If
             If Convert.ToString(dr1.GetValue(4)) <> "" And Not dr1.IsDBNull(4) Then
                 vrnt = dr1.GetDouble(4)

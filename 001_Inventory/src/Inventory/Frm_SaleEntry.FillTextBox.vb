@@ -13,8 +13,8 @@ Partial Public Class Frm_SaleEntry
         Dim rn As Long
         Dim i As Integer
         Dim SrNo As String = Convert.ToString(no)
-        Dim srtg As Integer
-        Dim snt As Integer
+        Dim taxRow As Integer
+        Dim serialNo As Integer
         Dim n As Double
         Dim tt As Double
         Dim a, s, itnam As String
@@ -38,10 +38,10 @@ Partial Public Class Frm_SaleEntry
             cn.Open()
             Try
             dr1 = cmd1.ExecuteReader()
-            snt = 0
+            serialNo = 0
             Do While dr1.Read = True
-                snt = snt + 1
-                MSF.set_TextMatrix(MSF.Row, 1, snt.ToString)
+                serialNo = serialNo + 1
+                MSF.set_TextMatrix(MSF.Row, 1, serialNo.ToString)
 
                 ' Only a cell holding exactly one space, or a NULL, is skipped. A skipped field
                 ' leaves whatever text the grid cell already held. An empty string still passes.
@@ -397,32 +397,32 @@ Partial Public Class Frm_SaleEntry
         cmd.Parameters.AddWithValue("@EntNo", SrNo)
         cn.Open()
         dr = cmd.ExecuteReader()
-        srtg = 1
+        taxRow = 1
         i = 0
 
 
         ' If the sale has no header row, the tax grid is left as it was.
         If dr.Read = True Then
-            ' Grid row srtg takes pair srtg: for example, row 3 reads indices 4 and 5 (tp3, ta3).
+            ' Grid row taxRow takes pair taxRow: for example, row 3 reads indices 4 and 5 (tp3, ta3).
             ' The percent goes into column 3 and the amount into column 4.
-            For srtg = 1 To MSF1.Rows - 1
+            For taxRow = 1 To MSF1.Rows - 1
 
                 ' A NULL leaves the cell's previous text in place. The 0 assigned to n is never
                 ' written to the grid.
                 If Convert.ToString(dr.GetValue(i)) <> " " And IsDBNull(dr.GetValue(i)) = False Then
                     n = dr.GetDouble(i)
-                    MSF1.set_TextMatrix(srtg, 3, n.ToString)
+                    MSF1.set_TextMatrix(taxRow, 3, n.ToString)
                 Else
                     n = 0
                 End If
                 If (Convert.ToString(dr.GetValue(i + 1)) <> " " And IsDBNull(dr.GetValue(i + 1)) = False) Then
                     n = dr.GetDouble(i + 1)
-                    MSF1.set_TextMatrix(srtg, 4, n.ToString)
+                    MSF1.set_TextMatrix(taxRow, 4, n.ToString)
                 Else
                     n = 0
                 End If
                 i = i + 2
-                If (srtg = MSF1.Rows) Then
+                If (taxRow = MSF1.Rows) Then
                     cn.Close()
                     Exit Sub
                 End If
