@@ -13,10 +13,10 @@ Partial Public Class Frm_PurchaseOrder
 #Region "Print File"
     ''' <summary>
     ''' Writes the purchase order with EntNo pocode for the current branch to an HTML file and opens
-    ''' it in FrmBrowser. Abc1 chooses between two layouts, 0 and 1. An unapproved order stops with
+    ''' it in FrmBrowser. layout chooses between two layouts, 0 and 1. An unapproved order stops with
     ''' a message unless IsPrintPO is True. An order with no item lines stops with "No Data Found.".
     ''' </summary>
-    Public Sub Printhtml(ByVal pocode As Integer, ByVal Abc1 As Integer)
+    Public Sub Printhtml(ByVal pocode As Integer, ByVal layout As Integer)
         Dim IsGSTReg As Boolean
         Dim f1 As StreamWriter
         Try
@@ -293,7 +293,7 @@ Partial Public Class Frm_PurchaseOrder
             ' the Catch reports the error.
             If CDate(ds.Tables(0).Rows(0).ItemArray(2)) > CDate("30 Jun 2017") Then IsGSTReg = True
             If IsGSTReg = True Then
-                If Abc1 = 0 Then
+                If layout = 0 Then
                     f1.WriteLine(" <tr> <td class =""lblHead"" style=""width: 250px"" align=""Left""><b>E Mail  : </b>" & dsCname.Tables(0).Rows(0).ItemArray(6) & "</td><td class ='lblHead' style='width: 385px' align='Right'><b>GSTIN  :</b> " & dsCname.Tables(0).Rows(0).ItemArray(13) & "</td> </tr>")
                 Else
                     f1.WriteLine(" <tr> <td class =""lblHead"" style=""width: 250px"" align=""Left""></td><td class ='lblHead' style='width: 385px' align='Right'><b>GSTIN  :</b> " & dsCname.Tables(0).Rows(0).ItemArray(13) & "</td> </tr>")
@@ -301,7 +301,7 @@ Partial Public Class Frm_PurchaseOrder
                 lctr = lctr + 1
                 Pline = Pline + 1
             Else
-                If Abc1 = 0 Then
+                If layout = 0 Then
                     f1.WriteLine(" <tr> <td class =""lblHead"" style=""width: 250px"" align=""Left""><b>E Mail  : </b>" & dsCname.Tables(0).Rows(0).ItemArray(6) & "</td><td class ='lblHead' style='width: 385px' align='Right'><b>Tin No :</b> " & dsCname.Tables(0).Rows(0).ItemArray(9) & "<b>&nbsp;&nbsp;Date :</b> " & dsCname.Tables(0).Rows(0).ItemArray(10) & "</td> </tr>")
                 Else
                     f1.WriteLine(" <tr> <td class =""lblHead"" style=""width: 250px"" align=""Left""><b> Tin No.:</b> " + dsCname.Tables(0).Rows(0).ItemArray(9) + "<b> Date : </b> " & dsCname.Tables(0).Rows(0).ItemArray(10) & "</td><td class ='lblHead' style='width: 385px' align='Right'><b>CST No :</b> " & dsCname.Tables(0).Rows(0).ItemArray(11) & "<b>&nbsp;&nbsp;Date :</b> " & dsCname.Tables(0).Rows(0).ItemArray(12) & "</td> </tr>")
@@ -310,10 +310,10 @@ Partial Public Class Frm_PurchaseOrder
                 lctr = lctr + 1
                 Pline = Pline + 1
 
-                If Abc1 = 0 Then
+                If layout = 0 Then
                     f1.WriteLine(" <tr> <td class =""lblHead"" style=""width: 250px"" align=""Left""></td><td class ='lblHead' style='width: 385px' align='Right'><b>CST No :</b> " & dsCname.Tables(0).Rows(0).ItemArray(11) & "<b>&nbsp;&nbsp;Date :</b> " & dsCname.Tables(0).Rows(0).ItemArray(12) & "</td> </tr>")
                 End If
-                ' This is counted even when Abc1 is 1 and no CST row is written, so both layouts
+                ' This is counted even when layout is 1 and no CST row is written, so both layouts
                 ' count the same number of lines.
                 lctr = lctr + 1
                 Pline = Pline + 1
@@ -339,13 +339,13 @@ Partial Public Class Frm_PurchaseOrder
             lctr = lctr + 1
             Pline = Pline + 1
 
-            If Abc1 = 1 Then
+            If layout = 1 Then
                 f1.WriteLine("<tr><td align=""left"" class =""lblHead""  style="" height: 16px; width: 435px;"">" & Trim(ds.Tables(0).Rows(0).ItemArray(16).ToString) & " City : " & ds.Tables(0).Rows(0).ItemArray(23).ToString & "</td>")
             Else
                 f1.WriteLine("<tr><td align=""left"" class =""lblHead""  style="" height: 16px; width: 435px;"">" & ds.Tables(0).Rows(0).ItemArray(16).ToString & "</td>")
             End If
 
-            If Abc1 = 0 Then
+            If layout = 0 Then
                 ' The approval date appears only for approved orders.
                 If PStatus = "A" Then
                     f1.WriteLine("<td align=""left"" class =""lblHead"">" & "Approval Date : - " & PApprovalDate & "</td>")
@@ -355,7 +355,7 @@ Partial Public Class Frm_PurchaseOrder
             lctr = lctr + 1
             Pline = Pline + 1
 
-            If Abc1 = 0 Then
+            If layout = 0 Then
                 f1.WriteLine("<tr><td align=""left"" class =""lblHead"">" & "Mobile No: - " & ds.Tables(0).Rows(0).ItemArray(17).ToString & " &nbsp;&nbsp;And subsequent discussion held with you.</td>")
             Else
                 f1.WriteLine("<tr><td align=""left"" class =""lblHead""  colspan=""2"">" & "Mobile No: - " & ds.Tables(0).Rows(0).ItemArray(17).ToString & " &nbsp;&nbsp;</td>")
@@ -630,15 +630,15 @@ Partial Public Class Frm_PurchaseOrder
             lctr = lctr + 1
             Pline = Pline + 1
             f1.WriteLine("<tr><td class =""lblHead""  style=""width: 635px; border-top:black thin solid;font-weight:bold"">")
-            ' With Abc1 0 the page shows the e-mail, approval date, this note and the print-out
-            ' time. With Abc1 1 it shows the city and "Checked By" instead.
-            If Abc1 = 0 Then
+            ' With layout 0 the page shows the e-mail, approval date, this note and the print-out
+            ' time. With layout 1 it shows the city and "Checked By" instead.
+            If layout = 0 Then
                 f1.WriteLine("This is a computer generated printout, Hence no require specimen Signature.")
             End If
             f1.WriteLine("<tr><td class =""lblHead""  style=""width: 635px; "">" & "&nbsp;" & "</td></tr>")
             f1.WriteLine("<tr><td class =""lblHead""  style="" height: 18px; border-bottom:black thin solid;width: 635px;"">" & "&nbsp; &nbsp; &nbsp; &nbsp; (Prepared By) &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp;")
             f1.WriteLine("&nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp;")
-            If Abc1 = 0 Then
+            If layout = 0 Then
                 f1.WriteLine("&nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp;")
             Else
                 f1.WriteLine("(Checked By)")
@@ -647,12 +647,12 @@ Partial Public Class Frm_PurchaseOrder
             f1.WriteLine("&nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp; &nbsp;")
             f1.WriteLine("&nbsp; &nbsp; &nbsp; &nbsp;&nbsp; (Authorised Sign.)</td> </tr>")
 
-            ' Only Abc1 values 0 and 1 write the closing tags.
-            If Abc1 = 0 Then
+            ' Only layout values 0 and 1 write the closing tags.
+            If layout = 0 Then
                 f1.WriteLine("</table><Center>Print-Out Date Time : " & ServerDateTime & "</Center></body></html>")
             End If
 
-            If Abc1 = 1 Then
+            If layout = 1 Then
                 f1.WriteLine("</table><Center></Center></body></html>")
             End If
 

@@ -60,18 +60,18 @@ Partial Module Module1
         ' Closing first lets Open succeed whether or not the connection was left open.
         cn.Close()
         cn.Open()
-        Dim dr101 As SqlClient.SqlDataReader = Nothing
+        Dim setupReader As SqlClient.SqlDataReader = Nothing
         Try
-            dr101 = cmd.ExecuteReader
-            If dr101.HasRows Then
-                While dr101.Read
-                    branch = dr101.GetString(0)
-                    branchcd = dr101.GetString(1)
-                    CrNote_Cd = dr101.GetString(2)
+            setupReader = cmd.ExecuteReader
+            If setupReader.HasRows Then
+                While setupReader.Read
+                    branch = setupReader.GetString(0)
+                    branchcd = setupReader.GetString(1)
+                    CrNote_Cd = setupReader.GetString(2)
                 End While
             End If
         Finally
-            If dr101 IsNot Nothing Then dr101.Close()
+            If setupReader IsNot Nothing Then setupReader.Close()
             cn.Close()
         End Try
     End Sub
