@@ -639,8 +639,7 @@ Partial Public Class Frm_Purchase
 
             ' Column 40 keeps a numeric copy of the quantity in column 22. Val turns a blank
             ' quantity into 0.
-            Dim xx As Double = Val(MSF.TextMatrix(MSF.Row, 22))
-            MSF.TextMatrix(MSF.Row, 40) = xx.ToString
+            MSF.TextMatrix(MSF.Row, 40) = Val(MSF.TextMatrix(MSF.Row, 22)).ToString
 
             ' Each item appends a row and moves to it, so the grid always ends with one blank row
             ' after the last item.

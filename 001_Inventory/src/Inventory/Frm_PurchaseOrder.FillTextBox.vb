@@ -445,12 +445,7 @@ Partial Public Class Frm_PurchaseOrder
             While dr.Read
 
 
-                Dim inc1 As Integer = 0
-                Dim inc2 As Integer = 1
-                Dim mite As Integer
-                mite = chklistindentno.Items.Add(dr.GetString(inc1) & Space(2) & dr.GetInt64(inc2).ToString)
-
-                mite.ToString()
+                chklistindentno.Items.Add(dr.GetString(0) & Space(2) & dr.GetInt64(1).ToString)
                 ' i follows the index of the item just added, since items are added in order to a
                 ' cleared list.
                 chklistindentno.SetItemChecked(i, True)

@@ -197,8 +197,7 @@ Partial Public Class Frm_PurchaseOrder
                             ' later lines get 0.
                             If f = 0 Then
                                 msf2.TextMatrix(msf2.Row, 14) = Qty.ToString
-                                Dim ActQty As Double = Qty
-                                msf.TextMatrix(msf.Row, 8) = ActQty.ToString
+                                msf.TextMatrix(msf.Row, 8) = Qty.ToString
                                 f = 1
                             Else
                                 msf2.TextMatrix(msf2.Row, 14) = 0
@@ -320,9 +319,8 @@ Partial Public Class Frm_PurchaseOrder
                 Else
                     disca = msf.TextMatrix(msf.Row, 18)
                 End If
-                Dim dicamt As Double = disca
                 Dim amtatfterdisc1 As Double
-                amtatfterdisc1 = actamt1 - dicamt
+                amtatfterdisc1 = actamt1 - disca
 
                 msf.TextMatrix(msf.Row, 20) = amtatfterdisc1.ToString
                 msf.Row = msf.Row

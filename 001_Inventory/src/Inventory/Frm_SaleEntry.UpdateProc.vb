@@ -252,9 +252,8 @@ Partial Public Class Frm_SaleEntry
                     slot = slot + 1
                 Next
 
-                Dim atest As Integer = 1
                 ' Row 0 of the grid is the header, so reading starts at row 1.
-                For row = atest To MSF1.Rows - 1
+                For row = 1 To MSF1.Rows - 1
                     ' Column 7 holds a 1-based tax slot from 1 to 21, and any other value throws.
                     ' Only slots 1 to 14 are saved as Tp1..Tp14 and Ta1..Ta14. When two rows share
                     ' a slot, the later row overwrites the earlier one.

@@ -1061,8 +1061,7 @@ Public Class Frm_ScrapMaterialReturn
 
             j = 2
             If (Convert.ToString(dr.GetValue(2)) <> " ") And dr.IsDBNull(2) = False Then
-                Dim srmdt As Date = dr.GetDateTime(2)
-                str = srmdt.ToShortDateString()
+                str = dr.GetDateTime(2).ToShortDateString()
                 MSF1.set_TextMatrix(k, j, str.ToString)
 
             End If

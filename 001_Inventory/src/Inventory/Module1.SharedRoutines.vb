@@ -344,8 +344,7 @@ Partial Module Module1
         If dr.Read Then
             ServerDateTime = dr.GetDateTime(0).ToString()
             Dim strArr As String()
-            Dim splitarr = dr.GetDateTime(0).ToString
-            strArr = splitarr.Split("/")
+            strArr = dr.GetDateTime(0).ToString.Split("/")
             sermon = CDate(ServerDateTime).Month.ToString
             seryear = CDate(ServerDateTime).Year.ToString
         End If
