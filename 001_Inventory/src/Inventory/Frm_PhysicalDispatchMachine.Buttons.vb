@@ -390,7 +390,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
         Call codegenerate()
         Call fillseries()
         ' The date is taken from ServerDateTime, and this is the date later passed to ChkMonthEnd.
-        mtbphysicaldispdate.Text = Convert.ToString(ServerDateTime)
+        mtbphysicaldispdate.Text = ServerDateTime
         Gridtxtphysicaldispseries.TextBox1.Focus()
         ' A new entry can be saved only with the Add right.
         btnsave1.Enabled = IIf(URights.Add = 0, False, True)

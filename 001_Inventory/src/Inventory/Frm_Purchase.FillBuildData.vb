@@ -27,7 +27,7 @@ Partial Public Class Frm_Purchase
         commodityType = Get_Property("COMMIDITY_TYPE", "PURCHASE", "0")
         ' Default commodity id for the purchase commodity property. Quotes in the name are doubled
         ' so the literal stays intact.
-        ComidDefault = Val(Get_Data("select mstid from mstgen where mstname = 'COMMODITY' and name =  '" & Convert.ToString(commodityType).Replace("'", "''") & "'"))
+        ComidDefault = Val(Get_Data("select mstid from mstgen where mstname = 'COMMODITY' and name =  '" & commodityType.Replace("'", "''") & "'"))
         cmbcomd.Text = commodityType
 
 
@@ -202,13 +202,13 @@ Partial Public Class Frm_Purchase
             End If
 
             If Convert.ToString(dr.GetValue(15)) <> " " And dr.IsDBNull(15) = False Then
-                txtchallanno.Text = Convert.ToString(dr.GetString(15))
+                txtchallanno.Text = dr.GetString(15)
             Else
                 txtchallanno.Text = ""
             End If
 
             If Convert.ToString(dr.GetValue(16)) <> " " And dr.IsDBNull(16) = False Then
-                txtorderno.Text = Convert.ToString(dr.GetString(16))
+                txtorderno.Text = dr.GetString(16)
             Else
                 txtorderno.Text = ""
             End If
@@ -375,7 +375,7 @@ Partial Public Class Frm_Purchase
             ' master.
             sql1 = "SELECT LedNme FROM MstLedger where CdLed=@CdLed"
             cmd1 = New SqlCommand(sql1, cn)
-            cmd1.Parameters.AddWithValue("@CdLed", Convert.ToString(CdDebit))
+            cmd1.Parameters.AddWithValue("@CdLed", CdDebit)
             cn.Close()
             cn.Open()
             dr1 = cmd1.ExecuteReader

@@ -271,7 +271,7 @@ Partial Public Class Frm_Purchase
 
                 ' IsEditDel 'C' makes this row visible to the duplicate check above on later
                 ' saves.
-                sql = "insert into TrnPur(EntNo,InvNo,InvDT,CbPurTyp,ChnNo,ItoI,IntTrans,OrderNo,Trans,LrNo,CdComi,PTyp,CCtyp,PurHead,CdLed,PartyNm,Add1,Book,CshBk,Oth1,Oth2,RegCol,NtWt,Assval,Tp1,Ta1,Tp2,Ta2,Tp3,Ta3,Tp4,Ta4,Tp5,Ta5,Tp6,Ta6,Tp7,Ta7,Tp8,Ta8,Tp9,Ta9,Tp10,Ta10,Tp11,Ta11,Tp12,Ta12,Tp13,Ta13,Tp14,Ta14,Ta15,RndOff,CdUser,Hostid,Remk,PurTyp,IntAmt,DisAmt,CusAmt,PassingAmt,IsEditDel) Values(@EntNo,@InvNo,@InvDT,@CbPurTyp,@ChnNo,@ItoI,@IntTrans,@OrderNo,@Trans,@LrNo,@CdComi,@PTyp,@CCtyp,@PurHead,@CdLed,@PartyNm,@Add1,@Book,@CshBk,@Oth1,@Oth2,@RegCol,@NtWt,@Assval,@Tp1,@Ta1,@Tp2,@Ta2,@Tp3,@Ta3,@Tp4,@Ta4,@Tp5,@Ta5,@Tp6,@Ta6,@Tp7,@Ta7,@Tp8,@Ta8,@Tp9,@Ta9,@Tp10,@Ta10,@Tp11,@Ta11,@Tp12,@Ta12,@Tp13,@Ta13,@Tp14,@Ta14,@Ta15,@RndOff,@CdUser," & Convert.ToString(host1) & ",@Remk,'PURCHASE',0,0,0,@PassingAmt,'C')"
+                sql = "insert into TrnPur(EntNo,InvNo,InvDT,CbPurTyp,ChnNo,ItoI,IntTrans,OrderNo,Trans,LrNo,CdComi,PTyp,CCtyp,PurHead,CdLed,PartyNm,Add1,Book,CshBk,Oth1,Oth2,RegCol,NtWt,Assval,Tp1,Ta1,Tp2,Ta2,Tp3,Ta3,Tp4,Ta4,Tp5,Ta5,Tp6,Ta6,Tp7,Ta7,Tp8,Ta8,Tp9,Ta9,Tp10,Ta10,Tp11,Ta11,Tp12,Ta12,Tp13,Ta13,Tp14,Ta14,Ta15,RndOff,CdUser,Hostid,Remk,PurTyp,IntAmt,DisAmt,CusAmt,PassingAmt,IsEditDel) Values(@EntNo,@InvNo,@InvDT,@CbPurTyp,@ChnNo,@ItoI,@IntTrans,@OrderNo,@Trans,@LrNo,@CdComi,@PTyp,@CCtyp,@PurHead,@CdLed,@PartyNm,@Add1,@Book,@CshBk,@Oth1,@Oth2,@RegCol,@NtWt,@Assval,@Tp1,@Ta1,@Tp2,@Ta2,@Tp3,@Ta3,@Tp4,@Ta4,@Tp5,@Ta5,@Tp6,@Ta6,@Tp7,@Ta7,@Tp8,@Ta8,@Tp9,@Ta9,@Tp10,@Ta10,@Tp11,@Ta11,@Tp12,@Ta12,@Tp13,@Ta13,@Tp14,@Ta14,@Ta15,@RndOff,@CdUser," & host1 & ",@Remk,'PURCHASE',0,0,0,@PassingAmt,'C')"
 
                 CmdCommit.CommandText = sql
                 CmdCommit.Connection = ConCommit
@@ -282,12 +282,12 @@ Partial Public Class Frm_Purchase
                 ' always a string.
                 CmdCommit.Parameters.AddWithValue("@InvDT", InvDt & "")
                 CmdCommit.Parameters.AddWithValue("@CbPurTyp", purchasetype & "")
-                CmdCommit.Parameters.AddWithValue("@ChnNo", Convert.ToString(txtchallanno.Text))
+                CmdCommit.Parameters.AddWithValue("@ChnNo", txtchallanno.Text)
                 CmdCommit.Parameters.AddWithValue("@ItoI", ImToIm)
                 CmdCommit.Parameters.AddWithValue("@IntTrans", Convert.ToString(j))
-                CmdCommit.Parameters.AddWithValue("@OrderNo", Convert.ToString(txtorderno.Text))
+                CmdCommit.Parameters.AddWithValue("@OrderNo", txtorderno.Text)
                 CmdCommit.Parameters.AddWithValue("@Trans", txttrans.Text)
-                CmdCommit.Parameters.AddWithValue("@LrNo", Convert.ToString(txtlrno.Text))
+                CmdCommit.Parameters.AddWithValue("@LrNo", txtlrno.Text)
                 CmdCommit.Parameters.AddWithValue("@CdComi", Convert.ToString(cm))
                 CmdCommit.Parameters.AddWithValue("@PTyp", Purty)
                 CmdCommit.Parameters.AddWithValue("@CCtyp", StrQte)

@@ -224,17 +224,17 @@ Partial Public Class Frm_Purchase
             Call codegenerate()
             ' The new header is stored with IsEditDel 'C', so it is the current row while the old
             ' one stays as 'E'. Ta15 carries the net amount.
-            sql = "insert into TrnPur(EntNo,InvNo,InvDT,CbPurTyp,ChnNo,ItoI,IntTrans,OrderNo,Trans,LrNo,CdComi,PTyp,CCtyp,PurHead,CdLed,PartyNm,Add1,Book,CshBk,Oth1,Oth2,RegCol,NtWt,Assval,Tp1,Ta1,Tp2,Ta2,Tp3,Ta3,Tp4,Ta4,Tp5,Ta5,Tp6,Ta6,Tp7,Ta7,Tp8,Ta8,Tp9,Ta9,Tp10,Ta10,Tp11,Ta11,Tp12,Ta12,Tp13,Ta13,Tp14,Ta14,Ta15,RndOff,CdUser,Hostid,Remk,PurTyp,IntAmt,DisAmt,CusAmt,PassingAmt,IsEditDel) Values(@EntNo,@InvNo,@InvDT,@CbPurTyp,@ChnNo,'" & Gst & "','" & Convert.ToString(Inttran) & "',@OrderNo,@Trans,@LrNo,'" & Convert.ToString(CdCm) & "','" & Btyp & "','" & Styp & "','" & CdArea.ToString & "','" & Convert.ToString(codeled) & "',@PartyNm,@Add1,@Book,@CshBk,@Oth1,@Oth2,'" & CdColm.ToString & "',@NtWt,@Assval,'" & Tamt(0).ToString & "','" & Tdis(0).ToString & "','" & Tamt(1).ToString & "','" & Tdis(1).ToString & "','" & Tamt(2).ToString & "','" & Tdis(2).ToString & "','" & Tamt(3).ToString & "','" & Tdis(3).ToString & "','" & Tamt(4).ToString & "','" & Tdis(4).ToString & "','" & Tamt(5).ToString & "','" & Tdis(5).ToString & "','" & Tamt(6).ToString & "','" & Tdis(6).ToString & "','" & Tamt(7).ToString & "','" & Tdis(7).ToString & "','" & Tamt(8).ToString & "','" & Tdis(8).ToString & "','" & Tamt(9).ToString & "','" & Tdis(9).ToString & "','" & Tamt(10).ToString & "','" & Tdis(10).ToString & "','" & Tamt(11).ToString & "','" & Tdis(11).ToString & "','" & Tamt(12).ToString & "','" & Tdis(12).ToString & "','" & Tamt(13).ToString & "','" & Tdis(13).ToString & "',@Ta15,@RndOff,@CdUser,@Hostid,@Remk,'PURCHASE',0,0,0,@PassingAmt,'C')"
+            sql = "insert into TrnPur(EntNo,InvNo,InvDT,CbPurTyp,ChnNo,ItoI,IntTrans,OrderNo,Trans,LrNo,CdComi,PTyp,CCtyp,PurHead,CdLed,PartyNm,Add1,Book,CshBk,Oth1,Oth2,RegCol,NtWt,Assval,Tp1,Ta1,Tp2,Ta2,Tp3,Ta3,Tp4,Ta4,Tp5,Ta5,Tp6,Ta6,Tp7,Ta7,Tp8,Ta8,Tp9,Ta9,Tp10,Ta10,Tp11,Ta11,Tp12,Ta12,Tp13,Ta13,Tp14,Ta14,Ta15,RndOff,CdUser,Hostid,Remk,PurTyp,IntAmt,DisAmt,CusAmt,PassingAmt,IsEditDel) Values(@EntNo,@InvNo,@InvDT,@CbPurTyp,@ChnNo,'" & Gst & "','" & Convert.ToString(Inttran) & "',@OrderNo,@Trans,@LrNo,'" & Convert.ToString(CdCm) & "','" & Btyp & "','" & Styp & "','" & CdArea.ToString & "','" & codeled & "',@PartyNm,@Add1,@Book,@CshBk,@Oth1,@Oth2,'" & CdColm.ToString & "',@NtWt,@Assval,'" & Tamt(0).ToString & "','" & Tdis(0).ToString & "','" & Tamt(1).ToString & "','" & Tdis(1).ToString & "','" & Tamt(2).ToString & "','" & Tdis(2).ToString & "','" & Tamt(3).ToString & "','" & Tdis(3).ToString & "','" & Tamt(4).ToString & "','" & Tdis(4).ToString & "','" & Tamt(5).ToString & "','" & Tdis(5).ToString & "','" & Tamt(6).ToString & "','" & Tdis(6).ToString & "','" & Tamt(7).ToString & "','" & Tdis(7).ToString & "','" & Tamt(8).ToString & "','" & Tdis(8).ToString & "','" & Tamt(9).ToString & "','" & Tdis(9).ToString & "','" & Tamt(10).ToString & "','" & Tdis(10).ToString & "','" & Tamt(11).ToString & "','" & Tdis(11).ToString & "','" & Tamt(12).ToString & "','" & Tdis(12).ToString & "','" & Tamt(13).ToString & "','" & Tdis(13).ToString & "',@Ta15,@RndOff,@CdUser,@Hostid,@Remk,'PURCHASE',0,0,0,@PassingAmt,'C')"
             CmdCommit.CommandText = sql
             CmdCommit.Parameters.AddWithValue("@EntNo", txtcode.Text)
             CmdCommit.Parameters.AddWithValue("@InvNo", txtbillno.Text)
             CmdCommit.Parameters.AddWithValue("@InvDT", Dt)
             ' If() turns Nothing into an empty string, so the parameter always carries a value.
             CmdCommit.Parameters.AddWithValue("@CbPurTyp", If(purchasetype, ""))
-            CmdCommit.Parameters.AddWithValue("@ChnNo", Convert.ToString(txtchallanno.Text))
-            CmdCommit.Parameters.AddWithValue("@OrderNo", Convert.ToString(txtorderno.Text))
+            CmdCommit.Parameters.AddWithValue("@ChnNo", txtchallanno.Text)
+            CmdCommit.Parameters.AddWithValue("@OrderNo", txtorderno.Text)
             CmdCommit.Parameters.AddWithValue("@Trans", txttrans.Text)
-            CmdCommit.Parameters.AddWithValue("@LrNo", Convert.ToString(txtlrno.Text))
+            CmdCommit.Parameters.AddWithValue("@LrNo", txtlrno.Text)
             CmdCommit.Parameters.AddWithValue("@PartyNm", GridtxtPartyNm.TextBox1.Text)
             CmdCommit.Parameters.AddWithValue("@Add1", txtadd1.Text)
             CmdCommit.Parameters.AddWithValue("@Book", txtbook.Text)
@@ -246,7 +246,7 @@ Partial Public Class Frm_Purchase
             CmdCommit.Parameters.AddWithValue("@Ta15", txtnetamt.Text)
             CmdCommit.Parameters.AddWithValue("@RndOff", txtrndoff.Text)
             CmdCommit.Parameters.AddWithValue("@CdUser", UserCode.ToString)
-            CmdCommit.Parameters.AddWithValue("@Hostid", Convert.ToString(host1))
+            CmdCommit.Parameters.AddWithValue("@Hostid", host1)
             CmdCommit.Parameters.AddWithValue("@Remk", txtrmk.Text)
             CmdCommit.Parameters.AddWithValue("@PassingAmt", txtPassingAmt.Text)
             CmdCommit.Connection = ConCommit

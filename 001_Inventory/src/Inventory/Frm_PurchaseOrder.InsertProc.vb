@@ -179,7 +179,7 @@ er1:
             CmdCommit.Parameters.AddWithValue("@RefNo", txtrefno.Text)
             CmdCommit.Parameters.AddWithValue("@CdPartyNm", crvendor)
             CmdCommit.Parameters.AddWithValue("@CdUser", System.Convert.ToString(UserCode))
-            CmdCommit.Parameters.AddWithValue("@Host", System.Convert.ToString(host1))
+            CmdCommit.Parameters.AddWithValue("@Host", host1)
             CmdCommit.Parameters.AddWithValue("@Branchno", branchno.ToString)
             CmdCommit.Parameters.AddWithValue("@T1", gridtxtpo1.TextBox1.Text)
             CmdCommit.Parameters.AddWithValue("@T2", gridtxtpo2.TextBox1.Text)

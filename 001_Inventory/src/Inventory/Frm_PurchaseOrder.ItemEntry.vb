@@ -19,7 +19,7 @@ Partial Public Class Frm_PurchaseOrder
         cn.Open()
         Dim rowAff As Integer = cmd.ExecuteNonQuery
         gridtxtentno.Visible = False
-        mktextboxdt.Text = Convert.ToString(ServerDateTime)
+        mktextboxdt.Text = ServerDateTime
         ' Saving is allowed only when the user's Add right is non-zero.
         btnsave1.Enabled = IIf(URights.Add = 0, False, True)
     End Sub

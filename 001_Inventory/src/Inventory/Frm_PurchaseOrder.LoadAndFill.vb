@@ -214,7 +214,7 @@ Partial Public Class Frm_PurchaseOrder
         MSF3.Visible = False
         txtpomsf.Visible = False
         txtpomsf2.Visible = False
-        mktextboxdt.Text = Convert.ToString(ServerDateTime)
+        mktextboxdt.Text = ServerDateTime
         txtsearchpono.Enabled = False
         txtsearchseries.Enabled = False
         gridsearchpartynm.TextBox1.Enabled = False

@@ -152,12 +152,12 @@ Partial Public Class Frm_SaleEntry
                 Me.cbcashbook.Text = ""
             End If
             If Convert.ToString(dr.GetValue(15)) <> " " And Not dr.IsDBNull(15) Then
-                Me.txtchallanno.Text = Convert.ToString(dr.GetString(15))
+                Me.txtchallanno.Text = dr.GetString(15)
             Else
                 Me.txtchallanno.Text = ""
             End If
             If Convert.ToString(dr.GetValue(16)) <> " " And Not dr.IsDBNull(16) Then
-                Me.txtorderno.Text = Convert.ToString(dr.GetString(16))
+                Me.txtorderno.Text = dr.GetString(16)
             Else
                 Me.txtorderno.Text = ""
             End If

@@ -252,9 +252,9 @@ Partial Public Class Frm_SaleEntry
                 ' or moving one here needs the same change in that list. txtamt lands in NtWt and
                 ' txtnetamt in Ta15.
                 Dim SaleValues() As Object = {txtcode.Text, txtbillno.Text, bldt, Saletype, Ord, _
-                    Convert.ToString(txtchallanno.Text), Taxtype, Convert.ToString(Tcs), _
-                    Convert.ToString(txtorderno.Text), txttrans.Text, Convert.ToString(txtlrno.Text), _
-                    Convert.ToString(cdComi), BillTyp, Regiter, CdSalHead.ToString, Convert.ToString(codeled), _
+                    txtchallanno.Text, Taxtype, Convert.ToString(Tcs), _
+                    txtorderno.Text, txttrans.Text, txtlrno.Text, _
+                    Convert.ToString(cdComi), BillTyp, Regiter, CdSalHead.ToString, codeled, _
                     GridtxtPartyNm.TextBox1.Text, txtadd1.Text, txtbook.Text, CashBk, _
                     txtother1.Text, txtother2.Text, RegNo.ToString, txtamt.Text, txtassval.Text, _
                     ItemRate(0).ToString, ItemVatAmt(0).ToString, _
@@ -271,7 +271,7 @@ Partial Public Class Frm_SaleEntry
                     ItemRate(11).ToString, ItemVatAmt(11).ToString, _
                     ItemRate(12).ToString, ItemVatAmt(12).ToString, _
                     ItemRate(13).ToString, ItemVatAmt(13).ToString, _
-                    txtnetamt.Text, txtrndoff.Text, UserCode.ToString, Convert.ToString(host1), txtrmk.Text}
+                    txtnetamt.Text, txtrndoff.Text, UserCode.ToString, host1, txtrmk.Text}
 
                 sql = "insert into TrnSale(EntNo,InvNo,InvDT,cbSalTyp,OrderType,ChnNo,ItoI,IntTrans," & _
                                                 "OrderNo,Trans,LrNo,CdComi,PTyp,CCtyp,SalHead,CdLed,PartyNm," & _

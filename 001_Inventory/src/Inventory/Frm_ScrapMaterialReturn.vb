@@ -216,7 +216,7 @@ Public Class Frm_ScrapMaterialReturn
             ' With no digits typed, the mask text trims to "/  /". Enter then fills the server
             ' date and time.
             If mtbscrapretdate.Text.Trim = "/  /" Then
-                mtbscrapretdate.Text = Convert.ToString(ServerDateTime)
+                mtbscrapretdate.Text = ServerDateTime
             End If
             Gridtxtscrapseries.TextBox1.Focus()
         End If

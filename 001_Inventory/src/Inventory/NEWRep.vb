@@ -100,21 +100,21 @@ Public Class NEWRep
         dr = cmd.ExecuteReader
         If dr.Read Then
             If Convert.ToString(dr.GetValue(0)) <> "" And Not IsDBNull(dr.GetValue(0)) Then
-                lbl1.Text = Convert.ToString(dr.GetString(0).ToString())
+                lbl1.Text = dr.GetString(0)
                 txtf1.Visible = True
             Else
                 lbl1.Text = ""
                 txtf1.Visible = False
             End If
             If Convert.ToString(dr.GetValue(1)) <> "" And Not IsDBNull(dr.GetValue(1)) Then
-                lbl2.Text = Convert.ToString(dr.GetString(1).ToString())
+                lbl2.Text = dr.GetString(1)
                 txtf2.Visible = True
             Else
                 lbl2.Text = ""
                 txtf2.Visible = False
             End If
             If Convert.ToString(dr.GetValue(2)) <> "" And Not IsDBNull(dr.GetValue(2)) Then
-                lbl3.Text = Convert.ToString(dr.GetString(2).ToString())
+                lbl3.Text = dr.GetString(2)
                 txtf3.Visible = True
             Else
                 lbl3.Text = ""
@@ -187,21 +187,21 @@ Public Class NEWRep
         dr = cmd.ExecuteReader
         If dr.Read Then
             If Convert.ToString(dr.GetValue(0)) <> "" And Not IsDBNull(dr.GetValue(0)) Then
-                lbl1.Text = Convert.ToString(dr.GetString(0).ToString())
+                lbl1.Text = dr.GetString(0)
                 txtf1.Visible = True
             Else
                 lbl1.Text = ""
                 txtf1.Visible = False
             End If
             If Convert.ToString(dr.GetValue(1)) <> "" And Not IsDBNull(dr.GetValue(1)) Then
-                lbl2.Text = Convert.ToString(dr.GetString(1).ToString())
+                lbl2.Text = dr.GetString(1)
                 txtf2.Visible = True
             Else
                 lbl2.Text = ""
                 txtf2.Visible = False
             End If
             If Convert.ToString(dr.GetValue(2)) <> "" And Not IsDBNull(dr.GetValue(2)) Then
-                lbl3.Text = Convert.ToString(dr.GetString(2).ToString())
+                lbl3.Text = dr.GetString(2)
                 txtf3.Visible = True
             Else
                 lbl3.Text = ""
@@ -480,21 +480,21 @@ Public Class NEWRep
         dr = cmd.ExecuteReader
         If dr.Read Then
             If Convert.ToString(dr.GetValue(0)) <> "" And Not IsDBNull(dr.GetValue(0)) Then
-                lbl1.Text = Convert.ToString(dr.GetString(0).ToString())
+                lbl1.Text = dr.GetString(0)
                 txtf1.Visible = True
             Else
                 lbl1.Text = ""
                 txtf1.Visible = False
             End If
             If Convert.ToString(dr.GetValue(1)) <> "" And Not IsDBNull(dr.GetValue(1)) Then
-                lbl2.Text = Convert.ToString(dr.GetString(1).ToString())
+                lbl2.Text = dr.GetString(1)
                 txtf2.Visible = True
             Else
                 lbl2.Text = ""
                 txtf2.Visible = False
             End If
             If Convert.ToString(dr.GetValue(2)) <> "" And Not IsDBNull(dr.GetValue(2)) Then
-                lbl3.Text = Convert.ToString(dr.GetString(2).ToString())
+                lbl3.Text = dr.GetString(2)
                 txtf3.Visible = True
             Else
                 lbl3.Text = ""
@@ -529,21 +529,21 @@ Public Class NEWRep
         dr = cmd.ExecuteReader
         If dr.Read Then
             If Convert.ToString(dr.GetValue(0)) <> "" And Not IsDBNull(dr.GetValue(0)) Then
-                lbl1.Text = Convert.ToString(dr.GetString(0).ToString())
+                lbl1.Text = dr.GetString(0)
                 txtf1.Visible = True
             Else
                 lbl1.Text = ""
                 txtf1.Visible = False
             End If
             If Convert.ToString(dr.GetValue(1)) <> "" And Not IsDBNull(dr.GetValue(1)) Then
-                lbl2.Text = Convert.ToString(dr.GetString(1).ToString())
+                lbl2.Text = dr.GetString(1)
                 txtf2.Visible = True
             Else
                 lbl2.Text = ""
                 txtf2.Visible = False
             End If
             If Convert.ToString(dr.GetValue(2)) <> "" And Not IsDBNull(dr.GetValue(2)) Then
-                lbl3.Text = Convert.ToString(dr.GetString(2).ToString())
+                lbl3.Text = dr.GetString(2)
                 txtf3.Visible = True
             Else
                 lbl3.Text = ""

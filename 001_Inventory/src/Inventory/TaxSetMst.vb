@@ -227,7 +227,7 @@ Public Class TaxSetMst
         MSF.Rows = 2
         Dim H_Date As String
 
-        H_Date = VB6.Format(Convert.ToString(DT1).Substring(0, 10), "dd/mmm/yyyy")
+        H_Date = VB6.Format(DT1.Substring(0, 10), "dd/mmm/yyyy")
         sql = " Select Top 1 Entno FROM MstComTax " & _
         " Where Mstid = " & MstId & _
         " And Effdt <=  '" & H_Date & "'" & _
