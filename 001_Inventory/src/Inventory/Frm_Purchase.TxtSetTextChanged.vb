@@ -47,7 +47,7 @@ Partial Public Class Frm_Purchase
             Dim vatasval, skimasval As Double
             ' The scheme applies after the discount. Example: 500 − 25 = 475, and a 2% scheme
             ' gives 9.50.
-            vatasval = CDbl(tot - Val(MSF.TextMatrix(MSF.Row, 28)))
+            vatasval = tot - Val(MSF.TextMatrix(MSF.Row, 28))
             If MSF.Col = 32 Then
                 If Val(TxtSet.Text) > vatasval Then
                     TxtSet.Text = ""
@@ -67,7 +67,7 @@ Partial Public Class Frm_Purchase
             End If
             ' The tax base is the value after discount and scheme. Example: 475 − 9.50 = 465.50,
             ' and 4% tax in column 34 gives 18.62 in column 36.
-            skimasval = CDbl(tot - Val(MSF.TextMatrix(MSF.Row, 28)) - Val(MSF.TextMatrix(MSF.Row, 32)))
+            skimasval = tot - Val(MSF.TextMatrix(MSF.Row, 28)) - Val(MSF.TextMatrix(MSF.Row, 32))
 
             If MSF.Col = 36 Then
                 If Val(TxtSet.Text) > skimasval Then

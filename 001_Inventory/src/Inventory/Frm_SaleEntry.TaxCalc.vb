@@ -377,7 +377,7 @@ Partial Public Class Frm_SaleEntry
     End Sub
     Private Sub TxtSet1_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TxtSet1.TextChanged
         Dim AssAmt As Double
-        AssAmt = CDbl((Val(txtassval.Text)))
+        AssAmt = Val(txtassval.Text)
         ' A percentage over 100 is wiped, and Val("") writes 0 into the cell.
         If (MSF1.Col = 3) And (Val(TxtSet1.Text) > 100) Then
             TxtSet1.Text = ""

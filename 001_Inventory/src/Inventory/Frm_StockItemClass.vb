@@ -192,7 +192,7 @@ Public Class Frm_StockItemClass
                 cn.Close()
                 cn.Open()
                 i = 0
-                i = Convert.ToInt32(cmd.ExecuteNonQuery())
+                i = cmd.ExecuteNonQuery()
 
                 sql = " SELECT CdItem, ItemNmE, Recdqty, Amt / Recdqty AS NewUrate, Amt, Amt AS tempamt, "
 

@@ -1214,7 +1214,7 @@ Public Class Frm_StockWiseItemSummary
             cn.Open()
 
             Dim numberOfRecords As Integer = 0
-            numberOfRecords = Convert.ToInt32(myCommand.ExecuteNonQuery())
+            numberOfRecords = myCommand.ExecuteNonQuery()
             Dim t11 As String
             Dim rdyr As String
             t5 = ""
