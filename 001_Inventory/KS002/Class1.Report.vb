@@ -347,7 +347,7 @@ Namespace KS002
             Next
             body.AppendLine("</tr>")
             For Each line As ReportLine In lines
-                Dim cls As String = Select_(line.Kind)
+                Dim cls As String = RowClass(line.Kind)
                 body.Append("<tr" & If(cls = "", "", " class=""" & cls & """") & ">")
                 For i As Integer = 0 To mColumns.Count - 1
                     Dim c As Column = mColumns(i)
@@ -394,7 +394,7 @@ Namespace KS002
             File.WriteAllText(FileName, page, New UTF8Encoding(False))
         End Sub
 
-        Private Shared Function Select_(ByVal kind As LineKind) As String
+        Private Shared Function RowClass(ByVal kind As LineKind) As String
             Select Case kind
                 Case LineKind.Outer, LineKind.Inner : Return "sub"
                 Case LineKind.Grand : Return "grand"
