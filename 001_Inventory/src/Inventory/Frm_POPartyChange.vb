@@ -413,10 +413,10 @@ Public Class Frm_POPartyChange
         If SMSMobileNumber = "" Then
             ' If no approver qualifies, or SMSApproval is empty, the name and number from an
             ' earlier save on this form are kept.
-            For ann = 0 To SMSApproval.Tables(0).Rows.Count - 1
-                If Val(SMSApproval.Tables(0).Rows(ann).Item("POAppLim")) > Val(poEntAmount) Then
-                    Me.SMSApprovalName = NullStr(SMSApproval.Tables(0).Rows(ann).Item("UserNm"))
-                    Me.SMSMobileNumber = NullStr(SMSApproval.Tables(0).Rows(ann).Item("Mobile"))
+            For approverRow = 0 To SMSApproval.Tables(0).Rows.Count - 1
+                If Val(SMSApproval.Tables(0).Rows(approverRow).Item("POAppLim")) > Val(poEntAmount) Then
+                    Me.SMSApprovalName = NullStr(SMSApproval.Tables(0).Rows(approverRow).Item("UserNm"))
+                    Me.SMSMobileNumber = NullStr(SMSApproval.Tables(0).Rows(approverRow).Item("Mobile"))
                     Exit For
                 End If
             Next

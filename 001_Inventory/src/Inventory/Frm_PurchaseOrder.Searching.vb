@@ -278,11 +278,11 @@ Partial Public Class Frm_PurchaseOrder
     ''' </summary>
     Sub findrecords()
         cn.Open()
-        Dim grandot, famt As Double
+        Dim grandTotal, famt As Double
         Dim tmp, dppametno As Integer
         dppametno = 0
         dr = cmd.ExecuteReader
-        grandot = 0
+        grandTotal = 0
         famt = 0
         tmp = 0
         Dim PO_No As String = ""
@@ -332,7 +332,7 @@ Partial Public Class Frm_PurchaseOrder
             If Convert.ToString(dr.GetValue(4)) <> " " And Not dr.IsDBNull(4) Then
                 famt = dr.GetDouble(4)
                 DGV.Rows(dppametno).Cells(tmp).Value = famt
-                grandot = grandot + famt
+                grandTotal = grandTotal + famt
             Else
                 DGV.Rows(dppametno).Cells(tmp).Value = ""
             End If
@@ -348,7 +348,7 @@ Partial Public Class Frm_PurchaseOrder
         Loop
         ' Null amounts add nothing to the total. Two decimals are shown, so 1234.5 becomes
         ' "1234.50".
-        lblfinalamt.Text = Format(grandot, "0.00")
+        lblfinalamt.Text = Format(grandTotal, "0.00")
         cn.Close()
         DGV.Focus()
 

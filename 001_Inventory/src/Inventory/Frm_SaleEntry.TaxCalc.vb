@@ -288,7 +288,7 @@ Partial Public Class Frm_SaleEntry
     Private Sub TxtSet1_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles TxtSet1.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 
-        Dim inccur As Integer
+        Dim nextRow As Integer
         If KeyAscii = 13 Then
             MSF1.Text = TxtSet1.Text
             If chkimtoimvat.Checked = False Then
@@ -315,16 +315,16 @@ Partial Public Class Frm_SaleEntry
                     MSF1.Col = 4
                     SetTextBox1()
                 ElseIf MSF1.Col = 4 Then
-                    ' inccur is the row below the current one. From row 1 it stays 1. When that
+                    ' nextRow is the row below the current one. From row 1 it stays 1. When that
                     ' row is a cash, VAT or additional VAT row, whose amounts come from item
                     ' totals, the cursor jumps past it.
                     If MSF1.Row = 1 Then
-                        inccur = 0
-                        inccur = inccur + 1
+                        nextRow = 0
+                        nextRow = nextRow + 1
                     Else
-                        inccur = MSF1.Row + 1
+                        nextRow = MSF1.Row + 1
                     End If
-                    If inccur = cashrow Or inccur = vatrow Or inccur = avatrow Then
+                    If nextRow = cashrow Or nextRow = vatrow Or nextRow = avatrow Then
                         If MSF1.Row = MSF1.Rows - 1 Then
                             txtrmk.Focus()
                         Else
@@ -332,12 +332,12 @@ Partial Public Class Frm_SaleEntry
 
                                 txtrmk.Focus()
                             Else
-                                If inccur = MSF1.Rows - 1 Then
+                                If nextRow = MSF1.Rows - 1 Then
 
                                     TxtSet1.Visible = False
                                     txtrmk.Focus()
                                 Else
-                                    MSF1.Row = inccur + 1
+                                    MSF1.Row = nextRow + 1
                                     MSF1.Col = 3
                                     SetTextBox1()
                                 End If

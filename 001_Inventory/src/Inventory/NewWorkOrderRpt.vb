@@ -114,7 +114,7 @@ Public Class NewWorkOrderRpt
 
     Private Sub btnprint1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnprint1.Click
         Dim sdate, edate As String
-        Dim bok As String = ""
+        Dim statusFilter As String = ""
 
         Dim rs As New ADODB.Recordset
         Dim rs1 As New ADODB.Recordset
@@ -139,11 +139,11 @@ Public Class NewWorkOrderRpt
             ' Pending needs both actual dates null and Cleared needs both set, so an order with
             ' only one actual date appears only under All.
             If rball.Checked = True Then
-                bok = " "
+                statusFilter = " "
             ElseIf rbpending.Checked = True Then
-                bok = " and Actualsdt is null and Actualedt is null "
+                statusFilter = " and Actualsdt is null and Actualedt is null "
             ElseIf rbclear.Checked = True Then
-                bok = " and Actualsdt is not null and Actualedt is not null"
+                statusFilter = " and Actualsdt is not null and Actualedt is not null"
             End If
 
             ' Joining TrnTenderL gives one output row per work line, so an order with three lines
@@ -156,7 +156,7 @@ Public Class NewWorkOrderRpt
             sql = sql & " WHERE TrnTender.IsEditDel = 'c' AND MstGen.MstName = 'DEPARTMENT'"
             ' BETWEEN includes both ends, so orders on the from and to dates are both reported.
             sql = sql & " and TrnTender.OrderDt between '" & sdate & "' and '" & edate & "'"
-            sql = sql & bok.ToString
+            sql = sql & statusFilter.ToString
             If ChkPartyNm.Checked = True Then
                 ' Doubling single quotes keeps a party name with an apostrophe inside the string
                 ' literal.

@@ -156,9 +156,9 @@ Public Class TaxSetMst
             dr = cmd.ExecuteReader
             If dr.Read Then
 
-                Dim recent As Integer
-                recent = dr.GetInt32(0)
-                MSF.set_TextMatrix(MSF.Row, 8, recent)
+                Dim taxFieldNo As Integer
+                taxFieldNo = dr.GetInt32(0)
+                MSF.set_TextMatrix(MSF.Row, 8, taxFieldNo)
 
             Else
                 cn.Close()
@@ -253,11 +253,11 @@ Public Class TaxSetMst
         cmd = New SqlClient.SqlCommand(sql, cn)
         dr = cmd.ExecuteReader
         Do While dr.Read
-            Dim recent As Integer
-            recent = MSF.Rows - 1
+            Dim serialNo As Integer
+            serialNo = MSF.Rows - 1
             Dim Find_Txt As String
 
-            MSF.set_TextMatrix(MSF.Rows - 1, 0, recent.ToString())
+            MSF.set_TextMatrix(MSF.Rows - 1, 0, serialNo.ToString())
             Find_Txt = If(dr.IsDBNull(11), "", dr.GetString(11))
             MSF.set_TextMatrix(MSF.Rows - 1, 1, Find_Txt.ToString())
             Find_Txt = If(dr.IsDBNull(3), "+", dr.GetString(3))
