@@ -255,7 +255,7 @@ Partial Public Class Frm_SaleEntry
     End Sub
 
     Public Sub checkunit()
-        Dim none As Boolean
+        Dim found As Boolean
         sql = "select Name from MstGen where Mstname='UNIT' and name=@name"
         cn.Close()
         cn.Open()
@@ -264,20 +264,20 @@ Partial Public Class Frm_SaleEntry
         dr = cmd.ExecuteReader
         ' This first check only tells whether the unit exists. No row is consumed, so the loop
         ' starts from the first row.
-        none = dr.HasRows
-        If none = False Then
+        found = dr.HasRows
+        If found = False Then
             MsgBox("Invalid Unit Name , Unit Name Not In Database Check It Out The Unit Name !!!", MsgBoxStyle.OkOnly, MsgTitle)
 
         Else
-            none = dr.Read
-            Do While none = True
+            found = dr.Read
+            Do While found = True
                 If dr.GetString(0) = cmbunit.Text Then
                     MSF.Text = cmbunit.Text
                 Else
                     Call SetComboBox()
                 End If
 
-                none = dr.Read
+                found = dr.Read
             Loop
             cn.Close()
         End If
