@@ -60,9 +60,9 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 Dim w As String
                 Dim dt, D1 As String
                 Dim rowcount As Integer = 0
-                ' w is the item row count plus MaxLine, divided by 60 lines per page. For example,
+                ' w is the item row count plus MaxLine, divided by MaxLine lines per page. For example,
                 ' 30 rows with MaxLine 60 give 1.5.
-                w = dset.Tables(0).Rows.Count + I : w = w / 60
+                w = dset.Tables(0).Rows.Count + I : w = w / MaxLine
                 If w > 1 Then
                     Dim r As String = w
                     Dim i3 As Integer

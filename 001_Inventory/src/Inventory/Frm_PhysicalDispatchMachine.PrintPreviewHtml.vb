@@ -77,7 +77,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 MsgBox("No Data Found.")
             Else
                 Dim total As String = dset.Tables(0).Rows.Count + pagemo
-                Dim pages As String = total / 60
+                Dim pages As String = total / MaxLine
                 Dim nos As String
                 Dim strsplit As String
                 Dim ipos As Integer
