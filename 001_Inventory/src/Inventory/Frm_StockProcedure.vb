@@ -305,7 +305,7 @@ Public Class Frm_StockProcedure
     End Function
 
     Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim xx As Integer = 1
+        Dim updatedCount As Integer = 1
         Dim cn2 As New SqlConnection
         cn2 = New SqlConnection(" Timeout=80; Data Source='" & Module1.pcname & "'; Initial Catalog='" & Module1.DbName & "'; user id='" & Module1.Sql_USERID & "'; password='" & Module1.Sql_Password & "'")
 
@@ -332,8 +332,8 @@ Public Class Frm_StockProcedure
                 Module1.sql = "update trnminl set min_dt='" & Format(dr.Item(0), "MM/dd/yyyy") & "' where entno=" & MINRS.Fields("entno").Value.ToString & ""
                 Module1.cn1.Execute(Module1.sql)
                 ' The title shows a running count of updated lines.
-                Text = xx
-                xx = xx + 1
+                Text = updatedCount
+                updatedCount = updatedCount + 1
 
             End If
             MINRS.MoveNext()

@@ -49,14 +49,14 @@ Public Class Frm_TrdMfgPNL
             ComboBox1.Text = sValue
         End If
         Call Get_Right(UserCode, MDIParent1.PaymentReceiptReportToolStripMenuItem.Tag, branch, 1, URights)
-        Dim xx = ""
-        If URights.Add = 1 Then xx = xx & "A"
-        If URights.Edit = 1 Then xx = xx & "E"
-        If URights.Del = 1 Then xx = xx & "D"
-        If URights.Fshow = 1 Then xx = xx & "F"
-        If URights.VEIW = 1 Then xx = xx & "V"
-        If URights.Printing = 1 Then xx = xx & "P"
-        LblRight.Text = xx
+        Dim rightsText = ""
+        If URights.Add = 1 Then rightsText = rightsText & "A"
+        If URights.Edit = 1 Then rightsText = rightsText & "E"
+        If URights.Del = 1 Then rightsText = rightsText & "D"
+        If URights.Fshow = 1 Then rightsText = rightsText & "F"
+        If URights.VEIW = 1 Then rightsText = rightsText & "V"
+        If URights.Printing = 1 Then rightsText = rightsText & "P"
+        LblRight.Text = rightsText
         btnprint1.Enabled = IIf(URights.Printing = 0, False, True)
         If URights.Edit = 0 And URights.Add = 0 Then Exit Sub
     End Sub
