@@ -74,7 +74,7 @@ Public Class Frm_TrdMfgPNL
         Dim rs, rst As New Recordset
         Dim TDate As String
         Dim FDate As String
-		Dim Qrr As String
+		Dim sql As String
 		Dim j, k As Integer
         Dim opbl, pur, sal, rcpt, pmnt As Double
         Dim FamilyArray() As String
@@ -83,8 +83,8 @@ Public Class Frm_TrdMfgPNL
 		TDate = VB6.Format(dtpickerfrom.Text, "dd/mmm/yyyy")
 		FDate = VB6.Format(dtpickerto.Text, "dd/mmm/yyyy")
 		
-        Qrr = "SELECT CmpNme,Add1,add2,city,phone,mobile FROM MstCmp "
-		rs.Open(Qrr, cn1, CursorTypeEnum.adOpenDynamic)
+        sql = "SELECT CmpNme,Add1,add2,city,phone,mobile FROM MstCmp "
+		rs.Open(sql, cn1, CursorTypeEnum.adOpenDynamic)
         t2 = "DATE : " & TDate & " TO " & FDate & ""
 		t3 = "Trading & Manufacturing Account"
 		If rs.EOF Then
@@ -103,16 +103,16 @@ Public Class Frm_TrdMfgPNL
 			
 			' The balance table is emptied and refilled on every Show, so it always holds only
 			' this run's figures.
-			Qrr = "delete from balance"
+			sql = "delete from balance"
 			cn.Open()
-			cmd = New SqlCommand(Qrr, cn)
+			cmd = New SqlCommand(sql, cn)
 			d = cmd.ExecuteNonQuery
 			cn.Close()
 			
             ' The ledger named 'OPENING BALANCE' is excluded, so it never appears as a row.
-            Qrr = "INSERT INTO balance(ledcd, lednm, balop, opcrdr, sale, pur, pay, rec, saleret, purret, Group1, SubGroup, A1, A2, A3, A4, A5, A6) Select DISTINCT MstLedger.CdLed, MstLedger.LedNmE, MstLedger.OpeBal, MstLedger.CrDr, '0' AS sale, '0' AS purchase, '0' AS payment,'0' AS receipt, '0' AS saleret, '0' AS purret, MstGrp.GrpNmE, MstSub.SubNme, MstLedger.Address1, MstLedger.Address2, MstLedger.City, MstLedger.State, MstLedger.Phone, MstLedger.Mobile FROM dbo.MstLedger LEFT OUTER JOIN MstGrp ON MstLedger.CdGrp = MstGrp.CdGrp LEFT OUTER JOIN MstSub ON MstLedger.CdSub = MstSub.CdSub Where MstLedger.LedNme Not In ('OPENING BALANCE')"
+            sql = "INSERT INTO balance(ledcd, lednm, balop, opcrdr, sale, pur, pay, rec, saleret, purret, Group1, SubGroup, A1, A2, A3, A4, A5, A6) Select DISTINCT MstLedger.CdLed, MstLedger.LedNmE, MstLedger.OpeBal, MstLedger.CrDr, '0' AS sale, '0' AS purchase, '0' AS payment,'0' AS receipt, '0' AS saleret, '0' AS purret, MstGrp.GrpNmE, MstSub.SubNme, MstLedger.Address1, MstLedger.Address2, MstLedger.City, MstLedger.State, MstLedger.Phone, MstLedger.Mobile FROM dbo.MstLedger LEFT OUTER JOIN MstGrp ON MstLedger.CdGrp = MstGrp.CdGrp LEFT OUTER JOIN MstSub ON MstLedger.CdSub = MstSub.CdSub Where MstLedger.LedNme Not In ('OPENING BALANCE')"
             cn.Open()
-            cmd = New SqlCommand(Qrr, cn)
+            cmd = New SqlCommand(sql, cn)
             i = cmd.ExecuteNonQuery
             cn.Close()
 
@@ -120,60 +120,60 @@ Public Class Frm_TrdMfgPNL
             ' Only ledgers with a listed AccTy get a new group; any other code keeps the group
             ' name from MstGrp. The report filter below depends on the 'PURCHASE BOOK' and 'SALES
             ' BOOK' values set here or taken from MstSub.
-            Qrr = "Update Balance Set Group1=  (Select case  When Accty = 'SC' Then 'Sundary Creditors' when AccTy = 'CB' Then 'CASH BOOK' WHEN aCCTy = 'BB' Then 'BANK BOOK' WHEN aCCTy = 'SC' Then 'SUNDRY CREDITORS' WHEN aCCTy = 'SD' Then 'SUNDRY DEBITORS' WHEN aCCTy = 'BR' Then 'BROKER' WHEN ACCTy = 'SM' Then 'SALESMAN' WHEN ACCTy = 'PB' Then 'PURCHASE BOOK' WHEN ACCTy = 'SB' Then 'SALES BOOK' WHEN ACCTy = 'JB' Then 'J.V.BOOK' WHEN ACCTy = 'PO' Then 'PROPRIETOR' WHEN ACCTY = 'PR' Then 'PARTNER' else group1 end) From MstLedger Where MstLedger.Lednme=Balance.Lednm"
-            cn1.Execute(Qrr)
+            sql = "Update Balance Set Group1=  (Select case  When Accty = 'SC' Then 'Sundary Creditors' when AccTy = 'CB' Then 'CASH BOOK' WHEN aCCTy = 'BB' Then 'BANK BOOK' WHEN aCCTy = 'SC' Then 'SUNDRY CREDITORS' WHEN aCCTy = 'SD' Then 'SUNDRY DEBITORS' WHEN aCCTy = 'BR' Then 'BROKER' WHEN ACCTy = 'SM' Then 'SALESMAN' WHEN ACCTy = 'PB' Then 'PURCHASE BOOK' WHEN ACCTy = 'SB' Then 'SALES BOOK' WHEN ACCTy = 'JB' Then 'J.V.BOOK' WHEN ACCTy = 'PO' Then 'PROPRIETOR' WHEN ACCTY = 'PR' Then 'PARTNER' else group1 end) From MstLedger Where MstLedger.Lednme=Balance.Lednm"
+            cn1.Execute(sql)
 
-            Qrr = "Update Balance Set SubGroup=  (Select case  When Accty = 'SC' Then 'Sundary Creditors' When AccTy = 'CB' Then 'CASH BOOK' WHEN ACCTy = 'BB' Then 'BANK BOOK' WHEN ACCTy = 'SC' Then 'SUNDRY CREDITORS' WHEN ACCTy = 'SD' Then 'SUNDRY DEBITORS' WHEN ACCTy = 'BR' Then 'BROKER' WHEN ACCTy = 'SM' Then 'SALESMAN' WHEN ACCTy = 'PB' Then 'PURCHASE BOOK' WHEN ACCTy = 'SB' Then 'SALES BOOK' WHEN ACCTy = 'JB' Then 'J.V.BOOK' WHEN ACCTy = 'PO' Then 'PROPRIETOR' WHEN ACCTY = 'PR' Then 'PARTNER' else Subgroup end) From MstLedger Where MstLedger.Lednme=Balance.Lednm"
-            cn1.Execute(Qrr)
+            sql = "Update Balance Set SubGroup=  (Select case  When Accty = 'SC' Then 'Sundary Creditors' When AccTy = 'CB' Then 'CASH BOOK' WHEN ACCTy = 'BB' Then 'BANK BOOK' WHEN ACCTy = 'SC' Then 'SUNDRY CREDITORS' WHEN ACCTy = 'SD' Then 'SUNDRY DEBITORS' WHEN ACCTy = 'BR' Then 'BROKER' WHEN ACCTy = 'SM' Then 'SALESMAN' WHEN ACCTy = 'PB' Then 'PURCHASE BOOK' WHEN ACCTy = 'SB' Then 'SALES BOOK' WHEN ACCTy = 'JB' Then 'J.V.BOOK' WHEN ACCTy = 'PO' Then 'PROPRIETOR' WHEN ACCTY = 'PR' Then 'PARTNER' else Subgroup end) From MstLedger Where MstLedger.Lednme=Balance.Lednm"
+            cn1.Execute(sql)
 
-			Qrr = "update balance set sale = 0,pur=0,pay=0,rec=0,LastBal=0"
+			sql = "update balance set sale = 0,pur=0,pay=0,rec=0,LastBal=0"
 			cn.Open()
-			cmd = New SqlCommand(Qrr, cn)
+			cmd = New SqlCommand(sql, cn)
 			i = cmd.ExecuteNonQuery
 			cn.Close()
 			
 			' BalOp is rebuilt as the net of all postings before the start date, replacing the
 			' MstLedger.OpeBal copied in at insert. SUM over no rows gives NULL, which the ISNULL
 			' step below turns into 0.
-			Qrr = "update Balance set Balance.BalOp = (Select sum(Trnledger.DrAmt - TrnLedger.CrAmt) FROM TrnLedger Where TrnLedger.CdAcc=Balance.LedCd And TrnLedger.LedDt< @FromDt)"
+			sql = "update Balance set Balance.BalOp = (Select sum(Trnledger.DrAmt - TrnLedger.CrAmt) FROM TrnLedger Where TrnLedger.CdAcc=Balance.LedCd And TrnLedger.LedDt< @FromDt)"
 			cn.Open()
-			cmd = New SqlCommand(Qrr, cn)
+			cmd = New SqlCommand(sql, cn)
 			cmd.Parameters.AddWithValue("@FromDt", TDate)
 			j = cmd.ExecuteNonQuery
 			cn.Close()
 			
 			' Pay is the sum of credits and Rec the sum of debits dated within the range, both
 			' ends included.
-			Qrr = "update Balance set Balance.Pay = (Select sum(TrnLedger.CrAmt) FROM TrnLedger Where TrnLedger.CdAcc=Balance.LedCd And TrnLedger.LedDt>= @FromDt and TrnLedger.LedDt<= @ToDt)"
+			sql = "update Balance set Balance.Pay = (Select sum(TrnLedger.CrAmt) FROM TrnLedger Where TrnLedger.CdAcc=Balance.LedCd And TrnLedger.LedDt>= @FromDt and TrnLedger.LedDt<= @ToDt)"
 			cn.Open()
-			cmd = New SqlCommand(Qrr, cn)
+			cmd = New SqlCommand(sql, cn)
 			cmd.Parameters.AddWithValue("@FromDt", TDate)
 			cmd.Parameters.AddWithValue("@ToDt", FDate)
 			j = cmd.ExecuteNonQuery
 			cn.Close()
-			Qrr = "update Balance set Balance.Rec = (Select sum(TrnLedger.DrAmt) FROM TrnLedger Where TrnLedger.CdAcc=Balance.LedCd And TrnLedger.LedDt>= @FromDt and TrnLedger.LedDt<= @ToDt)"
+			sql = "update Balance set Balance.Rec = (Select sum(TrnLedger.DrAmt) FROM TrnLedger Where TrnLedger.CdAcc=Balance.LedCd And TrnLedger.LedDt>= @FromDt and TrnLedger.LedDt<= @ToDt)"
 			cn.Open()
-			cmd = New SqlCommand(Qrr, cn)
+			cmd = New SqlCommand(sql, cn)
 			cmd.Parameters.AddWithValue("@FromDt", TDate)
 			cmd.Parameters.AddWithValue("@ToDt", FDate)
 			j = cmd.ExecuteNonQuery
 			cn.Close()
 
 			
-            Qrr = "update balance set BalOp = Isnull(BalOp,0),Pay=Isnull(Pay,0),Rec=Isnull(Rec,0)"
+            sql = "update balance set BalOp = Isnull(BalOp,0),Pay=Isnull(Pay,0),Rec=Isnull(Rec,0)"
 			cn.Open()
-			cmd = New SqlCommand(Qrr, cn)
+			cmd = New SqlCommand(sql, cn)
 			i = cmd.ExecuteNonQuery
 			cn.Close()
 			' Example: BalOp 1000, Pay 300, Rec 500 gives LastBal 1200.
-			Qrr = "update Balance set LastBal = BalOp-pay+rec"
+			sql = "update Balance set LastBal = BalOp-pay+rec"
 			cn.Open()
-			cmd = New SqlCommand(Qrr, cn)
+			cmd = New SqlCommand(sql, cn)
 			j = cmd.ExecuteNonQuery
 			cn.Close()
-			Qrr = "update balance set LastBal = 0 where LastBal IS NULL"
+			sql = "update balance set LastBal = 0 where LastBal IS NULL"
 			cn.Open()
-			cmd = New SqlCommand(Qrr, cn)
+			cmd = New SqlCommand(sql, cn)
 			i = cmd.ExecuteNonQuery
 			cn.Close()
 			
@@ -188,8 +188,8 @@ Public Class Frm_TrdMfgPNL
             ' A positive LastBal goes to DrBal and a negative one to CrBal as its absolute value,
             ' so LastBal -250 gives DrBal 0 and CrBal 250. Ledgers with zero opening and no
             ' movement in the range are left out.
-            Qrr = "SELECT Lednm, DrBal = (Select Case When LastBal>0 Then abs(LastBal) Else 0 End),CrBal = (Select Case When LastBal<0 Then abs(LastBal) Else 0 End) FROM dbo.Balance Where SubGroup in ('PURCHASE BOOK','SALES BOOK') and  abs(balop)+abs(rec)+abs(pay)<>0 Order By Lednm"
-            rs.Open(Qrr, cn1, CursorTypeEnum.adOpenDynamic)
+            sql = "SELECT Lednm, DrBal = (Select Case When LastBal>0 Then abs(LastBal) Else 0 End),CrBal = (Select Case When LastBal<0 Then abs(LastBal) Else 0 End) FROM dbo.Balance Where SubGroup in ('PURCHASE BOOK','SALES BOOK') and  abs(balop)+abs(rec)+abs(pay)<>0 Order By Lednm"
+            rs.Open(sql, cn1, CursorTypeEnum.adOpenDynamic)
 
 			If rs.EOF Then
 				MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
@@ -204,8 +204,8 @@ Public Class Frm_TrdMfgPNL
                 Inst_RSet1("DrBal", "Debit", 15, 5, "N", "R", 1, "0.00", "", "", "", "", "Y", "", "", "LedRPT", "N")
                 Inst_RSet1("CrBal", "Credit", 15, 5, "N", "R", 1, "0.00", "", "", "", "", "Y", "", "", "LedRPT", "N")
 
-                Qrr = "select * from R_Set1 where reportname='LedRPT' order by AutoNo"
-                rst.Open(Qrr, cn1, CursorTypeEnum.adOpenDynamic)
+                sql = "select * from R_Set1 where reportname='LedRPT' order by AutoNo"
+                rst.Open(sql, cn1, CursorTypeEnum.adOpenDynamic)
                 If rst.EOF Then
                     MsgBox(" Record Not Found ", MsgBoxStyle.Information)
                     rs.Close()
