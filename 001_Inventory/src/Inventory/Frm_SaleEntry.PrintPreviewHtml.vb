@@ -184,7 +184,7 @@ Sub PrintPreviewHtml()
                 bdt = ""
             Else
                 ' The month is written as a short name to match the "dd/MMM/yyyy" pattern.
-                bdt = Convert.ToString(Format(Convert.ToDateTime(dtpbilldt.Text), "dd/MMM/yyyy"))
+                bdt = Format(Convert.ToDateTime(dtpbilldt.Text), "dd/MMM/yyyy")
             End If
 
             Dim sqlV As String
