@@ -69,8 +69,7 @@ Partial Public Class Frm_PurchaseOrder
                     ' Each checked item is split on single spaces. Field 0 is the series and field
                     ' 2 is the indent number, so "S1 - 45" gives series "S1" and indent "45". An
                     ' item with fewer than three parts throws, and the whole save rolls back.
-                    Dim son As String = chklistindentno.Items(z).ToString
-                    Dim myarr() As String = son.Split(New Char() {" "c})
+                    Dim myarr() As String = chklistindentno.Items(z).ToString.Split(New Char() {" "c})
 
                     Dim newst As String = myarr(2)
                     inseri = myarr(0)
@@ -108,8 +107,7 @@ Partial Public Class Frm_PurchaseOrder
             For z = 0 To x - 1
                 If chklistindentno.GetItemChecked(z) = True Then
 
-                    Dim son As String = chklistindentno.Items(z).ToString
-                    Dim myarr() As String = son.Split(New Char() {" "c})
+                    Dim myarr() As String = chklistindentno.Items(z).ToString.Split(New Char() {" "c})
 
                     Dim newst As String = myarr(2)
                     indentoldno = newst
