@@ -153,13 +153,13 @@ Partial Public Class Frm_PhysicalDispatchMachine
             cmd.Parameters.AddWithValue("@Branch", branch)
             cn.Close()
             cn.Open()
-            Dim mant As String = cmd.ExecuteScalar
+            Dim lastNo As String = cmd.ExecuteScalar
             ' ExecuteScalar returns Nothing when the branch has no entries yet, and Nothing equals
             ' "" in VB, so the numbering starts at 000001.
-            If mant = "" Then
+            If lastNo = "" Then
                 txtcodeno.Text = branch & "000001"
             Else
-                txtcodeno.Text = CInt(mant) + 1
+                txtcodeno.Text = CInt(lastNo) + 1
 
             End If
             cn.Close()

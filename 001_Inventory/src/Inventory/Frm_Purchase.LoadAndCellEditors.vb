@@ -625,15 +625,15 @@ Partial Public Class Frm_Purchase
     End Function
 
     Function changegridtype(ByVal check As String) As String
-        Dim vlue As String = ""
+        Dim Value As String = ""
         ' The argument is not read; both category combos are set to REGULAR.
         cbpurchasetype.Text = "REGULAR"
         cmbpurtype.Text = "REGULAR"
-        Return (vlue)
+        Return (Value)
     End Function
 
     Function changecommidity(ByVal check As String) As String
-        Dim vlue As String = ""
+        Dim Value As String = ""
         cmd = New SqlCommand("select ProValT from MstProperty where ProNm=@check and ProForm='PURCHASE' and ProDsp='FT'", cn)
         cmd.Parameters.AddWithValue("@check", If(check, ""))
         cn.Close()
@@ -645,11 +645,11 @@ Partial Public Class Frm_Purchase
             cmbcomd.Text = dr.GetString(0).ToUpper
         End If
         cn.Close()
-        Return (vlue)
+        Return (Value)
     End Function
 
     Function changecashbook1(ByVal check As String) As String
-        Dim vlue As String = ""
+        Dim Value As String = ""
         ' Same FT property lookup as changecommidity, but it writes to the cash-book combo.
         cmd = New SqlCommand("select ProValT from MstProperty where ProNm=@check and ProForm='PURCHASE' and ProDsp='FT'", cn)
         cmd.Parameters.AddWithValue("@check", If(check, ""))
@@ -660,7 +660,7 @@ Partial Public Class Frm_Purchase
             cbcashbook.Text = dr.GetString(0).ToUpper
         End If
         cn.Close()
-        Return (vlue)
+        Return (Value)
     End Function
 
 End Class

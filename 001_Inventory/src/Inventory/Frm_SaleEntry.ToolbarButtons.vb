@@ -295,7 +295,7 @@ loop1:
         Dim s As String
         Dim frmDate As String = VB6.Format(dtpfrom.Value.Date, "dd/mmm/yyyy")
         Dim toDate As String = VB6.Format(dtpto.Value.Date, "dd/mmm/yyyy")
-        Dim ssal As String = ""
+        Dim saleTypeCode As String = ""
         Dim amtOp As String = "="
         Dim amtValue As Decimal = 0
         lblassval.Text = "0"
@@ -311,14 +311,14 @@ loop1:
             End If
         End If
         If cmbSaltype.Text = "FOOD" Then
-            ssal = "FD"
+            saleTypeCode = "FD"
         ElseIf cmbSaltype.Text = "REGULAR" Then
-            ssal = "RL"
+            saleTypeCode = "RL"
         ElseIf cmbSaltype.Text = "PESTISIDE" Then
-            ssal = "PD"
+            saleTypeCode = "PD"
         End If
         If cmbSaltype.Text <> "" Then
-            sql = sql & " And TrnSale.cbSalTyp = '" & ssal & "'"
+            sql = sql & " And TrnSale.cbSalTyp = '" & saleTypeCode & "'"
         End If
         If Gridtxtparty.TextBox1.Text <> "" Then
             sql = sql & " And MstLedger.LedNme = '" & Replace(Gridtxtparty.TextBox1.Text, "'", "''") & "'"

@@ -1471,21 +1471,21 @@ Partial Module Module1
 
         sql = "SELECT 'Ta'+ltrim(str(entno)) FROM MSTTAXFEILDM  where gujarati IN ('Excise','Vat','GST','Service Tax')"
 
-        Dim well As String
-        well = ""
+        Dim taxColumns As String
+        taxColumns = ""
         cn.Close()
         cn.Open()
         cmd = New SqlClient.SqlCommand(sql, cn)
         dr = cmd.ExecuteReader()
         If dr.HasRows Then
             While dr.Read
-                If well = "" Then well = dr.GetValue(0).ToString Else well = well & "+" & dr.GetValue(0).ToString
+                If taxColumns = "" Then taxColumns = dr.GetValue(0).ToString Else taxColumns = taxColumns & "+" & dr.GetValue(0).ToString
             End While
         End If
         cn.Close()
 
-        If well <> "" Then
-            sql = "Update TrnGrn Set ModvateAmt= IsNull(" + well + ",0) FROM dbo.TrnGRN  WHERE  TRNGRN.IsEditDel = 'C'"
+        If taxColumns <> "" Then
+            sql = "Update TrnGrn Set ModvateAmt= IsNull(" + taxColumns + ",0) FROM dbo.TrnGRN  WHERE  TRNGRN.IsEditDel = 'C'"
             cn1.Execute(sql)
 
         Else

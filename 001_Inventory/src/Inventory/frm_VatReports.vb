@@ -60,15 +60,15 @@ Public Class frm_VatReports
 
         iERepoFileName = "C:\temp1\5.html"
         t5 = "VAT Report"
-        Dim broder As Integer, Footer As Integer
-        broder = 0
-        Footer = 0
+        Dim blankLines As Integer, newLines As Integer
+        blankLines = 0
+        newLines = 0
         ServerDate()
         ' Only WIN, DOS and EXCEL produce output. Any other text, such as an unexpected saved
         ' value, produces nothing, but both recordsets are still closed.
         If ComboBox1.Text = "WIN" And Not ComboBox1.Text = "" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(Rs, iERepoFileName, t1, t2, t3, t4, t5, 1, broder, Footer, "", "", Nothing, Nothing, Nothing, 8, "L")
+            rrr.HTML_Export(Rs, iERepoFileName, t1, t2, t3, t4, t5, 1, blankLines, newLines, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" And Not ComboBox1.Text = "" Then
