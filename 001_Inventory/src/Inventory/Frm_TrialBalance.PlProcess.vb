@@ -19,7 +19,7 @@ Partial Public Class Frm_TrialBalance
         Dim Debit1, Credit1 As Double
         Dim j, K, J1, J2, J6, K1, K2 As Integer
         Dim accnm1, tcode1 As String
-        Dim Max, mind As Double
+        Dim netBal, openingBal As Double
         Dim lgrp, cldr, ss1, glcd As String
         Dim AppExcel As excel.Application = Nothing
         Dim ExcelSheet As Worksheet
@@ -111,7 +111,7 @@ Partial Public Class Frm_TrialBalance
         Next
         '''''--------Credit Close ------------------
         ''---Start Assit-------------
-        mind = 0
+        openingBal = 0
         sql = "SELECT DISTINCT CdLed, LedNmE, OpeBal,CrDr FROM  MstLedger order by LedNme"
         cmd = New SqlCommand(sql, cn)
         ' The earlier reader on this connection is never closed, and a connection allows only one
@@ -125,11 +125,11 @@ Partial Public Class Frm_TrialBalance
             ' a match.
             If Convert.ToString(dr3.GetValue(1)) <> " " And Not (IsDBNull(dr3.GetValue(1))) Then lnm = dr3.GetString(1) : Else lnm = ""
             ' GetDouble does not convert, so OpeBal must come back as a SQL float or this throws.
-            If Convert.ToString(dr3.GetValue(2)) <> " " And Not (IsDBNull(dr3.GetValue(2))) Then mind = dr3.GetDouble(2) : Else mind = 0
+            If Convert.ToString(dr3.GetValue(2)) <> " " And Not (IsDBNull(dr3.GetValue(2))) Then openingBal = dr3.GetDouble(2) : Else openingBal = 0
             If Convert.ToString(dr3.GetValue(3)) <> " " And Not (IsDBNull(dr3.GetValue(3))) Then ldrCode = dr3.GetString(3) : Else ldrCode = ""
             ' Only positive balances are written. A "C" code is widened to "Cr" so it matches the
             ' check below; zero or negative balances are skipped.
-            If mind > 0 Then
+            If openingBal > 0 Then
                 If ldrCode = "C" Then
                     ldrCode = "Cr"
                 End If
@@ -145,11 +145,11 @@ Partial Public Class Frm_TrialBalance
                         acccode = xlnm.ToString.Trim
                     End If
                     If acccode = lnm Then ' tcode is Gr code in my database and acccode is cr subledg
-                        If mind > 0 Then
+                        If openingBal > 0 Then
                             accnm1 = ""
                             ' For example, a balance of 2500 becomes "2500Cr" in both column 6 and
                             ' column 10.
-                            accnm1 = "" & mind.ToString & ldrCode
+                            accnm1 = "" & openingBal.ToString & ldrCode
                             ExcelSheet.Cells(i, 6).value = accnm1.ToString
                             ExcelSheet.Cells(i, 10).value = accnm1.ToString
                         End If
@@ -269,7 +269,7 @@ Partial Public Class Frm_TrialBalance
             End If
         Next
 
-        Max = 0
+        netBal = 0
         accnm = ""
         For i = 1 To 45
             ss1 = ExcelSheet.Cells(i, 12).value
@@ -278,15 +278,15 @@ Partial Public Class Frm_TrialBalance
                 ' The net of the credit total (column 8) and the debit total (column 9) goes to
                 ' column 5. For example, 350 and 200 give "150Cr". Equal totals write a plain 0
                 ' with no suffix.
-                Max = Math.Abs(Val(ExcelSheet.Cells(i, 8).value) - Val(ExcelSheet.Cells(i, 9).value))
-                If Max = 0 Then
-                    ExcelSheet.Cells(i, 5).value = Max
+                netBal = Math.Abs(Val(ExcelSheet.Cells(i, 8).value) - Val(ExcelSheet.Cells(i, 9).value))
+                If netBal = 0 Then
+                    ExcelSheet.Cells(i, 5).value = netBal
                 Else
                     If Val(ExcelSheet.Cells(i, 8).value) > Val(ExcelSheet.Cells(i, 9).value) Then
-                        accnm = "" & Max.ToString & "Cr"
+                        accnm = "" & netBal.ToString & "Cr"
                         ExcelSheet.Cells(i, 5).value = accnm
                     Else
-                        accnm = "" & Max.ToString & "Dr"
+                        accnm = "" & netBal.ToString & "Dr"
                         ExcelSheet.Cells(i, 5).value = accnm
                     End If
                 End If
@@ -296,7 +296,7 @@ Partial Public Class Frm_TrialBalance
 
         ''-------------Assit ---------------
 
-        mind = 0
+        openingBal = 0
 
         sql = "SELECT DISTINCT CdLed, LedNmE, OpeBal,CrDr FROM  MstLedger order by LedNme"
         cmd = New SqlCommand(sql, cn)
@@ -308,11 +308,11 @@ Partial Public Class Frm_TrialBalance
         Do While dr3.Read
             ldrCode = ""
             If Convert.ToString(dr3.GetValue(1)) <> " " And Not (IsDBNull(dr3.GetValue(1))) Then lnm = dr3.GetString(1) : Else lnm = ""
-            If Convert.ToString(dr3.GetValue(2)) <> " " And Not (IsDBNull(dr3.GetValue(2))) Then mind = dr3.GetDouble(2) : Else mind = 0
+            If Convert.ToString(dr3.GetValue(2)) <> " " And Not (IsDBNull(dr3.GetValue(2))) Then openingBal = dr3.GetDouble(2) : Else openingBal = 0
             If Convert.ToString(dr3.GetValue(3)) <> " " And Not (IsDBNull(dr3.GetValue(3))) Then ldrCode = dr3.GetString(3) : Else ldrCode = ""
 
             ' Same rule for debit ledgers: a positive balance with code "D" becomes "Dr".
-            If mind > 0 Then
+            If openingBal > 0 Then
                 If ldrCode = "D" Then
                     ldrCode = "Dr"
                 End If
@@ -331,9 +331,9 @@ Partial Public Class Frm_TrialBalance
                     End If
 
                     If acccode = lnm Then ' tcode is Gr code in my database and acccode is cr subledg
-                        If mind > 0 Then
+                        If openingBal > 0 Then
                             cldrcode = ""
-                            cldrcode = "" & mind.ToString & ldrCode
+                            cldrcode = "" & openingBal.ToString & ldrCode
                             ExcelSheet.Cells(i, 6).value = cldrcode.ToString
                             ExcelSheet.Cells(i, 11).value = cldrcode.ToString
                         End If
@@ -370,22 +370,22 @@ Partial Public Class Frm_TrialBalance
                 End If
             End If
         Next
-        Max = 0
+        netBal = 0
         accnm = ""
         For i = 1 To 45
             stcol = ExcelSheet.Cells(i, 12).value
             If stcol = "Total" Then
                 ' Same netting for opening balances: column 10 against column 11, written to
                 ' column 6.
-                Max = Math.Abs(Val(ExcelSheet.Cells(i, 10).value) - Val(ExcelSheet.Cells(i, 11).value))
-                If Max = 0 Then
-                    ExcelSheet.Cells(i, 6).value = Max
+                netBal = Math.Abs(Val(ExcelSheet.Cells(i, 10).value) - Val(ExcelSheet.Cells(i, 11).value))
+                If netBal = 0 Then
+                    ExcelSheet.Cells(i, 6).value = netBal
                 Else
                     If Val(ExcelSheet.Cells(i, 10).value) > Val(ExcelSheet.Cells(i, 11).value) Then
-                        accnm = "" & Max.ToString & "Cr"
+                        accnm = "" & netBal.ToString & "Cr"
                         ExcelSheet.Cells(i, 6).value = accnm
                     Else
-                        accnm = "" & Max.ToString & "Dr"
+                        accnm = "" & netBal.ToString & "Dr"
                         ExcelSheet.Cells(i, 6).value = accnm
                     End If
                 End If
