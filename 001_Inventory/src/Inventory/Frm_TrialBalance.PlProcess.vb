@@ -195,13 +195,9 @@ Partial Public Class Frm_TrialBalance
         Next
         ''-------------------total
         ExcelSheet = AppExcel.ActiveWorkbook.ActiveSheet
-        Dim aa As String = "A1"
-        Dim bb As String = "b"
-        Dim e As String = "b2"
+        ExcelSheet.Range("A1", "b1").Font.Bold = True
 
-        ExcelSheet.Range("A1", bb & "1").Font.Bold = True
-
-        ExcelSheet.Range(aa, e).EntireColumn.AutoFit()
+        ExcelSheet.Range("A1", "b2").EntireColumn.AutoFit()
 
         ExcelSheet = AppExcel.Worksheets(2)
 
