@@ -23,14 +23,14 @@ Public Class Frm_target
         Get_Right(UserCode, MDIParent1.MonthlyTargetToolStripMenuItem.Tag, branch, 1, URights)
         ' One letter for each granted right, in a fixed order; for example, add and print rights
         ' show "AP".
-        Dim _r As String = ""
-        If URights.Add = 1 Then _r &= "A"
-        If URights.Edit = 1 Then _r &= "E"
-        If URights.Del = 1 Then _r &= "D"
-        If URights.Fshow = 1 Then _r &= "F"
-        If URights.VEIW = 1 Then _r &= "V"
-        If URights.Printing = 1 Then _r &= "P"
-        LblRight.Text = _r
+        Dim rightsText As String = ""
+        If URights.Add = 1 Then rightsText &= "A"
+        If URights.Edit = 1 Then rightsText &= "E"
+        If URights.Del = 1 Then rightsText &= "D"
+        If URights.Fshow = 1 Then rightsText &= "F"
+        If URights.VEIW = 1 Then rightsText &= "V"
+        If URights.Printing = 1 Then rightsText &= "P"
+        LblRight.Text = rightsText
         Gridwo.TextBox1.Focus()
     End Sub
     ''' <summary>
