@@ -36,14 +36,14 @@ Public Class Frm_POReport
         Dim sValue As String = INIRead(sPath, "PO_RPT_Type", "PO RPT Type", "")
         ComboBox1.Text = If(sValue = "", "WIN", sValue)
         Get_Right(UserCode, MDIParent1.ToolStripMenuItem7.Tag, branch, 1, URights)
-        Dim rpth As String = ""
-        If URights.Add = 1 Then rpth = rpth & "A"
-        If URights.Edit = 1 Then rpth = rpth & "E"
-        If URights.Del = 1 Then rpth = rpth & "D"
-        If URights.Fshow = 1 Then rpth = rpth & "F"
-        If URights.VEIW = 1 Then rpth = rpth & "V"
-        If URights.Printing = 1 Then rpth = rpth & "P"
-        LblRight.Text = rpth
+        Dim rightsText As String = ""
+        If URights.Add = 1 Then rightsText = rightsText & "A"
+        If URights.Edit = 1 Then rightsText = rightsText & "E"
+        If URights.Del = 1 Then rightsText = rightsText & "D"
+        If URights.Fshow = 1 Then rightsText = rightsText & "F"
+        If URights.VEIW = 1 Then rightsText = rightsText & "V"
+        If URights.Printing = 1 Then rightsText = rightsText & "P"
+        LblRight.Text = rightsText
         btnprint1.Enabled = IIf(URights.Printing = 0, False, True)
     End Sub
 

@@ -87,14 +87,14 @@ Public Class Frm_ScrapMaterialReturn
     ''' </summary>
     Public Sub UserRights()
         Get_Right(UserCode, MDIParent1.ScrapMaterialReturnToolStripMenuItem.Tag, branch, 1, URights)
-        Dim sa As String = ""
-        If URights.Add = 1 Then sa = sa & "A"
-        If URights.Edit = 1 Then sa = sa & "E"
-        If URights.Del = 1 Then sa = sa & "D"
-        If URights.Fshow = 1 Then sa = sa & "F"
-        If URights.VEIW = 1 Then sa = sa & "V"
-        If URights.Printing = 1 Then sa = sa & "P"
-        LblRight.Text = sa
+        Dim rightsText As String = ""
+        If URights.Add = 1 Then rightsText = rightsText & "A"
+        If URights.Edit = 1 Then rightsText = rightsText & "E"
+        If URights.Del = 1 Then rightsText = rightsText & "D"
+        If URights.Fshow = 1 Then rightsText = rightsText & "F"
+        If URights.VEIW = 1 Then rightsText = rightsText & "V"
+        If URights.Printing = 1 Then rightsText = rightsText & "P"
+        LblRight.Text = rightsText
         btndelete1.Enabled = IIf(URights.Del = 0, False, True)
         If URights.Edit = 0 And URights.Add = 0 Then
             btnsave1.Enabled = False

@@ -27,14 +27,14 @@ Public Class Frm_StockProcedure
 
     Sub UserRights()
         Module1.Get_Right(Module1.UserCode, MDIParent1.StockCalculationToolStripMenuItem.Tag, Module1.branch, 1, URights)
-        Dim rm As String = ""
-        If URights.Add = 1 Then rm = rm + "A"
-        If URights.Edit = 1 Then rm = rm + "E"
-        If URights.Del = 1 Then rm = rm + "D"
-        If URights.Fshow = 1 Then rm = rm + "F"
-        If URights.VEIW = 1 Then rm = rm + "V"
-        If URights.Printing = 1 Then rm = rm + "P"
-        LblRight.Text = rm
+        Dim rightsText As String = ""
+        If URights.Add = 1 Then rightsText = rightsText + "A"
+        If URights.Edit = 1 Then rightsText = rightsText + "E"
+        If URights.Del = 1 Then rightsText = rightsText + "D"
+        If URights.Fshow = 1 Then rightsText = rightsText + "F"
+        If URights.VEIW = 1 Then rightsText = rightsText + "V"
+        If URights.Printing = 1 Then rightsText = rightsText + "P"
+        LblRight.Text = rightsText
     End Sub
 
     Private Sub btnProceed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProceed.Click

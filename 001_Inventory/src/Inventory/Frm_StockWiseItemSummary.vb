@@ -63,14 +63,14 @@ Public Class Frm_StockWiseItemSummary
         ' The letters in LblRight list the rights the user holds. Only the printing right changes
         ' behaviour here, by enabling Show.
         Get_Right(UserCode, MDIParent1.StockWiseItemReportToolStripMenuItem.Tag, branch, 1, URights)
-        Dim Temp As String = ""
-        If URights.Add = 1 Then Temp = Temp & "A"
-        If URights.Edit = 1 Then Temp = Temp & "E"
-        If URights.Del = 1 Then Temp = Temp & "D"
-        If URights.Fshow = 1 Then Temp = Temp & "F"
-        If URights.VEIW = 1 Then Temp = Temp & "V"
-        If URights.Printing = 1 Then Temp = Temp & "P"
-        LblRight.Text = Temp
+        Dim rightsText As String = ""
+        If URights.Add = 1 Then rightsText = rightsText & "A"
+        If URights.Edit = 1 Then rightsText = rightsText & "E"
+        If URights.Del = 1 Then rightsText = rightsText & "D"
+        If URights.Fshow = 1 Then rightsText = rightsText & "F"
+        If URights.VEIW = 1 Then rightsText = rightsText & "V"
+        If URights.Printing = 1 Then rightsText = rightsText & "P"
+        LblRight.Text = rightsText
         btnprint1.Enabled = IIf(URights.Printing = 0, False, True)
 
         If URights.Edit = 0 And URights.Add = 0 Then

@@ -37,14 +37,14 @@ Public Class Frm_WorkOrder
             ColItem.Items.Add(r(0).ToString)
         Next
         Get_Right(UserCode, MDIParent1.WorkOrderToolStripMenuItem.Tag, branch, 1, URights)
-        Dim rpth As String = ""
-        If URights.Add = 1 Then rpth = rpth & "A"
-        If URights.Edit = 1 Then rpth = rpth & "E"
-        If URights.Del = 1 Then rpth = rpth & "D"
-        If URights.Fshow = 1 Then rpth = rpth & "F"
-        If URights.VEIW = 1 Then rpth = rpth & "V"
-        If URights.Printing = 1 Then rpth = rpth & "P"
-        LblRight.Text = rpth
+        Dim rightsText As String = ""
+        If URights.Add = 1 Then rightsText = rightsText & "A"
+        If URights.Edit = 1 Then rightsText = rightsText & "E"
+        If URights.Del = 1 Then rightsText = rightsText & "D"
+        If URights.Fshow = 1 Then rightsText = rightsText & "F"
+        If URights.VEIW = 1 Then rightsText = rightsText & "V"
+        If URights.Printing = 1 Then rightsText = rightsText & "P"
+        LblRight.Text = rightsText
         clearform()
     End Sub
 
