@@ -128,9 +128,9 @@ Partial Public Class Frm_PurchaseOrder
                 hfqry1 = hfqry1 & ptno 'remove last comma add )
             End If
 
-            Dim kgst As String = ""
+            Dim crvendor As String = ""
             ' The party code is looked up by ledger name outside the transaction. If no ledger
-            ' matches, kgst stays "" and is saved as the party code.
+            ' matches, crvendor stays "" and is saved as the party code.
             cmd = New SqlCommand("select CdLed from MstLedger where LedNme=@LedNme", cn)
             cmd.Parameters.AddWithValue("@LedNme", gridpartynm.TextBox1.Text)
             cn.Close()
@@ -140,9 +140,9 @@ Partial Public Class Frm_PurchaseOrder
                 If Convert.ToString(dr.GetValue(0)) <> " " And Not IsDBNull(dr.GetValue(0)) Then
                     ' GetInt64 requires the CdLed column to be bigint; any other type throws and
                     ' rolls back the save.
-                    kgst = dr.GetInt64(0)
+                    crvendor = dr.GetInt64(0)
                 Else
-                    kgst = ""
+                    crvendor = ""
                 End If
             End If
             cn.Close()
@@ -197,7 +197,7 @@ Partial Public Class Frm_PurchaseOrder
                 CmdCommit.Parameters.AddWithValue("@PoTyp", cmbpotype.Text)
                 CmdCommit.Parameters.AddWithValue("@PoDate", entrydate)
                 CmdCommit.Parameters.AddWithValue("@RefNo", txtrefno.Text)
-                CmdCommit.Parameters.AddWithValue("@CdPartyNm", kgst)
+                CmdCommit.Parameters.AddWithValue("@CdPartyNm", crvendor)
                 CmdCommit.Parameters.AddWithValue("@CdUser", System.Convert.ToString(UserCode))
                 CmdCommit.Parameters.AddWithValue("@Host", host1)
                 CmdCommit.Parameters.AddWithValue("@IsOldEnt", entnocd.ToString())
@@ -393,7 +393,7 @@ Partial Public Class Frm_PurchaseOrder
                 CmdCommit.Parameters.AddWithValue("@PoTyp", cmbpotype.Text)
                 CmdCommit.Parameters.AddWithValue("@PoDate", entrydate)
                 CmdCommit.Parameters.AddWithValue("@RefNo", txtrefno.Text)
-                CmdCommit.Parameters.AddWithValue("@CdPartyNm", kgst)
+                CmdCommit.Parameters.AddWithValue("@CdPartyNm", crvendor)
                 CmdCommit.Parameters.AddWithValue("@CdUser", System.Convert.ToString(UserCode))
                 CmdCommit.Parameters.AddWithValue("@Host", host1)
                 CmdCommit.Parameters.AddWithValue("@IsOldEnt", entnocd.ToString())

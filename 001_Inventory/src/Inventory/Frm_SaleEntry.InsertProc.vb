@@ -71,7 +71,7 @@ Partial Public Class Frm_SaleEntry
     Private Sub btnsave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
     Sub insertproc()
-        Dim headfrom, compulsion, sb, comd, dbt As Integer
+        Dim headfrom, regCol, sb, comd, dbt As Integer
         Dim fdate As String
         Dim instype As String = ""
         Dim cashbk As String
@@ -194,7 +194,7 @@ Partial Public Class Frm_SaleEntry
             cn.Open()
             dr = cmd.ExecuteReader
             If dr.Read Then
-                compulsion = dr.GetInt32(0)
+                regCol = dr.GetInt32(0)
             End If
             cn.Close()
 
@@ -316,7 +316,7 @@ Partial Public Class Frm_SaleEntry
 
                 CmdCommit.CommandText = sql
                 CmdCommit.Connection = ConCommit
-                SetSqlParams(CmdCommit, txtcode.Text, txtbillno.Text, fdate, Saletype, entrytype, txtchallanno.Text, ito_ito, headfrom.ToString, txtorderno.Text, txttrans.Text, txtlrno.Text, comd.ToString, instype, paytype, sb.ToString, dbt.ToString, GridtxtPartyNm.TextBox1.Text, txtadd1.Text, txtbook.Text, cashbk, txtother1.Text, txtother2.Text, compulsion.ToString, txtamt.Text, txtassval.Text, _
+                SetSqlParams(CmdCommit, txtcode.Text, txtbillno.Text, fdate, Saletype, entrytype, txtchallanno.Text, ito_ito, headfrom.ToString, txtorderno.Text, txttrans.Text, txtlrno.Text, comd.ToString, instype, paytype, sb.ToString, dbt.ToString, GridtxtPartyNm.TextBox1.Text, txtadd1.Text, txtbook.Text, cashbk, txtother1.Text, txtother2.Text, regCol.ToString, txtamt.Text, txtassval.Text, _
                     taxper(0).ToString, taxamt(0).ToString, taxper(1).ToString, taxamt(1).ToString, taxper(2).ToString, taxamt(2).ToString, taxper(3).ToString, taxamt(3).ToString, taxper(4).ToString, taxamt(4).ToString, taxper(5).ToString, taxamt(5).ToString, taxper(6).ToString, taxamt(6).ToString, _
                     taxper(7).ToString, taxamt(7).ToString, taxper(8).ToString, taxamt(8).ToString, taxper(9).ToString, taxamt(9).ToString, taxper(10).ToString, taxamt(10).ToString, taxper(11).ToString, taxamt(11).ToString, taxper(12).ToString, taxamt(12).ToString, taxper(13).ToString, taxamt(13).ToString, _
                     txtnetamt.Text, txtrndoff.Text, UserCode.ToString, txtrmk.Text, dept)
