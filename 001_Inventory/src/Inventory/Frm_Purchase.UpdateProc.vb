@@ -23,14 +23,14 @@ Partial Public Class Frm_Purchase
         Dim bal As Double
         Dim comid As Integer
         Dim gn As String
-        Dim caaa As String = ""
+        Dim cashbook As String = ""
         ITI = ""
         gn = ""
         Dim it As String
         Dim ct As Integer
         it = ""
         a = ""
-        caaa = "NULL"
+        cashbook = "NULL"
 
         ' f is a field, so it must be cleared here or a duplicate found on an earlier save would
         ' block this one.
@@ -77,9 +77,9 @@ Partial Public Class Frm_Purchase
 
             ' For CREDIT the cash book parameter is the text NULL, not a database null.
             If cmbtype.Text = "CREDIT" Then
-                caaa = "NULL"
+                cashbook = "NULL"
             ElseIf cmbtype.Text = "CASH" Then
-                caaa = cbcashbook.Text
+                cashbook = cbcashbook.Text
             End If
 
             ' With no party name the lookup is skipped and pl stays 0.
@@ -273,21 +273,21 @@ es:
                 CmdCommit.Parameters.AddWithValue("@InvNo", txtbillno.Text)
                 CmdCommit.Parameters.AddWithValue("@InvDT", a)
                 CmdCommit.Parameters.AddWithValue("@CbPurTyp", If(purchasetype, ""))
-                CmdCommit.Parameters.AddWithValue("@ChnNo", Convert.ToString(txtchallanno.Text))
+                CmdCommit.Parameters.AddWithValue("@ChnNo", txtchallanno.Text)
                 CmdCommit.Parameters.AddWithValue("@ItoI", it)
                 CmdCommit.Parameters.AddWithValue("@IntTrans", Convert.ToString(tch))
-                CmdCommit.Parameters.AddWithValue("@OrderNo", Convert.ToString(txtorderno.Text))
+                CmdCommit.Parameters.AddWithValue("@OrderNo", txtorderno.Text)
                 CmdCommit.Parameters.AddWithValue("@Trans", txttrans.Text)
-                CmdCommit.Parameters.AddWithValue("@LrNo", Convert.ToString(txtlrno.Text))
+                CmdCommit.Parameters.AddWithValue("@LrNo", txtlrno.Text)
                 CmdCommit.Parameters.AddWithValue("@CdComi", Convert.ToString(comid))
                 CmdCommit.Parameters.AddWithValue("@PTyp", ITI)
                 CmdCommit.Parameters.AddWithValue("@CCtyp", crd)
                 CmdCommit.Parameters.AddWithValue("@PurHead", oth1.ToString())
-                CmdCommit.Parameters.AddWithValue("@CdLed", Convert.ToString(codeled))
+                CmdCommit.Parameters.AddWithValue("@CdLed", codeled)
                 CmdCommit.Parameters.AddWithValue("@PartyNm", GridtxtPartyNm.TextBox1.Text)
                 CmdCommit.Parameters.AddWithValue("@Add1", txtadd1.Text)
                 CmdCommit.Parameters.AddWithValue("@Book", txtbook.Text)
-                CmdCommit.Parameters.AddWithValue("@CshBk", caaa)
+                CmdCommit.Parameters.AddWithValue("@CshBk", cashbook)
                 CmdCommit.Parameters.AddWithValue("@Oth1", txtother1.Text)
                 CmdCommit.Parameters.AddWithValue("@Oth2", txtother2.Text)
                 CmdCommit.Parameters.AddWithValue("@RegCol", reg.ToString())
@@ -300,7 +300,7 @@ es:
                 CmdCommit.Parameters.AddWithValue("@Ta15", txtnetamt.Text)
                 CmdCommit.Parameters.AddWithValue("@RndOff", txtrndoff.Text)
                 CmdCommit.Parameters.AddWithValue("@CdUser", UserCode.ToString())
-                CmdCommit.Parameters.AddWithValue("@Hostid", Convert.ToString(host1))
+                CmdCommit.Parameters.AddWithValue("@Hostid", host1)
                 CmdCommit.Parameters.AddWithValue("@Remk", txtrmk.Text)
                 CmdCommit.Parameters.AddWithValue("@PassingAmt", txtPassingAmt.Text)
                 rowsize = CmdCommit.ExecuteNonQuery

@@ -16,7 +16,7 @@ Partial Public Class Frm_PurchaseOrder
     Dim cdind As String = ""
     Dim inseri As String = ""
     Dim insdept As String = ""
-    Dim ssere As String = ""
+    Dim indentSeries As String = ""
     Dim dispamt As Double = 0
     Dim dispamt1 As Double = 0
     Private saveit As Integer = 0
@@ -214,7 +214,7 @@ Partial Public Class Frm_PurchaseOrder
         MSF3.Visible = False
         txtpomsf.Visible = False
         txtpomsf2.Visible = False
-        mktextboxdt.Text = Convert.ToString(ServerDateTime)
+        mktextboxdt.Text = ServerDateTime
         txtsearchpono.Enabled = False
         txtsearchseries.Enabled = False
         gridsearchpartynm.TextBox1.Enabled = False

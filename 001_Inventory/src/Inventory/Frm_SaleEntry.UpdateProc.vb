@@ -245,22 +245,21 @@ Partial Public Class Frm_SaleEntry
                 ' ReDim already fills the arrays with zeros. Index i holds tax slot i + 1.
                 ReDim TaxP(20)
                 ReDim TaxA(20)
-                Dim ZZ As Integer = 0
+                Dim slot As Integer = 0
                 For row = 1 To 14
-                    TaxP(ZZ) = 0
-                    TaxA(ZZ) = 0
-                    ZZ = ZZ + 1
+                    TaxP(slot) = 0
+                    TaxA(slot) = 0
+                    slot = slot + 1
                 Next
 
-                Dim atest As Integer = 1
                 ' Row 0 of the grid is the header, so reading starts at row 1.
-                For row = atest To MSF1.Rows - 1
+                For row = 1 To MSF1.Rows - 1
                     ' Column 7 holds a 1-based tax slot from 1 to 21, and any other value throws.
                     ' Only slots 1 to 14 are saved as Tp1..Tp14 and Ta1..Ta14. When two rows share
                     ' a slot, the later row overwrites the earlier one.
-                    ZZ = MSF1.TextMatrix(row, 7)
-                    TaxP(ZZ - 1) = MSF1.TextMatrix(row, 3)
-                    TaxA(ZZ - 1) = MSF1.TextMatrix(row, 4)
+                    slot = MSF1.TextMatrix(row, 7)
+                    TaxP(slot - 1) = MSF1.TextMatrix(row, 3)
+                    TaxA(slot - 1) = MSF1.TextMatrix(row, 4)
                 Next
                 'ENTRY FOR TRNSALE TABLE FOR UPDATE
 
@@ -305,17 +304,17 @@ Partial Public Class Frm_SaleEntry
                 CmdCommit.Parameters.AddWithValue("@InvDT", importdate)
                 CmdCommit.Parameters.AddWithValue("@cbSalTyp", If(SaleType, ""))
                 CmdCommit.Parameters.AddWithValue("@OrderType", OrdTyp)
-                CmdCommit.Parameters.AddWithValue("@ChnNo", Convert.ToString(txtchallanno.Text))
+                CmdCommit.Parameters.AddWithValue("@ChnNo", txtchallanno.Text)
                 CmdCommit.Parameters.AddWithValue("@ItoI", CUSDEFCT)
                 CmdCommit.Parameters.AddWithValue("@IntTrans", Convert.ToString(IntTran))
-                CmdCommit.Parameters.AddWithValue("@OrderNo", Convert.ToString(txtorderno.Text))
+                CmdCommit.Parameters.AddWithValue("@OrderNo", txtorderno.Text)
                 CmdCommit.Parameters.AddWithValue("@Trans", txttrans.Text)
-                CmdCommit.Parameters.AddWithValue("@LrNo", Convert.ToString(txtlrno.Text))
+                CmdCommit.Parameters.AddWithValue("@LrNo", txtlrno.Text)
                 CmdCommit.Parameters.AddWithValue("@CdComi", Convert.ToString(cdcomp))
                 CmdCommit.Parameters.AddWithValue("@PTyp", billtype)
                 CmdCommit.Parameters.AddWithValue("@CCtyp", cashinvoice)
                 CmdCommit.Parameters.AddWithValue("@SalHead", CdLe.ToString())
-                CmdCommit.Parameters.AddWithValue("@CdLed", If(Convert.ToString(codeled), ""))
+                CmdCommit.Parameters.AddWithValue("@CdLed", If(codeled, ""))
                 CmdCommit.Parameters.AddWithValue("@PartyNm", GridtxtPartyNm.TextBox1.Text)
                 CmdCommit.Parameters.AddWithValue("@Add1", txtadd1.Text)
                 CmdCommit.Parameters.AddWithValue("@Book", txtbook.Text)
@@ -332,7 +331,7 @@ Partial Public Class Frm_SaleEntry
                 CmdCommit.Parameters.AddWithValue("@Ta15", txtnetamt.Text)
                 CmdCommit.Parameters.AddWithValue("@RndOff", txtrndoff.Text)
                 CmdCommit.Parameters.AddWithValue("@CdUser", UserCode.ToString)
-                CmdCommit.Parameters.AddWithValue("@Hostid", Convert.ToString(host1))
+                CmdCommit.Parameters.AddWithValue("@Hostid", host1)
                 CmdCommit.Parameters.AddWithValue("@Remk", txtrmk.Text)
                 CmdCommit.Parameters.AddWithValue("@CdDept", CSTCD)
                 C = CmdCommit.ExecuteNonQuery()

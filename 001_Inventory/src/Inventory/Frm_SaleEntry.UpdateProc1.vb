@@ -201,15 +201,15 @@ Partial Public Class Frm_SaleEntry
                 ' Tp1..Ta14.
                 ReDim ItemRate(20)
                 ReDim ItemVatAmt(20)
-                Dim ze, pIdx As Integer
-                ze = 0
+                Dim slot, pIdx As Integer
+                slot = 0
                 i = 1
 
                 Do While (i <= 14)
 
-                    ItemRate(ze) = 0
-                    ItemVatAmt(ze) = 0
-                    ze = ze + 1
+                    ItemRate(slot) = 0
+                    ItemVatAmt(slot) = 0
+                    slot = slot + 1
                     i = i + 1
                 Loop
 
@@ -217,9 +217,9 @@ Partial Public Class Frm_SaleEntry
                     ' Column 7 holds a 1-based slot, so slot 3 fills ItemRate(2) and is saved as
                     ' Tp3/Ta3. A slot outside 1-21 throws. Slots 15-21 are never saved. A repeated
                     ' slot keeps the last row's values.
-                    ze = MSF1.TextMatrix(i, 7)
-                    ItemRate(ze - 1) = MSF1.TextMatrix(i, 3)
-                    ItemVatAmt(ze - 1) = MSF1.TextMatrix(i, 4)
+                    slot = MSF1.TextMatrix(i, 7)
+                    ItemRate(slot - 1) = MSF1.TextMatrix(i, 3)
+                    ItemVatAmt(slot - 1) = MSF1.TextMatrix(i, 4)
                 Next
 
                 With CmdCommit
@@ -252,9 +252,9 @@ Partial Public Class Frm_SaleEntry
                 ' or moving one here needs the same change in that list. txtamt lands in NtWt and
                 ' txtnetamt in Ta15.
                 Dim SaleValues() As Object = {txtcode.Text, txtbillno.Text, bldt, Saletype, Ord, _
-                    Convert.ToString(txtchallanno.Text), Taxtype, Convert.ToString(Tcs), _
-                    Convert.ToString(txtorderno.Text), txttrans.Text, Convert.ToString(txtlrno.Text), _
-                    Convert.ToString(cdComi), BillTyp, Regiter, CdSalHead.ToString, Convert.ToString(codeled), _
+                    txtchallanno.Text, Taxtype, Convert.ToString(Tcs), _
+                    txtorderno.Text, txttrans.Text, txtlrno.Text, _
+                    Convert.ToString(cdComi), BillTyp, Regiter, CdSalHead.ToString, codeled, _
                     GridtxtPartyNm.TextBox1.Text, txtadd1.Text, txtbook.Text, CashBk, _
                     txtother1.Text, txtother2.Text, RegNo.ToString, txtamt.Text, txtassval.Text, _
                     ItemRate(0).ToString, ItemVatAmt(0).ToString, _
@@ -271,7 +271,7 @@ Partial Public Class Frm_SaleEntry
                     ItemRate(11).ToString, ItemVatAmt(11).ToString, _
                     ItemRate(12).ToString, ItemVatAmt(12).ToString, _
                     ItemRate(13).ToString, ItemVatAmt(13).ToString, _
-                    txtnetamt.Text, txtrndoff.Text, UserCode.ToString, Convert.ToString(host1), txtrmk.Text}
+                    txtnetamt.Text, txtrndoff.Text, UserCode.ToString, host1, txtrmk.Text}
 
                 sql = "insert into TrnSale(EntNo,InvNo,InvDT,cbSalTyp,OrderType,ChnNo,ItoI,IntTrans," & _
                                                 "OrderNo,Trans,LrNo,CdComi,PTyp,CCtyp,SalHead,CdLed,PartyNm," & _
