@@ -260,7 +260,7 @@ Partial Public Class Frm_GRN
                 ' throws.
                 secondcolFill = MSFTax.TextMatrix(mcnt, 7)
                 If Convert.ToString(dr.GetValue((secondcolFill * 2) - 2)) <> " " And Not IsDBNull(dr.GetValue((secondcolFill * 2) - 2)) Then
-                    dblvalue = dr.GetDouble(CType(secondcolFill * 2, Int32) - 2)
+                    dblvalue = dr.GetDouble(secondcolFill * 2 - 2)
                     MSFTax.TextMatrix(mcnt, 3) = dblvalue.ToString
                 Else
                     ' A slot with no stored value shows 0 rather than keeping an old value.
@@ -270,7 +270,7 @@ Partial Public Class Frm_GRN
 
                 'for 2nd column here 2nd column is col number total field here.
                 If Convert.ToString(dr.GetValue((secondcolFill * 2) - 1)) <> " " And Not IsDBNull(dr.GetValue((secondcolFill * 2) - 1)) Then
-                    dblvalue = dr.GetDouble(CType(secondcolFill * 2, Int32) - 1)
+                    dblvalue = dr.GetDouble(secondcolFill * 2 - 1)
                     MSFTax.TextMatrix(mcnt, 4) = dblvalue.ToString
                 Else
                     dblvalue = 0

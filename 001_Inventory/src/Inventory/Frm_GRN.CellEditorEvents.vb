@@ -235,7 +235,7 @@ ShowEditor:
             Dim ttot As Double
             ' The discount percent in column 16 is the divisor's complement, so it must stay below
             ' 100 here.
-            ttot = (Convert.ToDouble(CDec(itmp) * 100) / (100 - Val(MSF.TextMatrix(MSF.Row, 16))))
+            ttot = (Convert.ToDouble(itmp * 100) / (100 - Val(MSF.TextMatrix(MSF.Row, 16))))
             MSF.TextMatrix(MSF.Row, 14) = ttot.ToString
             disamt = Val(ttot) * (Val(MSF.TextMatrix(MSF.Row, 16)) / 100 * Val(MSF.TextMatrix(MSF.Row, 12)))
             disamt = Format(disamt, "0.00")

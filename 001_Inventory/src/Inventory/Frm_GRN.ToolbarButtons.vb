@@ -298,8 +298,8 @@ Here:
         Dim cont As String()
         Dim fr, t As String
         Dim prms As New System.Collections.Generic.List(Of SqlParameter)
-        fr = VB6.Format(CDate(dtpfrom.Value), "dd/mmm/yyyy")
-        t = VB6.Format(CDate(dtpto.Value), "dd/mmm/yyyy")
+        fr = VB6.Format(dtpfrom.Value, "dd/mmm/yyyy")
+        t = VB6.Format(dtpto.Value, "dd/mmm/yyyy")
         Sql = "SELECT TrnGRN.Series, TrnGRN.CdGRNNo, TrnGRN.GRNDt, MstLedger.LedNmE, TrnGRN.BillNo, TrnGRN.BillAmt, TrnGRN.EntNo,TrnGrn.PassingAmt" & _
         " FROM TrnGRN INNER JOIN MstLedger ON TrnGRN.CdSupplier = MstLedger.CdLed INNER JOIN" & _
         " MstEmp ON TrnGRN.CdPreparedBy = MstEmp.empid" & _
