@@ -159,18 +159,18 @@ Partial Public Class Frm_GetPassReturn
         ' "AEP".
         Call Get_Right(UserCode, MDIParent1.GetPassReturnToolStripMenuItem1.Tag, branch, 1, URights)
         Dim str As String = ""
-        If URights.Add = 1 Then str += "A"
-        If URights.Edit = 1 Then str += "E"
-        If URights.Del = 1 Then str += "D"
-        If URights.Fshow = 1 Then str += "F"
-        If URights.VEIW = 1 Then str += "V"
-        If URights.Printing = 1 Then str += "P"
+        If URights.Add = UR.Allowed Then str += "A"
+        If URights.Edit = UR.Allowed Then str += "E"
+        If URights.Del = UR.Allowed Then str += "D"
+        If URights.Fshow = UR.Allowed Then str += "F"
+        If URights.VEIW = UR.Allowed Then str += "V"
+        If URights.Printing = UR.Allowed Then str += "P"
 
         LblRight.Text = str
-        btndelete1.Enabled = IIf(URights.Del = 0, False, True)
-        btnprint1.Enabled = IIf(URights.Printing = 0, False, True)
+        btndelete1.Enabled = IIf(URights.Del = UR.NotAllowed, False, True)
+        btnprint1.Enabled = IIf(URights.Printing = UR.NotAllowed, False, True)
         ' Saving covers both new and changed passes, so either right enables it.
-        If URights.Edit = 0 And URights.Add = 0 Then
+        If URights.Edit = UR.NotAllowed And URights.Add = UR.NotAllowed Then
             btnsave1.Enabled = False
         Else : btnsave1.Enabled = True
         End If

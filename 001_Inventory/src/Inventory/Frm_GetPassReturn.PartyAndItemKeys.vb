@@ -533,7 +533,7 @@ Partial Public Class Frm_GetPassReturn
         ' The date is taken from ServerDateTime rather than the local clock.
         msktextbox.Text = Convert.ToString(ServerDateTime)
         cmbgatepass.Focus()
-        btnsave1.Enabled = IIf(URights.Add = 0, False, True)
+        btnsave1.Enabled = IIf(URights.Add = UR.NotAllowed, False, True)
         gridtxtpartyname.Visible = True
         gridtxtpartyname.TextBox1.Visible = True
         gridtxtpartyname.TextBox1.Enabled = True

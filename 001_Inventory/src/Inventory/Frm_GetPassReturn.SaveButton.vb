@@ -47,9 +47,9 @@ Partial Public Class Frm_GetPassReturn
         ' Rights are checked again at save time. A user without Add (insert) or Edit (update)
         ' rights gets a cleared form and nothing is saved.
         If lblmode.Text.ToUpper = "INSERT MODE" Then
-            btnsave1.Enabled = IIf(URights.Add = 0, False, True)
+            btnsave1.Enabled = IIf(URights.Add = UR.NotAllowed, False, True)
         Else
-            btnsave1.Enabled = IIf(URights.Edit = 0, False, True)
+            btnsave1.Enabled = IIf(URights.Edit = UR.NotAllowed, False, True)
         End If
 
         If btnsave1.Enabled = False Then
