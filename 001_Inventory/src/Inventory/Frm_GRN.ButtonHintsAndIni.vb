@@ -175,9 +175,9 @@ Partial Public Class Frm_GRN
         Dim re(DGV.SelectedRows.Count) As Integer
         Dim ii, j, k As Integer
 
-        Dim Stemrate(DGV.SelectedRows.Count) As Integer
-        Dim Svoucherno(DGV.SelectedRows.Count) As String
-        Dim Sitemcode(DGV.SelectedRows.Count) As String
+        Dim SEntNo(DGV.SelectedRows.Count) As Integer
+        Dim SPartyName(DGV.SelectedRows.Count) As String
+        Dim SGrnDate(DGV.SelectedRows.Count) As String
         j = 1
 
         For i = 0 To DGV.SelectedRows.Count - 1
@@ -197,17 +197,17 @@ Partial Public Class Frm_GRN
         ReDim Preserve re(i)
         For j = 0 To re.Length - 2
             re(j) = CInt(Convert.ToString(Convert.ToInt16(re(j))))
-            ' Rate, voucher number and item code are read from cells 5, 2 and 1 of each selected
-            ' row, in that order.
-            Stemrate(j) = CInt(DGV.Rows.Item(re(j)).Cells(5).Value)
-            Svoucherno(j) = CStr(DGV.Rows.Item(re(j)).Cells(2).Value)
-            Sitemcode(j) = CStr(DGV.Rows.Item(re(j)).Cells(1).Value)
+            ' Entry number, party name and GRN date are read from cells 5, 2 and 1 of each
+            ' selected row, in that order.
+            SEntNo(j) = CInt(DGV.Rows.Item(re(j)).Cells(5).Value)
+            SPartyName(j) = CStr(DGV.Rows.Item(re(j)).Cells(2).Value)
+            SGrnDate(j) = CStr(DGV.Rows.Item(re(j)).Cells(1).Value)
         Next
         ' j ends at the selected row count here, so these arrays also get exactly one unused
         ' trailing slot.
-        ReDim Preserve Stemrate(j)
-        ReDim Preserve Svoucherno(j)
-        ReDim Preserve Sitemcode(j)
+        ReDim Preserve SEntNo(j)
+        ReDim Preserve SPartyName(j)
+        ReDim Preserve SGrnDate(j)
 
         ' Both connections are closed and reopened so the print routine always starts with a
         ' freshly opened cn and cn1.
@@ -221,16 +221,16 @@ Partial Public Class Frm_GRN
         ' f2 must be open before PrintPreviewHtml1 runs, because the page breaks below go to the
         ' same writer. With no rows selected, the file is still created, just without any pages.
         f2 = New IO.StreamWriter("C:\Temp1\GRN1.html")
-        For i = 0 To Stemrate.Length - 2
+        For i = 0 To SEntNo.Length - 2
             ' The arrays are walked from the end, so the last collected row prints first. For
             ' three rows, the order is 2, 1, 0.
-            ii = Stemrate.Length - 2 - i
-            j = Svoucherno.Length - 2 - i
-            k = Sitemcode.Length - 2 - i
-            PrintPreviewHtml1(Stemrate(ii), Svoucherno(j), Sitemcode(k))
+            ii = SEntNo.Length - 2 - i
+            j = SPartyName.Length - 2 - i
+            k = SGrnDate.Length - 2 - i
+            PrintPreviewHtml1(SEntNo(ii), SPartyName(j), SGrnDate(k))
             ' A page break goes between entries but not after the last one, which avoids a blank
             ' trailing page.
-            If i <> Stemrate.Length - 2 Then
+            If i <> SEntNo.Length - 2 Then
                 f2.WriteLine(" <p style = page-break-after:always> </p> ")
             End If
         Next

@@ -16,12 +16,12 @@ Partial Public Class Frm_GRN
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Writes one goods received note as HTML to f2 for entry GRNCode. f2 is written here but
-    ''' neither opened nor closed, so the caller must supply an open writer and finish it. EmpNm is
+    ''' neither opened nor closed, so the caller must supply an open writer and finish it. partyName is
     ''' matched against the supplier ledger name, and grndt is the cutoff date for pending
     ''' inspections. The method returns early, having written nothing, when no entry is checked, the
     ''' commodity is not found, or no item rows come back.
     ''' </summary>
-    Sub PrintPreviewHtml1(ByVal GRNCode As Integer, ByVal EmpNm As String, ByVal grndt As String)
+    Sub PrintPreviewHtml1(ByVal GRNCode As Integer, ByVal partyName As String, ByVal grndt As String)
 
         Dim whr As String
 
@@ -128,7 +128,7 @@ Partial Public Class Frm_GRN
 
 
             cmd = New SqlCommand(sql, cn)
-            cmd.Parameters.AddWithValue("@EmpNm", EmpNm.ToString)
+            cmd.Parameters.AddWithValue("@EmpNm", partyName.ToString)
             cmd.Parameters.AddWithValue("@GrnDt", tdat)
             cn.Close()
             cn.Open()
