@@ -5,14 +5,11 @@ Partial Public Class Frm_GRN
     Inherits System.Windows.Forms.Form
 
     Private Sub FillMSF()
-        Dim abc, str, pocd, itcd, qod, abc001, abc00101, abc111, abc222, abc223, abc224, abc002, abc009, abc010, mcnt As Integer
-        Dim abcd As String
+        Dim str, pocd, itcd, abc001, abc111, abc002, abc009, mcnt As Integer
         Dim abc003, abc225 As String
-        Dim abc111a As Boolean
 
 
-        Dim abc331, abc332, abc333, abc334, abc114, abc115, abc116, abc117, abc331a As String
-        Dim abc331b, v, qty As Integer
+        Dim qty As Integer
 
         Dim grnac, newfamt, newfvat, InspecstatusNO, inspecStatus, inspecScrapQty As String
         Dim myarray() As String
@@ -51,10 +48,7 @@ Partial Public Class Frm_GRN
 
             MSF.Rows = 1
             MSF.Rows = 2
-            abc = 0
-            abcd = ""
             abc001 = 0
-            abc00101 = 0
             hfqry1 = ""
             If hfqry1 = "" Then
                 ' Each checked item text must equal ICSeries, one space and CdICNo, exactly as

@@ -108,7 +108,6 @@ Partial Public Class Frm_GRN
     Dim t As Integer
     Dim tot, tot1 As Decimal
     Dim avat As Double
-    Dim minty As String
     Dim ser As String
     Dim oldcode As String
     Dim entno As Integer
