@@ -5,8 +5,8 @@ Partial Public Class Frm_GRN
     Inherits System.Windows.Forms.Form
 
     Private Sub FillMSF()
-        Dim str, pocd, itcd, abc001, abc111, abc002, abc009, mcnt As Integer
-        Dim abc003, abc225 As String
+        Dim str, pocd, itcd, itemIndex, billNo, rowIndex, listIndex, mcnt As Integer
+        Dim icNo, inspectionNo As String
 
 
         Dim qty As Integer
@@ -37,7 +37,7 @@ Partial Public Class Frm_GRN
         Else
             MSF.Rows = 1
             MSF.Rows = 2
-            abc009 = Me.CheckedListBox1.Items.Count.ToString
+            listIndex = Me.CheckedListBox1.Items.Count.ToString
             cnt = Me.CheckedListBox1.CheckedItems.Count.ToString
 
             If cnt = 0 Then
@@ -48,7 +48,7 @@ Partial Public Class Frm_GRN
 
             MSF.Rows = 1
             MSF.Rows = 2
-            abc001 = 0
+            itemIndex = 0
             hfqry1 = ""
             If hfqry1 = "" Then
                 ' Each checked item text must equal ICSeries, one space and CdICNo, exactly as
@@ -58,24 +58,24 @@ Partial Public Class Frm_GRN
                 Schr = "  where dbo.TrnInspection.ICSeries + ' ' + ltrim(str(dbo.TrnInspection.CdICNo)) IN ("
             End If
 
-            For abc001 = 0 To Me.CheckedListBox1.Items.Count - 1
-                If Me.CheckedListBox1.GetItemChecked(abc001) = True Then
+            For itemIndex = 0 To Me.CheckedListBox1.Items.Count - 1
+                If Me.CheckedListBox1.GetItemChecked(itemIndex) = True Then
 
 
 
-                    Dim t As String = Me.CheckedListBox1.Items.Item(abc001).ToString()
+                    Dim t As String = Me.CheckedListBox1.Items.Item(itemIndex).ToString()
                     Dim t1() As String = t.Split(New Char() {" "c})
 
                     ' The item text is split on a single space. A text without a space makes t1(1)
                     ' throw.
-                    abc003 = t1(1)
+                    icNo = t1(1)
 
                     If hfqry1 = "" Then
                         ' Single quotes are doubled because the item text goes straight into the
                         ' SQL string.
-                        Schr = Schr & "'" & Replace(Me.CheckedListBox1.Items.Item(abc001).ToString(), "'", "''") & "',"
+                        Schr = Schr & "'" & Replace(Me.CheckedListBox1.Items.Item(itemIndex).ToString(), "'", "''") & "',"
                     Else
-                        Schr = Schr & "'" & Replace(Me.CheckedListBox1.Items.Item(abc001).ToString(), "'", "''") & "',"
+                        Schr = Schr & "'" & Replace(Me.CheckedListBox1.Items.Item(itemIndex).ToString(), "'", "''") & "',"
                     End If
 
 
@@ -107,25 +107,25 @@ Partial Public Class Frm_GRN
             If Me.CheckedListBox1.CheckedItems.Count > 1 Then
                 ds5_reset("GrnTbl")
                 fillds(sql, "GrnTbl", "")
-                For abc002 = 0 To ds5.Tables("GrnTbl").Rows.Count - 1
+                For rowIndex = 0 To ds5.Tables("GrnTbl").Rows.Count - 1
 
-                    abc111 = Val(ds5.Tables("GrnTbl").Rows(abc002).Item("BillNo"))
+                    billNo = Val(ds5.Tables("GrnTbl").Rows(rowIndex).Item("BillNo"))
 
                     ' txtbillno holds the bill number loaded by an earlier selection. Val compares
                     ' only leading digits, so "123/A" matches "123". A zero on either side, from
                     ' an empty or non-numeric bill, skips the check.
-                    If Val(txtbillno.Text) <> abc111 And abc111 <> 0 And Val(txtbillno.Text) <> 0 Then
-                        abc225 = ds5.Tables("GrnTbl").Rows(abc002).Item("ICSeries") & " " & ds5.Tables("GrnTbl").Rows(abc002).Item("CdICNO").ToString
-                        For abc009 = 0 To Me.CheckedListBox1.Items.Count - 1
-                            If Me.CheckedListBox1.Items.Item(abc009).ToString = abc225 Then
+                    If Val(txtbillno.Text) <> billNo And billNo <> 0 And Val(txtbillno.Text) <> 0 Then
+                        inspectionNo = ds5.Tables("GrnTbl").Rows(rowIndex).Item("ICSeries") & " " & ds5.Tables("GrnTbl").Rows(rowIndex).Item("CdICNO").ToString
+                        For listIndex = 0 To Me.CheckedListBox1.Items.Count - 1
+                            If Me.CheckedListBox1.Items.Item(listIndex).ToString = inspectionNo Then
 
                                 ' Only the first mismatching row is unticked and reported, because
                                 ' the loop stops there.
-                                Me.CheckedListBox1.SetItemChecked(abc009, False)
+                                Me.CheckedListBox1.SetItemChecked(listIndex, False)
 
                             End If
                         Next
-                        MsgBox("Inspection No: " & abc225 & " Bill No: " & abc111.ToString & " Not Match Privious Inspection's Bill No. You Can't Select " & abc225, vbInformation)
+                        MsgBox("Inspection No: " & inspectionNo & " Bill No: " & billNo.ToString & " Not Match Privious Inspection's Bill No. You Can't Select " & inspectionNo, vbInformation)
                         ChkBillNo001 = False
                         Exit For
 
