@@ -840,18 +840,18 @@ Public Class frm104_GeneralMaster
     ''' at the first one that references the entry, so only one refusal message is shown.
     ''' </summary>
     Sub ChkMstGen2()
-        Dim a22 As String
+        Dim masterName As String
         Dim intii As Integer
         Dim iii As Integer
         Dim SbfldT As String
         Dim SbTabT As String
         If tc1.SelectedTab.Text = "COST HEAD" Then
-            a22 = "Cost Head"
+            masterName = "Cost Head"
             SbfldT = "costhead"
             SbTabT = "trnissuel"
-            ChkMstGen(SbfldT, SbTabT, a22)
+            ChkMstGen(SbfldT, SbTabT, masterName)
         ElseIf tc1.SelectedTab.Text = "DEPARTMENT" Then
-            a22 = "Department"
+            masterName = "Department"
 
             intii = 2
 
@@ -859,18 +859,18 @@ Public Class frm104_GeneralMaster
                 If iii = 1 Then
                     SbfldT = "Deptcd"
                     SbTabT = "mstitm"
-                    ChkMstGen(SbfldT, SbTabT, a22)
+                    ChkMstGen(SbfldT, SbTabT, masterName)
                 End If
                 If iii = 2 Then
                     SbfldT = "CdDept"
                     SbTabT = "TrnIssue"
-                    ChkMstGen(SbfldT, SbTabT, a22)
+                    ChkMstGen(SbfldT, SbTabT, masterName)
                 End If
                 If ChkMstGen1 = True Then Exit Sub
             Next
 
         ElseIf tc1.SelectedTab.Text = "LOCATION" Then
-            a22 = "Location"
+            masterName = "Location"
 
             intii = 2
 
@@ -878,26 +878,26 @@ Public Class frm104_GeneralMaster
                 If iii = 1 Then
                     SbfldT = "LocNm"
                     SbTabT = "MstItm"
-                    ChkMstGen(SbfldT, SbTabT, a22)
+                    ChkMstGen(SbfldT, SbTabT, masterName)
                 End If
                 If iii = 2 Then
                     SbfldT = "CdLocation"
                     SbTabT = "MstItm"
-                    ChkMstGen(SbfldT, SbTabT, a22)
+                    ChkMstGen(SbfldT, SbTabT, masterName)
                 End If
                 If ChkMstGen1 = True Then Exit Sub
             Next
 
         ElseIf tc1.SelectedTab.Text = "SALE TYPE" Then
 
-            a22 = "Sale Type"
+            masterName = "Sale Type"
             SbfldT = "saltp"
             SbTabT = "mstledger"
-            ChkMstGen(SbfldT, SbTabT, a22)
+            ChkMstGen(SbfldT, SbTabT, masterName)
 
         ElseIf tc1.SelectedTab.Text = "ITEM GROUP" Then
 
-            a22 = "Item Group"
+            masterName = "Item Group"
 
             intii = 2
 
@@ -905,91 +905,91 @@ Public Class frm104_GeneralMaster
                 If iii = 1 Then
                     SbfldT = "ItGrCd"
                     SbTabT = "MstItm"
-                    ChkMstGen(SbfldT, SbTabT, a22)
+                    ChkMstGen(SbfldT, SbTabT, masterName)
                 End If
                 If iii = 2 Then
                     SbfldT = "CdGrp"
                     SbTabT = "MstLedger"
-                    ChkMstGen(SbfldT, SbTabT, a22)
+                    ChkMstGen(SbfldT, SbTabT, masterName)
                 End If
                 If ChkMstGen1 = True Then Exit Sub
             Next
 
         ElseIf tc1.SelectedTab.Text = "COMPANY NAME" Then
-            a22 = "Compny Name"
+            masterName = "Compny Name"
             SbfldT = "PurchaseUnit"
             SbTabT = "MstItm"
-            ChkMstGen(SbfldT, SbTabT, a22)
+            ChkMstGen(SbfldT, SbTabT, masterName)
 
         ElseIf tc1.SelectedTab.Text = "UNIT" Then
-            a22 = "Unit"
+            masterName = "Unit"
             intii = 3
 
             For iii = 1 To intii
                 If iii = 1 Then
                     SbfldT = "Unit"
                     SbTabT = "MstItm"
-                    ChkMstGen(SbfldT, SbTabT, a22)
+                    ChkMstGen(SbfldT, SbTabT, masterName)
                 End If
                 If iii = 2 Then
                     SbfldT = "Unit"
                     SbTabT = "trnissuel"
-                    ChkMstGen(SbfldT, SbTabT, a22)
+                    ChkMstGen(SbfldT, SbTabT, masterName)
                 End If
                 If iii = 3 Then
                     SbfldT = "Unit"
                     SbTabT = "dispatchitem"
-                    ChkMstGen(SbfldT, SbTabT, a22)
+                    ChkMstGen(SbfldT, SbTabT, masterName)
                 End If
                 If ChkMstGen1 = True Then Exit Sub
             Next
 
 
         ElseIf tc1.SelectedTab.Text = "ITEM CATEGORY" Then
-            a22 = "Item Category"
+            masterName = "Item Category"
             SbfldT = "ItCate"
             SbTabT = "MstItm"
-            ChkMstGen(SbfldT, SbTabT, a22)
+            ChkMstGen(SbfldT, SbTabT, masterName)
 
         ElseIf tc1.SelectedTab.Text = "COMODITY" Then
             ' No usage check is made for this tab, so a delete goes straight to confirmation.
-            a22 = "Comodity"
+            masterName = "Comodity"
 
         ElseIf tc1.SelectedTab.Text = "CATEGORY" Then
-            a22 = "Category"
+            masterName = "Category"
             SbfldT = "cateid"
             SbTabT = "mstemp"
-            ChkMstGen(SbfldT, SbTabT, a22)
+            ChkMstGen(SbfldT, SbTabT, masterName)
 
         ElseIf tc1.SelectedTab.Text = "DESIGNATION" Then
-            a22 = "Designation"
+            masterName = "Designation"
             SbfldT = "desg1"
             SbTabT = "mstemp"
-            ChkMstGen(SbfldT, SbTabT, a22)
+            ChkMstGen(SbfldT, SbTabT, masterName)
 
         ElseIf tc1.SelectedTab.Text = "MODVATE TYPE" Then
-            a22 = "Modvat Type"
+            masterName = "Modvat Type"
             SbfldT = "ModvateType"
             SbTabT = "TrnGrn"
-            ChkMstGen(SbfldT, SbTabT, a22)
+            ChkMstGen(SbfldT, SbTabT, masterName)
 
         ElseIf tc1.SelectedTab.Text = "ISSUE HEAD" Then
-            a22 = "Issue Head"
+            masterName = "Issue Head"
             SbfldT = "IssueHead"
             SbTabT = "TrnIssue"
-            ChkMstGen(SbfldT, SbTabT, a22)
+            ChkMstGen(SbfldT, SbTabT, masterName)
 
         ElseIf tc1.SelectedTab.Text = "GRN HEAD" Then
-            a22 = "GRN Head"
+            masterName = "GRN Head"
             SbfldT = "GrnHead"
             SbTabT = "TrnGRN"
-            ChkMstGen(SbfldT, SbTabT, a22)
+            ChkMstGen(SbfldT, SbTabT, masterName)
 
         ElseIf tc1.SelectedTab.Text = "REGCOLOUM" Then
-            a22 = "REGCOLOUM"
+            masterName = "REGCOLOUM"
             SbfldT = "regcol"
             SbTabT = "TrnGRN"
-            ChkMstGen(SbfldT, SbTabT, a22)
+            ChkMstGen(SbfldT, SbTabT, masterName)
         End If
     End Sub
 
