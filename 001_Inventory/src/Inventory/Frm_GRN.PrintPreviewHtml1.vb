@@ -33,7 +33,7 @@ Partial Public Class Frm_GRN
 
         Dim mdate As String
 
-        Dim tndo As Integer
+        Dim totalrecord As Integer
         Dim MaxRecord As Integer
 
         Dim commcmbid As Integer
@@ -54,7 +54,7 @@ Partial Public Class Frm_GRN
 
         Try
 
-            tndo = 0
+            totalrecord = 0
             Pline = 0
             NewPage = 1
 
@@ -386,26 +386,26 @@ Partial Public Class Frm_GRN
             ' record. A branch with no record throws here, and the Catch reports it, leaving
             ' partial HTML in f2.
             f2.WriteLine(" <tr> <td class =""lblHead"" style=""width: 635px ; "" align=""CENTER""><b>" + dsCname.Tables(0).Rows(0).ItemArray(0) + "</b></td> </tr>")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
             Pline = Pline + 1
             f2.WriteLine(" <tr> <td class =""lblHead"" style=""width: 635px"" align=""CENTER"">" + dsCname.Tables(0).Rows(0).ItemArray(1) + "</td> </tr>")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
             Pline = Pline + 1
             f2.WriteLine(" <tr> <td class =""lblHead"" style=""width: 635px"" align=""CENTER"">" + dsCname.Tables(0).Rows(0).ItemArray(2) + "</td> </tr>")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
             Pline = Pline + 1
             f2.WriteLine(" <tr> <td class =""lblHead"" style=""width: 635px"" align=""Left"">Print-Out Date Time : " & ServerDateTime & "</td> </tr>")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
             Pline = Pline + 1
             f2.WriteLine(" <tr> <td class =""lblHead"" style=""width: 635px; height: 18px;"" align=""CENTER""><span style=""text-decoration: underline""><strong>Goods Received Note</strong></span></td> </tr>")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
             Pline = Pline + 1
 
             f2.WriteLine(" <tr> ")
             f2.WriteLine(" <td class =""lblHead"" style=""width: 635px; height: 29px"">")
 
             f2.WriteLine(" <table border=""0"" cellpadding=""0"" cellspacing=""0"" style=""width: 635px""> ")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
             Pline = Pline + 1
 
 
@@ -421,7 +421,7 @@ Partial Public Class Frm_GRN
             f2.WriteLine(" <tr> ")
             f2.WriteLine(" <td class =""lblHead"" align=""left"" style=""height: 4px; width: 435px;"">GRN No : " + ds.Tables(0).Rows(0).ItemArray(1).ToString + "</td> ")
             f2.WriteLine(" <td class =""lblHead"" align=""center""  style=""height: 4px; width: 200px;"">GRN Date : " + fdat + "</td> ")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
             Pline = Pline + 1
             f2.WriteLine(" </tr>")
 
@@ -439,7 +439,7 @@ Partial Public Class Frm_GRN
                 f2.WriteLine(" Bill No : " + ds.Tables(0).Rows(0).ItemArray(3).ToString + " </td>")
                 f2.WriteLine(" <td class =""lblHead"" align=""center"" style=""width: 200px"">Bill Date : " + tdat + "</td>")
                 f2.WriteLine(" </tr>")
-                tndo = tndo + 1
+                totalrecord = totalrecord + 1
                 Pline = Pline + 1
             End If
 
@@ -451,7 +451,7 @@ Partial Public Class Frm_GRN
                 f2.WriteLine(" Party Name : " + ds.Tables(0).Rows(0).ItemArray(5).ToString + "")
                 f2.WriteLine(" </td>")
                 f2.WriteLine(" </tr>")
-                tndo = tndo + 1
+                totalrecord = totalrecord + 1
                 Pline = Pline + 1
             End If
             f2.WriteLine(" </table>")
@@ -464,7 +464,7 @@ Partial Public Class Frm_GRN
 
 
             f2.WriteLine(" <table style=""width: 635px""  cellpadding=""0"" cellspacing=""0"">")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
             Pline = Pline + 1
             f2.WriteLine(" <tr>")
             f2.WriteLine(" <td   style=""height: 13px; width: 15px; border-top: black thin solid; border-bottom: black thin solid; ""><h3>#</h3></td>")
@@ -492,10 +492,10 @@ Partial Public Class Frm_GRN
 
             f2.WriteLine(" </tr>")
 
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
             Pline = Pline + 1
 
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
             Pline = Pline + 1
 
             a = 0
@@ -522,19 +522,19 @@ Partial Public Class Frm_GRN
 
                     f2.WriteLine("</table>")
                     f2.WriteLine("<p style = page-break-after:always> </p>")
-                    tndo = tndo + 1
+                    totalrecord = totalrecord + 1
 
                     Pline = Pline + 1
                     NewPage = NewPage + 1
 
 
-                    tndo = tndo + 1
+                    totalrecord = totalrecord + 1
                     ' Pline restarts at 7 rather than 0 for the new page, then counts the repeated
                     ' header. The MaxLine padding below therefore measures only this page.
                     Pline = 7
 
                     f2.WriteLine(" <table border=""0"" cellpadding=""0"" cellspacing=""0"" style=""width: 635px""> ")
-                    tndo = tndo + 1
+                    totalrecord = totalrecord + 1
                     Pline = Pline + 1
 
 
@@ -547,7 +547,7 @@ Partial Public Class Frm_GRN
                     f2.WriteLine(" <tr> ")
                     f2.WriteLine(" <td class =""lblHead"" align=""left"" style=""height: 4px; width: 435px;"">GRN No : " + ds.Tables(0).Rows(0).ItemArray(1).ToString + "</td> ")
                     f2.WriteLine(" <td class =""lblHead"" align=""center""  style=""height: 4px; width: 200px;"">GRN Date : " + fdat + "</td> ")
-                    tndo = tndo + 1
+                    totalrecord = totalrecord + 1
                     Pline = Pline + 1
                     f2.WriteLine(" </tr>")
 
@@ -564,7 +564,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" Bill No : " + ds.Tables(0).Rows(0).ItemArray(3).ToString + " </td>")
                         f2.WriteLine(" <td class =""lblHead"" align=""center"" style=""width: 200px"">Date : " + tdat + "</td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
                         Pline = Pline + 1
                     End If
 
@@ -575,7 +575,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" Party Name : " + ds.Tables(0).Rows(0).ItemArray(5).ToString + "")
                         f2.WriteLine(" </td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
                         Pline = Pline + 1
                     End If
                     f2.WriteLine(" </table>")
@@ -588,7 +588,7 @@ Partial Public Class Frm_GRN
 
 
                     f2.WriteLine(" <table style=""width: 635px""  cellpadding=""0"" cellspacing=""0"">")
-                    tndo = tndo + 1
+                    totalrecord = totalrecord + 1
                     Pline = Pline + 1
                     f2.WriteLine(" <tr>")
                     f2.WriteLine(" <td   style=""height: 13px; width: 15px; border-top: black thin solid; border-bottom: black thin solid; ""><h3>#</h3></td>")
@@ -616,10 +616,10 @@ Partial Public Class Frm_GRN
 
                     f2.WriteLine(" </tr>")
 
-                    tndo = tndo + 1
+                    totalrecord = totalrecord + 1
                     Pline = Pline + 1
 
-                    tndo = tndo + 1
+                    totalrecord = totalrecord + 1
                     Pline = Pline + 1
 
                     f2.WriteLine(" <tr>")
@@ -645,7 +645,7 @@ Partial Public Class Frm_GRN
 
                     f2.WriteLine(" <td align=""right"" style=""height: 15px; width: 80px;""><p>" + Microsoft.VisualBasic.Compatibility.VB6.Format(dset.Tables(0).Rows(i).ItemArray(14).ToString, "0.00") + "</p></td>")
                     f2.WriteLine(" </tr>")
-                    tndo = tndo + 1
+                    totalrecord = totalrecord + 1
 
                     Pline = Pline + 1
                 Else
@@ -672,7 +672,7 @@ Partial Public Class Frm_GRN
 
                     f2.WriteLine(" <td align=""right"" style=""height: 15px; width: 80px;""><p>" + Microsoft.VisualBasic.Compatibility.VB6.Format(dset.Tables(0).Rows(i).ItemArray(14).ToString, "0.00") + "</p></td>")
                     f2.WriteLine(" </tr>")
-                    tndo = tndo + 1
+                    totalrecord = totalrecord + 1
 
                     Pline = Pline + 1
                 End If
@@ -690,13 +690,13 @@ Partial Public Class Frm_GRN
 
                 For iii = Pline To MaxLine
                     f2.WriteLine("<tr><td class =""lblHead"">&nbsp</td></tr>")
-                    tndo = tndo + 1
+                    totalrecord = totalrecord + 1
                     Pline = Pline + 1
                 Next
 
             End If
 
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
 
 
             Pline = Pline + 1
@@ -717,31 +717,31 @@ Partial Public Class Frm_GRN
             f2.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px; border-top: black thin solid ; border-bottom: black thin solid"" align=""right""  >" + Microsoft.VisualBasic.Compatibility.VB6.Format(a.ToString(), "0.00") + "</td>")
             f2.WriteLine(" </tr>")
 
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
 
             Pline = Pline + 1
 
 
             Dim VatArray(28) As String
-            Dim ttll, kkk As Integer
+            Dim cntt, tvar As Integer
 
-            kkk = 0
+            tvar = 0
             ' A slot whose percent and amount are both zero is blanked, and the printing loop
             ' skips blank slots, so such a slot prints no line. VatArray(28) holds indexes 0 to
             ' 28, but only 0 to 27 are filled.
-            For ttll = 0 To 13
+            For cntt = 0 To 13
 
-                If dsetVatDet.Tables(0).Rows(0).ItemArray(kkk) = 0 And dsetVatDet.Tables(0).Rows(0).ItemArray(kkk + 1) = 0 Then
+                If dsetVatDet.Tables(0).Rows(0).ItemArray(tvar) = 0 And dsetVatDet.Tables(0).Rows(0).ItemArray(tvar + 1) = 0 Then
 
-                    VatArray(kkk) = ""
-                    VatArray(kkk + 1) = ""
+                    VatArray(tvar) = ""
+                    VatArray(tvar + 1) = ""
 
                 Else
-                    VatArray(kkk) = dsetVatDet.Tables(0).Rows(0).ItemArray(kkk).ToString
-                    VatArray(kkk + 1) = dsetVatDet.Tables(0).Rows(0).ItemArray(kkk + 1).ToString
+                    VatArray(tvar) = dsetVatDet.Tables(0).Rows(0).ItemArray(tvar).ToString
+                    VatArray(tvar + 1) = dsetVatDet.Tables(0).Rows(0).ItemArray(tvar + 1).ToString
 
                 End If
-                kkk = kkk + 2
+                tvar = tvar + 2
             Next
 
             Dim ki, kj As Integer
@@ -757,7 +757,7 @@ Partial Public Class Frm_GRN
             f2.WriteLine(" <td style=""width: 272px; height: 18px; border-bottom: black thin solid"" align=""Right""><h4>&nbsp;</h4></td>")
 
             f2.WriteLine(" </tr>")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
 
             Pline = Pline + 1
 
@@ -787,7 +787,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
 
@@ -813,7 +813,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
                     End If
@@ -834,7 +834,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
 
@@ -857,7 +857,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
 
@@ -879,7 +879,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
                     End If
@@ -900,7 +900,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
                     End If
@@ -921,7 +921,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
                     End If
@@ -942,7 +942,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
                     End If
@@ -964,7 +964,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
                     End If
@@ -985,7 +985,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
                     End If
@@ -1006,7 +1006,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
                     End If
@@ -1027,7 +1027,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
                     End If
@@ -1048,7 +1048,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
                     End If
@@ -1069,7 +1069,7 @@ Partial Public Class Frm_GRN
                         f2.WriteLine(" <td style=""width: 89px; height: 18px"" align=""right""><p>" + Format(Val(VatArray(ki)), "0.00") + "</p></td>")
                         f2.WriteLine(" <td style=""width: 272px; height: 18px"" align=""Right""><p>&nbsp;</p></td>")
                         f2.WriteLine(" </tr>")
-                        tndo = tndo + 1
+                        totalrecord = totalrecord + 1
 
                         Pline = Pline + 1
                     End If
@@ -1085,7 +1085,7 @@ Partial Public Class Frm_GRN
             f2.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid;border-Top: black thin solid""><b>Total Amount : </b>" + rrr.NumToText(ds.Tables(0).Rows(0).ItemArray(6)) + "</td>")
             f2.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px;border-bottom: black thin solid;border-Top: black thin solid;border-Top: black thin solid"" align=""right""  >" + Microsoft.VisualBasic.Compatibility.VB6.Format(ds.Tables(0).Rows(0).ItemArray(6).ToString, "0.00") + "</td>")
             f2.WriteLine(" </tr>")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
 
             Pline = Pline + 1
 
@@ -1095,7 +1095,7 @@ Partial Public Class Frm_GRN
             f2.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Passing Amount : </b>" + rrr.NumToText(ds.Tables(0).Rows(0).ItemArray(7)) + "</td>")
             f2.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px;border-bottom: black thin solid"" align=""right""  >" + Microsoft.VisualBasic.Compatibility.VB6.Format(ds.Tables(0).Rows(0).ItemArray(7).ToString, "0.00") + "</td>")
             f2.WriteLine(" </tr>")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
 
             Pline = Pline + 1
             f2.WriteLine(" </table>")
@@ -1105,7 +1105,7 @@ Partial Public Class Frm_GRN
             f2.WriteLine(" <tr>")
             f2.WriteLine(" <td class =""lblHead"" style=""width: 635px"">&nbsp</td>")
             f2.WriteLine(" </tr>")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
 
             Pline = Pline + 1
 
@@ -1113,7 +1113,7 @@ Partial Public Class Frm_GRN
             f2.WriteLine(" <tr>")
             f2.WriteLine(" <td class =""lblHead"" style=""width: 635px"">&nbsp</td>")
             f2.WriteLine(" </tr>")
-            tndo = tndo + 1
+            totalrecord = totalrecord + 1
 
             Pline = Pline + 1
 
