@@ -47,7 +47,7 @@ Partial Public Class Frm_GRN
         Dim a As Double
 
         Dim k, I3, cc, cntr, chkIdx, iii As Integer
-        Dim Result, Var21, j1, s As String
+        Dim Result, j1, s As String
         Dim MYAr2() As String
         Dim icParams As New System.Collections.Generic.List(Of SqlParameter)
 
@@ -193,8 +193,7 @@ Partial Public Class Frm_GRN
                         ' the series and part 1 as the number. An entry with no space makes
                         ' MYAr2(1) throw, and the Catch reports it.
                         MYAr2 = Result.Split(" ")
-                        Var21 = MYAr2(1)
-                        j1 = Var21
+                        j1 = MYAr2(1)
                         If hfqry1 = "" Then
                             ' Suffixing the list index keeps each parameter name unique in the
                             ' command. Numbers and series use different prefixes, so the two lists
@@ -233,8 +232,7 @@ Partial Public Class Frm_GRN
 
                         Result = CheckedListBox1.Items(I3).ToString
                         MYAr2 = Result.Split(" ")
-                        Var21 = MYAr2(0)
-                        s = Var21
+                        s = MYAr2(0)
                         If hfqry1 = "" Then
                             whr = whr & "@IcSeries" & I3 & ","
                         Else
