@@ -383,8 +383,7 @@ Partial Public Class Frm_Encloser
             j = 4
             If (Convert.ToString(dr.GetValue(4)) <> " ") And (dr.IsDBNull(4) = False) Then
                 ' EntNo goes in column 4. It is the key PrintPreviewHtml reads from txtcode.
-                Dim di As Int64 = dr.GetInt64(4)
-                s = di.ToString
+                s = dr.GetInt64(4).ToString
                 MSF1.set_TextMatrix(k, j, s.ToString)
             End If
             k = k + 1

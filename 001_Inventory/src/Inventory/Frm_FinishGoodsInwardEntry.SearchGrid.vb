@@ -25,13 +25,11 @@ Partial Public Class Frm_FinishGoodsInwardEntry
     ''' Today within the year gives the first of this month to today; otherwise the whole year.
     ''' </summary>
     Sub SetFromToDate()
-        Dim ystdates As String
         Dim servdate As String
         Dim formatdate As String
         formatdate = "dd/mm/yyyy"
         servdate = VB6.Format(ServerDateTime, formatdate)
-        ystdates = accountye
-        Dim varrys() As String = ystdates.Split(" ")
+        Dim varrys() As String = accountye.Split(" ")
         If Not (CDate(servdate) < CDate(varrys(0)) OrElse CDate(servdate) > CDate(varrys(5))) Then
             dtpfrom.Text = "01" & "/" & sermon & "/" & seryear
             dtpto.Text = servdate

@@ -60,8 +60,7 @@ Public Class Frm_GPClearance
     Sub SetFromToDate()
         Dim w() As String
         Dim dt As String = VB6.Format(ServerDateTime, "dd/mm/yyyy")
-        Dim accyr As String = accountye
-        w = accyr.Split(" "c)
+        w = accountye.Split(" "c)
         ' If the server date falls inside the accounting year, the range is the 1st of this month
         ' to today. Otherwise it is the whole year, from the first token to the sixth token of
         ' accountye.

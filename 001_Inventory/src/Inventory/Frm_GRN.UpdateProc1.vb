@@ -338,13 +338,11 @@ Partial Public Class Frm_GRN
                 sql = "Set Transaction Isolation Level Read Uncommitted Select CdLed From MstLedger Where LedNme = '" & Replace(GridtxtAcHd.TextBox1.Text, "'", "''") & "'"
                 jvacctcode = CmdExeScalar(sql, "")
 
-                Dim det As String
                 Dim Jvdet() As String
 
-                det = TxtJvNo.Text
                 ' TxtJvNo must read "series-number", e.g. "JV-12" gives series "JV" and number
                 ' "12". Without a hyphen Jvdet(1) throws and the whole save rolls back.
-                Jvdet = det.Split("-"c)
+                Jvdet = TxtJvNo.Text.Split("-"c)
 
                 ' DiffAmt and Ta15 both get passing amount minus bill amount to two places, e.g.
                 ' 1050 - 1000 gives "50.00". Text that cannot convert to a number throws and rolls

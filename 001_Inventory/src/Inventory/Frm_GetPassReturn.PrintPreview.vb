@@ -53,10 +53,7 @@ Partial Public Class Frm_GetPassReturn
             ' more than 60 lines and takes the page-break sizing branch.
             pl = (pl1) / 60
             If pl > 1 Then
-                Dim vPlCng, PL2 As String
-                vPlCng = pl
-                PL2 = CStr(Fix(CDbl(vPlCng)))
-                strtxt = PL2
+                strtxt = CStr(Fix(CDbl(pl)))
                 ' Each extra page repeats five header lines, hence the factor of 5 per page on top
                 ' of the base size and item count.
                 ReDim Str(MLine + dset.Tables(0).Rows.Count + (CInt(strtxt) + 1) * 5)
