@@ -406,7 +406,7 @@ Partial Public Class Frm_GRN
             Dim qryt As String
             Dim qryt1 As String
             Dim c As Integer, co As Integer
-            Dim coks1 As SqlClient.SqlConnection
+            Dim conn As SqlClient.SqlConnection
             Dim dr As SqlClient.SqlDataReader
             cnt1 = CheckedListBox1.Items.Count.ToString
             cnt = CheckedListBox1.CheckedItems.Count.ToString
@@ -462,7 +462,7 @@ Partial Public Class Frm_GRN
                     ' BildMSf_Wo reads the shared sql field, so it must run here, before sql is
                     ' replaced by the total query below.
                     Call BildMSf_Wo()
-                    coks1 = cn
+                    conn = cn
                     sql = "SELECT DISTINCT    TrnTender.OrderNo, TrnTender.Totamt"
 
                     sql = sql & " FROM         TrnTenderL INNER JOIN"
@@ -470,9 +470,9 @@ Partial Public Class Frm_GRN
 
                     sql = sql & " WHERE     (TrnTender.IsEditDel = 'c') AND TrnTender.actualedt is not null and TrnTender.actualsdt is not null"
                     sql = sql & hfqry1
-                    cmd = New SqlClient.SqlCommand(sql, coks1)
-                    coks1.Close()
-                    coks1.Open()
+                    cmd = New SqlClient.SqlCommand(sql, conn)
+                    conn.Close()
+                    conn.Open()
                     dr = cmd.ExecuteReader()
                     ' The Totamt of every returned order is added up for the amount and the
                     ' assessable value.
@@ -505,12 +505,12 @@ Partial Public Class Frm_GRN
         Dim Txt As String
         Txt = ""
         MSFWo.Visible = True
-        Dim coks1 As SqlClient.SqlConnection
+        Dim conn As SqlClient.SqlConnection
         Dim dr As SqlClient.SqlDataReader
-        coks1 = cn
-        cmd = New SqlClient.SqlCommand(sql, coks1)
-        coks1.Close()
-        coks1.Open()
+        conn = cn
+        cmd = New SqlClient.SqlCommand(sql, conn)
+        conn.Close()
+        conn.Open()
         dr = cmd.ExecuteReader()
         ' Setting Rows to 1 and then 2 clears the grid down to a single empty data row.
         MSFWo.Rows = 1
@@ -567,7 +567,7 @@ Partial Public Class Frm_GRN
 
         End While
         dr.Close()
-        coks1.Close()
+        conn.Close()
     End Sub
 
     Private Sub cmbcomd_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbcomd.SelectedIndexChanged
