@@ -10,7 +10,7 @@ Partial Public Class Frm_GRN
 #End Region
 
     Private Sub btnsave1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave1.Click
-        Dim gtcdn, gt As Integer
+        Dim newGrnNo, gt As Integer
         Dim ct As String
         If ChkMonthEnd("GRN", mtbgrndate.Text) = True Then
             MsgBox("This Month Already Close, You Can Not Insert/Update/Delete Data For This Month", MsgBoxStyle.Critical, devlop)
@@ -123,10 +123,10 @@ Here:
                 If dr.Read Then
                     If Convert.ToString(dr.GetValue(0)) <> "" And Not dr.IsDBNull(0) Then
                         ct = dr.GetInt64(0)
-                        gtcdn = ct
-                        gtcdn = gtcdn + 1
-                        MsgBox("Duplicate GRN No. " & txtgrnno.Text & " New GRN No. " & gtcdn)
-                        txtgrnno.Text = gtcdn
+                        newGrnNo = ct
+                        newGrnNo = newGrnNo + 1
+                        MsgBox("Duplicate GRN No. " & txtgrnno.Text & " New GRN No. " & newGrnNo)
+                        txtgrnno.Text = newGrnNo
                     Else : txtgrnno.Text = 1
                     End If
                     dr.Close()
