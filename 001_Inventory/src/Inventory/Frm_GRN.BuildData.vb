@@ -474,7 +474,7 @@ Partial Public Class Frm_GRN
                 BildMSf_Wo()
             Else
                 Dim total As Integer = 0, tamt As Double = 0, camt As Integer = 0, hfqry As String = "", ICqry As String = "", Sno As Integer = 0
-                Dim sql40 As String = ""
+                Dim minType As String = ""
                 Dim PEntNo As Integer = 0
                 Dim ICNo As String, ICSeries As String
                 ' Each checked certificate adds its own series and number pair, joined with OR,
@@ -555,11 +555,11 @@ Partial Public Class Frm_GRN
                 cmd = New SqlClient.SqlCommand(sql, cn)
                 dr = cmd.ExecuteReader()
                 If dr.Read() Then
-                    sql40 = dr.GetString(0)
+                    minType = dr.GetString(0)
                 Else
-                    sql40 = ""
+                    minType = ""
                 End If
-                If sql40 = "D" Then
+                If minType = "D" Then
                     If cbimtoimvat.Checked = True Then
                         sql = "SELECT TrnInspection.ICSeries, TrnInspection.CdICNo, MstItm.ItemNo, MstItm.ItemNmE, " & _
                       "TrnMINL.ChlnQty, TrnMINL.RecdQty, TrnMINL.Approvedqty, TrnMINL.Rate, " & _
@@ -710,7 +710,7 @@ Partial Public Class Frm_GRN
                     End If
                     ' This must match the query chosen above: for "D", ordinal 16 is AutoNo;
                     ' otherwise 16 is PORate and 17 is AutoNo.
-                    If sql40 = "D" Then
+                    If minType = "D" Then
                         If Convert.ToString(dr.GetValue(16)) <> " " And Not IsDBNull(dr.GetValue(16)) Then
                             ' AutoNo is read with GetInt32, so the column has to be a 32-bit
                             ' integer; it goes to grid column 40.
