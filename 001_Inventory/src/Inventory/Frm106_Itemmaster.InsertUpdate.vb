@@ -58,7 +58,7 @@ Partial Public Class Frm106_Itemmaster
                 Trans = ConCommit.BeginTransaction
                 CmdCommit.Transaction = Trans
 
-                Dim str24 As String = ""
+                Dim taxGrpCode As String = ""
 
                 Dim cdgroup, cdbrand, cdprodgrp, cdloc, cddept, pcd(0) As String
                 cdgroup = getmstid("ITEM GROUP", Gridtxt1.TextBox1.Text)
@@ -86,10 +86,10 @@ Partial Public Class Frm106_Itemmaster
                 dr1 = cmd1.ExecuteReader
                 If dr1.HasRows = True Then
                     While dr1.Read
-                        str24 = System.Convert.ToString(dr1.GetInt32(0))
+                        taxGrpCode = System.Convert.ToString(dr1.GetInt32(0))
                     End While
                 Else
-                    str24 = ""
+                    taxGrpCode = ""
                 End If
                 cn.Close()
 
@@ -130,7 +130,7 @@ Partial Public Class Frm106_Itemmaster
                 CmdCommit.Parameters.AddWithValue("@poqty", txtpoqty.Text)
                 CmdCommit.Parameters.AddWithValue("@inwardqtyplusminus", cmbinwardqty.Text)
                 CmdCommit.Parameters.AddWithValue("@inwardqty", txtinwardqty.Text)
-                CmdCommit.Parameters.AddWithValue("@taxgrp", str24.ToString)
+                CmdCommit.Parameters.AddWithValue("@taxgrp", taxGrpCode.ToString)
                 CmdCommit.Parameters.AddWithValue("@prodgrp", cdprodgrp.ToString)
                 CmdCommit.Parameters.AddWithValue("@loc", cdloc.ToString)
                 CmdCommit.Parameters.AddWithValue("@dept", cddept.ToString)
@@ -332,7 +332,7 @@ Partial Public Class Frm106_Itemmaster
                 Trans = ConCommit.BeginTransaction
                 CmdCommit.Transaction = Trans
 
-                Dim str24 As String = ""
+                Dim taxGrpCode As String = ""
 
                 Dim cdgroup, cdbrand, cdprodgrp, cdloc, cddept, pcd(0) As String
                 Dim CodeNo As Integer
@@ -364,10 +364,10 @@ Partial Public Class Frm106_Itemmaster
                 dr1 = cmd1.ExecuteReader
                 If dr1.HasRows = True Then
                     While dr1.Read
-                        str24 = System.Convert.ToString(dr1.GetInt32(0))
+                        taxGrpCode = System.Convert.ToString(dr1.GetInt32(0))
                     End While
                 Else
-                    str24 = ""
+                    taxGrpCode = ""
                 End If
                 cn.Close()
 
@@ -406,7 +406,7 @@ Partial Public Class Frm106_Itemmaster
                 CmdCommit.Parameters.AddWithValue("@poqty", txtpoqty.Text)
                 CmdCommit.Parameters.AddWithValue("@inwardqtyplusminus", cmbinwardqty.Text)
                 CmdCommit.Parameters.AddWithValue("@inwardqty", txtinwardqty.Text)
-                CmdCommit.Parameters.AddWithValue("@taxgrp", str24.ToString)
+                CmdCommit.Parameters.AddWithValue("@taxgrp", taxGrpCode.ToString)
                 CmdCommit.Parameters.AddWithValue("@prodgrp", cdprodgrp.ToString)
                 CmdCommit.Parameters.AddWithValue("@loc", cdloc.ToString)
                 CmdCommit.Parameters.AddWithValue("@dept", cddept.ToString)
