@@ -19,11 +19,11 @@ Partial Public Class Frm_GRN
         Dim inspectquery As String
 
         Dim aaInspectionno As Integer
-        Dim aadiv As String
+        Dim icCdNo As String
         Dim aastatus As String
         Dim aaqty As String
         Dim aamentioninlabel As String
-        Dim aacheckflag As String
+        Dim icSeries As String
 
         Dim Schr As String
         Dim shf, shfs As Integer
@@ -250,16 +250,16 @@ Partial Public Class Frm_GRN
                         Dim tdetail As String = Me.CheckedListBox1.Items.Item(aaInspectionno).ToString()
                         Dim ttpdetail() As String = tdetail.Split(New Char() {" "c})
 
-                        aacheckflag = ttpdetail(0)
-                        aadiv = ttpdetail(1)
+                        icSeries = ttpdetail(0)
+                        icCdNo = ttpdetail(1)
 
                         sql = "SELECT TrnMIN.BillNo, TrnMIN.BillDt, TrnMIN.Amt, TrnMIN.TotAmt, TrnMIN.IToI, TrnMIN.AssVal, TrnMIN.RndOff," & _
                         "TrnMIN.Expenses FROM TrnInspection INNER JOIN " & _
                     "TrnMIN ON TrnInspection.MinEntNo = TrnMIN.EntNo where TrnInspection.IsEditDel='C' and TrnInspection.CdICNo = @CdICNo AND TrnInspection.ICSeries = @ICSeries and TrnInspection.Branch=@Branch"
 
                         cmd = New SqlCommand(sql, cn)
-                        cmd.Parameters.AddWithValue("@CdICNo", aadiv.ToString)
-                        cmd.Parameters.AddWithValue("@ICSeries", aacheckflag.ToString)
+                        cmd.Parameters.AddWithValue("@CdICNo", icCdNo.ToString)
+                        cmd.Parameters.AddWithValue("@ICSeries", icSeries.ToString)
                         cmd.Parameters.AddWithValue("@Branch", branchno.ToString)
                         cn.Close()
                         cn.Open()
