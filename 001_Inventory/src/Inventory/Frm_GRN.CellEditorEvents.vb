@@ -26,18 +26,18 @@ Partial Public Class Frm_GRN
             ElseIf cbimtoimvat.Checked = True Then
 
                 If cmbcomd.Text <> "" And mtbgrndate.Text.Trim <> "/  /" Then
-                    Dim tefindex As Integer
+                    Dim taxRow As Integer
                     MSFTax.Row = 1
                     MSFTax.Col = 3
-                    For tefindex = MSFTax.Row To MSFTax.Rows - 1
+                    For taxRow = MSFTax.Row To MSFTax.Rows - 1
                         ' With Col fixed at 3, this picks the first tax row that is not cashrow,
                         ' vatrow or avatrow. Those rows are filled from the item grid.
-                        If (MSFTax.Col = 3 And tefindex <> cashrow Or MSFTax.Col = 4 And tefindex <> cashrow) And (MSFTax.Col = 3 And tefindex <> vatrow Or MSFTax.Col = 4 And tefindex <> vatrow) And (MSFTax.Col = 3 And tefindex <> avatrow Or MSFTax.Col = 4 And tefindex <> avatrow) Then
-                            If tefindex = MSFTax.Rows Then
+                        If (MSFTax.Col = 3 And taxRow <> cashrow Or MSFTax.Col = 4 And taxRow <> cashrow) And (MSFTax.Col = 3 And taxRow <> vatrow Or MSFTax.Col = 4 And taxRow <> vatrow) And (MSFTax.Col = 3 And taxRow <> avatrow Or MSFTax.Col = 4 And taxRow <> avatrow) Then
+                            If taxRow = MSFTax.Rows Then
                                 Tot_Amt(Val(txtassval.Text))
                                 txtrmks.Focus()
                             Else
-                                MSFTax.Row = tefindex
+                                MSFTax.Row = taxRow
                                 MSFTax.Col = 3
                                 Call SetTextBox1()
                                 Exit For
