@@ -976,7 +976,7 @@ Public Class Frm112_Opening
         Dim locid, k As Integer
         Dim puq As Double
 
-        If Val(txtunitqty.Text) < Convert.ToDouble(CLng(Val(MSF.get_TextMatrix(row, 9)))) And Val(txtpurqty.Text) < Convert.ToDouble(Val(MSF.get_TextMatrix(row, 13))) Then
+        If Val(txtunitqty.Text) < Convert.ToDouble(CLng(Val(MSF.get_TextMatrix(row, 9)))) And Val(txtpurqty.Text) < Val(MSF.get_TextMatrix(row, 13)) Then
             MsgBox("QTY Is Not Less Then Issue Qty !!", MsgBoxStyle.OkOnly, MsgTitle)
             txtunitqty.Focus()
             Exit Sub
