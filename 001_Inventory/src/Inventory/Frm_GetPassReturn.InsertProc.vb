@@ -11,7 +11,7 @@ Partial Public Class Frm_GetPassReturn
         Dim Cd As String
 
         Dim itm, Entdt As String
-        Dim dirts, cdmk, insepq As String
+        Dim directIcCode, insertSql, passType As String
         Dim pkingqty1 As Integer = 0
         Dim Party As String
 
@@ -41,11 +41,11 @@ Partial Public Class Frm_GetPassReturn
         ' DirectIC code: DIRECT gives "D", ISSUE gives "IS", and any other text, including
         ' INSPECTION CLEARANCE, gives "IC".
         If cmbdirectic.Text.ToUpper = "DIRECT" Then
-            dirts = "D"
+            directIcCode = "D"
         ElseIf cmbdirectic.Text.ToUpper = "ISSUE" Then
-            dirts = "IS"
+            directIcCode = "IS"
         Else
-            dirts = "IC"
+            directIcCode = "IC"
         End If
 
         If cmbdirectic.Text.ToUpper = "ISSUE" Then
@@ -103,11 +103,11 @@ Partial Public Class Frm_GetPassReturn
         End If
 
         itm = ""
-        cdmk = ""
-        insepq = ""
+        insertSql = ""
+        passType = ""
 
         itm = cmbdirectic.Text.ToUpper.ToString
-        insepq = cmbgatepass.Text
+        passType = cmbgatepass.Text
 
         ' Everything from here to Commit runs on ConCommit in one transaction: the header, every
         ' line and the RtnQty update are saved together or not at all. The lookups inside the loop
@@ -118,27 +118,27 @@ Partial Public Class Frm_GetPassReturn
         ' The header insert has three shapes. ISSUE also writes ISSSeries/ISSNo, and a
         ' non-returnable inspection clearance also writes ICSeries/ICNo.
         If itm = "DIRECT" Then
-            cdmk = "insert into TrnGPR(EntNo,Series,GPNo,GPDt,GPTyp,CdPartyNm,VehicleNo,Purpose,Remrks,CdUser,Host,IsEditDel,Branchno,DirectIC,ClrStus) values(@EntNo,@Series,@GPNo,@GPDt,'" & cmb & "','" & Party.ToString & "',@VehicleNo,@Purpose,@Remrks,'" & Convert.ToString(UserCode) & "','" & Convert.ToString(host1) & "','C','" & branchno.ToString & "','" & dirts & "','" & ClrStus01 & "')"
+            insertSql = "insert into TrnGPR(EntNo,Series,GPNo,GPDt,GPTyp,CdPartyNm,VehicleNo,Purpose,Remrks,CdUser,Host,IsEditDel,Branchno,DirectIC,ClrStus) values(@EntNo,@Series,@GPNo,@GPDt,'" & cmb & "','" & Party.ToString & "',@VehicleNo,@Purpose,@Remrks,'" & Convert.ToString(UserCode) & "','" & Convert.ToString(host1) & "','C','" & branchno.ToString & "','" & directIcCode & "','" & ClrStus01 & "')"
 
         ElseIf itm = "ISSUE" Then
-            cdmk = "insert into TrnGPR(EntNo,Series,GPNo,GPDt,GPTyp,CdPartyNm,VehicleNo,Purpose,Remrks,CdUser,Host,IsEditDel,Branchno,DirectIC,ISSSeries,ISSNo,ClrStus) " & _
+            insertSql = "insert into TrnGPR(EntNo,Series,GPNo,GPDt,GPTyp,CdPartyNm,VehicleNo,Purpose,Remrks,CdUser,Host,IsEditDel,Branchno,DirectIC,ISSSeries,ISSNo,ClrStus) " & _
             "values(@EntNo,@Series,@GPNo, " & _
             "@GPDt,'" & cmb & "','" & Party.ToString & "',@VehicleNo, " & _
             "@Purpose,@Remrks,'" & Convert.ToString(UserCode) & "', " & _
             "'" & Convert.ToString(host1) & "','C','" & branchno.ToString & "', " & _
-            "'" & dirts & "',@ISSSeries,@ISSNo,'" & ClrStus01 & "')"
+            "'" & directIcCode & "',@ISSSeries,@ISSNo,'" & ClrStus01 & "')"
 
 
         ElseIf itm = "INSPECTION CLEARANCE" Then
-            If insepq = "Returnable" Then
-                cdmk = "insert into TrnGPR(EntNo,Series,GPNo,GPDt,GPTyp,CdPartyNm,VehicleNo,Purpose,Remrks,CdUser,Host,IsEditDel,Branchno,DirectIC,ClrStus) values(@EntNo,@Series,@GPNo,@GPDt,'" & cmb & "','" & Party.ToString & "',@VehicleNo,@Purpose,@Remrks,'" & Convert.ToString(UserCode) & "','" & Convert.ToString(host1) & "','C','" & branchno.ToString & "','" & dirts & "','" & ClrStus01 & "')"
+            If passType = "Returnable" Then
+                insertSql = "insert into TrnGPR(EntNo,Series,GPNo,GPDt,GPTyp,CdPartyNm,VehicleNo,Purpose,Remrks,CdUser,Host,IsEditDel,Branchno,DirectIC,ClrStus) values(@EntNo,@Series,@GPNo,@GPDt,'" & cmb & "','" & Party.ToString & "',@VehicleNo,@Purpose,@Remrks,'" & Convert.ToString(UserCode) & "','" & Convert.ToString(host1) & "','C','" & branchno.ToString & "','" & directIcCode & "','" & ClrStus01 & "')"
 
             Else
-                cdmk = "insert into TrnGPR(EntNo,Series,GPNo,GPDt,GPTyp,CdPartyNm,VehicleNo,Purpose,Remrks,CdUser,Host,IsEditDel,Branchno,ICSeries,ICNo,DirectIC,ClrStus) values(@EntNo,@Series,@GPNo,@GPDt,'" & cmb & "','" & Party.ToString & "',@VehicleNo,@Purpose,@Remrks,'" & Convert.ToString(UserCode) & "','" & Convert.ToString(host1) & "','C','" & branchno.ToString & "',@ICSeries,@ICNo,'" & dirts & "','" & ClrStus01 & "')"
+                insertSql = "insert into TrnGPR(EntNo,Series,GPNo,GPDt,GPTyp,CdPartyNm,VehicleNo,Purpose,Remrks,CdUser,Host,IsEditDel,Branchno,ICSeries,ICNo,DirectIC,ClrStus) values(@EntNo,@Series,@GPNo,@GPDt,'" & cmb & "','" & Party.ToString & "',@VehicleNo,@Purpose,@Remrks,'" & Convert.ToString(UserCode) & "','" & Convert.ToString(host1) & "','C','" & branchno.ToString & "',@ICSeries,@ICNo,'" & directIcCode & "','" & ClrStus01 & "')"
             End If
 
         End If
-        CmdCommit.CommandText = cdmk
+        CmdCommit.CommandText = insertSql
         ' Every parameter is added whatever shape was chosen. Parameters the chosen text never
         ' names are declared but not referenced, so one list serves all three inserts.
         CmdCommit.Parameters.Clear()
