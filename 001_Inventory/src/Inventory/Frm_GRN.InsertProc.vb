@@ -239,11 +239,11 @@ Partial Public Class Frm_GRN
                         cn.Close()
                         cn.Open()
 
-                        Dim rounum As String = Convert.ToString((cmd.ExecuteScalar()))
-                        If rounum = "" Then
+                        Dim lastRejectionNo As String = Convert.ToString((cmd.ExecuteScalar()))
+                        If lastRejectionNo = "" Then
                             rejectionno = "1"
                         Else
-                            rejectionno = Convert.ToString((Convert.ToInt32(rounum) + 1))
+                            rejectionno = Convert.ToString((Convert.ToInt32(lastRejectionNo) + 1))
                         End If
 
                         cn.Close()
