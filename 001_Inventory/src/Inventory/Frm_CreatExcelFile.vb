@@ -39,12 +39,12 @@ Public Class Frm_CreatExcelFile
             Else
                 ' GetChar is 1-based, so this tests the third character: "12) Cash" splits into
                 ' "12" and "Cash".
-                Dim tty As String = GetChar(ledName, 3)
-                If tty = ")" Then
+                Dim thirdChar As String = GetChar(ledName, 3)
+                If thirdChar = ")" Then
                     arrlednm = ledName.Split(")")
                     spilt1 = arrlednm(0).ToString
                     spilt2 = arrlednm(1).ToString.Trim
-                    tty = 0
+                    thirdChar = 0
                 End If
             End If
 
