@@ -112,19 +112,19 @@ Partial Public Class Frm_GetPassReturn
                 BItem = BItem + 1
                 Pline = Pline + 1
             End If
-            Dim vJVt As String
-            Dim vJVt1 As String
-            vJVt = ds.Tables(0).Rows(0).ItemArray(9).ToString
-            vJVt1 = ""
+            Dim directIcCode As String
+            Dim directIcText As String
+            directIcCode = ds.Tables(0).Rows(0).ItemArray(9).ToString
+            directIcText = ""
             ' An unrecognised DirectIC code leaves the type text blank rather than failing.
-            If vJVt = "D" Then
-                vJVt1 = "Direct"
-            ElseIf vJVt = "IC" Then
-                vJVt1 = "Inspection Clearance"
-            ElseIf vJVt = "IS" Then
-                vJVt1 = "Issue"
+            If directIcCode = "D" Then
+                directIcText = "Direct"
+            ElseIf directIcCode = "IC" Then
+                directIcText = "Inspection Clearance"
+            ElseIf directIcCode = "IS" Then
+                directIcText = "Issue"
             End If
-            Str(BItem) = (rrr.TxtL("G.P.Type   : " & vJVt1, 55)) & "Vehicle No. : " & ds.Tables(0).Rows(0).ItemArray(7).ToString
+            Str(BItem) = (rrr.TxtL("G.P.Type   : " & directIcText, 55)) & "Vehicle No. : " & ds.Tables(0).Rows(0).ItemArray(7).ToString
             BItem = BItem + 1
             Pline = Pline + 1
             Str(BItem) = "--------------------------------------------------------------------------------"
