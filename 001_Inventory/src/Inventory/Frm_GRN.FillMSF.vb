@@ -5,14 +5,11 @@ Partial Public Class Frm_GRN
     Inherits System.Windows.Forms.Form
 
     Private Sub FillMSF()
-        Dim abc, str, pocd, itcd, qod, abc001, abc00101, abc111, abc222, abc223, abc224, abc002, abc009, abc010, mcnt As Integer
-        Dim abcd As String
-        Dim abc003, abc225 As String
-        Dim abc111a As Boolean
+        Dim str, pocd, itcd, itemIndex, billNo, rowIndex, listIndex, mcnt As Integer
+        Dim icNo, inspectionNo As String
 
 
-        Dim abc331, abc332, abc333, abc334, abc114, abc115, abc116, abc117, abc331a As String
-        Dim abc331b, v, qty As Integer
+        Dim qty As Integer
 
         Dim grnac, newfamt, newfvat, InspecstatusNO, inspecStatus, inspecScrapQty As String
         Dim myarray() As String
@@ -22,11 +19,11 @@ Partial Public Class Frm_GRN
         Dim inspectquery As String
 
         Dim aaInspectionno As Integer
-        Dim aadiv As String
+        Dim icCdNo As String
         Dim aastatus As String
         Dim aaqty As String
         Dim aamentioninlabel As String
-        Dim aacheckflag As String
+        Dim icSeries As String
 
         Dim Schr As String
         Dim shf, shfs As Integer
@@ -40,7 +37,7 @@ Partial Public Class Frm_GRN
         Else
             MSF.Rows = 1
             MSF.Rows = 2
-            abc009 = Me.CheckedListBox1.Items.Count.ToString
+            listIndex = Me.CheckedListBox1.Items.Count.ToString
             cnt = Me.CheckedListBox1.CheckedItems.Count.ToString
 
             If cnt = 0 Then
@@ -51,10 +48,7 @@ Partial Public Class Frm_GRN
 
             MSF.Rows = 1
             MSF.Rows = 2
-            abc = 0
-            abcd = ""
-            abc001 = 0
-            abc00101 = 0
+            itemIndex = 0
             hfqry1 = ""
             If hfqry1 = "" Then
                 ' Each checked item text must equal ICSeries, one space and CdICNo, exactly as
@@ -64,24 +58,24 @@ Partial Public Class Frm_GRN
                 Schr = "  where dbo.TrnInspection.ICSeries + ' ' + ltrim(str(dbo.TrnInspection.CdICNo)) IN ("
             End If
 
-            For abc001 = 0 To Me.CheckedListBox1.Items.Count - 1
-                If Me.CheckedListBox1.GetItemChecked(abc001) = True Then
+            For itemIndex = 0 To Me.CheckedListBox1.Items.Count - 1
+                If Me.CheckedListBox1.GetItemChecked(itemIndex) = True Then
 
 
 
-                    Dim t As String = Me.CheckedListBox1.Items.Item(abc001).ToString()
+                    Dim t As String = Me.CheckedListBox1.Items.Item(itemIndex).ToString()
                     Dim t1() As String = t.Split(New Char() {" "c})
 
                     ' The item text is split on a single space. A text without a space makes t1(1)
                     ' throw.
-                    abc003 = t1(1)
+                    icNo = t1(1)
 
                     If hfqry1 = "" Then
                         ' Single quotes are doubled because the item text goes straight into the
                         ' SQL string.
-                        Schr = Schr & "'" & Replace(Me.CheckedListBox1.Items.Item(abc001).ToString(), "'", "''") & "',"
+                        Schr = Schr & "'" & Replace(Me.CheckedListBox1.Items.Item(itemIndex).ToString(), "'", "''") & "',"
                     Else
-                        Schr = Schr & "'" & Replace(Me.CheckedListBox1.Items.Item(abc001).ToString(), "'", "''") & "',"
+                        Schr = Schr & "'" & Replace(Me.CheckedListBox1.Items.Item(itemIndex).ToString(), "'", "''") & "',"
                     End If
 
 
@@ -113,25 +107,25 @@ Partial Public Class Frm_GRN
             If Me.CheckedListBox1.CheckedItems.Count > 1 Then
                 ds5_reset("GrnTbl")
                 fillds(sql, "GrnTbl", "")
-                For abc002 = 0 To ds5.Tables("GrnTbl").Rows.Count - 1
+                For rowIndex = 0 To ds5.Tables("GrnTbl").Rows.Count - 1
 
-                    abc111 = Val(ds5.Tables("GrnTbl").Rows(abc002).Item("BillNo"))
+                    billNo = Val(ds5.Tables("GrnTbl").Rows(rowIndex).Item("BillNo"))
 
                     ' txtbillno holds the bill number loaded by an earlier selection. Val compares
                     ' only leading digits, so "123/A" matches "123". A zero on either side, from
                     ' an empty or non-numeric bill, skips the check.
-                    If Val(txtbillno.Text) <> abc111 And abc111 <> 0 And Val(txtbillno.Text) <> 0 Then
-                        abc225 = ds5.Tables("GrnTbl").Rows(abc002).Item("ICSeries") & " " & ds5.Tables("GrnTbl").Rows(abc002).Item("CdICNO").ToString
-                        For abc009 = 0 To Me.CheckedListBox1.Items.Count - 1
-                            If Me.CheckedListBox1.Items.Item(abc009).ToString = abc225 Then
+                    If Val(txtbillno.Text) <> billNo And billNo <> 0 And Val(txtbillno.Text) <> 0 Then
+                        inspectionNo = ds5.Tables("GrnTbl").Rows(rowIndex).Item("ICSeries") & " " & ds5.Tables("GrnTbl").Rows(rowIndex).Item("CdICNO").ToString
+                        For listIndex = 0 To Me.CheckedListBox1.Items.Count - 1
+                            If Me.CheckedListBox1.Items.Item(listIndex).ToString = inspectionNo Then
 
                                 ' Only the first mismatching row is unticked and reported, because
                                 ' the loop stops there.
-                                Me.CheckedListBox1.SetItemChecked(abc009, False)
+                                Me.CheckedListBox1.SetItemChecked(listIndex, False)
 
                             End If
                         Next
-                        MsgBox("Inspection No: " & abc225 & " Bill No: " & abc111.ToString & " Not Match Privious Inspection's Bill No. You Can't Select " & abc225, vbInformation)
+                        MsgBox("Inspection No: " & inspectionNo & " Bill No: " & billNo.ToString & " Not Match Privious Inspection's Bill No. You Can't Select " & inspectionNo, vbInformation)
                         ChkBillNo001 = False
                         Exit For
 
@@ -256,16 +250,16 @@ Partial Public Class Frm_GRN
                         Dim tdetail As String = Me.CheckedListBox1.Items.Item(aaInspectionno).ToString()
                         Dim ttpdetail() As String = tdetail.Split(New Char() {" "c})
 
-                        aacheckflag = ttpdetail(0)
-                        aadiv = ttpdetail(1)
+                        icSeries = ttpdetail(0)
+                        icCdNo = ttpdetail(1)
 
                         sql = "SELECT TrnMIN.BillNo, TrnMIN.BillDt, TrnMIN.Amt, TrnMIN.TotAmt, TrnMIN.IToI, TrnMIN.AssVal, TrnMIN.RndOff," & _
                         "TrnMIN.Expenses FROM TrnInspection INNER JOIN " & _
                     "TrnMIN ON TrnInspection.MinEntNo = TrnMIN.EntNo where TrnInspection.IsEditDel='C' and TrnInspection.CdICNo = @CdICNo AND TrnInspection.ICSeries = @ICSeries and TrnInspection.Branch=@Branch"
 
                         cmd = New SqlCommand(sql, cn)
-                        cmd.Parameters.AddWithValue("@CdICNo", aadiv.ToString)
-                        cmd.Parameters.AddWithValue("@ICSeries", aacheckflag.ToString)
+                        cmd.Parameters.AddWithValue("@CdICNo", icCdNo.ToString)
+                        cmd.Parameters.AddWithValue("@ICSeries", icSeries.ToString)
                         cmd.Parameters.AddWithValue("@Branch", branchno.ToString)
                         cn.Close()
                         cn.Open()

@@ -239,11 +239,11 @@ Partial Public Class Frm_GRN
                         cn.Close()
                         cn.Open()
 
-                        Dim rounum As String = Convert.ToString((cmd.ExecuteScalar()))
-                        If rounum = "" Then
+                        Dim lastRejectionNo As String = Convert.ToString((cmd.ExecuteScalar()))
+                        If lastRejectionNo = "" Then
                             rejectionno = "1"
                         Else
-                            rejectionno = Convert.ToString((Convert.ToInt32(rounum) + 1))
+                            rejectionno = Convert.ToString((Convert.ToInt32(lastRejectionNo) + 1))
                         End If
 
                         cn.Close()
@@ -347,7 +347,7 @@ Partial Public Class Frm_GRN
 
                     CmdCommit.CommandText = "insert into TrnGrnJv " & _
                     "(EntNo,Series,CdJvNo,Grn_EntNo,Date,CdSupplier,AssVal,DiffAmt,Tp1,Ta1,Tp2,Ta2,Tp3,Ta3,Tp4,Ta4,Tp5,Ta5,Tp6,Ta6,Tp7,Ta7,Tp8,Ta8,Tp9,Ta9,Tp10,Ta10,Tp11,Ta11,Tp12,Ta12,Tp13,Ta13,Tp14,Ta14,Ta15,RndOff,Remks,IsEditDel,CdUser,Host) " & _
-                    "values (@JvEntNo,@JvSeries,@CdJvNo,@GrnEntNo, '" & VB6.Format(mtbgrndate.Text, "dd/mmm/yyyy") & "' ,'" & glcdacc & "',@JvAssVal,@DiffAmt,'" & taxValue(0) & "','" & taxper(0) & "','" & taxValue(1) & "','" & taxper(1) & "','" & taxValue(2) & "','" & taxper(2) & "','" & taxValue(3) & "','" & taxper(3) & "', '" & taxValue(4) & "','" & taxper(4) & "','" & taxValue(5) & "','" & taxper(5) & "','" & taxValue(6) & "','" & taxper(6) & "','" & taxValue(7) & "','" & taxper(7) & "','" & taxValue(8) & "','" & taxper(8) & "','" & taxValue(9) & "','" & taxper(9) & "','" & taxValue(10) & "','" & taxper(10) & "', '" & taxValue(11) & "','" & taxper(11) & "','" & taxValue(12) & "','" & taxper(12) & "','" & taxValue(13) & "','" & taxper(13) & "','" & VB6.Format(CType((txtpassingamount.Text - TxtBillAmt.Text), Double), "0.00") & "',@JvRndOff,@Remks,'C','" & UserCode & "','" & host1 & "')"
+                    "values (@JvEntNo,@JvSeries,@CdJvNo,@GrnEntNo, '" & VB6.Format(mtbgrndate.Text, "dd/mmm/yyyy") & "' ,'" & glcdacc & "',@JvAssVal,@DiffAmt,'" & taxValue(0) & "','" & taxper(0) & "','" & taxValue(1) & "','" & taxper(1) & "','" & taxValue(2) & "','" & taxper(2) & "','" & taxValue(3) & "','" & taxper(3) & "', '" & taxValue(4) & "','" & taxper(4) & "','" & taxValue(5) & "','" & taxper(5) & "','" & taxValue(6) & "','" & taxper(6) & "','" & taxValue(7) & "','" & taxper(7) & "','" & taxValue(8) & "','" & taxper(8) & "','" & taxValue(9) & "','" & taxper(9) & "','" & taxValue(10) & "','" & taxper(10) & "', '" & taxValue(11) & "','" & taxper(11) & "','" & taxValue(12) & "','" & taxper(12) & "','" & taxValue(13) & "','" & taxper(13) & "','" & VB6.Format((txtpassingamount.Text - TxtBillAmt.Text), "0.00") & "',@JvRndOff,@Remks,'C','" & UserCode & "','" & host1 & "')"
                     CmdCommit.Parameters.Clear()
                     CmdCommit.Parameters.AddWithValue("@JvEntNo", TxtJvEntNo.Text)
                     CmdCommit.Parameters.AddWithValue("@JvSeries", strSplit(0))

@@ -53,10 +53,7 @@ Partial Public Class Frm_GetPassReturn
             ' more than 60 lines and takes the page-break sizing branch.
             pl = (pl1) / 60
             If pl > 1 Then
-                Dim vPlCng, PL2 As String
-                vPlCng = pl
-                PL2 = CStr(Fix(CDbl(vPlCng)))
-                strtxt = PL2
+                strtxt = CStr(Fix(CDbl(pl)))
                 ' Each extra page repeats five header lines, hence the factor of 5 per page on top
                 ' of the base size and item count.
                 ReDim Str(MLine + dset.Tables(0).Rows.Count + (CInt(strtxt) + 1) * 5)
@@ -115,19 +112,19 @@ Partial Public Class Frm_GetPassReturn
                 BItem = BItem + 1
                 Pline = Pline + 1
             End If
-            Dim vJVt As String
-            Dim vJVt1 As String
-            vJVt = ds.Tables(0).Rows(0).ItemArray(9).ToString
-            vJVt1 = ""
+            Dim directIcCode As String
+            Dim directIcText As String
+            directIcCode = ds.Tables(0).Rows(0).ItemArray(9).ToString
+            directIcText = ""
             ' An unrecognised DirectIC code leaves the type text blank rather than failing.
-            If vJVt = "D" Then
-                vJVt1 = "Direct"
-            ElseIf vJVt = "IC" Then
-                vJVt1 = "Inspection Clearance"
-            ElseIf vJVt = "IS" Then
-                vJVt1 = "Issue"
+            If directIcCode = "D" Then
+                directIcText = "Direct"
+            ElseIf directIcCode = "IC" Then
+                directIcText = "Inspection Clearance"
+            ElseIf directIcCode = "IS" Then
+                directIcText = "Issue"
             End If
-            Str(BItem) = (rrr.TxtL("G.P.Type   : " & vJVt1, 55)) & "Vehicle No. : " & ds.Tables(0).Rows(0).ItemArray(7).ToString
+            Str(BItem) = (rrr.TxtL("G.P.Type   : " & directIcText, 55)) & "Vehicle No. : " & ds.Tables(0).Rows(0).ItemArray(7).ToString
             BItem = BItem + 1
             Pline = Pline + 1
             Str(BItem) = "--------------------------------------------------------------------------------"
