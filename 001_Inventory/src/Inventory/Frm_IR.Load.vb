@@ -63,7 +63,7 @@ Partial Public Class Frm_IR
         CenterForm(Me)
         codegenerate()
         fillcomboprint("Print_Format")
-        sereies()
+        fillseries()
         Panel1.Visible = True
         Panel3.Visible = False
         lblmode.BackColor = lbltitle.BackColor
@@ -192,7 +192,7 @@ Partial Public Class Frm_IR
         cn.Close()
 
     End Sub
-    Public Sub sereies()
+    Public Sub fillseries()
         cmd = New System.Data.SqlClient.SqlCommand("select Provalt from MstProperty where Proform='SERIES' AND ProNm='Intimation_Series'", cn)
         cn.Close()
         cn.Open()
@@ -237,7 +237,7 @@ Partial Public Class Frm_IR
         ' Both calls run again so the entry number and the IR number reflect rows saved since the
         ' form loaded.
         codegenerate()
-        sereies()
+        fillseries()
         ' The date is reset before the MIN query is rebuilt, because that query embeds it.
         mtbirdate.Text = ServerDateTime
         OriginalDate = mtbirdate.Text
@@ -395,7 +395,7 @@ Partial Public Class Frm_IR
         End If
         If Asc(e.KeyChar) = Keys.Enter Then
             LBMessage.Text = "Enter The IR No."
-            ' This query differs from the one in sereies because it counts rows of every iseditdel
+            ' This query differs from the one in fillseries because it counts rows of every iseditdel
             ' state.
             cmd = New System.Data.SqlClient.SqlCommand("select max(CdIRNo) from TrnIntimation where IRSeries=@IRSeries and branch=@Branch", cn)
             cmd.Parameters.AddWithValue("@IRSeries", gridtxtseries.TextBox1.Text)

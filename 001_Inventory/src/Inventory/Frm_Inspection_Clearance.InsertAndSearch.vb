@@ -6,7 +6,7 @@ Partial Public Class Frm_Inspection_Clearance
     Inherits System.Windows.Forms.Form
 
 
-    Public Sub inserproc()
+    Public Sub insertproc()
 
         Dim Query As String
         ' The loop body runs once. The Exit Sub after the Try leaves the method on every path.
@@ -418,7 +418,7 @@ Partial Public Class Frm_Inspection_Clearance
             col = 0
 
             ' This local shadows the form field of the same name, so listing results never changes
-            ' the IR series that inserproc inserts.
+            ' the IR series that insertproc inserts.
             Dim st1series As String
             If Convert.ToString(dr.GetValue(0)) <> " " And dr.IsDBNull(0) = False Then
                 st1series = dr.GetString(0)

@@ -12,7 +12,7 @@ Partial Public Class Frm_Inspection_Clearance
         ServerDate()
         CenterForm(Me)
         codegenerate()
-        sereies()
+        fillseries()
 
         mtbicdate.Text = Convert.ToString(ServerDateTime)
 
@@ -192,7 +192,7 @@ Partial Public Class Frm_Inspection_Clearance
         cn.Close()
     End Sub
 
-    Sub sereies()
+    Sub fillseries()
         cmd = New SqlClient.SqlCommand("select Provalt from MstProperty where Proform='SERIES' AND ProNm='Inspection_Series'", cn)
         cn.Close()
         cn.Open()
@@ -249,7 +249,7 @@ Partial Public Class Frm_Inspection_Clearance
     ''' </summary>
     Sub clear()
         codegenerate()
-        sereies()
+        fillseries()
         mtbicdate.Text = Convert.ToString(ServerDateTime)
 
         OriginalDate = mtbicdate.Text
@@ -359,7 +359,7 @@ Partial Public Class Frm_Inspection_Clearance
         If Asc(e.KeyChar) = 13 Then
             LBMessage.Text = "Please Enter The IC No."
 
-            ' Unlike sereies, this max counts rows of every IsEditDel state for the series and
+            ' Unlike fillseries, this max counts rows of every IsEditDel state for the series and
             ' branch.
             cmd = New SqlClient.SqlCommand("select max(CdICNo) from TrnInspection where ICSeries=@ICSeries and TrnInspection.branch=@Branch", cn)
             cmd.Parameters.AddWithValue("@ICSeries", gridtxtseries.TextBox1.Text)

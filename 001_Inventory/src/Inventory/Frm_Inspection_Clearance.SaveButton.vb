@@ -247,7 +247,7 @@ Partial Public Class Frm_Inspection_Clearance
             ' first.
             If lblmode.Text = "INSERT MODE" Then
                 If MsgBox("Are You Sure Want To Insert Data", MsgBoxStyle.YesNo, MsgTitle) = MsgBoxResult.Yes Then
-                    Call inserproc()
+                    Call insertproc()
                 End If
             ElseIf lblmode.Text = "EDIT MODE" Then
                 If MsgBox("Are You Sure Want To Update Data", MsgBoxStyle.YesNo, MsgTitle) = MsgBoxResult.Yes Then

@@ -78,7 +78,7 @@ Public Class Frm_MonthEnd
             txtremark.Text = ""
             dtpmonyear.Value = CDate(ServerDateTime)
             lblmode.Text = "Insert Mode"
-            filllGrid()
+            fillGrid()
         End Sub
         ''' <summary>
         ''' Items must be added before Items(0) is read. Setting cmbmodule.Text fires the module
@@ -148,7 +148,7 @@ Public Class Frm_MonthEnd
         ''' Needs da to be set first by one of the module handlers. Reset drops the previous table
         ''' and schema so that Tables(0) is always the latest result.
         ''' </summary>
-        Sub filllGrid()
+        Sub fillGrid()
             ds.Reset()
             ' Closing first lets Open succeed whatever state an earlier call left the connection
             ' in, because Open on an already open connection throws.
@@ -196,13 +196,13 @@ Public Class Frm_MonthEnd
         Private Sub cmbmodule_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbmodule.SelectedIndexChanged
             da = New SqlDataAdapter("select EntryCode,MonYear,Status from TrnMonEnd where modulenm=@modulenm order by EntryCode", cn)
             da.SelectCommand.Parameters.AddWithValue("@modulenm", Convert.ToString(cmbmodule.SelectedItem))
-            filllGrid()
+            fillGrid()
         End Sub
 
         Private Sub cmbmodule_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbmodule.TextChanged
             da = New SqlDataAdapter("select EntryCode,MonYear,Status from TrnMonEnd where modulenm=@modulenm order by EntryCode", cn)
             da.SelectCommand.Parameters.AddWithValue("@modulenm", cmbmodule.Text)
-            filllGrid()
+            fillGrid()
         End Sub
 
         Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
