@@ -113,16 +113,16 @@ Partial Public Class Frm_GRNReport
         Dim rpth As String = ""
         ' Letters are appended in the fixed order A, E, D, F, V, P. For example, add and print
         ' rights give "AP".
-        If URights.Add = 1 Then rpth = rpth & "A"
-        If URights.Edit = 1 Then rpth = rpth & "E"
-        If URights.Del = 1 Then rpth = rpth & "D"
-        If URights.Fshow = 1 Then rpth = rpth & "F"
-        If URights.VEIW = 1 Then rpth = rpth & "V"
-        If URights.Printing = 1 Then rpth = rpth & "P"
+        If URights.Add = Permission.Yes Then rpth = rpth & "A"
+        If URights.Edit = Permission.Yes Then rpth = rpth & "E"
+        If URights.Del = Permission.Yes Then rpth = rpth & "D"
+        If URights.Fshow = Permission.Yes Then rpth = rpth & "F"
+        If URights.VEIW = Permission.Yes Then rpth = rpth & "V"
+        If URights.Printing = Permission.Yes Then rpth = rpth & "P"
         LblRight.Text = rpth
         ' Print stays disabled unless the user has printing rights on this menu entry.
-        btnprint1.Enabled = IIf(URights.Printing = 0, False, True)
-        If URights.Edit = 0 And URights.Add = 0 Then
+        btnprint1.Enabled = IIf(URights.Printing = Permission.No, False, True)
+        If URights.Edit = Permission.No And URights.Add = Permission.No Then
         End If
 
     End Sub
