@@ -64,7 +64,7 @@ Partial Public Class Frm_IR
             Dim CalCul As String = dset.Tables(0).Rows.Count + ck
             Dim Inst As String
             Dim Inst2 As String
-            Inst = (CalCul / 34)
+            Inst = (CalCul / MaxLine)
             If Inst > 1 Then
                 Dim pg1 As String = Inst
                 Inst2 = Fix(CDbl(pg1)).ToString
