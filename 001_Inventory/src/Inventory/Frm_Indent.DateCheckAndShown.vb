@@ -86,7 +86,7 @@ Partial Public Class Frm_Indent
             Else
                 MSF.Text = griditemname.TextBox1.Text
                 MSF.Row = 1
-                MSF.Col = 4
+                MSF.Col = FillColumn.ItemNameForGrid
                 If Panel2.Visible = False Then
                     g = 1
                 End If

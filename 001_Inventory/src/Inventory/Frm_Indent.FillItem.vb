@@ -28,10 +28,10 @@ Partial Public Class Frm_Indent
         ' compared by item name in column 4, skipping blank names.
         If lblmode.Text = "EDIT MODE" Then
             If MSF.Row > MSF.Rows - 2 Then
-                Dim a2 As String = MSF.TextMatrix(MSF.Row, 4)
+                Dim a2 As String = MSF.TextMatrix(MSF.Row, FillColumn.ItemNameForGrid)
                 For i1 As Integer = 1 To MSF.Rows - 2
-                    Dim b2 As String = MSF.TextMatrix(i1, 4)
-                    If MSF.TextMatrix(i1, 4) <> "" Then
+                    Dim b2 As String = MSF.TextMatrix(i1, FillColumn.ItemNameForGrid)
+                    If MSF.TextMatrix(i1, FillColumn.ItemNameForGrid) <> "" Then
                         If b2 = a2 Then
                             MsgBox("Item Name Can't Be Reapeted", MsgBoxStyle.OkOnly, MsgTitle)
                             Exit Sub
@@ -51,8 +51,8 @@ Partial Public Class Frm_Indent
             ' This is the same check for new entries, but blank cells are not skipped here.
             If MSF.Row > MSF.Rows - 2 Then
                 For i = 1 To MSF.Rows - 2
-                    ch = MSF.TextMatrix(i, 4)
-                    If MSF.TextMatrix(MSF.Row, 4) = ch Then
+                    ch = MSF.TextMatrix(i, FillColumn.ItemNameForGrid)
+                    If MSF.TextMatrix(MSF.Row, FillColumn.ItemNameForGrid) = ch Then
                         MsgBox("Item Name Can't Be Reapeted", MsgBoxStyle.OkOnly, MsgTitle)
                         Exit Sub
                     End If
@@ -86,7 +86,7 @@ Partial Public Class Frm_Indent
                 If dr.GetString(4) = "NONE" Then
                     MsgBox("Please Enter The Product Group Of Given Item Name In Item Master", MsgBoxStyle.OkOnly, MsgTitle)
                     cn.Close()
-                    MSF.Col = 4
+                    MSF.Col = FillColumn.ItemNameForGrid
                     Call SetATextBox1()
                     Exit Sub
                 End If
@@ -113,7 +113,7 @@ Partial Public Class Frm_Indent
                 If stock > ao_maxqty Or (ao_maxqty = 0 And EnggOff = 0) Then
                     MsgBox("Please Check Maxqty=" & ao_maxqty.ToString & " And Stock Qty=" & stock.ToString & " Of Given ItemName In Item Master", MsgBoxStyle.OkOnly, MsgTitle)
                     cn.Close()
-                    MSF.Col = 4
+                    MSF.Col = FillColumn.ItemNameForGrid
                     Call SetATextBox1()
                     Exit Sub
                 End If
@@ -168,7 +168,7 @@ Partial Public Class Frm_Indent
             cn.Close()
             MsgBox("Please Enter Valid Item Name", MsgBoxStyle.OkOnly, MsgTitle)
             griditemname.TextBox1.Text = ""
-            MSF.Col = 4
+            MSF.Col = FillColumn.ItemNameForGrid
             Call SetATextBox1()
             Exit Sub
         End If
@@ -177,7 +177,7 @@ Partial Public Class Frm_Indent
         ' NewRate is taken from the most recent GRN by GRN date. Only GRN and inspection rows with
         ' IsEditDel 'C' count, and the item is looked up by the name in column 4.
         cmd1 = New SqlCommand("SELECT  TOP 1 C.NewRate FROM TrnGRNL A INNER JOIN  TrnInspection B ON A.ICENTNo = B.EntNo INNER JOIN  TrnMINL C ON B.MinEntNo = C.EntNo INNER JOIN  TrnGRN D ON A.EntNo = D.EntNo INNER JOIN  Mstitm E ON C.CdItem = E.CdItem   WHERE     A.IsEditDel = 'C' And B.IsEditDel='C' AND A.Data = 'GRN'  AND B.data = 'INS' AND C.Data = 'MIN'  AND E.ItemNme = @ItemName ORDER BY D.GRNDT DESC", cn)
-        cmd1.Parameters.AddWithValue("@ItemName", MSF.TextMatrix(MSF.Row, 4).ToString)
+        cmd1.Parameters.AddWithValue("@ItemName", MSF.TextMatrix(MSF.Row, FillColumn.ItemNameForGrid).ToString)
         cn.Open()
         dr = cmd1.ExecuteReader
         dr.Read()
@@ -186,7 +186,7 @@ Partial Public Class Frm_Indent
         ' Falls back to the item master rate when there is no GRN rate or the latest one is 0.
         If corate = 0 Then
             cmd1 = New SqlCommand("Select Rate From MstItm Where ItemNme = @ItemName", cn)
-            cmd1.Parameters.AddWithValue("@ItemName", MSF.TextMatrix(MSF.Row, 4).ToString)
+            cmd1.Parameters.AddWithValue("@ItemName", MSF.TextMatrix(MSF.Row, FillColumn.ItemNameForGrid).ToString)
             cn.Open()
             dr = cmd1.ExecuteReader
             dr.Read()
@@ -215,12 +215,12 @@ Partial Public Class Frm_Indent
             End If
         End If
         cn.Close()
-        If MSF.Col = 4 Then
+        If MSF.Col = FillColumn.ItemNameForGrid Then
             If lblmode.Text = "INSERT MODE" Then
                 If MSF.Row > MSF.Rows - 2 Then
                     For i = 1 To MSF.Rows - 2
-                        ch = MSF.TextMatrix(i, 4)
-                        If MSF.TextMatrix(MSF.Row, 4) = ch Then
+                        ch = MSF.TextMatrix(i, FillColumn.ItemNameForGrid)
+                        If MSF.TextMatrix(MSF.Row, FillColumn.ItemNameForGrid) = ch Then
                             MsgBox("Item Name Can't Be Reapeted", MsgBoxStyle.OkOnly, MsgTitle)
                             Exit Sub
                         End If
@@ -233,10 +233,10 @@ Partial Public Class Frm_Indent
                 End If
             ElseIf lblmode.Text = "EDIT MODE" Then
                 If MSF.Row > MSF.Rows - 2 Then
-                    Dim a3 As String = MSF.TextMatrix(MSF.Row, 4)
+                    Dim a3 As String = MSF.TextMatrix(MSF.Row, FillColumn.ItemNameForGrid)
                     For i2 As Integer = 1 To MSF.Rows - 2
-                        Dim b3 As String = MSF.TextMatrix(i2, 4)
-                        If MSF.TextMatrix(i2, 4) <> "" Then
+                        Dim b3 As String = MSF.TextMatrix(i2, FillColumn.ItemNameForGrid)
+                        If MSF.TextMatrix(i2, FillColumn.ItemNameForGrid) <> "" Then
                             If b3 = a3 Then
                                 MsgBox("Item Name Can't Be Reapeted", MsgBoxStyle.OkOnly, MsgTitle)
                                 Exit Sub
@@ -255,7 +255,7 @@ Partial Public Class Frm_Indent
         ' SetMaskTextBox, and any other column a plain text box.
         If MSF.Col = 2 Then
             SetATextBox()
-        ElseIf MSF.Col = 4 Then
+        ElseIf MSF.Col = FillColumn.ItemNameForGrid Then
             SetATextBox1()
         ElseIf MSF.Col <> 20 Then
             SetTextBox()
@@ -310,13 +310,13 @@ Partial Public Class Frm_Indent
                         MSF.text = txtmsfindent.Text
                         MSF.Col = 16
                     Else
-                        MSF.Col = 4
+                        MSF.Col = FillColumn.ItemNameForGrid
                     End If
                 End If
             End If
             If MSF.Col = 2 Then
                 SetATextBox()
-            ElseIf MSF.Col = 4 Then
+            ElseIf MSF.Col = FillColumn.ItemNameForGrid Then
                 SetATextBox1()
             ElseIf MSF.Col <> 20 Then
                 SetTextBox()
@@ -408,7 +408,7 @@ Partial Public Class Frm_Indent
             Else
                 MSF.text = griditemname.TextBox1.Text
                 MSF.Row = 1
-                MSF.Col = 4
+                MSF.Col = FillColumn.ItemNameForGrid
                 If Not Panel2.Visible Then g = 1
                 v = 1
                 Call SetATextBox1()

@@ -300,7 +300,7 @@ Partial Public Class Frm_Indent
 
                 If (Not Convert.ToString(dr.GetValue(1)) = " ") And Not IsDBNull(dr.GetValue(1)) Then
                     a = dr.GetString(1)
-                    MSF.TextMatrix(MSF.Row, 4) = a.ToString
+                    MSF.TextMatrix(MSF.Row, FillColumn.ItemNameForGrid) = a.ToString
                     ' After the loop this label holds the name of the last item loaded.
                     lblitemnm.Text = a.ToString
                     lblitemnm.Show()

@@ -159,8 +159,8 @@ Partial Public Class Frm_Indent
             griditemname.TextBox1.Visible = True
             If g = 1 Then
                 If MSF.Rows <> v Then
-                    If MSF.TextMatrix(v, 4) <> "" Then
-                        griditemname.TextBox1.Text = MSF.TextMatrix(v, 4)
+                    If MSF.TextMatrix(v, FillColumn.ItemNameForGrid) <> "" Then
+                        griditemname.TextBox1.Text = MSF.TextMatrix(v, FillColumn.ItemNameForGrid)
                         v = v + 1
                     Else
                         griditemname.TextBox1.Text = ""
@@ -368,7 +368,7 @@ Partial Public Class Frm_Indent
     Private Sub MSF_ClickEvent(ByVal sender As Object, ByVal e As System.EventArgs) Handles MSF.ClickEvent
         ' A row with no item code, name or column 13 value can only be edited when it is the first
         ' or last row; blank rows in between are locked. Pressing Enter allows only the first row.
-        If MSF.TextMatrix(MSF.Row, 2) = "" And MSF.TextMatrix(MSF.Row, 4) = "" And MSF.TextMatrix(MSF.Row, 13) = "" Then
+        If MSF.TextMatrix(MSF.Row, 2) = "" And MSF.TextMatrix(MSF.Row, FillColumn.ItemNameForGrid) = "" And MSF.TextMatrix(MSF.Row, 13) = "" Then
             If MSF.Row = 1 Or MSF.Row = MSF.Rows - 1 Then
                 txtmsfindent.Visible = True
                 txtmsfindent.Enabled = True
@@ -386,7 +386,7 @@ Partial Public Class Frm_Indent
                     griditemcode.Visible = True
                     griditemcode.Enabled = True
                 End If
-            ElseIf MSF.Col = 4 Then
+            ElseIf MSF.Col = FillColumn.ItemNameForGrid Then
                 If rbitemname.Checked = True Then
                     griditemname.Visible = True
                     griditemname.Enabled = True
@@ -408,10 +408,10 @@ Partial Public Class Frm_Indent
         Next i
 
         For j As Integer = 1 To MSF.Rows
-            If MSF.Row = j And MSF.Col = 4 Then
+            If MSF.Row = j And MSF.Col = FillColumn.ItemNameForGrid Then
                 v = j + 1
                 g = 1
-                If MSF.Col = 4 Then
+                If MSF.Col = FillColumn.ItemNameForGrid Then
                     v = j
                     g = 1
                 End If
@@ -466,7 +466,7 @@ Partial Public Class Frm_Indent
                 End If
             ElseIf lbltitle.Text = "Indent" Then
                 If MSF.Col = 2 Then
-                ElseIf MSF.Col = 4 Then
+                ElseIf MSF.Col = FillColumn.ItemNameForGrid Then
                     griditemname.TextBox1.Visible = True
                     txtmsfindent.Visible = False
                     dtpmsf.Visible = False
@@ -515,7 +515,7 @@ Partial Public Class Frm_Indent
         If e.keyAscii = 13 Then
             ' After both loops below, v is the current row on columns 2 and 4 but the next row on
             ' every other column, and g is 1, so the item-code lookup fills from the current row.
-            If MSF.TextMatrix(MSF.Row, 2) = "" And MSF.TextMatrix(MSF.Row, 4) = "" And MSF.TextMatrix(MSF.Row, 13) = "" Then
+            If MSF.TextMatrix(MSF.Row, 2) = "" And MSF.TextMatrix(MSF.Row, FillColumn.ItemNameForGrid) = "" And MSF.TextMatrix(MSF.Row, 13) = "" Then
 
                 If MSF.Row = 1 Then
                     txtmsfindent.Visible = True
@@ -533,7 +533,7 @@ Partial Public Class Frm_Indent
                 ElseIf MSF.Col = 2 Then
                     griditemcode.Visible = True
                     griditemcode.Enabled = True
-                ElseIf MSF.Col = 4 Then
+                ElseIf MSF.Col = FillColumn.ItemNameForGrid Then
                     If rbitemname.Checked = True Then
                         griditemname.Visible = True
                         griditemname.Enabled = True
@@ -554,10 +554,10 @@ Partial Public Class Frm_Indent
                 End If
             Next i
             For j As Integer = 1 To MSF.Rows
-                If MSF.Row = j And MSF.Col = 4 Then
+                If MSF.Row = j And MSF.Col = FillColumn.ItemNameForGrid Then
                     v = j + 1
                     g = 1
-                    If MSF.Col = 4 Then
+                    If MSF.Col = FillColumn.ItemNameForGrid Then
                         v = j
                         g = 1
                     End If
@@ -609,7 +609,7 @@ Partial Public Class Frm_Indent
                 ' without checking rbitemname.
                 griditemcode.TextBox1.Visible = False
                 If MSF.Col = 2 Then
-                ElseIf MSF.Col = 4 Then
+                ElseIf MSF.Col = FillColumn.ItemNameForGrid Then
                     griditemname.TextBox1.Visible = True
                     SetATextBox1()
                 ElseIf MSF.Col <> 20 Then

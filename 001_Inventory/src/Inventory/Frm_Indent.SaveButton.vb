@@ -32,7 +32,7 @@ Partial Public Class Frm_Indent
         For n = 1 To MSF.Rows - 1
             ' A row whose code column (2) and name column (4) are both blank is skipped by this
             ' check. Any other row needs a positive value in column 22.
-            If IsDBNull(MSF.TextMatrix(n, 22)) = False AndAlso Val(MSF.TextMatrix(n, 22)) <= 0 AndAlso Not (MSF.TextMatrix(n, 2).ToString = "" AndAlso MSF.TextMatrix(n, 4).ToString = "") Then
+            If IsDBNull(MSF.TextMatrix(n, 22)) = False AndAlso Val(MSF.TextMatrix(n, 22)) <= 0 AndAlso Not (MSF.TextMatrix(n, 2).ToString = "" AndAlso MSF.TextMatrix(n, FillColumn.ItemNameForGrid).ToString = "") Then
                 MsgBox("Item Not Selected Properly ")
                 MSF.Row = n
                 If rbitemcode.Checked = True Then
@@ -42,7 +42,7 @@ Partial Public Class Frm_Indent
                     dtpmsf.Visible = False
                     SetATextBox()
                 Else
-                    MSF.Col = 4
+                    MSF.Col = FillColumn.ItemNameForGrid
                     griditemname.TextBox1.Visible = True
                     txtmsfindent.Visible = False
                     dtpmsf.Visible = False
@@ -69,7 +69,7 @@ Partial Public Class Frm_Indent
                 indqty = MSF.TextMatrix(n, 13)
             End If
 
-            If indqty = 0 AndAlso Not (MSF.TextMatrix(n, 2).ToString = "" AndAlso MSF.TextMatrix(n, 4).ToString = "") Then
+            If indqty = 0 AndAlso Not (MSF.TextMatrix(n, 2).ToString = "" AndAlso MSF.TextMatrix(n, FillColumn.ItemNameForGrid).ToString = "") Then
 
                 MsgBox("Enter Indent Quantity", MsgBoxStyle.Critical)
 
@@ -169,7 +169,7 @@ Partial Public Class Frm_Indent
             If rbitemname.Checked = True Then
                 If MSF.Rows <= 2 Then
                     MsgBox("Please Enter The Item Name", 0, MsgTitle)
-                    MSF.Col = 4
+                    MSF.Col = FillColumn.ItemNameForGrid
                     MSF.Row = 1
                     SetATextBox1()
                     Exit Sub

@@ -230,7 +230,7 @@ Partial Public Class Frm_Indent
 
                     Dim left1 As Integer
                     left1 = MSF.Left + (MSF.CellLeft / 15)
-                    lblitemnm.Text = MSF.TextMatrix(MSF.Row, 4)
+                    lblitemnm.Text = MSF.TextMatrix(MSF.Row, FillColumn.ItemNameForGrid)
                     ' In approval, reaching the row before the last ends grid entry and moves
                     ' focus to the remarks.
                     If MSF.Row = MSF.Rows - 2 Then
@@ -272,7 +272,7 @@ Partial Public Class Frm_Indent
                             MSF.Text = txtmsfindent.Text
                             MSF.Col = 16
                         Else
-                            MSF.Col = 4
+                            MSF.Col = FillColumn.ItemNameForGrid
                         End If
 
                     End If
@@ -293,7 +293,7 @@ Partial Public Class Frm_Indent
                         MSF.Row = MSF.Row + 1
                         dtpmsf.Visible = False
                         v = MSF.Row
-                        MSF.Col = 4
+                        MSF.Col = FillColumn.ItemNameForGrid
                     End If
                 End If
 
@@ -302,7 +302,7 @@ Partial Public Class Frm_Indent
             ' column uses the plain textbox.
             If MSF.Col = 2 Then
                 SetATextBox()
-            ElseIf MSF.Col = 4 Then
+            ElseIf MSF.Col = FillColumn.ItemNameForGrid Then
                 SetATextBox1()
             ElseIf MSF.Col <> 20 Then
                 SetTextBox()
