@@ -638,9 +638,9 @@ Partial Public Class Frm_Issue
         SUM2 = 0
         Dim SUM As Double
         SUM = 0
-        Dim SRNO, SERIES, MSREIS, ROWC As Integer
-        Dim NEWPOSERIES, NEWISTOCK, aISSSTOCK, mISTOCK, OLDpoqty, OLDISTOCK, SUM1, mDiAC, netiss As Double
-        Dim ENTNO, NEWMINNO, NEWCrno, OldISSuepard, NEWMINDt As String
+        Dim SRNO, SERIES, autoNo, ROWC As Integer
+        Dim stockQty, issuedQty, issueQty, rate, returnQty, recdQty, SUM1, priorIssued, netiss As Double
+        Dim docNo, itemCode, entNo, poNo, docDate As String
 
         SRNO = 1
         SERIES = 1
@@ -649,23 +649,23 @@ Partial Public Class Frm_Issue
         ' because every fill loop leaves one empty trailing row.
         For SRNO = 1 To (MSF3.Rows - 2)
             If (MSF1.TextMatrix(1, 16) = MSF3.TextMatrix(SRNO, 2)) Then
-                NEWPOSERIES = Val(MSF3.TextMatrix(SRNO, 4))
-                NEWISTOCK = Val(MSF3.TextMatrix(SRNO, 6))
-                aISSSTOCK = Val(MSF3.TextMatrix(SRNO, 8))
-                mISTOCK = Val(MSF3.TextMatrix(SRNO, 10))
-                NEWMINDt = MSF3.TextMatrix(SRNO, 12)
-                ENTNO = MSF3.TextMatrix(SRNO, 14)
+                stockQty = Val(MSF3.TextMatrix(SRNO, 4))
+                issuedQty = Val(MSF3.TextMatrix(SRNO, 6))
+                issueQty = Val(MSF3.TextMatrix(SRNO, 8))
+                rate = Val(MSF3.TextMatrix(SRNO, 10))
+                docDate = MSF3.TextMatrix(SRNO, 12)
+                docNo = MSF3.TextMatrix(SRNO, 14)
                 ' CInt needs column 13 to hold an integer and raises on an empty cell. The
                 ' opening-stock and PO loops write "0" for a blank auto number; the receipt loop
                 ' leaves the cell unchanged.
-                MSREIS = CInt(MSF3.TextMatrix(SRNO, 13))
-                NEWMINNO = MSF3.TextMatrix(SRNO, 2)
-                OldISSuepard = MSF3.TextMatrix(SRNO, 18)
-                ' NEWCrno receives column 17, the receipt entry number. NEWMINNO receives column
+                autoNo = CInt(MSF3.TextMatrix(SRNO, 13))
+                itemCode = MSF3.TextMatrix(SRNO, 2)
+                poNo = MSF3.TextMatrix(SRNO, 18)
+                ' entNo receives column 17, the receipt entry number. itemCode receives column
                 ' 2, the item code, which the totals loop below matches against MSF1 column 16.
-                NEWCrno = MSF3.TextMatrix(SRNO, 17)
-                OLDpoqty = Val(MSF3.TextMatrix(SRNO, 19))
-                OLDISTOCK = Val(MSF3.TextMatrix(SRNO, 21))
+                entNo = MSF3.TextMatrix(SRNO, 17)
+                returnQty = Val(MSF3.TextMatrix(SRNO, 19))
+                recdQty = Val(MSF3.TextMatrix(SRNO, 21))
 
                 If SRNO = 1 Then
                     ' ROWC starts at 0, and with MSF2 just cut to two rows it is 0 here as well,
@@ -675,11 +675,11 @@ Partial Public Class Frm_Issue
                 End If
 
 
-                MSF2.TextMatrix(SERIES + ROWC, 2) = Format(NEWPOSERIES, "0.00")
-                MSF2.TextMatrix(SERIES + ROWC, 4) = Format(NEWISTOCK, "0.00")
-                MSF2.TextMatrix(SERIES + ROWC, 6) = Format(aISSSTOCK, "0.00")
-                SUM2 = SUM2 + aISSSTOCK
-                MSF2.TextMatrix(SERIES + ROWC, 7) = Format(aISSSTOCK, "0.00")
+                MSF2.TextMatrix(SERIES + ROWC, 2) = Format(stockQty, "0.00")
+                MSF2.TextMatrix(SERIES + ROWC, 4) = Format(issuedQty, "0.00")
+                MSF2.TextMatrix(SERIES + ROWC, 6) = Format(issueQty, "0.00")
+                SUM2 = SUM2 + issueQty
+                MSF2.TextMatrix(SERIES + ROWC, 7) = Format(issueQty, "0.00")
                 ' Column 2 becomes stock plus this batch's issue and column 4 becomes
                 ' issued-to-date minus this issue, so net issue = (stock + issue) - (issued -
                 ' issue). With stock 45, issued 60 and issue 10 the cells read 55 and 50, and the
@@ -689,19 +689,19 @@ Partial Public Class Frm_Issue
                 ' SUM totals column 2 across the matched batches and SUM2 totals the issue; two
                 ' batches of (45 + 10) and (30 + 5) give SUM 90 and SUM2 15.
                 SUM = SUM + SUM1
-                mDiAC = Val(MSF2.TextMatrix(SERIES + ROWC, 4)) - Val(MSF2.TextMatrix(SERIES + ROWC, 6))
-                MSF2.TextMatrix(SERIES + ROWC, 4) = Format(mDiAC, "0.00")
-                MSF2.TextMatrix(SERIES + ROWC, 8) = Format(mISTOCK, "0.00")
-                MSF2.TextMatrix(SERIES + ROWC, 10) = NEWMINDt.ToString
-                MSF2.TextMatrix(SERIES + ROWC, 11) = MSREIS
-                MSF2.TextMatrix(SERIES + ROWC, 12) = ENTNO.ToString
+                priorIssued = Val(MSF2.TextMatrix(SERIES + ROWC, 4)) - Val(MSF2.TextMatrix(SERIES + ROWC, 6))
+                MSF2.TextMatrix(SERIES + ROWC, 4) = Format(priorIssued, "0.00")
+                MSF2.TextMatrix(SERIES + ROWC, 8) = Format(rate, "0.00")
+                MSF2.TextMatrix(SERIES + ROWC, 10) = docDate.ToString
+                MSF2.TextMatrix(SERIES + ROWC, 11) = autoNo
+                MSF2.TextMatrix(SERIES + ROWC, 12) = docNo.ToString
                 netiss = Val(MSF2.TextMatrix(SERIES + ROWC, 2)) - Val(MSF2.TextMatrix(SERIES + ROWC, 4))
                 MSF2.TextMatrix(SERIES + ROWC, 14) = netiss.ToString
-                MSF2.TextMatrix(SERIES + ROWC, 15) = NEWMINNO.ToString
-                MSF2.TextMatrix(SERIES + ROWC, 17) = OldISSuepard.ToString
-                MSF2.TextMatrix(SERIES + ROWC, 19) = OLDpoqty
-                MSF2.TextMatrix(SERIES + ROWC, 20) = NEWCrno.ToString
-                MSF2.TextMatrix(SERIES + ROWC, 22) = Format(OLDISTOCK, "0.00")
+                MSF2.TextMatrix(SERIES + ROWC, 15) = itemCode.ToString
+                MSF2.TextMatrix(SERIES + ROWC, 17) = poNo.ToString
+                MSF2.TextMatrix(SERIES + ROWC, 19) = returnQty
+                MSF2.TextMatrix(SERIES + ROWC, 20) = entNo.ToString
+                MSF2.TextMatrix(SERIES + ROWC, 22) = Format(recdQty, "0.00")
                 SERIES = SERIES + 1
 
                 MSF2.Rows = MSF2.Rows + 1
@@ -710,21 +710,21 @@ Partial Public Class Frm_Issue
             End If
         Next
 
-        Dim SSRRN As Integer
-        SSRRN = 1
+        Dim itemRow As Integer
+        itemRow = 1
         ' Totals go onto the first MSF1 row whose item code equals the MSF2 row with the same
         ' index, replacing that row's stock (column 9) and issue quantity (column 11). The loop
         ' exits after one write, so at most one item line receives totals.
-        For SSRRN = 1 To (MSF1.Rows - 2)
-            Dim Aa As String = IIf(IsDBNull(MSF1.TextMatrix(SSRRN, 16)), "", MSF1.TextMatrix(SSRRN, 16))
+        For itemRow = 1 To (MSF1.Rows - 2)
+            Dim Aa As String = IIf(IsDBNull(MSF1.TextMatrix(itemRow, 16)), "", MSF1.TextMatrix(itemRow, 16))
             Dim Bb As String = ""
-            If SSRRN <= (MSF2.Rows - 2) Then
-                Bb = IIf(IsDBNull(MSF2.TextMatrix(SSRRN, 15)), "", MSF2.TextMatrix(SSRRN, 15))
+            If itemRow <= (MSF2.Rows - 2) Then
+                Bb = IIf(IsDBNull(MSF2.TextMatrix(itemRow, 15)), "", MSF2.TextMatrix(itemRow, 15))
             Else
             End If
             If Aa = Bb Then
-                MSF1.TextMatrix(SSRRN, 9) = Format(SUM, "0.00")
-                MSF1.TextMatrix(SSRRN, 11) = Format(SUM2, "0.00")
+                MSF1.TextMatrix(itemRow, 9) = Format(SUM, "0.00")
+                MSF1.TextMatrix(itemRow, 11) = Format(SUM2, "0.00")
                 Exit For
             End If
 
