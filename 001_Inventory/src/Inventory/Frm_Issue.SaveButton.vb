@@ -235,19 +235,19 @@ Partial Public Class Frm_Issue
 
 
         Dim ss_qty As Integer
-        Dim joe As Integer
+        Dim rowNo As Integer
         ss_qty = MSF1.Rows - 2
-        For joe = 1 To ss_qty
-            If MSF1.get_TextMatrix(joe, 13) = "" Or MSF1.get_TextMatrix(joe, 13) = "" Then
+        For rowNo = 1 To ss_qty
+            If MSF1.get_TextMatrix(rowNo, 13) = "" Or MSF1.get_TextMatrix(rowNo, 13) = "" Then
                 MsgBox("Please Enter The Cost Head", MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, MsgTitle)
                 MSF1.Col = 13
-                MSF1.Row = joe
+                MSF1.Row = rowNo
                 If panelsearch.Visible = False Then g = 1
-                v = joe + 1
+                v = rowNo + 1
                 SetGridTextBox3()
                 Exit Sub
             End If
-        Next joe
+        Next rowNo
         Dim str1 As String
         Dim cmd123 As SqlCommand
         Dim ds2 As DataSet

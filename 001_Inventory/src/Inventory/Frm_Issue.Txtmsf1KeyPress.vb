@@ -125,7 +125,7 @@ Partial Public Class Frm_Issue
                     MSF1.TextMatrix(MSF1.Row, 15) = Rtiss
 
                     '' Add Value
-                    Dim Isb8, Ratedet, valdet1, valdet2, Valdetail, care, qty1 As Double
+                    Dim Isb8, Ratedet, valdet1, valdet2, Valdetail, lotQty, qty1 As Double
                     '' Add Value
                     If MSF1.TextMatrix(MSF1.Row, 6) <> MSF1.TextMatrix(MSF1.Row, 7) Then
                         For p = 1 To MSF2.Rows - 2
@@ -137,14 +137,14 @@ Partial Public Class Frm_Issue
                             If Isb8 = 0 Or Isb8 = 0 Then
                                 valdet1 = Val(MSF2.TextMatrix(p, 25))
                                 qty1 = Val(MSF2.TextMatrix(p, 6))
-                                care = Val(MSF2.TextMatrix(p, 2))
-                                Valdetail = Format(((valdet1 * qty1) / care), "0.00")
+                                lotQty = Val(MSF2.TextMatrix(p, 2))
+                                Valdetail = Format(((valdet1 * qty1) / lotQty), "0.00")
                                 MSF2.TextMatrix(p, 22) = Valdetail
                             Else
                                 Rate = Val(MSF2.TextMatrix(p, 24))
                                 qty1 = Val(MSF2.TextMatrix(p, 6))
-                                care = Val(MSF2.TextMatrix(p, 2))
-                                Valdetail = Format(((Rate * qty1) / care), "0.00")
+                                lotQty = Val(MSF2.TextMatrix(p, 2))
+                                Valdetail = Format(((Rate * qty1) / lotQty), "0.00")
                                 MSF2.TextMatrix(p, 22) = Valdetail
                             End If
                         Next
