@@ -19,14 +19,14 @@ Partial Public Class Frm_Indent
 
     Sub PrintPeview()
         Try
-            Dim NofpAgeNcrement, Npage, I, TotalLines As Integer
+            Dim lineNo, Npage, I, TotalLines As Integer
             Dim TotalPage As Integer
             Dim RemainPage As String
             Dim strIgpn() As String
             Dim CSubTotQty, TotalQty As Double
-            Dim savefilename As String
-            Dim stringline, Bline As Integer
-            NofpAgeNcrement = 0
+            Dim wholePages As String
+            Dim pointPos, Bline As Integer
+            lineNo = 0
             Pline = 0
             Npage = 1
             TotalLines = MaxLine
@@ -74,72 +74,72 @@ Partial Public Class Frm_Indent
             ' becomes 34 + 40 + (2 + 1) * 5 = 89. Each page is given five extra slots.
             RemainPage = (dset.Tables(0).Rows.Count + TotalLines) / MaxLine
             If RemainPage > 1 Then
-                stringline = InStr(RemainPage, ".")
-                If stringline = 0 Then stringline = Len(RemainPage) + 1
-                savefilename = Mid(RemainPage, 1, stringline - 1)
+                pointPos = InStr(RemainPage, ".")
+                If pointPos = 0 Then pointPos = Len(RemainPage) + 1
+                wholePages = Mid(RemainPage, 1, pointPos - 1)
                 ' The array must hold every slot the loop and the footer touch, because writing
                 ' past the upper bound throws and the Catch only shows a message.
-                ReDim strIgpn(TotalLines + dset.Tables(0).Rows.Count + (CInt(savefilename) + 1) * 5)
+                ReDim strIgpn(TotalLines + dset.Tables(0).Rows.Count + (CInt(wholePages) + 1) * 5)
             Else
                 ReDim strIgpn(TotalLines + dset.Tables(0).Rows.Count)
             End If
-            strIgpn(NofpAgeNcrement) = ""
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = ""
+            lineNo = lineNo + 1
             Pline = Pline + 1
 
             ' The company name's length selects one of three width and print-mode combinations
             ' (40, 48 or 80 columns). The 48-column case switches back with C80 on the same line.
             If dsCname.Tables(0).Rows(0).ItemArray(0).ToString().Length <= 40 Then
-                strIgpn(NofpAgeNcrement) = dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
+                strIgpn(lineNo) = dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
             ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString().Length <= 48 Then
-                strIgpn(NofpAgeNcrement) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
+                strIgpn(lineNo) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
             Else
-                strIgpn(NofpAgeNcrement) = dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
+                strIgpn(lineNo) = dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
             End If
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = "Print-Out Date Time : " & rrr.TxtL(ServerDateTime, 30) & ""
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = "Print-Out Date Time : " & rrr.TxtL(ServerDateTime, 30) & ""
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = ""
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = ""
+            lineNo = lineNo + 1
             Pline = Pline + 1
             ' These are ESC/P underline and emphasised on/off codes around the title. They are
             ' kept out of the width used to centre the title.
-            strIgpn(NofpAgeNcrement) = Space((80 - Len("Indent")) \ 2) + Chr(27) + "-1" + Chr(27) + "EIndent" + Chr(27) + "F" + Chr(27) + "-0"
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = Space((80 - Len("Indent")) \ 2) + Chr(27) + "-1" + Chr(27) + "EIndent" + Chr(27) + "F" + Chr(27) + "-0"
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = ""
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = ""
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = "------------------------------------------------------------------------------"
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = "------------------------------------------------------------------------------"
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = "Indent No    : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(0) + "-" + dsetM.Tables(0).Rows(0).ItemArray(1).ToString, 32)
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = "Indent No    : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(0) + "-" + dsetM.Tables(0).Rows(0).ItemArray(1).ToString, 32)
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = "Indent Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = "Indent Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = "Depatrment   : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32)
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = "Depatrment   : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32)
+            lineNo = lineNo + 1
             Pline = Pline + 1
             ' The Con here is paired with the Coff on the closing rule, or on the "Contd..." rule
             ' when a page break occurs.
-            strIgpn(NofpAgeNcrement) = dchr.Con & "-----------------------------------------------------------------------------------------------------------------------------------"
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = dchr.Con & "-----------------------------------------------------------------------------------------------------------------------------------"
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = "#   ItemNo       ItemName                                   Unit  UnitQty   Pur.Unit   Pur.Ind.Qty        Day          Req.Date"
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = "#   ItemNo       ItemName                                   Unit  UnitQty   Pur.Unit   Pur.Ind.Qty        Day          Req.Date"
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = "-----------------------------------------------------------------------------------------------------------------------------------"
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = "-----------------------------------------------------------------------------------------------------------------------------------"
+            lineNo = lineNo + 1
             Pline = Pline + 1
             CSubTotQty = 0
             TotalQty = 0
@@ -150,37 +150,37 @@ Partial Public Class Frm_Indent
                     ReDim Preserve strIgpn(UBound(strIgpn) + 9)
                     ' Coff comes before the form feed, so the next page starts in the default mode
                     ' until Con is sent again.
-                    strIgpn(NofpAgeNcrement) = "-----------------------------------------------------------------------------------------------------------------------------------" & Str(Npage) & " Contd..." & dchr.Coff & vbFormFeed
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    strIgpn(lineNo) = "-----------------------------------------------------------------------------------------------------------------------------------" & Str(Npage) & " Contd..." & dchr.Coff & vbFormFeed
+                    lineNo = lineNo + 1
                     Pline = Pline + 1
                     Npage = Npage + 1
-                    strIgpn(NofpAgeNcrement) = rrr.TxtR("Print-Out Date Time : " & ServerDateTime, 50)
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    strIgpn(lineNo) = rrr.TxtR("Print-Out Date Time : " & ServerDateTime, 50)
+                    lineNo = lineNo + 1
                     Pline = Pline + 1
 
                     ' This slot is skipped without being assigned. WriteAllLines writes a Nothing
                     ' entry as an empty line.
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    lineNo = lineNo + 1
                     ' Pline restarts at 9 so the padding and footer below are counted against the
                     ' continuation page.
                     Pline = 9
-                    strIgpn(NofpAgeNcrement) = "Indent No    : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(0) + "-" + dsetM.Tables(0).Rows(0).ItemArray(1).ToString, 32)
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    strIgpn(lineNo) = "Indent No    : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(0) + "-" + dsetM.Tables(0).Rows(0).ItemArray(1).ToString, 32)
+                    lineNo = lineNo + 1
                     Pline = Pline + 1
-                    strIgpn(NofpAgeNcrement) = "Indent Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    strIgpn(lineNo) = "Indent Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
+                    lineNo = lineNo + 1
                     Pline = Pline + 1
-                    strIgpn(NofpAgeNcrement) = "Depatrment   : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32)
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    strIgpn(lineNo) = "Depatrment   : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32)
+                    lineNo = lineNo + 1
                     Pline = Pline + 1
-                    strIgpn(NofpAgeNcrement) = dchr.Con & "-----------------------------------------------------------------------------------------------------------------------------------"
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    strIgpn(lineNo) = dchr.Con & "-----------------------------------------------------------------------------------------------------------------------------------"
+                    lineNo = lineNo + 1
                     Pline = Pline + 1
-                    strIgpn(NofpAgeNcrement) = "#   ItemNo       ItemName                                   Unit  UnitQty   Pur.Unit   Pur.Ind.Qty        Day          Req.Date"
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    strIgpn(lineNo) = "#   ItemNo       ItemName                                   Unit  UnitQty   Pur.Unit   Pur.Ind.Qty        Day          Req.Date"
+                    lineNo = lineNo + 1
                     Pline = Pline + 1
-                    strIgpn(NofpAgeNcrement) = "-----------------------------------------------------------------------------------------------------------------------------------"
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    strIgpn(lineNo) = "-----------------------------------------------------------------------------------------------------------------------------------"
+                    lineNo = lineNo + 1
                     Pline = Pline + 1
                     ' When the purchase unit name equals the item unit, the quantity is shown
                     ' unchanged. Otherwise it is divided by the product group's Det2Eng value.
@@ -191,8 +191,8 @@ Partial Public Class Frm_Indent
                         ' NaN rather than an exception.
                         CSubTotQty = Val(dset.Tables(0).Rows(I).ItemArray(3)) / Val(dset.Tables(0).Rows(I).ItemArray(7))
                     End If
-                    strIgpn(NofpAgeNcrement) = "" & rrr.TxtL(I + 1, 4) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(0).ToString(), 10) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(1).ToString(), 42) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(6).ToString(), 5) & " " & rrr.TxtR(VB6.Format(Val(CSubTotQty), "0.00"), 8) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 7) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(3), 14) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(4).ToString(), 12) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(I).ItemArray(5), "dd/MM/yyyy"), 18)
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    strIgpn(lineNo) = "" & rrr.TxtL(I + 1, 4) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(0).ToString(), 10) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(1).ToString(), 42) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(6).ToString(), 5) & " " & rrr.TxtR(VB6.Format(Val(CSubTotQty), "0.00"), 8) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 7) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(3), 14) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(4).ToString(), 12) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(I).ItemArray(5), "dd/MM/yyyy"), 18)
+                    lineNo = lineNo + 1
                     Pline = Pline + 1
                 Else
                     If dset.Tables(0).Rows(I).ItemArray(2) = dset.Tables(0).Rows(I).ItemArray(6) Then
@@ -200,8 +200,8 @@ Partial Public Class Frm_Indent
                     Else
                         CSubTotQty = Val(dset.Tables(0).Rows(I).ItemArray(3)) / Val(dset.Tables(0).Rows(I).ItemArray(7))
                     End If
-                    strIgpn(NofpAgeNcrement) = "" & rrr.TxtL(I + 1, 4) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(0).ToString(), 10) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(1).ToString(), 42) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(6).ToString(), 5) & " " & rrr.TxtR(VB6.Format(Val(CSubTotQty), "0.00"), 8) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 7) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(3), 14) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(4).ToString(), 12) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(I).ItemArray(5), "dd/MM/yyyy"), 18)
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    strIgpn(lineNo) = "" & rrr.TxtL(I + 1, 4) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(0).ToString(), 10) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(1).ToString(), 42) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(6).ToString(), 5) & " " & rrr.TxtR(VB6.Format(Val(CSubTotQty), "0.00"), 8) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 7) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(3), 14) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(4).ToString(), 12) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(I).ItemArray(5), "dd/MM/yyyy"), 18)
+                    lineNo = lineNo + 1
                     Pline = Pline + 1
                 End If
 
@@ -212,31 +212,31 @@ Partial Public Class Frm_Indent
             ' a fixed place. From Pline = 20, nine blanks are written.
             If Pline < 28 Then
                 For Bline = Pline To 28
-                    strIgpn(NofpAgeNcrement) = ""
-                    NofpAgeNcrement = NofpAgeNcrement + 1
+                    strIgpn(lineNo) = ""
+                    lineNo = lineNo + 1
                     Pline = Pline + 1
                 Next
             End If
-            strIgpn(NofpAgeNcrement) = "-----------------------------------------------------------------------------------------------------------------------------------" & dchr.Coff
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = "-----------------------------------------------------------------------------------------------------------------------------------" & dchr.Coff
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = "Remarks   :  " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32)
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = "Remarks   :  " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32)
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = "Note   :  "
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = "Note   :  "
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = ""
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = ""
+            lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(NofpAgeNcrement) = ""
-            NofpAgeNcrement = NofpAgeNcrement + 1
+            strIgpn(lineNo) = ""
+            lineNo = lineNo + 1
             Pline = Pline + 1
             ' The trailing form feed ejects the page, so the next job starts at the top of a
             ' sheet.
-            strIgpn(NofpAgeNcrement) = "Indent By :  " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(4), 32) & "         Authorised Sign:" & vbFormFeed
+            strIgpn(lineNo) = "Indent By :  " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(4), 32) & "         Authorised Sign:" & vbFormFeed
             ' Pline is a field, so it is cleared here for the next call.
-            NofpAgeNcrement = 0
+            lineNo = 0
             Pline = 0
 
             ' WriteAllLines overwrites the file in both branches. C:\Temp1 must already exist,
