@@ -43,7 +43,7 @@ Partial Public Class Frm_PaymentReceipt
         cn.Close()
 
         Dim vno As String
-        Dim date1 As String
+        Dim vouchertype As String
         Dim amt As Double
         Dim modbill As String
         Dim bankname As String
@@ -175,9 +175,9 @@ Partial Public Class Frm_PaymentReceipt
                 End If
 
                 If Convert.ToString(dr.GetValue(2)) <> "" And Not IsDBNull(dr.GetValue(2)) Then
-                    date1 = dr.GetString(2)
+                    vouchertype = dr.GetString(2)
                 Else
-                    date1 = ""
+                    vouchertype = ""
                 End If
 
                 If Convert.ToString(dr.GetValue(3)) <> "" And Not IsDBNull(dr.GetValue(3)) Then
@@ -256,36 +256,36 @@ Partial Public Class Frm_PaymentReceipt
 
             cn.Close()
 
-            Dim fooid, vchrtype As String
+            Dim Vouchertypenm, vchrtype As String
 
-            fooid = ""
+            Vouchertypenm = ""
             vchrtype = ""
 
-            ' Column 2 of TrnPayRec, held in date1, carries the PAY or REC type. Any other value
-            ' leaves fooid empty and the heading blank. Cash mode gives "Cash Voucher" for both
+            ' Column 2 of TrnPayRec, held in vouchertype, carries the PAY or REC type. Any other value
+            ' leaves Vouchertypenm empty and the heading blank. Cash mode gives "Cash Voucher" for both
             ' types.
-            If UCase(date1) = "PAY" Then
+            If UCase(vouchertype) = "PAY" Then
 
                 If UCase(modbill) = "CASH" Then
-                    fooid = "Cash Voucher"
+                    Vouchertypenm = "Cash Voucher"
 
                 Else
 
-                    fooid = "Payment Voucher"
+                    Vouchertypenm = "Payment Voucher"
 
                     vchrtype = "Paid To : "
                 End If
             End If
 
-            If UCase(date1) = "REC" Then
+            If UCase(vouchertype) = "REC" Then
 
 
                 If UCase(modbill) = "CASH" Then
 
-                    fooid = "Cash Voucher"
+                    Vouchertypenm = "Cash Voucher"
 
                 Else
-                    fooid = "Receipt Voucher"
+                    Vouchertypenm = "Receipt Voucher"
 
                     vchrtype = "Receive From : "
 
@@ -381,7 +381,7 @@ Partial Public Class Frm_PaymentReceipt
             fh.WriteLine("<tr style='font-size: 12pt'>")
             fh.WriteLine("<td colspan='5' style=' border-top : thin solid black;border-bottom : thin solid black; height: 50px; font-size: 12pt; vertical-align:baseline' align='center' >")
             fh.WriteLine("<strong>")
-            fh.WriteLine("<span style='text-decoration: underline; font-family:Arial'> <font size='4'>" & fooid)
+            fh.WriteLine("<span style='text-decoration: underline; font-family:Arial'> <font size='4'>" & Vouchertypenm)
             fh.WriteLine("</font></span></strong>")
             fh.WriteLine("<p><span style='font-family: Arial'>")
             fh.WriteLine("<strong><span>")
