@@ -371,8 +371,8 @@ Partial Public Class Frm_Inspection_Clearance
         ' "EDIT MODE" is set only by filltextbox, so a delete needs a loaded record.
         If lblmode.Text = "EDIT MODE" Then
             If MsgBox("Are U Sure Want To Delete", MsgBoxStyle.YesNo, MsgTitle) = MsgBoxResult.Yes Then
-                Dim knockTyp As String
-                knockTyp = ""
+                Dim grnStatus As String
+                grnStatus = ""
                 cmd = New SqlClient.SqlCommand("select GRNStatus from TrnInspection where EntNo=@EntNo", cn)
                 cmd.Parameters.AddWithValue("@EntNo", txtentno.Text)
 
@@ -381,16 +381,16 @@ Partial Public Class Frm_Inspection_Clearance
                 dr = cmd.ExecuteReader
                 If dr.Read Then
                     If Convert.ToString(dr.GetValue(0)) <> " " And Not dr.IsDBNull(0) Then
-                        knockTyp = dr.GetString(0)
+                        grnStatus = dr.GetString(0)
                     Else
-                        knockTyp = "0"
+                        grnStatus = "0"
                     End If
                 End If
                 cn.Close()
 
                 ' Only the value "1" blocks the delete. A missing row or a blank or null status
                 ' lets it continue.
-                If knockTyp = "1" Then
+                If grnStatus = "1" Then
                     MsgBox("You Can't Delete Because GRN Done", MsgBoxStyle.OkOnly, MsgTitle)
                     Exit Sub
                 End If
@@ -467,14 +467,14 @@ Partial Public Class Frm_Inspection_Clearance
         ' Split on single spaces, token 0 is taken as the start of the account year and token 5 as
         ' its end. The string must therefore have at least six parts.
         tran1 = accountye.Split(" ")
-        Dim fivn As Integer
+        Dim inAccountYear As Integer
         If CDate(servdate) < CDate(tran1(0)) OrElse CDate(servdate) > CDate(tran1(5)) Then
-            fivn = 0
-        Else fivn = 1
+            inAccountYear = 0
+        Else inAccountYear = 1
         End If
         ' Inside the account year, the range runs from the first of the server month to the server
         ' date. Otherwise it spans the whole account year.
-        If fivn <> 0 Then
+        If inAccountYear <> 0 Then
             dtpickerfrom.Text = "01/" & sermon & "/" & seryear
             dtpickerto.Text = servdate
         Else
