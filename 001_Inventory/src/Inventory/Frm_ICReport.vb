@@ -28,26 +28,26 @@ Public Class Frm_ICReport
 
         ' Letters are added in a fixed order A, E, D, F, V, P; a user with only Add and Printing
         ' sees "AP", and one with no rights sees an empty label.
-        Dim sALL_OneBack As String = ""
+        Dim rightLetters As String = ""
         If URights.Add = 1 Then
-            sALL_OneBack = sALL_OneBack + "A"
+            rightLetters = rightLetters + "A"
         End If
         If URights.Edit = 1 Then
-            sALL_OneBack = sALL_OneBack + "E"
+            rightLetters = rightLetters + "E"
         End If
         If URights.Del = 1 Then
-            sALL_OneBack = sALL_OneBack + "D"
+            rightLetters = rightLetters + "D"
         End If
         If URights.Fshow = 1 Then
-            sALL_OneBack = sALL_OneBack + "F"
+            rightLetters = rightLetters + "F"
         End If
         If URights.VEIW = 1 Then
-            sALL_OneBack = sALL_OneBack + "V"
+            rightLetters = rightLetters + "V"
         End If
         If URights.Printing = 1 Then
-            sALL_OneBack = sALL_OneBack + "P"
+            rightLetters = rightLetters + "P"
         End If
-        LblRight.Text = sALL_OneBack
+        LblRight.Text = rightLetters
 
 
         ' A missing or empty entry falls back to WIN; any other stored text is shown as it is.

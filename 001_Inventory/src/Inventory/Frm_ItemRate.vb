@@ -27,8 +27,8 @@ Public Class Frm_ItemRate
             cmd = New SqlClient.SqlCommand(sql, cn)
             cn.Close()
             cn.Open()
-            Dim SMSApprovoal1 As New SqlDataAdapter(sql, cn)
-            SMSApprovoal1.Fill(SMSApproval)
+            Dim da As New SqlDataAdapter(sql, cn)
+            da.Fill(SMSApproval)
         Else
             chksendsms.Visible = False
             ' With the option unchecked, gen_sms_string returns at once, so nothing is queued.

@@ -34,9 +34,9 @@ Partial Public Class Frm_MIN
                     ' Rows 1 to Rows-2 are treated as item lines, so row 0 and the last grid row
                     ' are never processed.
                     For k = 1 To MSF.Rows - 2
-                        Dim mrav, pendmin1, min1 As Double
+                        Dim oldPendMin, pendmin1, min1 As Double
                         Dim ind As Integer
-                        mrav = MSF.TextMatrix(k, 46)
+                        oldPendMin = MSF.TextMatrix(k, 46)
                         ind = 0
                         Dim rate As Double = 0
                         cmd = New SqlCommand("Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNme=@ItemNme", cn)
@@ -51,7 +51,7 @@ Partial Public Class Frm_MIN
                         Loop
                         ' PendMIN1 is restored by adding this note's quantity (column 22) to
                         ' column 46. For example, 40 in column 46 and 10 received gives 50.
-                        pendmin1 = mrav + Val(MSF.TextMatrix(k, 22))
+                        pendmin1 = oldPendMin + Val(MSF.TextMatrix(k, 22))
                         cmd = New SqlCommand()
                         cmd.CommandText = "Select Trnpol.RRecQty from Trnpol where TrnPOL.EntNo = @EntNo AND TrnPOL.CdItem = @CdItem"
                         cmd.Parameters.AddWithValue("@EntNo", MSF.TextMatrix(k, 50))

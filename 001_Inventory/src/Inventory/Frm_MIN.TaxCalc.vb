@@ -113,7 +113,7 @@ Partial Public Class Frm_MIN
         Dim setbase As String
         Dim setno As Integer
         Dim vall As Double
-        Dim valle As Double
+        Dim zeroAmt As Double
 
         ' Formulas in column 5 are run by the script control against Ass, Qty and the Tp<code> and
         ' Ta<code> variables set below.
@@ -168,13 +168,13 @@ Partial Public Class Frm_MIN
                                 MSFTax.set_TextMatrix(i, 4, tval.ToString)
                             Next
                         ElseIf MSF.get_ColWidth(34) = 0 Then
-                            valle = 0.0
+                            zeroAmt = 0.0
                             For setno = 1 To MSFTax.Rows - 1
                                 If (MSFTax.get_TextMatrix(setno, 7) = "7") Then
-                                    MSFTax.set_TextMatrix(setno, 4, valle.ToString)
+                                    MSFTax.set_TextMatrix(setno, 4, zeroAmt.ToString)
                                 End If
                                 If (MSFTax.get_TextMatrix(setno, 7) = "8") Then
-                                    MSFTax.set_TextMatrix(setno, 4, valle.ToString)
+                                    MSFTax.set_TextMatrix(setno, 4, zeroAmt.ToString)
                                 End If
                             Next
                         End If

@@ -26,7 +26,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
         Dim EQPCode As String
         Dim istartdate As String = ""
         Dim ienddate, Exec_complete, llMITDate As String
-        Dim intx3 As Integer
+        Dim rowNo As Integer
 
         ienddate = ""
         Exec_complete = ""
@@ -130,16 +130,16 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
 
             ' Row 0 and the last grid row are never saved. With Rows = 5, only rows 1 to 3 are
             ' written.
-            For intx3 = 1 To MSF2.Rows - 2
+            For rowNo = 1 To MSF2.Rows - 2
                 PCode1 = "0"
-                If MSF2.get_TextMatrix(intx3, 4) <> "" Then
+                If MSF2.get_TextMatrix(rowNo, 4) <> "" Then
                     ' Read Uncommitted stops this lookup on cn from waiting on locks held by other
                     ' transactions, including the one open on ConCommit.
                     sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                     cn.Close()
                     cn.Open()
                     cmd = New SqlClient.SqlCommand(sql, cn)
-                    cmd.Parameters.AddWithValue("@ItemNmE", MSF2.get_TextMatrix(intx3, 4))
+                    cmd.Parameters.AddWithValue("@ItemNmE", MSF2.get_TextMatrix(rowNo, 4))
                     dr = cmd.ExecuteReader
                     If dr.Read Then
                         If Convert.ToString(dr.GetValue(0)) <> " " And dr.IsDBNull(0) = False Then
@@ -159,10 +159,10 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                     CmdCommit.Connection = ConCommit
                     CmdCommit.Parameters.Clear()
                     CmdCommit.Parameters.AddWithValue("@EntNo", txtmeecode.Text)
-                    CmdCommit.Parameters.AddWithValue("@PartNo", MSF2.get_TextMatrix(intx3, 2))
-                    CmdCommit.Parameters.AddWithValue("@UQty", MSF2.get_TextMatrix(intx3, 6))
-                    CmdCommit.Parameters.AddWithValue("@Rate", MSF2.get_TextMatrix(intx3, 8))
-                    CmdCommit.Parameters.AddWithValue("@Amount", MSF2.get_TextMatrix(intx3, 10))
+                    CmdCommit.Parameters.AddWithValue("@PartNo", MSF2.get_TextMatrix(rowNo, 2))
+                    CmdCommit.Parameters.AddWithValue("@UQty", MSF2.get_TextMatrix(rowNo, 6))
+                    CmdCommit.Parameters.AddWithValue("@Rate", MSF2.get_TextMatrix(rowNo, 8))
+                    CmdCommit.Parameters.AddWithValue("@Amount", MSF2.get_TextMatrix(rowNo, 10))
                     CmdCommit.Parameters.AddWithValue("@ItemCode", PCode1.ToString())
                     j = CmdCommit.ExecuteNonQuery
 
@@ -175,23 +175,23 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                         CmdCommit.Parameters.Clear()
                         CmdCommit.Parameters.AddWithValue("@EntNo", txtmeecode.Text)
                         CmdCommit.Parameters.AddWithValue("@CdItem", PCode1)
-                        CmdCommit.Parameters.AddWithValue("@Qty", MSF2.get_TextMatrix(intx3, 6))
-                        CmdCommit.Parameters.AddWithValue("@Rate", MSF2.get_TextMatrix(intx3, 8))
-                        CmdCommit.Parameters.AddWithValue("@Amount", MSF2.get_TextMatrix(intx3, 10))
+                        CmdCommit.Parameters.AddWithValue("@Qty", MSF2.get_TextMatrix(rowNo, 6))
+                        CmdCommit.Parameters.AddWithValue("@Rate", MSF2.get_TextMatrix(rowNo, 8))
+                        CmdCommit.Parameters.AddWithValue("@Amount", MSF2.get_TextMatrix(rowNo, 10))
                         CmdCommit.ExecuteNonQuery()
                     End If
                 Else
                     ' Exit Sub passes through Finally, which disposes the uncommitted transaction
                     ' and closes ConCommit. The deletes and inserts already done are rolled back.
                     MsgBox("Item Name is Not Match With DataBase, So Enter Correct Item Name !!", MsgBoxStyle.OkOnly, MsgTitle)
-                    MSF2.Row = intx3
+                    MSF2.Row = rowNo
                     MSF2.Col = 4
                     ' The cursor is placed on the failing row's name cell before the editor is
                     ' shown.
                     Call SetATextBox()
                     Exit Sub
                 End If
-            Next intx3
+            Next rowNo
 
             sql = "Delete from TrnEQPL Where EntNo=@EntNo and Data='PAK'"
             CmdCommit.CommandText = sql
@@ -200,14 +200,14 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             CmdCommit.Parameters.AddWithValue("@EntNo", txtmeecode.Text)
             CmdCommit.ExecuteNonQuery()
 
-            For intx3 = 1 To MSF3.Rows - 2
+            For rowNo = 1 To MSF3.Rows - 2
                 PCode2 = "0"
-                If MSF3.get_TextMatrix(intx3, 2) <> "" Then
+                If MSF3.get_TextMatrix(rowNo, 2) <> "" Then
                     sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                     cn.Close()
                     cn.Open()
                     cmd = New SqlClient.SqlCommand(sql, cn)
-                    cmd.Parameters.AddWithValue("@ItemNmE", MSF3.get_TextMatrix(intx3, 2))
+                    cmd.Parameters.AddWithValue("@ItemNmE", MSF3.get_TextMatrix(rowNo, 2))
                     dr = cmd.ExecuteReader
                     If dr.Read Then
                         If Convert.ToString(dr.GetValue(0)) <> " " And dr.IsDBNull(0) = False Then
@@ -226,23 +226,23 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                     CmdCommit.Connection = ConCommit
                     CmdCommit.Parameters.Clear()
                     CmdCommit.Parameters.AddWithValue("@EntNo", txtmeecode.Text)
-                    CmdCommit.Parameters.AddWithValue("@PartNo", MSF3.get_TextMatrix(intx3, 1))
-                    CmdCommit.Parameters.AddWithValue("@Type", MSF3.get_TextMatrix(intx3, 3))
-                    CmdCommit.Parameters.AddWithValue("@UQty", MSF3.get_TextMatrix(intx3, 5))
-                    CmdCommit.Parameters.AddWithValue("@Amount", MSF3.get_TextMatrix(intx3, 6))
-                    CmdCommit.Parameters.AddWithValue("@Painting", MSF3.get_TextMatrix(intx3, 9))
-                    CmdCommit.Parameters.AddWithValue("@Packing", MSF3.get_TextMatrix(intx3, 10))
-                    CmdCommit.Parameters.AddWithValue("@Final", MSF3.get_TextMatrix(intx3, 11))
+                    CmdCommit.Parameters.AddWithValue("@PartNo", MSF3.get_TextMatrix(rowNo, 1))
+                    CmdCommit.Parameters.AddWithValue("@Type", MSF3.get_TextMatrix(rowNo, 3))
+                    CmdCommit.Parameters.AddWithValue("@UQty", MSF3.get_TextMatrix(rowNo, 5))
+                    CmdCommit.Parameters.AddWithValue("@Amount", MSF3.get_TextMatrix(rowNo, 6))
+                    CmdCommit.Parameters.AddWithValue("@Painting", MSF3.get_TextMatrix(rowNo, 9))
+                    CmdCommit.Parameters.AddWithValue("@Packing", MSF3.get_TextMatrix(rowNo, 10))
+                    CmdCommit.Parameters.AddWithValue("@Final", MSF3.get_TextMatrix(rowNo, 11))
                     CmdCommit.Parameters.AddWithValue("@ItemCode", PCode2.ToString())
-                    CmdCommit.Parameters.AddWithValue("@YESORNO", MSF3.get_TextMatrix(intx3, 12))
+                    CmdCommit.Parameters.AddWithValue("@YESORNO", MSF3.get_TextMatrix(rowNo, 12))
                     j = CmdCommit.ExecuteNonQuery
                 Else
                     ' This leaves the same way as the consumed-parts check, so no part of the save
                     ' is kept.
-                    MsgBox(MSF3.get_TextMatrix(intx3, 2) & "Item Name is Not Match With DataBase, So Enter Correct Item Name. Row No : " & intx3 & " Col No : 2", MsgBoxStyle.OkOnly, MsgTitle)
+                    MsgBox(MSF3.get_TextMatrix(rowNo, 2) & "Item Name is Not Match With DataBase, So Enter Correct Item Name. Row No : " & rowNo & " Col No : 2", MsgBoxStyle.OkOnly, MsgTitle)
                     Exit Sub
                 End If
-            Next intx3
+            Next rowNo
 
             sql = "Delete from TrnEQPL Where EntNo=@EntNo and Data='INW'"
             CmdCommit.CommandText = sql
@@ -251,14 +251,14 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             CmdCommit.Parameters.AddWithValue("@EntNo", txtmeecode.Text)
             CmdCommit.ExecuteNonQuery()
 
-            For intx3 = 1 To MSF4.Rows - 2
+            For rowNo = 1 To MSF4.Rows - 2
                 PCode3 = "0"
-                If MSF4.get_TextMatrix(intx3, 4) <> "" Then
+                If MSF4.get_TextMatrix(rowNo, 4) <> "" Then
                     sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                     cn.Close()
                     cn.Open()
                     cmd = New SqlClient.SqlCommand(sql, cn)
-                    cmd.Parameters.AddWithValue("@ItemNmE", MSF4.get_TextMatrix(intx3, 4))
+                    cmd.Parameters.AddWithValue("@ItemNmE", MSF4.get_TextMatrix(rowNo, 4))
                     dr = cmd.ExecuteReader
                     If dr.Read Then
                         If Convert.ToString(dr.GetValue(0)) <> " " And dr.IsDBNull(0) = False Then
@@ -270,7 +270,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                 End If
 
                 ' Column 14 holds the inward date for the row.
-                llMITDate = VB6.Format(MSF4.get_TextMatrix(intx3, 14), "dd/MMM/yyyy")
+                llMITDate = VB6.Format(MSF4.get_TextMatrix(rowNo, 14), "dd/MMM/yyyy")
 
                 If llMITDate Is Nothing Then
                     llMITDate = "NULL"
@@ -283,33 +283,33 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                     CmdCommit.Connection = ConCommit
                     CmdCommit.Parameters.Clear()
                     CmdCommit.Parameters.AddWithValue("@EntNo", txtmeecode.Text)
-                    CmdCommit.Parameters.AddWithValue("@PartNo", MSF4.get_TextMatrix(intx3, 2))
-                    CmdCommit.Parameters.AddWithValue("@UQty", MSF4.get_TextMatrix(intx3, 8))
+                    CmdCommit.Parameters.AddWithValue("@PartNo", MSF4.get_TextMatrix(rowNo, 2))
+                    CmdCommit.Parameters.AddWithValue("@UQty", MSF4.get_TextMatrix(rowNo, 8))
                     ' The item code comes from grid column 12, not from the name lookup. PCode3
                     ' only decides whether the row is inserted.
-                    CmdCommit.Parameters.AddWithValue("@ItemCode", MSF4.get_TextMatrix(intx3, 12))
+                    CmdCommit.Parameters.AddWithValue("@ItemCode", MSF4.get_TextMatrix(rowNo, 12))
                     CmdCommit.Parameters.AddWithValue("@INWDate", IIf(Trim(llMITDate) = "" OrElse Trim(llMITDate) = "/  /", DBNull.Value, llMITDate))
                     j = CmdCommit.ExecuteNonQuery
                 Else
-                    MsgBox(MSF4.get_TextMatrix(intx3, 4) & "Item Name is Not Match With DataBase, So Enter Correct Item Name. Row No : " & intx3 & " Col No : 4", MsgBoxStyle.OkOnly, MsgTitle)
+                    MsgBox(MSF4.get_TextMatrix(rowNo, 4) & "Item Name is Not Match With DataBase, So Enter Correct Item Name. Row No : " & rowNo & " Col No : 4", MsgBoxStyle.OkOnly, MsgTitle)
                     Exit Sub
                 End If
-            Next intx3
+            Next rowNo
 
             PCode4 = 0
 
             If Soft_Type = "ACC" Then
                 ' Material rows whose name does not match are skipped without a message. This
                 ' differs from the other three grids, which stop the save.
-                For intx3 = 1 To MSF.Rows - 2
+                For rowNo = 1 To MSF.Rows - 2
                     PCode4 = 0
-                    If MSF.get_TextMatrix(intx3, 4) <> "" Then
+                    If MSF.get_TextMatrix(rowNo, 4) <> "" Then
                         PCode4 = 0
                         sql = "Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNmE = @ItemNmE"
                         cn.Close()
                         cn.Open()
                         cmd = New SqlClient.SqlCommand(sql, cn)
-                        cmd.Parameters.AddWithValue("@ItemNmE", MSF.get_TextMatrix(intx3, 4))
+                        cmd.Parameters.AddWithValue("@ItemNmE", MSF.get_TextMatrix(rowNo, 4))
                         dr = cmd.ExecuteReader
                         If dr.Read Then
                             If Convert.ToString(dr.GetValue(0)) <> " " And dr.IsDBNull(0) = False Then
@@ -330,10 +330,10 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                         CmdCommit.Parameters.Clear()
                         CmdCommit.Parameters.AddWithValue("@EntNo", txtmeecode.Text)
                         CmdCommit.Parameters.AddWithValue("@CdItem", CStr(PCode4))
-                        CmdCommit.Parameters.AddWithValue("@Qty", MSF.get_TextMatrix(intx3, 8))
+                        CmdCommit.Parameters.AddWithValue("@Qty", MSF.get_TextMatrix(rowNo, 8))
                         CmdCommit.ExecuteNonQuery()
                     End If
-                Next intx3
+                Next rowNo
             End If
 
             ' If the equipment name is not found, PCode5 keeps its default of 0.
