@@ -109,7 +109,7 @@ Partial Public Class Frm_Issue
             cn.Close()
             Dim issdt As String, n As Integer, x As Integer, slno As String, M As Integer, operation As String
             Dim N1 As Integer, N2 As Integer, M2 As Integer
-            Dim oper As String, uperation As String, unit As String
+            Dim oper As String, unit As String
             Dim I As Integer, K As Integer, P As Integer
 
             Dim pono As Integer
@@ -279,7 +279,7 @@ Partial Public Class Frm_Issue
                 cmd.Connection = cn
                 cn.Close()
                 cn.Open()
-                Dim kop As Integer = cmd.ExecuteNonQuery
+                cmd.ExecuteNonQuery()
                 CmdCommit.Dispose()
                 ConCommit.Close()
                 Trans.Dispose()

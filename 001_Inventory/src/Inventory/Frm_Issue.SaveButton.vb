@@ -249,7 +249,6 @@ Partial Public Class Frm_Issue
             End If
         Next rowNo
         Dim str1 As String
-        Dim cmd123 As SqlCommand
         Dim ds2 As DataSet
         Dim dta2 As SqlDataAdapter
         Dim ItemSts As String
@@ -259,7 +258,6 @@ Partial Public Class Frm_Issue
         ' is 1 and the issue is to a department.
         str1 = Get_Property("No_Iss_MC_Item_Dept", "Issue", "0")
         Chk_Item = 0
-        cmd123 = New SqlCommand
         ds2 = New DataSet
         dta2 = New SqlDataAdapter
         If cmbtype.Text = "Department" Then
@@ -316,7 +314,6 @@ A:      If Chk_Item = 1 Then
 
         Dim r As Integer
         Dim q As Integer
-        Dim io460 As Integer
 
         Dim u_id As Integer
         q = MSF1.Rows - 2
@@ -331,7 +328,7 @@ A:      If Chk_Item = 1 Then
                 cmd.Parameters.AddWithValue("@Name", gridtxtmachineid.TextBox1.Text)
                 cn.Close()
                 cn.Open()
-                io460 = cmd.ExecuteNonQuery
+                cmd.ExecuteNonQuery()
                 cn.Close()
             End If
             ' Every row's cost head in column 13 must already exist in MstGen under COST HEAD.
@@ -469,7 +466,7 @@ gogo_ent3:
                             cmd.Parameters.AddWithValue("@DbName", DbName)
                             cn.Close()
                             cn.Open()
-                            Dim io36_in As Integer = cmd.ExecuteNonQuery()
+                            cmd.ExecuteNonQuery()
                         Else
                             io_count += 1
                             If io_count < 3 Then GoTo gogo_ent3

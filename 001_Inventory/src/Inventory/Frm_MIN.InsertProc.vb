@@ -69,7 +69,7 @@ Partial Public Class Frm_MIN
         Dim UnitQty As Double
         Dim Vch_No, Vch_No1, narrdescp, narrdata, qry, grpnt, grpnt1, grptyp1, grptyp As String
         Dim amt, rate As String
-        Dim xut, x, xmst As Integer
+        Dim x, xmst As Integer
         Dim jvno, jvjdt, prdcode As Integer
         Dim Ent_No, vouno, msg, st4 As String
         Dim div_code, debtamt, crdtamt As Integer
@@ -111,7 +111,7 @@ Partial Public Class Frm_MIN
         Dim purgypno, gypno, purgyentno, gyentno As Integer
         Dim issueentno, issueno, iitmcd As Integer
         Dim rgppono() As String
-        Dim issuentno, issiitmcd, issuenotr, resing As Integer
+        Dim issuentno, issiitmcd, issuenotr As Integer
         Dim issunotr As Double
         Dim srr() As String
         Dim unitdcd As Integer
@@ -587,7 +587,7 @@ Partial Public Class Frm_MIN
                                 ' receipt. Example: 30 already returned and 12 received gives 42.
                                 CmdCommit.CommandText = "update Trngprl set RtnQty='" & (issunotr + (Val(MSF.TextMatrix(q, 22)))) & "', PndStus='" & pndminst & "', MinStus=1 where entno='" & issuentno & "' and cditem='" & itmdcd & "' "
                                 CmdCommit.Connection = ConCommit
-                                resing = CmdCommit.ExecuteNonQuery()
+                                CmdCommit.ExecuteNonQuery()
                             End If
                             ' Gate-pass receipts post no stock here. Every other MIN type posts
                             ' the received quantity as inward stock.
