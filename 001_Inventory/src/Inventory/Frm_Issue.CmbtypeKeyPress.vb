@@ -281,8 +281,7 @@ Partial Public Class Frm_Issue
                 If (Not Convert.ToString(dr.GetValue(1)) = " ") And Not IsDBNull(dr.GetValue(1)) Then
                     ' GetInt64 requires FGMNo to be a bigint column. Any other integer type throws
                     ' here.
-                    Dim capture As Long = dr.GetInt64(1)
-                    Str = capture.ToString()
+                    Str = dr.GetInt64(1).ToString()
                 Else
                     Str = ""
                 End If

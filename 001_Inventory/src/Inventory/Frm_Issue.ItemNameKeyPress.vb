@@ -69,17 +69,13 @@ Partial Public Class Frm_Issue
                 Exit Sub
             End If
             cn.Close()
-            Dim uuu As Integer
             ' Rows above Rows - 2 hold items already entered. Only a row past them, the entry row,
             ' is checked for repeats; re-entering an existing row skips the check.
-            uuu = MSF1.Rows - 2
-            If MSF1.Row > uuu Then
+            If MSF1.Row > MSF1.Rows - 2 Then
                 Dim ppp As Integer
                 ppp = 1
                 For ppp = 1 To MSF1.Rows - 2
-                    Dim aaa As String
-                    aaa = MSF1.TextMatrix(ppp, 4)
-                    If MSF1.TextMatrix(MSF1.Row, 4) = aaa Then
+                    If MSF1.TextMatrix(MSF1.Row, 4) = MSF1.TextMatrix(ppp, 4) Then
                         MsgBox("Item Name Can't Be Reapeted", MsgBoxStyle.OkOnly, MsgTitle)
                         gridtxtitemname.TextBox1.Text = ""
                         gridtxtitemname.gridvis()
@@ -737,15 +733,11 @@ Partial Public Class Frm_Issue
                         ' let1 is never reset in this handler, so it keeps adding the restored
                         ' stock across every row and every Enter press.
                         let1 = let1 + zz
-                        Dim zzs As Double
-                        zzs = Val(MSF2.TextMatrix(jjj + PPPOQTY, 4)) - Val(MSF2.TextMatrix(jjj + PPPOQTY, 6))
-                        MSF2.TextMatrix(jjj + PPPOQTY, 4) = zzs.ToString
+                        MSF2.TextMatrix(jjj + PPPOQTY, 4) = (Val(MSF2.TextMatrix(jjj + PPPOQTY, 4)) - Val(MSF2.TextMatrix(jjj + PPPOQTY, 6))).ToString
                         MSF2.TextMatrix(jjj + PPPOQTY, 8) = mampt.ToString
                         MSF2.TextMatrix(jjj + PPPOQTY, 10) = mlifofifo.ToString
                         MSF2.TextMatrix(jjj + PPPOQTY, 12) = menggm.ToString
-                        Dim mz As Double
-                        mz = Val(MSF2.TextMatrix(jjj + PPPOQTY, 2)) - Val(MSF2.TextMatrix(jjj + PPPOQTY, 6))
-                        MSF2.TextMatrix(jjj + PPPOQTY, 14) = mz.ToString
+                        MSF2.TextMatrix(jjj + PPPOQTY, 14) = (Val(MSF2.TextMatrix(jjj + PPPOQTY, 2)) - Val(MSF2.TextMatrix(jjj + PPPOQTY, 6))).ToString
                         MSF2.TextMatrix(jjj + PPPOQTY, 15) = mieggm.ToString
                         MSF2.TextMatrix(jjj + PPPOQTY, 17) = mpo.ToString
                         MSF2.TextMatrix(jjj + PPPOQTY, 19) = mudat

@@ -18,12 +18,10 @@ Partial Public Class Frm_IssueReturn
         Dim LookEntry As String
         Dim rowcnt, i, rowupd As Integer
         Dim totissueret, totissue, totissue1 As Double
-        Dim ch As Boolean
 
         ' Runs before anything else, so no part of a return in a closed month can be deleted, not
         ' even the header.
-        ch = ChkMonthEnd("Issue Return", mktissuedt.Text)
-        If ch = True Then
+        If ChkMonthEnd("Issue Return", mktissuedt.Text) = True Then
             MsgBox("This Month Already Close, You Can Not Insert/Update/Delete Data For This Month", 16, devlop)
             Return
         End If

@@ -63,8 +63,7 @@ Partial Public Class Frm_IssueReturn
             cn.Open()
             dr = cmd.ExecuteReader
             If dr.Read Then
-                Dim itmissue As String = dr.Item(0).ToString
-                MsgBox("You Can Not Return This Issue Because Item No " & itmissue.ToString & " Is Problematic")
+                MsgBox("You Can Not Return This Issue Because Item No " & dr.Item(0).ToString & " Is Problematic")
                 cn.Close() : Exit Sub
             End If
             ' The department comes from MstGen rows named DEPARTMENT and is limited to the current

@@ -70,10 +70,9 @@ Partial Public Class Frm_IssueReturn
 
             Dim FlNoSplit() As String
             Dim EntNo, Series As String
-            Dim str As String = Me.gridtxtissueno.TextBox1.Text
             ' "A-15" gives Series "A" and number "15". Anything after a second hyphen is ignored.
             ' Text with no hyphen makes FlNoSplit(1) throw, which rolls back the transaction.
-            FlNoSplit = str.Split("-")
+            FlNoSplit = Me.gridtxtissueno.TextBox1.Text.Split("-")
             Series = FlNoSplit(0)
             EntNo = FlNoSplit(1)
             Dim IssEntNo As String
@@ -140,11 +139,9 @@ Partial Public Class Frm_IssueReturn
             CmdCommit.Connection = ConCommit
             ins = CmdCommit.ExecuteNonQuery()
 
-            Dim newitems As Integer
             ' Skips grid row 0 and the last row. With Rows = 5, rows 1 to 3 are saved. With Rows
             ' of 2 or less, no lines are written.
-            newitems = Me.MSF1.Rows - 2
-            For i As Integer = 1 To newitems
+            For i As Integer = 1 To Me.MSF1.Rows - 2
                 CmdCommit.Parameters.Clear()
                 CmdCommit.CommandText = "insert into TrnReturnL(EntNo,CdItem,Unit,CloseQty,RetQty,Amount,CostHead,Minno,poseries,Rate) values(@EntNo,@CdItem,@Unit,@CloseQty,@RetQty,@Amount,@CostHead,@Minno,@poseries,@Rate)"
                 CmdCommit.Parameters.AddWithValue("@EntNo", Me.txtcode.Text)
