@@ -324,8 +324,7 @@ Partial Public Class Frm_MIN
                 ' that also takes 'A' lines and joins TrnPOL on entry number and rate instead of
                 ' item. The scan stops at the first 'A' line.
                 Dim FILTER1 As String = ""
-                Dim Sql12 As String = "Select iseditdel from trnminl where entno='" & entno1.ToString & "'"
-                cmd = New SqlClient.SqlCommand(Sql12, cn)
+                cmd = New SqlClient.SqlCommand("Select iseditdel from trnminl where entno='" & entno1.ToString & "'", cn)
 
                 cn.Close()
                 cn.Open()

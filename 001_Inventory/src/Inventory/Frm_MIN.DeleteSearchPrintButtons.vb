@@ -130,12 +130,10 @@ Partial Public Class Frm_MIN
                             ' Only the purchase order branch reverses stock in this loop. The gate
                             ' pass branch changes TrnGPRL alone.
                             Stockcalculate("INW", "D", MSF.TextMatrix(k, 2), MSF.TextMatrix(k, 12), MSF.TextMatrix(k, 22), 0, 0)
-                            Dim cou As String
                             ' Rows are sorted ascending, so the loop ends holding the largest
                             ' poqty-pendmin1 of the order. The order status becomes 0 only when
                             ' that largest value is 0.
-                            cou = "Set Transaction Isolation Level Read Uncommitted select poqty-pendmin1 as qty from trnpol where entno=@EntNo order by qty"
-                            cmd = New SqlCommand(cou, cn)
+                            cmd = New SqlCommand("Set Transaction Isolation Level Read Uncommitted select poqty-pendmin1 as qty from trnpol where entno=@EntNo order by qty", cn)
                             cmd.Parameters.AddWithValue("@EntNo", MSF.TextMatrix(k, 50))
                             cn.Close()
                             cn.Open()

@@ -218,11 +218,9 @@ Partial Public Class Frm_MIN
                     End If
                 End If
             Next
-            Dim sqlnew As String
             ' The MIN number only has to be unique per supplier, series and branch, and only among
             ' live entries (IsEditDel 'C').
-            sqlnew = "SELECT TrnMIN.CdMINNo,TrnMIN.Series FROM TrnMIN INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed where MstLedger.LedNmE=@LedNmE and TrnMIN.IsEditDel='C' And TrnMIN.BranchNo='" & branchno.ToString & "'"
-            sql = sqlnew
+            sql = "SELECT TrnMIN.CdMINNo,TrnMIN.Series FROM TrnMIN INNER JOIN MstLedger ON TrnMIN.CdSupplier = MstLedger.CdLed where MstLedger.LedNmE=@LedNmE and TrnMIN.IsEditDel='C' And TrnMIN.BranchNo='" & branchno.ToString & "'"
             cmd = New SqlCommand(sql, cn)
             cmd.Parameters.AddWithValue("@LedNmE", Gridtxtsupplier.TextBox1.Text)
             cn.Close()
@@ -319,9 +317,7 @@ Partial Public Class Frm_MIN
                     End If
                     validstr = CheckedListBox1.CheckedItems.Count.ToString
                     If (CDbl(validstr)) = 0 Then
-                        Dim message1 As String
-                        message1 = "Please Select Atleast One PO No for Create A MIN"
-                        MsgBox(message1, MsgBoxStyle.OkOnly, MsgTitle)
+                        MsgBox("Please Select Atleast One PO No for Create A MIN", MsgBoxStyle.OkOnly, MsgTitle)
                         CheckedListBox1.Focus()
                         Exit Sub
                     End If
@@ -605,9 +601,7 @@ Partial Public Class Frm_MIN
                     ' This runs for every grid row with a PO reference and an item name, including
                     ' rows skipped by the quantity check above.
                     If Not cmbtype.Text = "Gate Pass" And Not MSF.TextMatrix(q, 16) = "" And Not MSF.TextMatrix(q, 4) = "" Then
-                        Dim vrgpno As String
-                        vrgpno = MSF.TextMatrix(q, 16)
-                        rgppono = vrgpno.Split(" ")
+                        rgppono = MSF.TextMatrix(q, 16).Split(" ")
 
                         redcmd = " Update TrnPOL set TrnPOL.PendMIN1 = '" & Val(MSF.TextMatrix(q, 46)).ToString & "', TrnPOL.Status='Y' where TrnPOL.EntNo = @EntNo AND TrnPOL.CdItem = '" & itmdcd.ToString & "'"
                         CmdCommit.CommandText = redcmd
