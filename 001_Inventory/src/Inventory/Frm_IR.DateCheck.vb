@@ -82,8 +82,7 @@ Partial Public Class Frm_IR
     End Sub
 
     Private Sub Frm_IR_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        Dim frm As System.Windows.Forms.Form = Me
-        FormRePaint(frm)
+        FormRePaint(Me)
     End Sub
 End Class
 End Namespace

@@ -66,8 +66,7 @@ Partial Public Class Frm_IR
             Dim Inst2 As String
             Inst = (CalCul / MaxLine)
             If Inst > 1 Then
-                Dim pg1 As String = Inst
-                Inst2 = Fix(CDbl(pg1)).ToString
+                Inst2 = Fix(CDbl(Inst)).ToString
                 ReDim desg1(ck + dset.Tables(0).Rows.Count + ((CInt(Inst2) + 1) * 5))
             Else
                 ReDim desg1(ck + dset.Tables(0).Rows.Count)

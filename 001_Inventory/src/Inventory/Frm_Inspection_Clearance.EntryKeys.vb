@@ -133,11 +133,9 @@ Partial Public Class Frm_Inspection_Clearance
                     txtmsf.Text = ""
                     Exit Sub
                 End If
-                Dim daqty As String
                 ' The accepted quantity is copied to column 21 as the default accepted unit
                 ' quantity. For example, 5 becomes "5.00".
-                daqty = VB6.Format((MSF.get_TextMatrix(MSF.Row, 16)), "0.00")
-                MSF.set_TextMatrix(MSF.Row, 21, daqty.ToString)
+                MSF.set_TextMatrix(MSF.Row, 21, VB6.Format((MSF.get_TextMatrix(MSF.Row, 16)), "0.00"))
                 MSF.Col = 21
                 ' On the last data row, entry ends and focus passes to the Inspection Clearance By
                 ' field.

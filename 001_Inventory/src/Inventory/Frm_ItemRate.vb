@@ -223,8 +223,7 @@ Public Class Frm_ItemRate
             cmd.Parameters.AddWithValue("@Branch", Convert.ToString(branch))
             cn.Close()
             cn.Open()
-            Dim codegen = cmd.ExecuteScalar
-            Dim clcd As String = Convert.ToString(codegen)
+            Dim clcd As String = Convert.ToString(cmd.ExecuteScalar)
             If clcd = "" Then
                 ' If the branch has no entries yet, numbering starts at the branch code followed
                 ' by "000001", for example 12000001.

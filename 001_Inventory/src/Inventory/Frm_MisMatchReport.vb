@@ -39,8 +39,7 @@ Public Class Frm_MisMatchReport
 
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rsT1.Open(sql, cn1, 1, 1)
-        Dim dt As String = Now.Date.ToString()
-        t2 = "Date: " & dt & ""
+        t2 = "Date: " & Now.Date.ToString() & ""
         t3 = "System Date Time : " & DateTime.Now
 
         t5 = "Stock MisMatch Report"
@@ -401,8 +400,7 @@ Public Class Frm_MisMatchReport
 
         sql = "SELECT CmpNme,Add1,add2,city,Phone,Mobile,Email,Per1,Per2 FROM MstCmp "
         rs3.Open(sql, cn1, 1, 1)
-        Dim dt As String = Now.Date.ToString()
-        t2 = "Date: " & dt & ""
+        t2 = "Date: " & Now.Date.ToString() & ""
         t3 = "System Date Time : " & DateTime.Now
 
         If rs3.EOF() Then

@@ -13,8 +13,7 @@ Partial Public Class Frm_PaymentReceipt
             sql = "Update TrnBilToBil set IsEditDel='E' ,DelCdUser='" & UserCode.ToString & "',DelUserDt=GetDate(),DelHost='" & host1.ToString & "' where PayRecEntNo='" & oldcode.ToString & "'"
             cn1.Execute(sql)
             code()
-            Dim ttr As Integer = 1
-            For i = ttr To MSF1.Rows - 2
+            For i = 1 To MSF1.Rows - 2
                 If TabControl1.SelectedTab.Text.Trim = "Payment/Contra" Then
                     If MSF1.TextMatrix(i, 2) <> "" Then
                         sql = "SELECT TrnPur.EntNo, MstLedger.CdLed FROM TrnPur INNER JOIN MstLedger ON TrnPur.CdLed = MstLedger.CdLed WHERE TrnPur.IsEditDel = 'C' AND MstLedger.LedNmE = @LedNmE AND TrnPur.InvNo = @InvNo"
