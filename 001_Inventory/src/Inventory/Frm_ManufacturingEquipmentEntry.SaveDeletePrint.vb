@@ -9,7 +9,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
 #End Region
     Private Sub SaveData()
         Dim eDate As String
-        Dim totline As Integer
+        Dim maccode As Integer
         Dim sdate As String
         Dim Machineid As String
         Dim I As Integer
@@ -44,14 +44,14 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
         Else
             eDate = ""
         End If
-        totline = GetMachineCode(Gridtxtequipmentname.TextBox1.Text)
+        maccode = GetMachineCode(Gridtxtequipmentname.TextBox1.Text)
         If eDate <> "" Then
             If (Convert.ToDateTime(eDate) < Convert.ToDateTime(sdate)) Then
                 MsgBox("Please Enter End Date is Greter Then Start Date", , MsgTitle)
                 mtbmeenddate.Focus()
                 Exit Sub
             Else
-                checkDirectItemIssue(totline, Machineid)
+                checkDirectItemIssue(maccode, Machineid)
                 checkpackinglistinward(Machineid)
             End If
 

@@ -25,12 +25,12 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
         Dim i, j As Integer
         Dim EQPCode As String
         Dim istartdate As String = ""
-        Dim ienddate, Exec_complete, llMITDate As String
+        Dim ienddate, ecompdate, hdate As String
         Dim rowNo As Integer
 
         ienddate = ""
-        Exec_complete = ""
-        llMITDate = ""
+        ecompdate = ""
+        hdate = ""
         EQPCode = ""
         PCode1 = ""
         PCode2 = ""
@@ -47,7 +47,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             ' and which is the month.
             istartdate = VB6.Format(mtbmestartdate.Text, "dd/MMM/yyyy")
             ienddate = VB6.Format(mtbmeenddate.Text, "dd/MMM/yyyy")
-            Exec_complete = VB6.Format(mtbexpcompdate.Text, "dd/MMM/yyyy")
+            ecompdate = VB6.Format(mtbexpcompdate.Text, "dd/MMM/yyyy")
 
             'Update Item Code 
             If Gridtxtequipmentname.TextBox1.Text <> "" Then
@@ -78,7 +78,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             "Qty=@Qty," & _
             "StartDt=" & IIf(istartdate.ToString.Trim.Equals("/  /"), "NULL", "@StartDt") & "," & _
             "EndDt=" & IIf(ienddate.ToString.Trim.Equals("/  /"), "NULL", "@EndDt") & "," & _
-            "ExpCompDt=" & IIf(Exec_complete.ToString.Trim.Equals("/  /"), "NULL", "@ExpCompDt") & "," & _
+            "ExpCompDt=" & IIf(ecompdate.ToString.Trim.Equals("/  /"), "NULL", "@ExpCompDt") & "," & _
             "CdUser=@CdUser," & _
             "Host=@Host," & _
             "branchNo=@branchNo," & _
@@ -97,7 +97,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             CmdCommit.Parameters.AddWithValue("@Qty", txtqty.Text)
             CmdCommit.Parameters.AddWithValue("@StartDt", istartdate.ToString)
             CmdCommit.Parameters.AddWithValue("@EndDt", ienddate.ToString)
-            CmdCommit.Parameters.AddWithValue("@ExpCompDt", Exec_complete.ToString)
+            CmdCommit.Parameters.AddWithValue("@ExpCompDt", ecompdate.ToString)
             CmdCommit.Parameters.AddWithValue("@CdUser", UserCode.ToString())
             CmdCommit.Parameters.AddWithValue("@Host", host1.ToString())
             CmdCommit.Parameters.AddWithValue("@branchNo", branchno.ToString())
@@ -270,10 +270,10 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                 End If
 
                 ' Column 14 holds the inward date for the row.
-                llMITDate = VB6.Format(MSF4.get_TextMatrix(rowNo, 14), "dd/MMM/yyyy")
+                hdate = VB6.Format(MSF4.get_TextMatrix(rowNo, 14), "dd/MMM/yyyy")
 
-                If llMITDate Is Nothing Then
-                    llMITDate = "NULL"
+                If hdate Is Nothing Then
+                    hdate = "NULL"
                 End If
 
                 If PCode3 <> 0 Then
@@ -288,7 +288,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                     ' The item code comes from grid column 12, not from the name lookup. PCode3
                     ' only decides whether the row is inserted.
                     CmdCommit.Parameters.AddWithValue("@ItemCode", MSF4.get_TextMatrix(rowNo, 12))
-                    CmdCommit.Parameters.AddWithValue("@INWDate", IIf(Trim(llMITDate) = "" OrElse Trim(llMITDate) = "/  /", DBNull.Value, llMITDate))
+                    CmdCommit.Parameters.AddWithValue("@INWDate", IIf(Trim(hdate) = "" OrElse Trim(hdate) = "/  /", DBNull.Value, hdate))
                     j = CmdCommit.ExecuteNonQuery
                 Else
                     MsgBox(MSF4.get_TextMatrix(rowNo, 4) & "Item Name is Not Match With DataBase, So Enter Correct Item Name. Row No : " & rowNo & " Col No : 4", MsgBoxStyle.OkOnly, MsgTitle)
