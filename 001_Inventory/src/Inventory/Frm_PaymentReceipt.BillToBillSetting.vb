@@ -244,8 +244,8 @@ Partial Public Class Frm_PaymentReceipt
     ''' <summary>
     ''' Simple interest on a 365-day year: amount * rate% * days / 365.
     ''' </summary>
-    Private Function GetIntrest(ByVal amt As Double, ByVal days As Integer, ByVal INT001 As Double) As Double
-        GetIntrest = (((amt * INT001) / 100) * days) / 365
+    Private Function GetIntrest(ByVal amt As Double, ByVal days As Integer, ByVal interestPer As Double) As Double
+        GetIntrest = (((amt * interestPer) / 100) * days) / 365
     End Function
 
     ''' <summary>
@@ -412,7 +412,7 @@ Partial Public Class Frm_PaymentReceipt
         Dim i1 As Double
         Dim Tamt As Double = 0
         Dim bal As Double = 0
-        Dim tmp6 As Double = 0
+        Dim newBal As Double = 0
 
         If cmbpaydetail.Text <> "" Then
             findcode()
@@ -445,22 +445,22 @@ Partial Public Class Frm_PaymentReceipt
             cn.Close()
 
             If lblmode.Text = "INSERT MODE" Then
-                tmp6 = Tamt1 + txtpayamt.Text
+                newBal = Tamt1 + txtpayamt.Text
             Else
                 ' When the balance is 0, the stored amount is not taken off.
                 If Tamt1 <> 0 Then
                     i1 = Tamt1 - bal1
-                    tmp6 = txtpayamt.Text + i1
+                    newBal = txtpayamt.Text + i1
                 Else
-                    tmp6 = txtpayamt.Text + Tamt1
+                    newBal = txtpayamt.Text + Tamt1
                 End If
             End If
             cn.Close()
             ' The balance is rounded to 2 decimals before it is written.
-            tmp6 = VB6.Format(tmp6.ToString, "0.00")
+            newBal = VB6.Format(newBal.ToString, "0.00")
 
             cmd = New SqlClient.SqlCommand("update mstledger set Paymentbal=@Paymentbal where cdled = @cdled", cn)
-            cmd.Parameters.AddWithValue("@Paymentbal", tmp6.ToString)
+            cmd.Parameters.AddWithValue("@Paymentbal", newBal.ToString)
             cmd.Parameters.AddWithValue("@cdled", cd)
             cn.Close()
             cn.Open()
@@ -501,20 +501,20 @@ Partial Public Class Frm_PaymentReceipt
             cn.Close()
 
             If lblmode.Text = "INSERT MODE" Then
-                tmp6 = Tamt + txtpayamt.Text
+                newBal = Tamt + txtpayamt.Text
             Else
                 ' When the balance is 0, the stored amount is not taken off.
                 If Tamt <> 0 Then
                     i = Tamt - bal
-                    tmp6 = i + txtpayamt.Text
+                    newBal = i + txtpayamt.Text
                 Else
-                    tmp6 = txtpayamt.Text + Tamt
+                    newBal = txtpayamt.Text + Tamt
                 End If
             End If
             cn.Close()
-            tmp6 = VB6.Format(tmp6.ToString, "0.00")
+            newBal = VB6.Format(newBal.ToString, "0.00")
             cmd = New SqlClient.SqlCommand("update mstledger set Receiptbal=@Receiptbal where cdled = @cdled", cn)
-            cmd.Parameters.AddWithValue("@Receiptbal", tmp6.ToString)
+            cmd.Parameters.AddWithValue("@Receiptbal", newBal.ToString)
             cmd.Parameters.AddWithValue("@cdled", cd1)
             cn.Close()
             cn.Open()

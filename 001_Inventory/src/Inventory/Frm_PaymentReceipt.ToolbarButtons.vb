@@ -137,7 +137,7 @@ Partial Public Class Frm_PaymentReceipt
     End Sub
 
     Private Sub btndelete1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btndelete1.Click
-        Dim print As Integer
+        Dim delCount As Integer
         ' The entry may have several ledger rows. Any row with Status "1" blocks the delete; with
         ' no rows the status stays "0".
         sql = "Select Status from TrnLedger where EntNo=@EntNo "
@@ -185,7 +185,7 @@ Partial Public Class Frm_PaymentReceipt
                 cmd.Parameters.AddWithValue("@EntNo", If(oldcode, ""))
                 cn.Close()
                 cn.Open()
-                print = cmd.ExecuteNonQuery
+                delCount = cmd.ExecuteNonQuery
                 cn.Close()
                 ' Ledger rows are removed only when both the entry number and EntType match.
                 sql = "If exists (Select Entno From TrnLedger Where Entno= @EntNo and Etyp=@Etyp) Delete From TrnLedger Where Entno= @EntNo and Etyp= @Etyp"
@@ -196,7 +196,7 @@ Partial Public Class Frm_PaymentReceipt
                 cmd.ExecuteNonQuery()
                 cn.Close()
                 ' Both outcomes reset the form, so the screen is ready for a new entry either way.
-                If print > 0 Then
+                If delCount > 0 Then
                     MsgBox("Data Is Deleted Sucessfully", , MsgTitle)
                     clear()
                     Clear1()
