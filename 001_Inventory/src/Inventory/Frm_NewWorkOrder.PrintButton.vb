@@ -22,12 +22,12 @@ Partial Public Class Frm_NewWorkOrder
         dr = cmd.ExecuteReader
         Try
         If dr.Read Then
-            Dim date11 As Date = dr.GetDateTime(0).Date
-            Dim date22 As Date = Convert.ToDateTime(DTPOrder.Text).Date
+            Dim lastOrderDate As Date = dr.GetDateTime(0).Date
+            Dim orderDate As Date = Convert.ToDateTime(DTPOrder.Text).Date
             lastdate = dr.GetDateTime(0).Date
             ' Positive means the last completed order is later than the entered date; zero means
             ' same day.
-            datestate = (DateTime.Compare(date11, date22))
+            datestate = (DateTime.Compare(lastOrderDate, orderDate))
             cn.Close()
         Else
             ' A value of 2 means this branch has no completed order to compare against.
