@@ -459,7 +459,7 @@ again:
                         cmd.Connection = cn
                         cn.Close()
                         cn.Open()
-                        Dim k1 As Integer = cmd.ExecuteNonQuery()
+                        cmd.ExecuteNonQuery()
 
                     Else
                         i = i + 1
@@ -538,7 +538,7 @@ again:
                 CmdCommit.Parameters.AddWithValue("@descr", sqlstr.ToString)
                 ConCommit.Close()
                 ConCommit.Open()
-                Dim k1 As Integer = CmdCommit.ExecuteNonQuery()
+                CmdCommit.ExecuteNonQuery()
                 CmdCommit.Parameters.Clear()
             Next
             'Enter ledger posting for Pay Party
@@ -547,28 +547,28 @@ again:
             CmdCommit.Connection = ConCommit
             ConCommit.Close()
             ConCommit.Open()
-            Dim k2 As Integer = CmdCommit.ExecuteNonQuery()
+            CmdCommit.ExecuteNonQuery()
             'Party and revsed Put to Cash accoutn
             sql = "insert into TrnLedger (entno,etyp,serial,billno,leddt,cdacc,cdref,dramt,cramt,data)select entno,'JV',jv1,cheno,trndt,cdacc,cdpty,0,amt,'JV' from  TrnPayRec WHERE  RecTyp = 'jv' and etyp='Pay' and entno=" & txtcode.Text
             CmdCommit.CommandText = sql
             CmdCommit.Connection = ConCommit
             ConCommit.Close()
             ConCommit.Open()
-            Dim k3 As Integer = CmdCommit.ExecuteNonQuery()
+            CmdCommit.ExecuteNonQuery()
             'Enter ledger posting for Rec Party
             sql = " insert into TrnLedger (entno,etyp,serial,billno,leddt,cdacc,cdref,dramt,cramt,data)  select entno,'JV',jv1,cheno,trndt,cdacc,cdpty,amt,0,'JV' from  TrnPayRec WHERE  RecTyp = 'jv' and etyp='Rec' and entno=" & txtcode.Text & ""
             CmdCommit.CommandText = sql
             CmdCommit.Connection = ConCommit
             ConCommit.Close()
             ConCommit.Open()
-            Dim k6 As Integer = CmdCommit.ExecuteNonQuery()
+            CmdCommit.ExecuteNonQuery()
             'Party and revsed Put to Cash accoutn
             sql = " insert into TrnLedger (entno,etyp,serial,billno,leddt,cdacc,cdref,dramt,cramt,data)  select entno,'JV',jv1,cheno,trndt,cdpty,cdacc,0,amt,'JV' from  TrnPayRec WHERE  RecTyp = 'jv' and etyp='Rec' and entno=" & txtcode.Text & ""
             CmdCommit.CommandText = sql
             CmdCommit.Connection = ConCommit
             ConCommit.Close()
             ConCommit.Open()
-            Dim k7 As Integer = CmdCommit.ExecuteNonQuery()
+            CmdCommit.ExecuteNonQuery()
             MsgBox("Data saved successfully...", MsgBoxStyle.Information)
             btnnew.PerformClick()
         Else
@@ -647,7 +647,7 @@ again:
                 CmdCommit.Parameters.AddWithValue("@descr", sqlstr.ToString)
                 ConCommit.Close()
                 ConCommit.Open()
-                Dim k1 As Integer = CmdCommit.ExecuteNonQuery()
+                CmdCommit.ExecuteNonQuery()
                 CmdCommit.Parameters.Clear()
             Next
             'Enter ledger posting for Pay Party
@@ -656,28 +656,28 @@ again:
             CmdCommit.Connection = ConCommit
             ConCommit.Close()
             ConCommit.Open()
-            Dim k2 As Integer = CmdCommit.ExecuteNonQuery()
+            CmdCommit.ExecuteNonQuery()
             'Party and revsed Put to Cash accoutn
             sql = "insert into TrnLedger (entno,etyp,serial,billno,leddt,cdacc,cdref,dramt,cramt,data)select entno,'JV',jv1,cheno,trndt,cdacc,cdpty,0,amt,'JV' from  TrnPayRec WHERE  RecTyp = 'jv' and etyp='Pay' and entno=" & txtcode.Text
             CmdCommit.CommandText = sql
             CmdCommit.Connection = ConCommit
             ConCommit.Close()
             ConCommit.Open()
-            Dim k3 As Integer = CmdCommit.ExecuteNonQuery()
+            CmdCommit.ExecuteNonQuery()
             'Enter ledger posting for Rec Party
             sql = " insert into TrnLedger (entno,etyp,serial,billno,leddt,cdacc,cdref,dramt,cramt,data)  select entno,'JV',jv1,cheno,trndt,cdacc,cdpty,amt,0,'JV' from  TrnPayRec WHERE  RecTyp = 'jv' and etyp='Rec' and entno=" & txtcode.Text & ""
             CmdCommit.CommandText = sql
             CmdCommit.Connection = ConCommit
             ConCommit.Close()
             ConCommit.Open()
-            Dim k6 As Integer = CmdCommit.ExecuteNonQuery()
+            CmdCommit.ExecuteNonQuery()
             'Party and revsed Put to Cash accoutn
             sql = " insert into TrnLedger (entno,etyp,serial,billno,leddt,cdacc,cdref,dramt,cramt,data)  select entno,'JV',jv1,cheno,trndt,cdpty,cdacc,0,amt,'JV' from  TrnPayRec WHERE  RecTyp = 'jv' and etyp='Rec' and entno=" & txtcode.Text & ""
             CmdCommit.CommandText = sql
             CmdCommit.Connection = ConCommit
             ConCommit.Close()
             ConCommit.Open()
-            Dim k7 As Integer = CmdCommit.ExecuteNonQuery()
+            CmdCommit.ExecuteNonQuery()
             MsgBox("Data saved successfully...", MsgBoxStyle.Information)
             Call cleartext()
         Else

@@ -246,10 +246,6 @@ Partial Public Class Frm_NewWorkOrder
     ''' </summary>
     Private Sub txtset1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtset1.TextChanged
         Dim Amt As Double
-        Dim U3 As Double
-        Dim Q4 As Double
-        U3 = Val(MSF1.TextMatrix(MSF1.Row, 4))
-        Q4 = Val(MSF1.TextMatrix(MSF1.Row, 3))
         If MSF1.Col = 5 Then
             Amt = Val(MSF1.TextMatrix(MSF1.Row, 3)) * Val(MSF1.TextMatrix(MSF1.Row, 4))
             MSF1.TextMatrix(MSF1.Row, 5) = Amt.ToString
