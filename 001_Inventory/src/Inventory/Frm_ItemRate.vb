@@ -27,8 +27,8 @@ Public Class Frm_ItemRate
             cmd = New SqlClient.SqlCommand(sql, cn)
             cn.Close()
             cn.Open()
-            Dim SMSApprovoal1 As New SqlDataAdapter(sql, cn)
-            SMSApprovoal1.Fill(SMSApproval)
+            Dim da As New SqlDataAdapter(sql, cn)
+            da.Fill(SMSApproval)
         Else
             chksendsms.Visible = False
             ' With the option unchecked, gen_sms_string returns at once, so nothing is queued.
@@ -223,8 +223,7 @@ Public Class Frm_ItemRate
             cmd.Parameters.AddWithValue("@Branch", Convert.ToString(branch))
             cn.Close()
             cn.Open()
-            Dim codegen = cmd.ExecuteScalar
-            Dim clcd As String = Convert.ToString(codegen)
+            Dim clcd As String = Convert.ToString(cmd.ExecuteScalar)
             If clcd = "" Then
                 ' If the branch has no entries yet, numbering starts at the branch code followed
                 ' by "000001", for example 12000001.

@@ -34,9 +34,9 @@ Partial Public Class Frm_MIN
                     ' Rows 1 to Rows-2 are treated as item lines, so row 0 and the last grid row
                     ' are never processed.
                     For k = 1 To MSF.Rows - 2
-                        Dim mrav, pendmin1, min1 As Double
+                        Dim oldPendMin, pendmin1, min1 As Double
                         Dim ind As Integer
-                        mrav = MSF.TextMatrix(k, 46)
+                        oldPendMin = MSF.TextMatrix(k, 46)
                         ind = 0
                         Dim rate As Double = 0
                         cmd = New SqlCommand("Set Transaction Isolation Level Read Uncommitted select CdItem from MstItm where ItemNme=@ItemNme", cn)
@@ -51,7 +51,7 @@ Partial Public Class Frm_MIN
                         Loop
                         ' PendMIN1 is restored by adding this note's quantity (column 22) to
                         ' column 46. For example, 40 in column 46 and 10 received gives 50.
-                        pendmin1 = mrav + Val(MSF.TextMatrix(k, 22))
+                        pendmin1 = oldPendMin + Val(MSF.TextMatrix(k, 22))
                         cmd = New SqlCommand()
                         cmd.CommandText = "Select Trnpol.RRecQty from Trnpol where TrnPOL.EntNo = @EntNo AND TrnPOL.CdItem = @CdItem"
                         cmd.Parameters.AddWithValue("@EntNo", MSF.TextMatrix(k, 50))
@@ -130,12 +130,10 @@ Partial Public Class Frm_MIN
                             ' Only the purchase order branch reverses stock in this loop. The gate
                             ' pass branch changes TrnGPRL alone.
                             Stockcalculate("INW", "D", MSF.TextMatrix(k, 2), MSF.TextMatrix(k, 12), MSF.TextMatrix(k, 22), 0, 0)
-                            Dim cou As String
                             ' Rows are sorted ascending, so the loop ends holding the largest
                             ' poqty-pendmin1 of the order. The order status becomes 0 only when
                             ' that largest value is 0.
-                            cou = "Set Transaction Isolation Level Read Uncommitted select poqty-pendmin1 as qty from trnpol where entno=@EntNo order by qty"
-                            cmd = New SqlCommand(cou, cn)
+                            cmd = New SqlCommand("Set Transaction Isolation Level Read Uncommitted select poqty-pendmin1 as qty from trnpol where entno=@EntNo order by qty", cn)
                             cmd.Parameters.AddWithValue("@EntNo", MSF.TextMatrix(k, 50))
                             cn.Close()
                             cn.Open()
