@@ -300,8 +300,6 @@ Partial Public Class Frm_Indent
         CmdCommit.Transaction = Trans
         Try
 
-            Dim rrr As String
-            rrr = VB6.Format(ServerDateTime, "dd-mmm-yyyy hh:mm:ss")
             indentdt = VB6.Format(dtpicker.Text, "dd/mmm/yyyy")
             ' The number check uses cn outside the transaction. As in updateproc1, only one
             ' regeneration is tried.
