@@ -44,7 +44,7 @@ Public Class AdminTests
                        f.txtconfirm.Text = "pw1"
                        Assert.Contains("Record Is Successfully Inserted !! ", Answering(Sub() f.btnsave1.PerformClick()))
                    Next
-                   Assert.Equal("pw1", rrr.DecryptText(CStr(host.Scalar("select Pwd from MstAddUser where UserNm='clerk'")), "ENCRYPTION_KEY_PLACEHOLDER"))
+                   Assert.Equal("pw1", ks002Lib.DecryptText(CStr(host.Scalar("select Pwd from MstAddUser where UserNm='clerk'")), "ENCRYPTION_KEY_PLACEHOLDER"))
                    Assert.Equal(2, CInt(host.Scalar("select count(distinct CdUser) from MstAddUser where UserNm in ('clerk','storeman')")))
                    f.lboxregistration.SelectedItem = "clerk"
                    Assert.Equal("EDIT MODE", f.lblmode.Text)
@@ -66,7 +66,7 @@ Public Class AdminTests
                    Assert.Contains("Old Password Is Wrong, So Try Again !!", Answering(Sub() c.btnsave1.PerformClick()))
                    c.txtoldpwd.Text = "pw1"
                    Assert.Contains("Record Is Updated Successfully !!", Answering(Sub() c.btnsave1.PerformClick()))
-                   Assert.Equal("pw3", rrr.DecryptText(CStr(host.Scalar("select Pwd from MstAddUser where UserNm='clerk'")), "ENCRYPTION_KEY_PLACEHOLDER"))
+                   Assert.Equal("pw3", ks002Lib.DecryptText(CStr(host.Scalar("select Pwd from MstAddUser where UserNm='clerk'")), "ENCRYPTION_KEY_PLACEHOLDER"))
                    CloseScreen(c)
                    LogOff(main)
                End Sub)

@@ -111,7 +111,7 @@ Public Class CompanyDetails
         Dim dateandtime As String
         Dim da As DateTime = DateTime.Now
         dateandtime = da.ToString
-        Call rrr.Appendtxt(fileloc, "" + cmpshortNm + ", Login, " + UserNm + " , " + dateandtime + "" & vbNewLine)
+        Call ks002Lib.Appendtxt(fileloc, "" + cmpshortNm + ", Login, " + UserNm + " , " + dateandtime + "" & vbNewLine)
     End Sub
 
     Private Sub DGV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
@@ -139,11 +139,11 @@ Public Class CompanyDetails
             Dim dateandtime As String
             Dim da As DateTime = DateTime.Now
             dateandtime = da.ToString
-            Call rrr.Appendtxt(fileloc, "" + cmpshortNm + ", Login, " + UserNm + " , " + dateandtime + "" & vbNewLine)
+            Call ks002Lib.Appendtxt(fileloc, "" + cmpshortNm + ", Login, " + UserNm + " , " + dateandtime + "" & vbNewLine)
         End If
     End Sub
 
-    Dim rrr As New KS002.Class1 'loading class1 in KS002.dll for writing the log
+    Dim ks002Lib As New KS002.Class1 'loading class1 in KS002.dll for writing the log
 
 
     Private Sub CompanyDetails_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed

@@ -89,7 +89,7 @@ Partial Public Class Frm109_ManufacturingEquipment
             Exit Sub
         End If
 
-        rrr.Set_Repot_Format(rs1)
+        ks002Lib.Set_Repot_Format(rs1)
         iERepoFileName = "C:\Temp1\2.html"
 
         ServerDate()
@@ -99,7 +99,7 @@ Partial Public Class Frm109_ManufacturingEquipment
         If ComboBox2.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
 
-            rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox2.Text = "DOS" Then
@@ -107,13 +107,13 @@ Partial Public Class Frm109_ManufacturingEquipment
 
             ' The text report is written to 2.txt in C:\temp1, and the same path is passed to
             ' dpnt.exe on the next line.
-            rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
         ElseIf ComboBox2.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
 
 
-            rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
 
 
         End If

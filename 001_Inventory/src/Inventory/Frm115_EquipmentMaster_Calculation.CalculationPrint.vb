@@ -96,22 +96,22 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rs1.Close() : rs.Close() : Exit Sub
         End If
-        rrr.Set_Repot_Format(rs1)
+        ks002Lib.Set_Repot_Format(rs1)
         iERepoFileName = "C:\Temp1\2.html"
         ServerDate()
         ' Any other choice produces no output, but both recordsets are still closed.
         If ComboBox2.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8.0F, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8.0F, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox2.Text = "DOS" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
         ElseIf ComboBox2.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
         rs1.Close() : rs.Close()
         Exit Sub

@@ -10,7 +10,7 @@ Public Class FrmBrowser
         Call ServerDate()
 
         IeRepofNM = iERepoFileName
-        If rrr.TxtR(UCase(IeRepofNM), 7) = rrr.TxtR(UCase("C:\www.html"), 7) Then
+        If ks002Lib.TxtR(UCase(IeRepofNM), 7) = ks002Lib.TxtR(UCase("C:\www.html"), 7) Then
         End If
         ' Sizes follow the form's outer size, so Resize repeats this layout; the browser sits 3
         ' pixels below the right-aligned panel.

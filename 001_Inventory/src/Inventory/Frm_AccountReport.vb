@@ -305,7 +305,7 @@ Public Class Frm_AccountReport
                 Exit Sub
             End If
 
-            rrr.Set_Repot_Format(Rsdesc)
+            ks002Lib.Set_Repot_Format(Rsdesc)
             iERepoFileName = "C:\temp1\3.html"
             guj = gujfontnm
             num = gujfontdigit
@@ -315,10 +315,10 @@ Public Class Frm_AccountReport
                 If chksrno.Checked = True Then
 
                     ' Only the eighth argument changes with the Sr No. option.
-                    rrr.HTML_Export(Rssub, "C:\temp1\3.html", t1, t2, t3, t4, t5, 1, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
+                    ks002Lib.HTML_Export(Rssub, "C:\temp1\3.html", t1, t2, t3, t4, t5, 1, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
 
                 Else
-                    rrr.HTML_Export(Rssub, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
+                    ks002Lib.HTML_Export(Rssub, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
                 End If
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
@@ -326,21 +326,21 @@ Public Class Frm_AccountReport
                 If chksrno.Checked = True Then
 
 
-                    rrr.Text_Rpt(Rssub, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(Rssub, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 Else
 
 
-                    rrr.Text_Rpt(Rssub, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
+                    ks002Lib.Text_Rpt(Rssub, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
                 End If
                 ' DOS mode writes a text file and hands it to dpnt.exe for printing.
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\3.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
 
                 If chksrno.Checked = True Then
-                    rrr.Excel_Export(Rssub, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(Rssub, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 Else
 
-                    rrr.Excel_Export(Rssub, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(Rssub, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
             End If
 
@@ -511,7 +511,7 @@ Public Class Frm_AccountReport
 
                 Data = IIf(IsDBNull(dr.Item("Entno")), "", dr.Item("Entno"))
                 Etyp = IIf(IsDBNull(dr.Item("ETyp")), "", dr.Item("ETyp"))
-                Billno = rrr.TxtR(IIf(IsDBNull(dr.Item("BillNo")), "", dr.Item("BillNo")), 10)
+                Billno = ks002Lib.TxtR(IIf(IsDBNull(dr.Item("BillNo")), "", dr.Item("BillNo")), 10)
                 ' The month is written as a name rather than a number, so day and month cannot be
                 ' swapped.
                 Lddt = IIf(IsDBNull(dr.Item("LedDt")), "Null", Format(dr.Item("LedDt"), "dd/MMM/yyyy"))
@@ -777,7 +777,7 @@ Public Class Frm_AccountReport
                 Exit Sub
             End If
 
-            rrr.Set_Repot_Format(Rsdesc)
+            ks002Lib.Set_Repot_Format(Rsdesc)
             iERepoFileName = "C:\temp1\3.html"
             guj = gujfontnm
             num = gujfontdigit
@@ -786,9 +786,9 @@ Public Class Frm_AccountReport
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
                 If chksrno.Checked = True Then
-                    rrr.HTML_Export(Rssub, "C:\temp1\3.html", t1, t2, t3, t4, t5, 1, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
+                    ks002Lib.HTML_Export(Rssub, "C:\temp1\3.html", t1, t2, t3, t4, t5, 1, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
                 Else
-                    rrr.HTML_Export(Rssub, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
+                    ks002Lib.HTML_Export(Rssub, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
                 End If
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
@@ -799,11 +799,11 @@ Public Class Frm_AccountReport
                 If chksrno.Checked = True Then
 
 
-                    rrr.Text_Rpt(Rssub, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(Rssub, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 Else
 
 
-                    rrr.Text_Rpt(Rssub, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
+                    ks002Lib.Text_Rpt(Rssub, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
 
                 End If
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\3.txt,,,0")
@@ -811,9 +811,9 @@ Public Class Frm_AccountReport
 
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
                 If chksrno.Checked = True Then
-                    rrr.Excel_Export(Rssub, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(Rssub, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 Else
-                    rrr.Excel_Export(Rssub, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(Rssub, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
             End If
 

@@ -204,12 +204,12 @@ Public Class Frm_AddUser
                 txtusernm.Text = ""
             End If
             If Convert.ToString(dr.GetValue(3)) <> " " And Not dr.IsDBNull(3) Then
-                txtpassword.Text = rrr.DecryptText(dr.GetString(3), "ENCRYPTION_KEY_PLACEHOLDER")
+                txtpassword.Text = ks002Lib.DecryptText(dr.GetString(3), "ENCRYPTION_KEY_PLACEHOLDER")
             Else
                 txtpassword.Text = ""
             End If
             If Convert.ToString(dr.GetValue(3)) <> " " And Not dr.IsDBNull(3) Then
-                txtconfirm.Text = rrr.DecryptText(dr.GetString(3), "ENCRYPTION_KEY_PLACEHOLDER")
+                txtconfirm.Text = ks002Lib.DecryptText(dr.GetString(3), "ENCRYPTION_KEY_PLACEHOLDER")
             Else
                 txtconfirm.Text = ""
             End If
@@ -415,7 +415,7 @@ Public Class Frm_AddUser
     Private Sub AddUserParameters(ByVal dt As String, ByVal empid As String)
         cmd.Parameters.AddWithValue("@CdUser", Convert.ToString(txtuserid.Text))
         cmd.Parameters.AddWithValue("@UserNm", txtusernm.Text)
-        cmd.Parameters.AddWithValue("@Pwd", rrr.EncryptText(txtpassword.Text, "ENCRYPTION_KEY_PLACEHOLDER"))
+        cmd.Parameters.AddWithValue("@Pwd", ks002Lib.EncryptText(txtpassword.Text, "ENCRYPTION_KEY_PLACEHOLDER"))
         cmd.Parameters.AddWithValue("@UserTy", cmbusertype.Text)
         cmd.Parameters.AddWithValue("@Desig", txtdesig.Text)
         cmd.Parameters.AddWithValue("@BirthDate", dt.ToString())

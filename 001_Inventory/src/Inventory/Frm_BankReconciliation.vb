@@ -387,7 +387,7 @@ Public Class Frm_BankReconciliation
             rs1.Close()
             Exit Sub
         End If
-        rrr.Set_Repot_Format(rs2)
+        ks002Lib.Set_Repot_Format(rs2)
         iERepoFileName = "C:\temp1\3.html"
         guj = gujfontnm
         num = gujfontdigit
@@ -403,16 +403,16 @@ Public Class Frm_BankReconciliation
         ' Only WIN, DOS and EXCEL produce output, matching the ComboBox1 list. Any other text
         ' shows nothing.
         If ComboBox1.Text = "WIN" Then
-            rrr.HTML_Export(rs1, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
+            ks002Lib.HTML_Export(rs1, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
 
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
 
         ElseIf ComboBox1.Text = "DOS" Then
-            rrr.Text_Rpt(rs1, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs1, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\3.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
-            rrr.Excel_Export(rs1, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(rs1, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
 
         rs1.Close()

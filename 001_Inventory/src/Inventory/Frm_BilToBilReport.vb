@@ -338,7 +338,7 @@ Public Class Frm_BilToBilReport
                     Exit Sub
                 End If
 
-                rrr.Set_Repot_Format(rs)
+                ks002Lib.Set_Repot_Format(rs)
                 iERepoFileName = "C:\temp1\5.html"
 
                 ' Sets the report heading for the selected report type.
@@ -360,16 +360,16 @@ Public Class Frm_BilToBilReport
                 If ComboBox2.Text = "WIN" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
 
-                    rrr.HTML_Export(rs1, "C:\temp1\5.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                    ks002Lib.HTML_Export(rs1, "C:\temp1\5.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                     FrmBrowser.PL = "P"
                     FrmBrowser.Show()
                 ElseIf ComboBox2.Text = "DOS" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Text_Rpt(rs1, "C:\temp1\5.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rs1, "C:\temp1\5.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\5.txt,,,0")
                 ElseIf ComboBox2.Text = "EXCEL" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Excel_Export(rs1, "C:\temp1\5.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rs1, "C:\temp1\5.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
                 rs.Close()
                 rs1.Close()

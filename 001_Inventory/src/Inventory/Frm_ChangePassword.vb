@@ -104,12 +104,12 @@ Public Class Frm_ChangePassword
         Dim i As Integer
 
         If dr.Read = True Then
-            If rrr.DecryptText(dr.GetString(0), "ENCRYPTION_KEY_PLACEHOLDER") = txtoldpwd.Text Then
+            If ks002Lib.DecryptText(dr.GetString(0), "ENCRYPTION_KEY_PLACEHOLDER") = txtoldpwd.Text Then
                 cn.Close()
                 If txtnewpwd.Text = txtconnewpwd.Text Then
                     sql = "Update MstAddUser set pwd=@pwd where CdUser=@CdUser"
                     cmd = New SqlClient.SqlCommand(sql, cn)
-                    cmd.Parameters.AddWithValue("@pwd", rrr.EncryptText(txtnewpwd.Text, "ENCRYPTION_KEY_PLACEHOLDER"))
+                    cmd.Parameters.AddWithValue("@pwd", ks002Lib.EncryptText(txtnewpwd.Text, "ENCRYPTION_KEY_PLACEHOLDER"))
                     cmd.Parameters.AddWithValue("@CdUser", UserCode.ToString())
                     cn.Close()
                     cn.Open()

@@ -151,19 +151,19 @@ Public Class Frm_ChipDiscountReport
             rsTmp1.Close()
             Exit Sub
         End If
-        rrr.Set_Repot_Format(rsTmp11)
+        ks002Lib.Set_Repot_Format(rsTmp11)
         ' This is kept equal to the HTML path passed to HTML_Export below.
         iERepoFileName = "C:\temp1\2.html"
         ServerDate()
         ' Any other combo text produces no output, but both recordsets are still closed.
         If ComboBox1.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(rsTmp1, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
+            ks002Lib.HTML_Export(rsTmp1, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Text_Rpt(rsTmp1, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rsTmp1, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Dim strsl As String
             strsl = "C:\Temp1\2.txt"
             Dim v As Integer
@@ -171,7 +171,7 @@ Public Class Frm_ChipDiscountReport
             v = Shell("C:\Temp1\dpnt.exe " & strsl & ",,,0", vbNormalFocus)
         ElseIf ComboBox1.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(rsTmp1, , t1, t2, t3, t4, t5, "L", , , , , , , , 1)
+            ks002Lib.Excel_Export(rsTmp1, , t1, t2, t3, t4, t5, "L", , , , , , , , 1)
         End If
         rsTmp1.Close()
         rsTmp11.Close()

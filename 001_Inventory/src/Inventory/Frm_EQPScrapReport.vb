@@ -205,14 +205,14 @@ Public Class Frm_EQPScrapReport
                 rs.Close()
                 Exit Sub
             End If
-            rrr.Set_Repot_Format(rs2)
+            ks002Lib.Set_Repot_Format(rs2)
             iERepoFileName = "C:\temp1\2.html"
             ServerDate()
             ' The choice is matched exactly. Any other text, such as a value from the INI file or
             ' one typed in, produces no output, but both recordsets are still closed.
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                With rrr
+                With ks002Lib
                     .HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                     FrmBrowser.PL = "L"
                     FrmBrowser.Show()
@@ -220,7 +220,7 @@ Public Class Frm_EQPScrapReport
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
                 Dim iFileNo As Integer = 1
-                rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, iFileNo, 0, 0)
+                ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, iFileNo, 0, 0)
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
@@ -230,7 +230,7 @@ Public Class Frm_EQPScrapReport
                 Dim gdbl As String = Nothing
                 Dim gdate As String = Nothing
                 Dim gbool As String = Nothing
-                rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, iFileNo, gstr, gint, gdbl, gdate, gbool)
+                ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, iFileNo, gstr, gint, gdbl, gdate, gbool)
             End If
             rs.Close()
             rs2.Close()

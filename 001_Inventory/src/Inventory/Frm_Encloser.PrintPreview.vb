@@ -195,25 +195,25 @@ Partial Public Class Frm_Encloser
             ' The width of the company-name field follows the length of the name: 40, 48 or 80
             ' columns, each with its own control codes.
             If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40 Then
-                stritems(i) = dchr.BBon + rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) + dchr.BBoff
+                stritems(i) = dchr.BBon + ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) + dchr.BBoff
             ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48 Then
-                stritems(i) = dchr.C96 + dchr.BBon + rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) + dchr.BBoff + dchr.C80
+                stritems(i) = dchr.C96 + dchr.BBon + ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) + dchr.BBoff + dchr.C80
             Else
-                stritems(i) = dchr.Bon + rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) + dchr.Boff
+                stritems(i) = dchr.Bon + ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) + dchr.Boff
             End If
             i = i + 1
             Pline = Pline + 1
             Pline = Pline + 1
-            stritems(i) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
+            stritems(i) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
             i = i + 1
             Pline = Pline + 1
             Pline = Pline + 1
-            stritems(i) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
+            stritems(i) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
             i = i + 1
             Pline = Pline + 1
             ' These are ESC/P sequences that turn underline and bold on and then off. They count
             ' toward the 80-column width that TxtL uses.
-            stritems(i) = rrr.StrCenter(rrr.TxtL(Chr(27) & "-1" & Chr(27) & "EGRN ENCLOSER NOTE" & Chr(27) & "F" & Chr(27) & "-0", 80), 80)
+            stritems(i) = ks002Lib.StrCenter(ks002Lib.TxtL(Chr(27) & "-1" & Chr(27) & "EGRN ENCLOSER NOTE" & Chr(27) & "F" & Chr(27) & "-0", 80), 80)
             i = i + 1
             Pline = Pline + 1
             stritems(i) = ""
@@ -227,7 +227,7 @@ Partial Public Class Frm_Encloser
                 enc2 = Format(ds.Tables(0).Rows(0).ItemArray(1), "dd/MM/yyyy")
             End If
 
-            stritems(i) = rrr.TxtL("ENC No       : " & ds.Tables(0).Rows(0).ItemArray(0).ToString, 23) & Space(30) & "ENC Date : " & enc2
+            stritems(i) = ks002Lib.TxtL("ENC No       : " & ds.Tables(0).Rows(0).ItemArray(0).ToString, 23) & Space(30) & "ENC Date : " & enc2
             i = i + 1
             Pline = Pline + 1
             stritems(i) = "----------------------------------------------------------------------------------"
@@ -250,7 +250,7 @@ Partial Public Class Frm_Encloser
                 ' and a repeated header are written.
                 If maxcount = rowctr + 1 Or (Pline >= 29) Then
                     If CInt(kcnt) + 1 = 1 Or (maxcount = rowctr + 1 And Pline < 29) Then
-                        stritems(i) = rrr.TxtL(rowctr + 1, 3) + " " + rrr.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(2), 7) + " " + rrr.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(3), 40) + " " + rrr.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(4).ToString, "0.00"), 10) + " " + rrr.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(5).ToString, "0.00"), 11)
+                        stritems(i) = ks002Lib.TxtL(rowctr + 1, 3) + " " + ks002Lib.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(2), 7) + " " + ks002Lib.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(3), 40) + " " + ks002Lib.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(4).ToString, "0.00"), 10) + " " + ks002Lib.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(5).ToString, "0.00"), 11)
                         i = i + 1
                         Pline = Pline + 1
                         ' The names are crossed: total sums column 5 (PassingAmt) and Passtotal
@@ -283,13 +283,13 @@ Partial Public Class Frm_Encloser
                         stritems(i) = "----------------------------------------------------------------------------------"
                         i = i + 1
                         Pline = Pline + 1
-                        stritems(i) = rrr.TxtL(rowctr + 1, 3) + " " + rrr.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(2), 7) + " " + rrr.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(3), 40) + " " + rrr.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(4).ToString, "0.00"), 10) + " " + rrr.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(5).ToString, "0.00"), 11)
+                        stritems(i) = ks002Lib.TxtL(rowctr + 1, 3) + " " + ks002Lib.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(2), 7) + " " + ks002Lib.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(3), 40) + " " + ks002Lib.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(4).ToString, "0.00"), 10) + " " + ks002Lib.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(5).ToString, "0.00"), 11)
 
                         i = i + 1
                         Pline = Pline + 1
                     End If
                 Else
-                    stritems(i) = rrr.TxtL(rowctr + 1, 3) + " " + rrr.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(2), 7) + " " + rrr.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(3), 40) + " " + rrr.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(4).ToString, "0.00"), 10) + " " + rrr.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(5).ToString, "0.00"), 11)
+                    stritems(i) = ks002Lib.TxtL(rowctr + 1, 3) + " " + ks002Lib.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(2), 7) + " " + ks002Lib.TxtL(ds.Tables(0).Rows(rowctr).ItemArray(3), 40) + " " + ks002Lib.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(4).ToString, "0.00"), 10) + " " + ks002Lib.TxtR(VB6.Format(ds.Tables(0).Rows(rowctr).ItemArray(5).ToString, "0.00"), 11)
 
                     i = i + 1
                     Pline = Pline + 1
@@ -308,7 +308,7 @@ Line1:          For k1 As Integer = Pline To 29
             stritems(i) = "----------------------------------------------------------------------------------"
             i = i + 1
             Pline = Pline + 1
-            stritems(i) = "Total Amount Rs.       " + Space(30) + rrr.TxtR(VB6.Format(Passtotal.ToString(), "0.00"), 10) & " " + rrr.TxtR(VB6.Format(total.ToString(), "0.00"), 11)
+            stritems(i) = "Total Amount Rs.       " + Space(30) + ks002Lib.TxtR(VB6.Format(Passtotal.ToString(), "0.00"), 10) & " " + ks002Lib.TxtR(VB6.Format(total.ToString(), "0.00"), 11)
             i = i + 1
             Pline = Pline + 1
 

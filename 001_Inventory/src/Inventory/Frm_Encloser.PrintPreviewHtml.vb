@@ -235,13 +235,13 @@ Partial Public Class Frm_Encloser
             iFile.WriteLine("<tr> ")
             ' The amount is shown both in words and in figures. The first line is the bill total
             ' and the next the passing total.
-            iFile.WriteLine("<td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid;border-Top: black thin solid""><b>Total Amount : </b>" + rrr.NumToText(gtb) + "</td>")
+            iFile.WriteLine("<td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid;border-Top: black thin solid""><b>Total Amount : </b>" + ks002Lib.NumToText(gtb) + "</td>")
             iFile.WriteLine("<td class =""digit"" style=""width: 120px; height: 18px;border-bottom: black thin solid;border-Top: black thin solid;border-Top: black thin solid"" align=""right""  >" + VB6.Format(gtb, "0.00") + "</td>")
             iFile.WriteLine("</tr>")
             lCounter += 1
             Pline += 1
             iFile.WriteLine("<tr> ")
-            iFile.WriteLine("<td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Passing Amount : </b>" + rrr.NumToText(gt) + "</td>")
+            iFile.WriteLine("<td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Passing Amount : </b>" + ks002Lib.NumToText(gt) + "</td>")
             iFile.WriteLine("<td class =""digit"" style=""width: 120px; height: 18px;border-bottom: black thin solid"" align=""right""  >" + VB6.Format(gt, "0.00") + "</td>")
             iFile.WriteLine("</tr>")
             lCounter += 1

@@ -333,22 +333,22 @@ Public Class Frm_EquipMfgStockReport
                     Exit Sub
                 Else
                     ' The layout must be applied before any of the exports.
-                    rrr.Set_Repot_Format(Ads1)
+                    ks002Lib.Set_Repot_Format(Ads1)
                     iERepoFileName = "C:\temp1\2.html"
                     ' The server date is refreshed so the printout time is current.
                     ServerDate()
                     If ComboBox1.Text = "WIN" Then
                         t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
-                        rrr.HTML_Export(Ads, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                        ks002Lib.HTML_Export(Ads, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                         FrmBrowser.PL = "L"
                         FrmBrowser.Show()
                     ElseIf ComboBox1.Text = "DOS" Then
                         t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
-                        rrr.Text_Rpt(Ads, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                        ks002Lib.Text_Rpt(Ads, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                         Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
                     ElseIf ComboBox1.Text = "EXCEL" Then
                         t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
-                        rrr.Excel_Export(Ads, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                        ks002Lib.Excel_Export(Ads, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                     End If
                     Ads.Close()
                     Ads1.Close()

@@ -360,7 +360,7 @@ Public Class Frm_EquipmentFinishGoodsRawMaterialReport
                     rs.Close()
                     Exit Sub
                 End If
-                rrr.Set_Repot_Format(rs1)
+                ks002Lib.Set_Repot_Format(rs1)
 
                 iERepoFileName = "C:\temp1\2.html"
                 ' The server date is fetched again so that t3 shows the time of this printout.
@@ -368,17 +368,17 @@ Public Class Frm_EquipmentFinishGoodsRawMaterialReport
                 ' Only WIN, DOS and EXCEL produce output. Any other text in the box does nothing.
                 If Me.ComboBox1.Text = "WIN" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                    ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                     FrmBrowser.PL = "L"
                     FrmBrowser.Show()
                 ElseIf Me.ComboBox1.Text = "DOS" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     ' The text file is handed to dpnt.exe in C:\Temp1 with this argument string.
                     System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
                 ElseIf Me.ComboBox1.Text = "EXCEL" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
                 rs.Close()
                 rs1.Close()

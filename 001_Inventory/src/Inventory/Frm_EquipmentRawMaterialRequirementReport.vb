@@ -632,7 +632,7 @@ Public Class Frm_EquipmentRawMaterialRequirementReport
                 RSet.Close()
                 Exit Sub
             End If
-            rrr.Set_Repot_Format(RSet1)
+            ks002Lib.Set_Repot_Format(RSet1)
             ' WIN writes C:\temp1\2.html. DOS writes C:\temp1\2.txt and hands it to dpnt.exe in
             ' the same folder, so that folder must exist.
             iERepoFileName = "C:\temp1\2.html"
@@ -643,16 +643,16 @@ Public Class Frm_EquipmentRawMaterialRequirementReport
 
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.HTML_Export(RSet, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                ks002Lib.HTML_Export(RSet, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Text_Rpt(RSet, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                ks002Lib.Text_Rpt(RSet, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Excel_Export(RSet, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                ks002Lib.Excel_Export(RSet, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
 
             RSet.Close()

@@ -263,7 +263,7 @@ Public Class Frm_EquipmentStockReport
                     rs.Close()
                     Exit Sub
                 End If
-                rrr.Set_Repot_Format(rs1)
+                ks002Lib.Set_Repot_Format(rs1)
             End If
         End If
 
@@ -273,18 +273,18 @@ Public Class Frm_EquipmentStockReport
         ServerDate()
         If ComboBox1.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
 
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             ' The DOS text file is handed to dpnt.exe for printing.
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1)
+            ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1)
         End If
         rs.Close()
         rs1.Close()

@@ -146,7 +146,7 @@ Public Class Frm_FinishGoodsInwardEntryReport
                 AcRSet.Close()
                 Exit Sub
             End If
-            rrr.Set_Repot_Format(AcRSet2)
+            ks002Lib.Set_Repot_Format(AcRSet2)
             iERepoFileName = "C:\temp1\2.html"
             t5 = "Production Report"
 
@@ -155,16 +155,16 @@ Public Class Frm_FinishGoodsInwardEntryReport
             ServerDate()
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.HTML_Export(AcRSet, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                ks002Lib.HTML_Export(AcRSet, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Text_Rpt(AcRSet, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                ks002Lib.Text_Rpt(AcRSet, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Excel_Export(AcRSet, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                ks002Lib.Excel_Export(AcRSet, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
             AcRSet.Close()
             AcRSet2.Close()

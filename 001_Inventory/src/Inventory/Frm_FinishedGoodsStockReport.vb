@@ -381,7 +381,7 @@ Public Class Frm_FinishedGoodsStockReport
             Exit Sub
         End If
 
-        rrr.Set_Repot_Format(sTmp1)
+        ks002Lib.Set_Repot_Format(sTmp1)
         iERepoFileName = "C:\temp1\2.html"
 
         ' Refreshes ServerDateTime so the print-out stamp shows when the report was produced.
@@ -390,17 +390,17 @@ Public Class Frm_FinishedGoodsStockReport
         If ComboBox1.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
             ' Writes the HTML file, then FrmBrowser shows it.
-            rrr.HTML_Export(sTmp, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+            ks002Lib.HTML_Export(sTmp, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Text_Rpt(sTmp, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(sTmp, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             ' Writes the text file, then hands its path to dpnt.exe.
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(sTmp, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(sTmp, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
 
         sTmp.Close()

@@ -37,14 +37,14 @@ Partial Public Class Frm_GRN
             Dim h As DataRow = ds.Tables(0).Rows(0)
             Dim c As DataRow = dsCname.Tables(0).Rows(0)
             lines.Add("")
-            lines.Add(dchr.BBon & rrr.StrCenter(rrr.TxtL(c(0).ToString, 40), 40) & dchr.BBoff)
-            lines.Add(rrr.StrCenter(rrr.TxtL(c(1).ToString, 80), 80))
-            lines.Add(rrr.StrCenter(rrr.TxtL(c(2).ToString, 80), 80))
-            lines.Add("Print-Out Date Time : " & rrr.TxtL(ServerDateTime, 25) & " ( " & UserNm & " )")
-            lines.Add(rrr.StrCenter(rrr.TxtL(Chr(27) & "-1" & Chr(27) & "EGOODS RECEIPT NOTE" & Chr(27) & "F" & Chr(27) & "-0", 80), 80))
+            lines.Add(dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(c(0).ToString, 40), 40) & dchr.BBoff)
+            lines.Add(ks002Lib.StrCenter(ks002Lib.TxtL(c(1).ToString, 80), 80))
+            lines.Add(ks002Lib.StrCenter(ks002Lib.TxtL(c(2).ToString, 80), 80))
+            lines.Add("Print-Out Date Time : " & ks002Lib.TxtL(ServerDateTime, 25) & " ( " & UserNm & " )")
+            lines.Add(ks002Lib.StrCenter(ks002Lib.TxtL(Chr(27) & "-1" & Chr(27) & "EGOODS RECEIPT NOTE" & Chr(27) & "F" & Chr(27) & "-0", 80), 80))
             lines.Add("")
-            lines.Add(rrr.TxtL("GRN No  : " & h(0).ToString & "-" & h(1).ToString, 53) & "Date : " & If(IsDBNull(h(2)), "", Format(h(2), "dd/MM/yyyy")))
-            lines.Add(rrr.TxtL("Bill No : " & h(3).ToString, 53) & "Date : " & If(IsDBNull(h(4)), "", Format(h(4), "dd/MM/yyyy")))
+            lines.Add(ks002Lib.TxtL("GRN No  : " & h(0).ToString & "-" & h(1).ToString, 53) & "Date : " & If(IsDBNull(h(2)), "", Format(h(2), "dd/MM/yyyy")))
+            lines.Add(ks002Lib.TxtL("Bill No : " & h(3).ToString, 53) & "Date : " & If(IsDBNull(h(4)), "", Format(h(4), "dd/MM/yyyy")))
             lines.Add("Party   : " & h(5).ToString)
             lines.Add(New String("-"c, 80))
             lines.Add("#   Item No    Item Name                 Unit       Recd Qty   Appr Qty     Amount")
@@ -54,15 +54,15 @@ Partial Public Class Frm_GRN
             For Each r As DataRow In dset.Tables(0).Rows
                 n = n + 1
                 total = total + Val(r(6).ToString)
-                lines.Add(rrr.TxtL(n, 3) & " " & rrr.TxtL(r(0).ToString, 10) & " " & rrr.TxtL(r(1).ToString, 25) & " " & rrr.TxtL(r(2).ToString, 6) & " " & _
-                          rrr.TxtR(VB6.Format(r(3).ToString, "0.000"), 10) & " " & rrr.TxtR(VB6.Format(r(4).ToString, "0.000"), 10) & " " & rrr.TxtR(VB6.Format(r(6).ToString, "0.00"), 10))
+                lines.Add(ks002Lib.TxtL(n, 3) & " " & ks002Lib.TxtL(r(0).ToString, 10) & " " & ks002Lib.TxtL(r(1).ToString, 25) & " " & ks002Lib.TxtL(r(2).ToString, 6) & " " & _
+                          ks002Lib.TxtR(VB6.Format(r(3).ToString, "0.000"), 10) & " " & ks002Lib.TxtR(VB6.Format(r(4).ToString, "0.000"), 10) & " " & ks002Lib.TxtR(VB6.Format(r(6).ToString, "0.00"), 10))
             Next
             lines.Add(New String("-"c, 80))
-            lines.Add(rrr.TxtR("Total : " & VB6.Format(total, "0.00"), 80))
-            lines.Add(rrr.TxtR("Bill Amount : " & VB6.Format(h(6).ToString, "0.00"), 80))
-            lines.Add(rrr.TxtR("Passing Amount : " & VB6.Format(h(7).ToString, "0.00"), 80))
+            lines.Add(ks002Lib.TxtR("Total : " & VB6.Format(total, "0.00"), 80))
+            lines.Add(ks002Lib.TxtR("Bill Amount : " & VB6.Format(h(6).ToString, "0.00"), 80))
+            lines.Add(ks002Lib.TxtR("Passing Amount : " & VB6.Format(h(7).ToString, "0.00"), 80))
             lines.Add("")
-            lines.Add(rrr.TxtL("Prepared By", 27) & rrr.TxtL("Checked By", 27) & "Authorised Signatory")
+            lines.Add(ks002Lib.TxtL("Prepared By", 27) & ks002Lib.TxtL("Checked By", 27) & "Authorised Signatory")
             Pline = lines.Count
             System.IO.File.WriteAllLines("C:\Temp1\GRN1.txt", lines.ToArray())
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\GRN1.txt,,,0")

@@ -575,7 +575,7 @@ Partial Public Class Frm_GRN
                 objWriter.WriteLine(" <tr>")
                 ' This total comes from the summed item amounts. The later Total Amount row prints
                 ' TotAmt as stored on the GRN, so the two figures can differ.
-                objWriter.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-top: black thin solid; border-bottom: black thin solid""><b>Total Amount : </b>" & rrr.NumToText((totsum.ToString)) & "</td>")
+                objWriter.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-top: black thin solid; border-bottom: black thin solid""><b>Total Amount : </b>" & ks002Lib.NumToText((totsum.ToString)) & "</td>")
                 objWriter.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px; border-top: black thin solid ; border-bottom: black thin solid"" align=""right""  >" + VB6.Format(totsum.ToString, "0.00") + "</td>")
 
                 objWriter.WriteLine(" </tr>")
@@ -853,20 +853,20 @@ Partial Public Class Frm_GRN
                 objWriter.WriteLine(" <tr> ")
                 ' Total and Passing Amount pass the stored values through CDbl, so a null in
                 ' either column ends the print in the Catch.
-                objWriter.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid;border-Top: black thin solid""><b>Total Amount : </b>" & rrr.NumToText(CDbl(ds.Tables(0).Rows(0).ItemArray(6))) & "</td>")
+                objWriter.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid;border-Top: black thin solid""><b>Total Amount : </b>" & ks002Lib.NumToText(CDbl(ds.Tables(0).Rows(0).ItemArray(6))) & "</td>")
                 objWriter.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px;border-bottom: black thin solid;border-Top: black thin solid;border-Top: black thin solid"" align=""right""  >" + VB6.Format(ds.Tables(0).Rows(0).ItemArray(6).ToString, "0.00") + "</td>")
                 objWriter.WriteLine(" </tr>")
                 totalrecord = totalrecord + 1
                 Pline = Pline + 1
                 objWriter.WriteLine(" <tr> ")
-                objWriter.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Passing Amount : </b>" & rrr.NumToText(CDbl(ds.Tables(0).Rows(0).ItemArray(7))) & "</td>")
+                objWriter.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Passing Amount : </b>" & ks002Lib.NumToText(CDbl(ds.Tables(0).Rows(0).ItemArray(7))) & "</td>")
                 objWriter.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px;border-bottom: black thin solid"" align=""right""  >" + VB6.Format(ds.Tables(0).Rows(0).ItemArray(7).ToString, "0.00") + "</td>")
                 objWriter.WriteLine(" </tr>")
                 totalrecord = totalrecord + 1
                 Pline = Pline + 1
                 objWriter.WriteLine(" <tr> ")
                 ' Only BillAmt goes through NullNum before NumToText.
-                objWriter.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Bill Amount : </b>" & rrr.NumToText(NullNum(ds.Tables(0).Rows(0).ItemArray(12))) & "</td>")
+                objWriter.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Bill Amount : </b>" & ks002Lib.NumToText(NullNum(ds.Tables(0).Rows(0).ItemArray(12))) & "</td>")
                 objWriter.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px;border-bottom: black thin solid"" align=""right""  >" + VB6.Format(ds.Tables(0).Rows(0).ItemArray(12).ToString, "0.00") + "</td>")
                 objWriter.WriteLine(" </tr>")
                 totalrecord = totalrecord + 1

@@ -708,9 +708,9 @@ Partial Public Class Frm_GRN
             f2.WriteLine(" <table cellpadding=""0"" cellspacing=""0"" style=""width: 635px"">")
 
             f2.WriteLine(" <tr>")
-            ' This total is the item sum computed above, shown in words via rrr.NumToText and in
+            ' This total is the item sum computed above, shown in words via ks002Lib.NumToText and in
             ' figures to two decimals.
-            f2.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-top: black thin solid; border-bottom: black thin solid""><b>Total Amount : </b>" + rrr.NumToText(a.ToString()) + "</td>")
+            f2.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-top: black thin solid; border-bottom: black thin solid""><b>Total Amount : </b>" + ks002Lib.NumToText(a.ToString()) + "</td>")
 
             f2.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px; border-top: black thin solid ; border-bottom: black thin solid"" align=""right""  >" + Microsoft.VisualBasic.Compatibility.VB6.Format(a.ToString(), "0.00") + "</td>")
             f2.WriteLine(" </tr>")
@@ -1080,7 +1080,7 @@ Partial Public Class Frm_GRN
             f2.WriteLine(" <tr> ")
             ' This total and the passing amount below come from the stored TrnGRN values TotAmt
             ' and PassingAmt. They need not equal the item sum printed above.
-            f2.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid;border-Top: black thin solid""><b>Total Amount : </b>" + rrr.NumToText(ds.Tables(0).Rows(0).ItemArray(6)) + "</td>")
+            f2.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid;border-Top: black thin solid""><b>Total Amount : </b>" + ks002Lib.NumToText(ds.Tables(0).Rows(0).ItemArray(6)) + "</td>")
             f2.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px;border-bottom: black thin solid;border-Top: black thin solid;border-Top: black thin solid"" align=""right""  >" + Microsoft.VisualBasic.Compatibility.VB6.Format(ds.Tables(0).Rows(0).ItemArray(6).ToString, "0.00") + "</td>")
             f2.WriteLine(" </tr>")
             totalrecord = totalrecord + 1
@@ -1090,7 +1090,7 @@ Partial Public Class Frm_GRN
             f2.WriteLine(" <tr> ")
 
 
-            f2.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Passing Amount : </b>" + rrr.NumToText(ds.Tables(0).Rows(0).ItemArray(7)) + "</td>")
+            f2.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Passing Amount : </b>" + ks002Lib.NumToText(ds.Tables(0).Rows(0).ItemArray(7)) + "</td>")
             f2.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px;border-bottom: black thin solid"" align=""right""  >" + Microsoft.VisualBasic.Compatibility.VB6.Format(ds.Tables(0).Rows(0).ItemArray(7).ToString, "0.00") + "</td>")
             f2.WriteLine(" </tr>")
             totalrecord = totalrecord + 1

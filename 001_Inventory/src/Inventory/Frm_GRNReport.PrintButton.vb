@@ -9,7 +9,7 @@ Partial Public Class Frm_GRNReport
     ''' Builds the report for the selected tab. Tab 1 gives GRN detail or summary, tab 3
     ''' indent-to-GRN, tab 0 the registers, pending, rejection, JV and month-wise reports, and tab 2
     ''' rate comparison. Each path reads data into rs through cnRep, rebuilds the column layout in
-    ''' R_Set1, reads the layout into Rs1 for rrr, and then outputs according to ComboBox1.
+    ''' R_Set1, reads the layout into Rs1 for ks002Lib, and then outputs according to ComboBox1.
     ''' </summary>
     Private Sub btnprint1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnprint1.Click
         Dim cnRep As ADODB.Connection
@@ -581,7 +581,7 @@ Partial Public Class Frm_GRNReport
                 rs.Close()
                 Exit Sub
             End If
-            rrr.Set_Repot_Format(Rs1)
+            ks002Lib.Set_Repot_Format(Rs1)
             ' Output files go to fixed paths under C:\temp1, so that folder must exist on the
             ' machine running the report.
             iERepoFileName = "C:\temp1\2.html"
@@ -592,17 +592,17 @@ Partial Public Class Frm_GRNReport
             ' dpnt.exe. EXCEL exports a spreadsheet. Any other ComboBox1 text produces no output.
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
 
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Excel_Export(rs, "C:\temp1\2.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                ks002Lib.Excel_Export(rs, "C:\temp1\2.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
             rs.Close()
             Rs1.Close()
@@ -694,21 +694,21 @@ Partial Public Class Frm_GRNReport
                 Exit Sub
             End If
             Me.Cursor = Cursors.Default
-            rrr.Set_Repot_Format(Rs1)
+            ks002Lib.Set_Repot_Format(Rs1)
             iERepoFileName = "C:\Temp1\GRN.html"
             Call ServerDate()
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.HTML_Export(rs, "C:\Temp1\GRN.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                ks002Lib.HTML_Export(rs, "C:\Temp1\GRN.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Text_Rpt(rs, "C:\Temp1\GRN.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                ks002Lib.Text_Rpt(rs, "C:\Temp1\GRN.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\GRN.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
 
         ElseIf TabControl1.SelectedIndex = 0 Then
@@ -1296,22 +1296,22 @@ Partial Public Class Frm_GRNReport
             End If
 
 
-            rrr.Set_Repot_Format(Rs1)
+            ks002Lib.Set_Repot_Format(Rs1)
             iERepoFileName = "C:\Temp1\GRN.html"
             Call ServerDate()
 
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.HTML_Export(rs, "C:\Temp1\GRN.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                ks002Lib.HTML_Export(rs, "C:\Temp1\GRN.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Text_Rpt(rs, "C:\Temp1\GRN.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                ks002Lib.Text_Rpt(rs, "C:\Temp1\GRN.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\GRN.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
 
         ElseIf TabControl1.SelectedIndex = 2 Then
@@ -1407,22 +1407,22 @@ Partial Public Class Frm_GRNReport
                 Exit Sub
             End If
 
-            rrr.Set_Repot_Format(Rs1)
+            ks002Lib.Set_Repot_Format(Rs1)
             iERepoFileName = "C:\Temp1\GRN.html"
             Call ServerDate()
 
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.HTML_Export(rs, "C:\Temp1\GRN.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                ks002Lib.HTML_Export(rs, "C:\Temp1\GRN.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Text_Rpt(rs, "C:\Temp1\GRN.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                ks002Lib.Text_Rpt(rs, "C:\Temp1\GRN.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\GRN.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
         End If
     End Sub

@@ -476,7 +476,7 @@ Public Class Frm_GatePassReport
                 Exit Sub
             Else
 
-                rrr.Set_Repot_Format(rs1)
+                ks002Lib.Set_Repot_Format(rs1)
 
                 ' Output goes to fixed files under C:\temp1, so each run overwrites the previous
                 ' report.
@@ -488,18 +488,18 @@ Public Class Frm_GatePassReport
                 ' without showing anything.
                 If ComboBox1.Text = "WIN" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
+                    ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
                     FrmBrowser.PL = "L"
                     FrmBrowser.Show()
                 ElseIf ComboBox1.Text = "DOS" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     ' The text page is passed to dpnt.exe in C:\Temp1 together with that argument
                     ' string.
                     Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
                 ElseIf ComboBox1.Text = "EXCEL" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
                 rs.Close()
                 rs1.Close()

@@ -68,24 +68,24 @@ Partial Public Class Frm_GetPassReturn
             Pline = Pline + 1
             'STORE NAME
             If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40 Then
-                Str(BItem) = (dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff)
+                Str(BItem) = (dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff)
             ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48 Then
-                Str(BItem) = (dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80)
+                Str(BItem) = (dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80)
             Else
-                Str(BItem) = (dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff)
+                Str(BItem) = (dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff)
             End If
             BItem = BItem + 1
             Pline = Pline + 1
             Pline = Pline + 1
-            Str(BItem) = (rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80))
+            Str(BItem) = (ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80))
 
             BItem = BItem + 1
             Pline = Pline + 1
             Pline = Pline + 1
-            Str(BItem) = (rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80))
+            Str(BItem) = (ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80))
             BItem = BItem + 1
             Pline = Pline + 1
-            Str(BItem) = ("Print-Out Date Time : " & rrr.TxtL(ServerDateTime, 30) & "")
+            Str(BItem) = ("Print-Out Date Time : " & ks002Lib.TxtL(ServerDateTime, 30) & "")
             BItem = BItem + 1
             Pline = Pline + 1
             Str(BItem) = "--------------------------------------------------------------------------------"
@@ -97,10 +97,10 @@ Partial Public Class Frm_GetPassReturn
             Str(BItem) = "--------------------------------------------------------------------------------"
             BItem = BItem + 1
             Pline = Pline + 1
-            Str(BItem) = rrr.TxtL("Party Name : " + ds.Tables(0).Rows(0).ItemArray(3), 55) & "GatePassNo. : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString
+            Str(BItem) = ks002Lib.TxtL("Party Name : " + ds.Tables(0).Rows(0).ItemArray(3), 55) & "GatePassNo. : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString
             BItem = BItem + 1
             Pline = Pline + 1
-            Str(BItem) = rrr.TxtL("Address    : " + ds.Tables(0).Rows(0).ItemArray(4), 55) & "Date        : " & Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
+            Str(BItem) = ks002Lib.TxtL("Address    : " + ds.Tables(0).Rows(0).ItemArray(4), 55) & "Date        : " & Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
             BItem = BItem + 1
             Pline = Pline + 1
 
@@ -108,7 +108,7 @@ Partial Public Class Frm_GetPassReturn
             If ds.Tables(0).Rows(0).ItemArray(5).ToString = "" Or ds.Tables(0).Rows(0).ItemArray(4).ToString = "" Then
 
             Else
-                Str(BItem) = Space(7) & rrr.TxtR(ds.Tables(0).Rows(0).ItemArray(5).ToString, ds.Tables(0).Rows(0)(5).ToString.Trim.Length)
+                Str(BItem) = Space(7) & ks002Lib.TxtR(ds.Tables(0).Rows(0).ItemArray(5).ToString, ds.Tables(0).Rows(0)(5).ToString.Trim.Length)
                 BItem = BItem + 1
                 Pline = Pline + 1
             End If
@@ -124,7 +124,7 @@ Partial Public Class Frm_GetPassReturn
             ElseIf directIcCode = "IS" Then
                 directIcText = "Issue"
             End If
-            Str(BItem) = (rrr.TxtL("G.P.Type   : " & directIcText, 55)) & "Vehicle No. : " & ds.Tables(0).Rows(0).ItemArray(7).ToString
+            Str(BItem) = (ks002Lib.TxtL("G.P.Type   : " & directIcText, 55)) & "Vehicle No. : " & ds.Tables(0).Rows(0).ItemArray(7).ToString
             BItem = BItem + 1
             Pline = Pline + 1
             Str(BItem) = "--------------------------------------------------------------------------------"
@@ -142,13 +142,13 @@ Partial Public Class Frm_GetPassReturn
                 ' next page starts with Pline at 5.
                 If Pline >= 26 Then
                     ReDim Preserve Str(UBound(Str) + 26 + 5)
-                    Str(BItem) = (rrr.TxtL(I + 1, 4) + " " + rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(0), 10) + " " + rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(1), 42) + " " + rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 5) + " " + rrr.TxtR(VB6.Format(dset.Tables(0).Rows(I).ItemArray(3).ToString, "0.00"), 13) + ChrW(&HC))
+                    Str(BItem) = (ks002Lib.TxtL(I + 1, 4) + " " + ks002Lib.TxtL(dset.Tables(0).Rows(I).ItemArray(0), 10) + " " + ks002Lib.TxtL(dset.Tables(0).Rows(I).ItemArray(1), 42) + " " + ks002Lib.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 5) + " " + ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(I).ItemArray(3).ToString, "0.00"), 13) + ChrW(&HC))
                     BItem = BItem + 1
                     Pline = 0
-                    Str(BItem) = rrr.TxtL("Party Name : " + ds.Tables(0).Rows(0).ItemArray(3), 55) & "GatePassNo. : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString
+                    Str(BItem) = ks002Lib.TxtL("Party Name : " + ds.Tables(0).Rows(0).ItemArray(3), 55) & "GatePassNo. : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString
                     BItem = BItem + 1
                     Pline = Pline + 1
-                    Str(BItem) = rrr.TxtL("Address    : " + ds.Tables(0).Rows(0).ItemArray(4), 55) & "Date : " & Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
+                    Str(BItem) = ks002Lib.TxtL("Address    : " + ds.Tables(0).Rows(0).ItemArray(4), 55) & "Date : " & Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
                     BItem = BItem + 1
                     Pline = Pline + 1
                     Str(BItem) = "--------------------------------------------------------------------------------"
@@ -161,7 +161,7 @@ Partial Public Class Frm_GetPassReturn
                     BItem = BItem + 1
                     Pline = Pline + 1
                 Else
-                    Str(BItem) = (rrr.TxtL(I + 1, 4) + " " + rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(0), 10) + " " + rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(1), 42) + " " + rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 5) + " " + rrr.TxtR(VB6.Format(dset.Tables(0).Rows(I).ItemArray(3).ToString, "0.00"), 13))
+                    Str(BItem) = (ks002Lib.TxtL(I + 1, 4) + " " + ks002Lib.TxtL(dset.Tables(0).Rows(I).ItemArray(0), 10) + " " + ks002Lib.TxtL(dset.Tables(0).Rows(I).ItemArray(1), 42) + " " + ks002Lib.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 5) + " " + ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(I).ItemArray(3).ToString, "0.00"), 13))
                     BItem = BItem + 1
                     Pline = Pline + 1
                 End If
@@ -178,10 +178,10 @@ Partial Public Class Frm_GetPassReturn
             Pline = Pline + 1
             ' Line breaks in the remarks become spaces so the remarks occupy exactly one printed
             ' line of 55 columns.
-            Str(BItem) = rrr.TxtL("Remarks       : " & (Replace(ds.Tables(0).Rows(0).ItemArray(8).ToString, vbCrLf, " ")), 55)
+            Str(BItem) = ks002Lib.TxtL("Remarks       : " & (Replace(ds.Tables(0).Rows(0).ItemArray(8).ToString, vbCrLf, " ")), 55)
             BItem = BItem + 1
             Pline = Pline + 1
-            Str(BItem) = rrr.TxtL("Purpose       : " & (ds.Tables(0).Rows(0).ItemArray(6).ToString), 55)
+            Str(BItem) = ks002Lib.TxtL("Purpose       : " & (ds.Tables(0).Rows(0).ItemArray(6).ToString), 55)
             BItem = BItem + 1
             Pline = Pline + 1
             Str(BItem) = ("")

@@ -192,26 +192,26 @@ Public Class Frm_ICReport
                 If rbicclearrpt.Checked = True Then
                     MsgBox("Under Construction...", MsgBoxStyle.OkOnly, MsgTitle)
                 Else
-                    rrr.Set_Repot_Format(rs1)
+                    ks002Lib.Set_Repot_Format(rs1)
                     ' WIN output always overwrites the same HTML file before the browser form
                     ' shows it.
                     iERepoFileName = "C:\temp1\2.html"
                     ServerDate()
                     If ComboBox1.Text = "WIN" Then
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.HTML_Export(rs, iERepoFileName, t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                        ks002Lib.HTML_Export(rs, iERepoFileName, t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                         FrmBrowser.PL = "L"
                         FrmBrowser.Show()
                     ElseIf ComboBox1.Text = "DOS" Then
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                        ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                         ' The printer program gets one comma-separated argument: the text file,
                         ' two empty fields, then "0".
                         Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt" & "," & "" & "," & "" & "," & "0")
 
                     ElseIf ComboBox1.Text = "EXCEL" Then
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                        ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                     End If
                 End If
                 rs.Close()

@@ -79,21 +79,21 @@ Partial Public Class Frm_IR
             ' columns. Up to 48 it is centred in 48 columns between C96 and C80. Anything longer
             ' is fitted to 80 columns.
             If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40 Then
-                desg1(d) = dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
+                desg1(d) = dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
             ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48 Then
-                desg1(d) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
+                desg1(d) = dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
             Else
-                desg1(d) = dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
+                desg1(d) = dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
             End If
             d = d + 1
             Pline = Pline + 1
-            desg1(d) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
+            desg1(d) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
             d = d + 1
             Pline = Pline + 1
-            desg1(d) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
+            desg1(d) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
             d = d + 1
             Pline = Pline + 1
-            desg1(d) = rrr.StrCenter(rrr.TxtL("Print-Out Date Time : " & rrr.TxtL(ServerDateTime, 30), 80), 80) & ""
+            desg1(d) = ks002Lib.StrCenter(ks002Lib.TxtL("Print-Out Date Time : " & ks002Lib.TxtL(ServerDateTime, 30), 80), 80) & ""
             d = d + 1
             Pline = Pline + 1
             ' These are ESC/P control codes. ESC "-1" and ESC "-0" turn underline on and off, and
@@ -107,22 +107,22 @@ Partial Public Class Frm_IR
             desg1(d) = dchr.Con & "------------------------------------------------------------------------------------------------------------------------------------"
             d = d + 1
             Pline = Pline + 1
-            desg1(d) = "Intimation No    : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(1) + "-" + dsetM.Tables(0).Rows(0).ItemArray(0).ToString, 32) & "                               " & "Challan No       :  " & dsetM.Tables(0).Rows(0).ItemArray(2).ToString
+            desg1(d) = "Intimation No    : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(1) + "-" + dsetM.Tables(0).Rows(0).ItemArray(0).ToString, 32) & "                               " & "Challan No       :  " & dsetM.Tables(0).Rows(0).ItemArray(2).ToString
             d = d + 1
             Pline = Pline + 1
-            desg1(d) = "Intimation Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32) & "                               " & "Challan Date     :  " + dsetM.Tables(0).Rows(0).ItemArray(4)
+            desg1(d) = "Intimation Date  : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32) & "                               " & "Challan Date     :  " + dsetM.Tables(0).Rows(0).ItemArray(4)
             d = d + 1
             Pline = Pline + 1
 
             ' Direct entries show the receiving employee's department (column 6). Other entries
             ' show the indent department (column 9).
             If txttype.Text = "Direct" Then
-                desg1(d) = "Supplier         : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32) & "                               " & "Department       :  " + dsetM.Tables(0).Rows(0).ItemArray(6)
+                desg1(d) = "Supplier         : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32) & "                               " & "Department       :  " + dsetM.Tables(0).Rows(0).ItemArray(6)
 
                 d = d + 1
                 Pline = Pline + 1
             Else
-                desg1(d) = "Supplier         : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32) & "                               " & "Department       :  " + dsetM.Tables(0).Rows(0).ItemArray(9)
+                desg1(d) = "Supplier         : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32) & "                               " & "Department       :  " + dsetM.Tables(0).Rows(0).ItemArray(9)
 
                 d = d + 1
                 Pline = Pline + 1
@@ -161,14 +161,14 @@ Partial Public Class Frm_IR
                     ' padding and totals thresholds used below.
                     Pline = 9
 
-                    desg1(d) = dchr.Con & "Intimation No    : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(1) + "-" + dsetM.Tables(0).Rows(0).ItemArray(0).ToString, 32) & "                               " & "Challan No       :  " & dsetM.Tables(0).Rows(0).ItemArray(2).ToString
+                    desg1(d) = dchr.Con & "Intimation No    : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(1) + "-" + dsetM.Tables(0).Rows(0).ItemArray(0).ToString, 32) & "                               " & "Challan No       :  " & dsetM.Tables(0).Rows(0).ItemArray(2).ToString
                     d = d + 1
                     Pline = Pline + 1
-                    desg1(d) = "Intimation Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32) & "                               " & "Challan Date     :  " + dsetM.Tables(0).Rows(0).ItemArray(4)
+                    desg1(d) = "Intimation Date  : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32) & "                               " & "Challan Date     :  " + dsetM.Tables(0).Rows(0).ItemArray(4)
                     d = d + 1
                     Pline = Pline + 1
                     ' The continuation header takes Department from the same column as page one.
-                    desg1(d) = "Supplier         : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32) & "                               " & "Department       :  " + dsetM.Tables(0).Rows(0).ItemArray(If(txttype.Text = "Direct", 6, 9))
+                    desg1(d) = "Supplier         : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32) & "                               " & "Department       :  " + dsetM.Tables(0).Rows(0).ItemArray(If(txttype.Text = "Direct", 6, 9))
                     d = d + 1
                     Pline = Pline + 1
                     desg1(d) = "------------------------------------------------------------------------------------------------------------------------------------"
@@ -186,11 +186,11 @@ Partial Public Class Frm_IR
                     ' unprinted while the column headings stay aligned. The widths
                     ' 2+35+4+5+7+8+9+7+10+7+7+7+12, plus the separating spaces, make 132
                     ' characters.
-                    desg1(d) = rrr.TxtL(i + 1, 2) & " " & rrr.TxtL(dset.Tables(0).Rows(i).ItemArray(0), 35) & " " & rrr.TxtL(dset.Tables(0).Rows(i).ItemArray(1), 4) & " " & rrr.TxtL(dset.Tables(0).Rows(i).ItemArray(3), 5) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(4).ToString, "0.00"), 7) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(5).ToString, "0.00"), 8) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(6).ToString, "0.00"), 9) & " " & rrr.TxtR("", 7) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(11).ToString, "0.00"), 10) & " " & rrr.TxtR("", 7) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(8).ToString, "0.00"), 7) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(9).ToString, "0.00"), 7) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(10).ToString, "0.00"), 12) & ""
+                    desg1(d) = ks002Lib.TxtL(i + 1, 2) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(i).ItemArray(0), 35) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(i).ItemArray(1), 4) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(i).ItemArray(3), 5) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(4).ToString, "0.00"), 7) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(5).ToString, "0.00"), 8) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(6).ToString, "0.00"), 9) & " " & ks002Lib.TxtR("", 7) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(11).ToString, "0.00"), 10) & " " & ks002Lib.TxtR("", 7) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(8).ToString, "0.00"), 7) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(9).ToString, "0.00"), 7) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(10).ToString, "0.00"), 12) & ""
                     d = d + 1
                     Pline = Pline + 1
                 Else
-                    desg1(d) = rrr.TxtL(i + 1, 2) & " " & rrr.TxtL(dset.Tables(0).Rows(i).ItemArray(0), 35) & " " & rrr.TxtL(dset.Tables(0).Rows(i).ItemArray(1), 4) & " " & rrr.TxtL(dset.Tables(0).Rows(i).ItemArray(3), 5) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(4).ToString, "0.00"), 7) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(5).ToString, "0.00"), 8) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(6).ToString, "0.00"), 9) & " " & rrr.TxtR("", 7) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(11).ToString, "0.00"), 10) & " " & rrr.TxtR("", 7) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(8).ToString, "0.00"), 7) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(9).ToString, "0.00"), 7) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(10).ToString, "0.00"), 12) & ""
+                    desg1(d) = ks002Lib.TxtL(i + 1, 2) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(i).ItemArray(0), 35) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(i).ItemArray(1), 4) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(i).ItemArray(3), 5) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(4).ToString, "0.00"), 7) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(5).ToString, "0.00"), 8) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(6).ToString, "0.00"), 9) & " " & ks002Lib.TxtR("", 7) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(11).ToString, "0.00"), 10) & " " & ks002Lib.TxtR("", 7) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(8).ToString, "0.00"), 7) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(9).ToString, "0.00"), 7) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(i).ItemArray(10).ToString, "0.00"), 12) & ""
                     d = d + 1
                     Pline = Pline + 1
                 End If
@@ -213,13 +213,13 @@ Partial Public Class Frm_IR
             Pline = Pline + 1
             ' The amount in words and the figure come from the same total. The widths 35+75+20
             ' fill 130 columns.
-            desg1(d) = dchr.Bon & rrr.TxtL("Total Amount :", 35) & rrr.TxtL(rrr.NumToText(tqty), 75) & rrr.TxtR(Format(tqty.ToString, "0.00"), 20) & dchr.Boff
+            desg1(d) = dchr.Bon & ks002Lib.TxtL("Total Amount :", 35) & ks002Lib.TxtL(ks002Lib.NumToText(tqty), 75) & ks002Lib.TxtR(Format(tqty.ToString, "0.00"), 20) & dchr.Boff
             d = d + 1
             Pline = Pline + 1
             desg1(d) = "------------------------------------------------------------------------------------------------------------------------------------" & dchr.Coff
             d = d + 1
             Pline = Pline + 1
-            desg1(d) = "Remarks     :  " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(7), 32)
+            desg1(d) = "Remarks     :  " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(7), 32)
             d = d + 1
             Pline = Pline + 1
             desg1(d) = "Note        :  "
@@ -232,7 +232,7 @@ Partial Public Class Frm_IR
             d = d + 1
             Pline = Pline + 1
             ' The trailing form feed ejects the last page.
-            desg1(d) = "Prepared By :  " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(8), 32) & "               Authorised Sign." & Chr(12)
+            desg1(d) = "Prepared By :  " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(8), 32) & "               Authorised Sign." & Chr(12)
             d = 0
             Pline = 0
 

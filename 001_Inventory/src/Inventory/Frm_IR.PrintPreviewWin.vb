@@ -377,7 +377,7 @@ Partial Public Class Frm_IR
             Myfile.WriteLine(" <td style="" border-top: black thin solid"" class =""lbl"" colspan=""12"">")
             ' NumToText receives the unrounded sum, the same value the figure beside it rounds to
             ' two decimals.
-            Myfile.WriteLine(" <b>Total Amount : </b>" + rrr.NumToText(amount) + "")
+            Myfile.WriteLine(" <b>Total Amount : </b>" + ks002Lib.NumToText(amount) + "")
             Myfile.WriteLine(" </td>")
             Myfile.WriteLine(" <td class =""digit"" align=""right"" colspan=""2"" style="" border-top: black thin solid;  "">")
             Myfile.WriteLine(" <b>" + VB6.Format(amount.ToString(), "0.00") + "</b>")

@@ -468,26 +468,26 @@ Public Class Frm_InProcess
                     oRs.Close()
                     Exit Sub
                 End If
-                rrr.Set_Repot_Format(oRs1)
+                ks002Lib.Set_Repot_Format(oRs1)
                 iERepoFileName = "C:\temp1\2.html"
                 Call ServerDate()
 
                 If ComboBox1.Text = "WIN" Then
                     t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
 
-                    rrr.HTML_Export(oRs, iERepoFileName, t1, t2, t3, t4, t5, pp)
+                    ks002Lib.HTML_Export(oRs, iERepoFileName, t1, t2, t3, t4, t5, pp)
                     FrmBrowser.PL = "L"
                     FrmBrowser.Show()
 
                 ElseIf Me.ComboBox1.Text = "DOS" Then
 
                     t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
-                    rrr.Text_Rpt(oRs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(oRs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
 
                 ElseIf Me.ComboBox1.Text = "EXCEL" Then
                     t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
-                    rrr.Excel_Export(oRs, , t1, t2, t3, t4, t5, "L")
+                    ks002Lib.Excel_Export(oRs, , t1, t2, t3, t4, t5, "L")
                 End If
 
 

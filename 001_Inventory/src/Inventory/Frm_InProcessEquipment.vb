@@ -619,7 +619,7 @@ Public Class Frm_InProcessEquipment
             End If
 
             ' The column layout must be set before any export.
-            rrr.Set_Repot_Format(rs1)
+            ks002Lib.Set_Repot_Format(rs1)
 
             iERepoFileName = "C:\temp1\2.html"
 
@@ -628,19 +628,19 @@ Public Class Frm_InProcessEquipment
             If ComboBox1.Text = "WIN" Then
                 ''''' WINDOWS REPORT PRITING OPTION
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, , , "", "", , , , 8, "L")
+                ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, , , "", "", , , , 8, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
 
             ElseIf ComboBox1.Text = "DOS" Then
                 ''''' DOS REPORT PRITING OPTION
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60)
+                ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60)
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
 
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Excel_Export(rs, , t1, t2, t3, t4, t5, "L")
+                ks002Lib.Excel_Export(rs, , t1, t2, t3, t4, t5, "L")
 
             End If
 

@@ -329,7 +329,7 @@ Public Class Frm_InProcessEquipmentFinishGoodsReport
                 rset.Close()
                 Exit Sub
             Else
-                rrr.Set_Repot_Format(rset1)
+                ks002Lib.Set_Repot_Format(rset1)
             End If
 
             ' Every output format writes into C:\temp1. Windows paths ignore case, so C:\Temp1
@@ -338,18 +338,18 @@ Public Class Frm_InProcessEquipmentFinishGoodsReport
             Call ServerDate()
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.HTML_Export(rset, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                ks002Lib.HTML_Export(rset, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Text_Rpt(rset, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                ks002Lib.Text_Rpt(rset, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 ' The text file is handed to dpnt.exe, with its path and options joined into one
                 ' comma-separated argument.
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Excel_Export(rset, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                ks002Lib.Excel_Export(rset, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
 
             rset.Close()

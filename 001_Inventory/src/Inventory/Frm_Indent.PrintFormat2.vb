@@ -90,21 +90,21 @@ Partial Public Class Frm_Indent
             ' The company name's length selects one of three width and print-mode combinations
             ' (40, 48 or 80 columns). The 48-column case switches back with C80 on the same line.
             If dsCname.Tables(0).Rows(0).ItemArray(0).ToString().Length <= 40 Then
-                strIgpn(lineNo) = dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
+                strIgpn(lineNo) = dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
             ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString().Length <= 48 Then
-                strIgpn(lineNo) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
+                strIgpn(lineNo) = dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
             Else
-                strIgpn(lineNo) = dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
+                strIgpn(lineNo) = dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
             End If
             lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(lineNo) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
+            strIgpn(lineNo) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
             lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(lineNo) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
+            strIgpn(lineNo) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
             lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(lineNo) = "Print-Out Date Time : " & rrr.TxtL(ServerDateTime, 30) & ""
+            strIgpn(lineNo) = "Print-Out Date Time : " & ks002Lib.TxtL(ServerDateTime, 30) & ""
             lineNo = lineNo + 1
             Pline = Pline + 1
             strIgpn(lineNo) = ""
@@ -121,13 +121,13 @@ Partial Public Class Frm_Indent
             strIgpn(lineNo) = "------------------------------------------------------------------------------"
             lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(lineNo) = "Indent No    : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(0) + "-" + dsetM.Tables(0).Rows(0).ItemArray(1).ToString, 32)
+            strIgpn(lineNo) = "Indent No    : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(0) + "-" + dsetM.Tables(0).Rows(0).ItemArray(1).ToString, 32)
             lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(lineNo) = "Indent Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
+            strIgpn(lineNo) = "Indent Date  : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
             lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(lineNo) = "Depatrment   : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32)
+            strIgpn(lineNo) = "Depatrment   : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32)
             lineNo = lineNo + 1
             Pline = Pline + 1
             ' The Con here is paired with the Coff on the closing rule, or on the "Contd..." rule
@@ -154,7 +154,7 @@ Partial Public Class Frm_Indent
                     lineNo = lineNo + 1
                     Pline = Pline + 1
                     Npage = Npage + 1
-                    strIgpn(lineNo) = rrr.TxtR("Print-Out Date Time : " & ServerDateTime, 50)
+                    strIgpn(lineNo) = ks002Lib.TxtR("Print-Out Date Time : " & ServerDateTime, 50)
                     lineNo = lineNo + 1
                     Pline = Pline + 1
 
@@ -164,13 +164,13 @@ Partial Public Class Frm_Indent
                     ' Pline restarts at 9 so the padding and footer below are counted against the
                     ' continuation page.
                     Pline = 9
-                    strIgpn(lineNo) = "Indent No    : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(0) + "-" + dsetM.Tables(0).Rows(0).ItemArray(1).ToString, 32)
+                    strIgpn(lineNo) = "Indent No    : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(0) + "-" + dsetM.Tables(0).Rows(0).ItemArray(1).ToString, 32)
                     lineNo = lineNo + 1
                     Pline = Pline + 1
-                    strIgpn(lineNo) = "Indent Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
+                    strIgpn(lineNo) = "Indent Date  : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
                     lineNo = lineNo + 1
                     Pline = Pline + 1
-                    strIgpn(lineNo) = "Depatrment   : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32)
+                    strIgpn(lineNo) = "Depatrment   : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32)
                     lineNo = lineNo + 1
                     Pline = Pline + 1
                     strIgpn(lineNo) = dchr.Con & "-----------------------------------------------------------------------------------------------------------------------------------"
@@ -191,7 +191,7 @@ Partial Public Class Frm_Indent
                         ' NaN rather than an exception.
                         CSubTotQty = Val(dset.Tables(0).Rows(I).ItemArray(3)) / Val(dset.Tables(0).Rows(I).ItemArray(7))
                     End If
-                    strIgpn(lineNo) = "" & rrr.TxtL(I + 1, 4) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(0).ToString(), 10) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(1).ToString(), 42) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(6).ToString(), 5) & " " & rrr.TxtR(VB6.Format(Val(CSubTotQty), "0.00"), 8) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 7) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(3), 14) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(4).ToString(), 12) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(I).ItemArray(5), "dd/MM/yyyy"), 18)
+                    strIgpn(lineNo) = "" & ks002Lib.TxtL(I + 1, 4) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(I).ItemArray(0).ToString(), 10) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(I).ItemArray(1).ToString(), 42) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(I).ItemArray(6).ToString(), 5) & " " & ks002Lib.TxtR(VB6.Format(Val(CSubTotQty), "0.00"), 8) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 7) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(I).ItemArray(3), 14) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(I).ItemArray(4).ToString(), 12) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(I).ItemArray(5), "dd/MM/yyyy"), 18)
                     lineNo = lineNo + 1
                     Pline = Pline + 1
                 Else
@@ -200,7 +200,7 @@ Partial Public Class Frm_Indent
                     Else
                         CSubTotQty = Val(dset.Tables(0).Rows(I).ItemArray(3)) / Val(dset.Tables(0).Rows(I).ItemArray(7))
                     End If
-                    strIgpn(lineNo) = "" & rrr.TxtL(I + 1, 4) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(0).ToString(), 10) & " " & rrr.TxtL(dset.Tables(0).Rows(I).ItemArray(1).ToString(), 42) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(6).ToString(), 5) & " " & rrr.TxtR(VB6.Format(Val(CSubTotQty), "0.00"), 8) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 7) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(3), 14) & " " & rrr.TxtR(dset.Tables(0).Rows(I).ItemArray(4).ToString(), 12) & " " & rrr.TxtR(Format(dset.Tables(0).Rows(I).ItemArray(5), "dd/MM/yyyy"), 18)
+                    strIgpn(lineNo) = "" & ks002Lib.TxtL(I + 1, 4) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(I).ItemArray(0).ToString(), 10) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(I).ItemArray(1).ToString(), 42) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(I).ItemArray(6).ToString(), 5) & " " & ks002Lib.TxtR(VB6.Format(Val(CSubTotQty), "0.00"), 8) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(I).ItemArray(2), 7) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(I).ItemArray(3), 14) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(I).ItemArray(4).ToString(), 12) & " " & ks002Lib.TxtR(Format(dset.Tables(0).Rows(I).ItemArray(5), "dd/MM/yyyy"), 18)
                     lineNo = lineNo + 1
                     Pline = Pline + 1
                 End If
@@ -220,7 +220,7 @@ Partial Public Class Frm_Indent
             strIgpn(lineNo) = "-----------------------------------------------------------------------------------------------------------------------------------" & dchr.Coff
             lineNo = lineNo + 1
             Pline = Pline + 1
-            strIgpn(lineNo) = "Remarks   :  " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32)
+            strIgpn(lineNo) = "Remarks   :  " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(5), 32)
             lineNo = lineNo + 1
             Pline = Pline + 1
             strIgpn(lineNo) = "Note   :  "
@@ -234,7 +234,7 @@ Partial Public Class Frm_Indent
             Pline = Pline + 1
             ' The trailing form feed ejects the page, so the next job starts at the top of a
             ' sheet.
-            strIgpn(lineNo) = "Indent By :  " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(4), 32) & "         Authorised Sign:" & vbFormFeed
+            strIgpn(lineNo) = "Indent By :  " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(4), 32) & "         Authorised Sign:" & vbFormFeed
             ' Pline is a field, so it is cleared here for the next call.
             lineNo = 0
             Pline = 0

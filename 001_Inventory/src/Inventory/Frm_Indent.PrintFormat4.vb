@@ -84,18 +84,18 @@ Partial Public Class Frm_Indent
 
             '' ****  HEADING 
             If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40 Then
-                printarr(slno) = dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
+                printarr(slno) = dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
             ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48 Then
-                printarr(slno) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
+                printarr(slno) = dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
             Else
-                printarr(slno) = dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
+                printarr(slno) = dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
             End If
             slno = slno + 1
             Pline = Pline + 1
-            printarr(slno) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
+            printarr(slno) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
             slno = slno + 1
             Pline = Pline + 1
-            printarr(slno) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
+            printarr(slno) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
             slno = slno + 1
             Pline = Pline + 1
             ' ESC/P codes switch underline and emphasis on before the title and off again after
@@ -109,21 +109,21 @@ Partial Public Class Frm_Indent
             printarr(slno) = dchr.Con & "-----------------------------------------------------------------------------------------------------------------------------------" & dchr.Coff
             slno = slno + 1
             Pline = Pline + 1
-            printarr(slno) = "Depatrment   : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32)
+            printarr(slno) = "Depatrment   : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(3), 32)
             ' The indent number is Series, a dash and CdIndNo, e.g. "IND-245".
-            printarr(slno) = printarr(slno) & "Indent No    : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(0) + "-" + dsetM.Tables(0).Rows(0).ItemArray(1).ToString, 32)
+            printarr(slno) = printarr(slno) & "Indent No    : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(0) + "-" + dsetM.Tables(0).Rows(0).ItemArray(1).ToString, 32)
             slno = slno + 1
             Pline = Pline + 1
             If IsIndentHead = True Then
                 If Not IsDBNull(dsetM.Tables(0).Rows(0).Item("IndentHead")) Then
-                    printarr(slno) = "Indent Head  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).Item("IndentHead"), 32)
+                    printarr(slno) = "Indent Head  : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).Item("IndentHead"), 32)
                 Else
                     printarr(slno) = "Indent Head  : " + Space(32)
                 End If
             Else
                 printarr(slno) = "               " + Space(32)
             End If
-            printarr(slno) = printarr(slno) & "Indent Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
+            printarr(slno) = printarr(slno) & "Indent Date  : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
             slno = slno + 1
             Pline = Pline + 1
             printarr(slno) = dchr.Con & "-----------------------------------------------------------------------------------------------------------------------------------"
@@ -189,14 +189,14 @@ Partial Public Class Frm_Indent
                     Pline = 9
                     If IsIndentHead = True Then
                         If Not IsDBNull(dsetM.Tables(0).Rows(0).Item("IndentHead")) Then
-                            printarr(slno) = "Indent Head  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).Item("IndentHead"), 32)
+                            printarr(slno) = "Indent Head  : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).Item("IndentHead"), 32)
                         Else
                             printarr(slno) = "Indent Head  : " + Space(32)
                         End If
                     Else
                         printarr(slno) = "               " + Space(32)
                     End If
-                    printarr(slno) = printarr(slno) & "Indent Date  : " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
+                    printarr(slno) = printarr(slno) & "Indent Date  : " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(2), 32) & "                               "
                     slno = slno + 1
                     Pline = Pline + 1
                     printarr(slno) = dchr.Con & "-----------------------------------------------------------------------------------------------------------------------------------"
@@ -217,15 +217,15 @@ Partial Public Class Frm_Indent
                     reqfor_rate = Val(dset.Tables(0).Rows(loopvariable1).ItemArray(3)) / Val(dset.Tables(0).Rows(loopvariable1).ItemArray(7))
                 End If
 
-                printarr(slno) = rrr.TxtL(loopvariable1 + 1, 4)
-                printarr(slno) = printarr(slno) & rrr.TxtL(dset.Tables(0).Rows(loopvariable1).ItemArray(0).ToString, 12) & " "
-                printarr(slno) = printarr(slno) & rrr.TxtL(dset.Tables(0).Rows(loopvariable1).ItemArray(1).ToString, 45) & " "
-                printarr(slno) = printarr(slno) & rrr.TxtR(Format(dset.Tables(0).Rows(loopvariable1).ItemArray(5), "dd/MM/yyyy"), 10)
-                printarr(slno) = printarr(slno) & rrr.TxtR(dset.Tables(0).Rows(loopvariable1).ItemArray(6).ToString, 8) & " "
-                printarr(slno) = printarr(slno) & rrr.TxtR(Format(rate, "0.000"), 14) & " "
-                printarr(slno) = printarr(slno) & rrr.TxtR(Format(Ptlqty, "0.000"), 10) & " "
-                printarr(slno) = printarr(slno) & rrr.TxtR(Format(Prate, "0.00"), 10) & " "
-                printarr(slno) = printarr(slno) & rrr.TxtR(Format(Pamt, "0.00"), 12) & " "
+                printarr(slno) = ks002Lib.TxtL(loopvariable1 + 1, 4)
+                printarr(slno) = printarr(slno) & ks002Lib.TxtL(dset.Tables(0).Rows(loopvariable1).ItemArray(0).ToString, 12) & " "
+                printarr(slno) = printarr(slno) & ks002Lib.TxtL(dset.Tables(0).Rows(loopvariable1).ItemArray(1).ToString, 45) & " "
+                printarr(slno) = printarr(slno) & ks002Lib.TxtR(Format(dset.Tables(0).Rows(loopvariable1).ItemArray(5), "dd/MM/yyyy"), 10)
+                printarr(slno) = printarr(slno) & ks002Lib.TxtR(dset.Tables(0).Rows(loopvariable1).ItemArray(6).ToString, 8) & " "
+                printarr(slno) = printarr(slno) & ks002Lib.TxtR(Format(rate, "0.000"), 14) & " "
+                printarr(slno) = printarr(slno) & ks002Lib.TxtR(Format(Ptlqty, "0.000"), 10) & " "
+                printarr(slno) = printarr(slno) & ks002Lib.TxtR(Format(Prate, "0.00"), 10) & " "
+                printarr(slno) = printarr(slno) & ks002Lib.TxtR(Format(Pamt, "0.00"), 12) & " "
 
                 slno = slno + 1
                 Pline = Pline + 1
@@ -243,17 +243,17 @@ Partial Public Class Frm_Indent
             ' nol is the width of the formatted total, e.g. 8 for "12345.60". It sizes the
             ' underline printed above the total.
             nol = Len(Trim(Format(Preq, "0.00")))
-            printarr(slno) = rrr.TxtR("                           " & rrr.TxtR("----------------------", nol), 131)
+            printarr(slno) = ks002Lib.TxtR("                           " & ks002Lib.TxtR("----------------------", nol), 131)
             slno = slno + 1
             Pline = Pline + 1
-            printarr(slno) = rrr.TxtR("Approximate Indent Value : " & Format(Preq, "0.00"), 131)
+            printarr(slno) = ks002Lib.TxtR("Approximate Indent Value : " & Format(Preq, "0.00"), 131)
             slno = slno + 1
             Pline = Pline + 1
             printarr(slno) = "-----------------------------------------------------------------------------------------------------------------------------------" & dchr.Coff
             slno = slno + 1
             Pline = Pline + 1
 
-            printarr(slno) = "Indent By :  " & rrr.TxtL(dsetM.Tables(0).Rows(0).ItemArray(4), 32)
+            printarr(slno) = "Indent By :  " & ks002Lib.TxtL(dsetM.Tables(0).Rows(0).ItemArray(4), 32)
 
             slno = slno + 1
             Pline = Pline + 1
@@ -262,7 +262,7 @@ Partial Public Class Frm_Indent
             Dim yy As String = dsetM.Tables(0).Rows(0).ItemArray(5)
             yy = Replace(yy, Chr(13), " ")
             yy = Replace(yy, Chr(10), " ")
-            printarr(slno) = "Remarks   :  " & dchr.Con & rrr.TxtL(yy, 60) & dchr.Coff
+            printarr(slno) = "Remarks   :  " & dchr.Con & ks002Lib.TxtL(yy, 60) & dchr.Coff
 
             slno = slno + 1
             Pline = Pline + 1
@@ -279,7 +279,7 @@ Partial Public Class Frm_Indent
             slno = slno + 1
             Pline = Pline + 1
 
-            printarr(slno) = dchr.Con & rrr.TxtL(ServerDateTime, 30) & dchr.Coff & Chr(12)
+            printarr(slno) = dchr.Con & ks002Lib.TxtL(ServerDateTime, 30) & dchr.Coff & Chr(12)
             slno = slno + 1
             Pline = Pline + 1
             ' Pline is shared at form level, so both counters are cleared for the next print.

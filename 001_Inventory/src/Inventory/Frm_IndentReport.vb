@@ -839,7 +839,7 @@ Public Class Frm_IndentReport
                 RsCmp.Close()
                 Exit Sub
             Else
-                rrr.Set_Repot_Format(rs1)
+                ks002Lib.Set_Repot_Format(rs1)
             End If
 
             ' iERepoFileName is set to the same path that HTML_Export writes to below.
@@ -851,19 +851,19 @@ Public Class Frm_IndentReport
             If ComboBox1.Text = "WIN" Then
 
                 t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
-                rrr.HTML_Export(RsCmp, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
+                ks002Lib.HTML_Export(RsCmp, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
-                rrr.Text_Rpt(RsCmp, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                ks002Lib.Text_Rpt(RsCmp, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 ' The text file is handed to dpnt.exe in the same folder, with the path and
                 ' options as one argument string.
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
                 ' The Excel export is given no file path.
-                rrr.Excel_Export(RsCmp, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, , , , , )
+                ks002Lib.Excel_Export(RsCmp, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, , , , , )
             End If
             RsCmp.Close()
             rs1.Close()

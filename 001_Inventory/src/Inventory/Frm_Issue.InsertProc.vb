@@ -17,8 +17,8 @@ Partial Public Class Frm_Issue
             '+++Added on 01/09/2011-------- TO LOG THE HISTORY OF USER TO OPEN THIS FORM.
             LogForIssue()
             '+++End of code--------------------------------------------------------------------
-            rrr.Appendtxt(Issfileloc, vbCrLf + vbCrLf)
-            rrr.Appendtxt(Issfileloc, "ISSUE NO: " + gridtxtissueseries.TextBox1.Text.Trim() + "-" + txtissueno.Text.ToString() + " ISSUE DATE: " + mktissuedt.Text + vbCrLf)
+            ks002Lib.Appendtxt(Issfileloc, vbCrLf + vbCrLf)
+            ks002Lib.Appendtxt(Issfileloc, "ISSUE NO: " + gridtxtissueseries.TextBox1.Text.Trim() + "-" + txtissueno.Text.ToString() + " ISSUE DATE: " + mktissuedt.Text + vbCrLf)
             If ConCommit.State = 0 Then ConCommit.Open()
             ' Only commands on ConCommit run inside Trans. Every lookup below uses cn, a separate
             ' connection, and any write on cn is not rolled back with the issue.
@@ -178,7 +178,7 @@ Partial Public Class Frm_Issue
                     End If
                 End If
                 cn.Close()
-                rrr.Appendtxt(Issfileloc, "Item Name: " & MSF1.TextMatrix(M, 4) + vbCrLf)
+                ks002Lib.Appendtxt(Issfileloc, "Item Name: " & MSF1.TextMatrix(M, 4) + vbCrLf)
                 a = "insert into TrnIssueL(EntNo,CdItem,Unit,Stock,IssueNo,IssueSeries,IssueQty,IssueDt,Amt,CostHead,Pqty) values(@EntNo,@CdItem,@Unit,@Stock,@IssueNo,@IssueSeries,@IssueQty,@IssueDt,@Amt,@CostHead,@Pqty)"
                 CmdCommit.CommandText = a
                 CmdCommit.Parameters.Clear()
@@ -195,7 +195,7 @@ Partial Public Class Frm_Issue
                 CmdCommit.Parameters.AddWithValue("@Pqty", MSF1.TextMatrix(M, 11))
                 CmdCommit.Connection = ConCommit
                 ins = CmdCommit.ExecuteNonQuery()
-                rrr.Appendtxt(Issfileloc, a + vbCrLf)
+                ks002Lib.Appendtxt(Issfileloc, a + vbCrLf)
                 If MSF1.TextMatrix(M, 6) = MSF1.TextMatrix(M, 7) Then
                     Stockcalculate("ISS", "I", MSF1.TextMatrix(M, 2), MSF1.TextMatrix(M, 11), MSF1.TextMatrix(M, 11), 0, 0)
                 Else
@@ -255,7 +255,7 @@ Partial Public Class Frm_Issue
                 CmdCommit.Parameters.AddWithValue("@POENTNO", MSF3.TextMatrix(m, 20))
                 CmdCommit.Parameters.AddWithValue("@AtoNoMinl", MSF3.TextMatrix(m, 13))
                 CmdCommit.Parameters.AddWithValue("@CostHead", operation.ToString())
-                rrr.Appendtxt(Issfileloc, a.ToString() + vbCrLf)
+                ks002Lib.Appendtxt(Issfileloc, a.ToString() + vbCrLf)
                 CmdCommit.Connection = ConCommit
                 ins = CmdCommit.ExecuteNonQuery()
                 n = n - 1
@@ -314,7 +314,7 @@ Partial Public Class Frm_Issue
                     a = "Set Transaction Isolation Level Read Uncommitted select Issueunitqty,dbo.TrnMINL.RecdQty,Purchissueqty from  TrnMINL where autono=@autono"
                     cmd = New SqlCommand(a, cn)
                     cmd.Parameters.AddWithValue("@autono", minno.ToString())
-                    rrr.Appendtxt(Issfileloc, a.ToString() + vbCrLf)
+                    ks002Lib.Appendtxt(Issfileloc, a.ToString() + vbCrLf)
                     cn.Close()
                     cn.Open()
                     dr = cmd.ExecuteReader
@@ -340,7 +340,7 @@ Partial Public Class Frm_Issue
                     ' Issueunitqty accumulates issues. Example: a stored 40 plus this allocation's
                     ' 15 (MSF3 column 8) writes 55.
                     Tkval = Tkval + Val(MSF3.TextMatrix(I, 8))
-                    rrr.Appendtxt(Issfileloc, "Tkval: " & Tkval.ToString + vbCrLf)
+                    ks002Lib.Appendtxt(Issfileloc, "Tkval: " & Tkval.ToString + vbCrLf)
                     ' A stored Purchissueqty of 0 is treated as never issued, so the balance
                     ' restarts from RecdQty. Example: received 100, issue 15 (column 21) gives 85,
                     ' and a later issue of 10 gives 75.
@@ -355,7 +355,7 @@ Partial Public Class Frm_Issue
                     CmdCommit.Parameters.AddWithValue("@Issueunitqty", Tkval.ToString())
                     CmdCommit.Parameters.AddWithValue("@Purchissueqty", NewPurchIssueQty.ToString())
                     CmdCommit.Parameters.AddWithValue("@AutoNo", minno.ToString())
-                    rrr.Appendtxt(Issfileloc, a + vbCrLf)
+                    ks002Lib.Appendtxt(Issfileloc, a + vbCrLf)
                     CmdCommit.Connection = ConCommit
                     CmdCommit.ExecuteNonQuery()
                     ' When the item's purchase unit is the same unit as its stock unit,
@@ -365,7 +365,7 @@ Partial Public Class Frm_Issue
                     CmdCommit.CommandText = a
                     CmdCommit.Parameters.Clear()
                     CmdCommit.Parameters.AddWithValue("@AutoNo", minno.ToString())
-                    rrr.Appendtxt(Issfileloc, a + vbCrLf)
+                    ks002Lib.Appendtxt(Issfileloc, a + vbCrLf)
                     CmdCommit.Connection = ConCommit
                     CmdCommit.ExecuteNonQuery()
                 Else
@@ -376,7 +376,7 @@ Partial Public Class Frm_Issue
                     cmd = New SqlCommand(a, cn)
                     cmd.Parameters.AddWithValue("@CdItem", MSF3.TextMatrix(I, 2))
                     cmd.Parameters.AddWithValue("@EntNo", MSF3.TextMatrix(I, 17))
-                    rrr.Appendtxt(Issfileloc, a + vbCrLf)
+                    ks002Lib.Appendtxt(Issfileloc, a + vbCrLf)
                     cn.Open()
                     minno = 0
                     Tkval = 0
@@ -393,7 +393,7 @@ Partial Public Class Frm_Issue
                     a = "Set Transaction Isolation Level Read Uncommitted select Issueunitqty,dbo.TrnMINL.RecdQty,Purchissueqty from  TrnMINL where autono=@autono"
                     cmd = New SqlCommand(a, cn)
                     cmd.Parameters.AddWithValue("@autono", minno.ToString())
-                    rrr.Appendtxt(Issfileloc, a.ToString() + vbCrLf)
+                    ks002Lib.Appendtxt(Issfileloc, a.ToString() + vbCrLf)
                     cn.Open()
                     dr = cmd.ExecuteReader
                     If dr.Read Then
@@ -416,7 +416,7 @@ Partial Public Class Frm_Issue
                     cn.Close()
                     Dim NewPurchIssueQty As Double = 0
                     Tkval = Tkval + Val(MSF3.TextMatrix(I, 8))
-                    rrr.Appendtxt(Issfileloc, "tkval: " & Tkval.ToString + vbCrLf)
+                    ks002Lib.Appendtxt(Issfileloc, "tkval: " & Tkval.ToString + vbCrLf)
                     If PurchIssueQty = 0 Or PurchIssueQty = 0 Then
                         NewPurchIssueQty = RecdQty - Val(MSF3.TextMatrix(I, 21))
                     Else
@@ -428,14 +428,14 @@ Partial Public Class Frm_Issue
                     CmdCommit.Parameters.AddWithValue("@Issueunitqty", Tkval.ToString())
                     CmdCommit.Parameters.AddWithValue("@Purchissueqty", NewPurchIssueQty.ToString())
                     CmdCommit.Parameters.AddWithValue("@AutoNo", minno.ToString())
-                    rrr.Appendtxt(Issfileloc, a.ToString() + vbCrLf)
+                    ks002Lib.Appendtxt(Issfileloc, a.ToString() + vbCrLf)
                     CmdCommit.Connection = ConCommit
                     x = CmdCommit.ExecuteNonQuery()
                     a = "update  TrnMINL set  Purchissueqty = Issueunitqty ,  NewUrate = NewRate  FROM MstItm, MstGen, TrnMINL WHERE MstGen.MstName = 'UNIT' AND TrnMINL.CdItem = MstItm.CdItem AND MstItm.PurchaseUnit = MstGen.MstID AND MstItm.Unit = MstGen.Name AND TrnMINL.AutoNo=@AutoNo"
                     CmdCommit.CommandText = a
                     CmdCommit.Parameters.Clear()
                     CmdCommit.Parameters.AddWithValue("@AutoNo", minno.ToString())
-                    rrr.Appendtxt(Issfileloc, a)
+                    ks002Lib.Appendtxt(Issfileloc, a)
                     CmdCommit.Connection = ConCommit
                     CmdCommit.ExecuteNonQuery()
                 End If
@@ -452,7 +452,7 @@ Partial Public Class Frm_Issue
             CmdCommit.CommandText = a
             CmdCommit.Parameters.Clear()
             CmdCommit.Parameters.AddWithValue("@EntNo", txtcode.Text)
-            rrr.Appendtxt(Issfileloc, a + vbCrLf)
+            ks002Lib.Appendtxt(Issfileloc, a + vbCrLf)
             CmdCommit.Connection = ConCommit
             CmdCommit.ExecuteNonQuery()
             '--Added on 12/03/2013--
@@ -463,7 +463,7 @@ Partial Public Class Frm_Issue
             CmdCommit.CommandText = a
             CmdCommit.Parameters.Clear()
             CmdCommit.Parameters.AddWithValue("@EntNo", txtcode.Text)
-            rrr.Appendtxt(Issfileloc, a + vbCrLf)
+            ks002Lib.Appendtxt(Issfileloc, a + vbCrLf)
             CmdCommit.Connection = ConCommit
             CmdCommit.ExecuteNonQuery()
             ' This delete has no EntNo filter, so zero-issue allocation rows of every entry are
@@ -481,7 +481,7 @@ Partial Public Class Frm_Issue
             ' the Catch without a rollback, and the committed issue stays saved. The success
             ' message and the print are still skipped.
             Trans.Commit()
-            rrr.Appendtxt(Issfileloc, "Trans.Commit")
+            ks002Lib.Appendtxt(Issfileloc, "Trans.Commit")
             Call Update_Min()
         Catch ex As Exception
             Try

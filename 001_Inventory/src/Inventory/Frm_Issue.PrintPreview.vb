@@ -140,25 +140,25 @@ Partial Public Class Frm_Issue
                 ' Up to 48 uses the 48-wide form between C96 and C80. Longer names use the 80-wide
                 ' form. If the company row is missing, Rows(0) throws into the Catch.
                 If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40 Then
-                    strs(count) = dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
+                    strs(count) = dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
                 ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48 Then
-                    strs(count) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
+                    strs(count) = dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
                 Else
-                    strs(count) = dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
+                    strs(count) = dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
                 End If
                 count += 1
                 Pline = Pline + 1
                 Pline = Pline + 1
-                strs(count) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
+                strs(count) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
                 count += 1
                 Pline = Pline + 1
                 Pline = Pline + 1
-                strs(count) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
+                strs(count) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
                 count += 1
                 Pline = Pline + 1
                 ' These are ESC/P codes. ESC "-1" turns underline on and ESC "E" turns bold on.
                 ' ESC "F" and ESC "-0" undo them after the title.
-                strs(count) = rrr.StrCenter(rrr.TxtL(Chr(27) & "-1" & Chr(27) & "E" & "Material Issue" & Chr(27) & "F" & Chr(27) & "-0", 80), 80)
+                strs(count) = ks002Lib.StrCenter(ks002Lib.TxtL(Chr(27) & "-1" & Chr(27) & "E" & "Material Issue" & Chr(27) & "F" & Chr(27) & "-0", 80), 80)
                 count += 1
                 Pline = Pline + 1
 
@@ -171,37 +171,37 @@ Partial Public Class Frm_Issue
                 Else
                     IssueDt = Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
                 End If
-                strs(count) = rrr.TxtL("Issue No       : " & ds.Tables(0).Rows(0).ItemArray(1).ToString, 53) & "Date : " & IssueDt
+                strs(count) = ks002Lib.TxtL("Issue No       : " & ds.Tables(0).Rows(0).ItemArray(1).ToString, 53) & "Date : " & IssueDt
                 count += 1
                 Pline = Pline + 1
                 If isstype = "DEPT" Or isstype = "GTPS" Then
-                    strs(count) = rrr.TxtL("Slip No        : " & ds.Tables(0).Rows(0).ItemArray(4).ToString, 53) & _
-                     "" & rrr.TxtL(ServerDateTime, 30)
+                    strs(count) = ks002Lib.TxtL("Slip No        : " & ds.Tables(0).Rows(0).ItemArray(4).ToString, 53) & _
+                     "" & ks002Lib.TxtL(ServerDateTime, 30)
                     count += 1
                     Pline = Pline + 1
                 Else
-                    strs(count) = rrr.TxtL("Slip No        : " & ds.Tables(0).Rows(0).ItemArray(5).ToString, 53) & _
-                     "" & rrr.TxtL(ServerDateTime, 30)
+                    strs(count) = ks002Lib.TxtL("Slip No        : " & ds.Tables(0).Rows(0).ItemArray(5).ToString, 53) & _
+                     "" & ks002Lib.TxtL(ServerDateTime, 30)
                     count += 1
                     Pline = Pline + 1
 
                 End If
                 If isstype = "MACH" Then
-                    strs(count) = rrr.TxtL("Mach No        : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 53) & _
-                    "" & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(4).ToString, 43)
+                    strs(count) = ks002Lib.TxtL("Mach No        : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 53) & _
+                    "" & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(4).ToString, 43)
                     count += 1
                     Pline = Pline + 1
                 ElseIf isstype = "DEPT" Then
-                    strs(count) = rrr.TxtL("Dept Name      : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 83)
+                    strs(count) = ks002Lib.TxtL("Dept Name      : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 83)
                     count += 1
                     Pline = Pline + 1
                 ElseIf isstype = "FIGD" Then
-                    strs(count) = rrr.TxtL("FIGD No        : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 53) & _
-                    "" & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(4).ToString, 43)
+                    strs(count) = ks002Lib.TxtL("FIGD No        : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 53) & _
+                    "" & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(4).ToString, 43)
                     count += 1
                     Pline = Pline + 1
                 ElseIf isstype = "GTPS" Then
-                    strs(count) = rrr.TxtL("Type           : GATE PASS", 53)
+                    strs(count) = ks002Lib.TxtL("Type           : GATE PASS", 53)
                     count += 1
                     Pline = Pline + 1
                 End If
@@ -232,7 +232,7 @@ Partial Public Class Frm_Issue
                         ' The new page counts from 7 to allow for the header lines that are not
                         ' repeated.
                         Pline = 7
-                        strs(count) = rrr.TxtL("Issue     No : " & ds.Tables(0).Rows(0).ItemArray(1).ToString, 53) & "Date : " & IssueDt
+                        strs(count) = ks002Lib.TxtL("Issue     No : " & ds.Tables(0).Rows(0).ItemArray(1).ToString, 53) & "Date : " & IssueDt
                         count += 1
                         Pline = Pline + 1
                         strs(count) = dchr.Con & "----------------------------------------------------------------------------------------------------------------------------------------"
@@ -245,14 +245,14 @@ Partial Public Class Frm_Issue
                         strs(count) = "----------------------------------------------------------------------------------------------------------------------------------------"
                         count += 1
                         Pline = Pline + 1
-                        strs(count) = rrr.TxtL(j + 1, 3) & " " & rrr.TxtL(dset.Tables(0).Rows(j).ItemArray(0), 11) & " " & rrr.TxtL(dset.Tables(0).Rows(j).ItemArray(1), 62) & " " & _
-                        rrr.TxtL(dset.Tables(0).Rows(j).ItemArray(2), 6) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(12).ToString(), "0.00"), 10) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(10).ToString(), "0.00"), 10) & " " & rrr.TxtR(dset.Tables(0).Rows(j).ItemArray(6), 20)
+                        strs(count) = ks002Lib.TxtL(j + 1, 3) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(j).ItemArray(0), 11) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(j).ItemArray(1), 62) & " " & _
+                        ks002Lib.TxtL(dset.Tables(0).Rows(j).ItemArray(2), 6) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(12).ToString(), "0.00"), 10) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(10).ToString(), "0.00"), 10) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(j).ItemArray(6), 20)
                         count += 1
                         Pline = Pline + 1
                     Else
 
-                        strs(count) = rrr.TxtL(j + 1, 3) & " " & rrr.TxtL(dset.Tables(0).Rows(j).ItemArray(0), 11) & " " & rrr.TxtL(dset.Tables(0).Rows(j).ItemArray(1), 62) & " " & _
-                                      rrr.TxtL(dset.Tables(0).Rows(j).ItemArray(2), 6) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(12).ToString(), "0.00"), 10) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(10).ToString(), "0.00"), 10) & " " & rrr.TxtR(dset.Tables(0).Rows(j).ItemArray(6), 20)
+                        strs(count) = ks002Lib.TxtL(j + 1, 3) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(j).ItemArray(0), 11) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(j).ItemArray(1), 62) & " " & _
+                                      ks002Lib.TxtL(dset.Tables(0).Rows(j).ItemArray(2), 6) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(12).ToString(), "0.00"), 10) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(10).ToString(), "0.00"), 10) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(j).ItemArray(6), 20)
                         count += 1
                         Pline = Pline + 1
 
@@ -272,20 +272,20 @@ Partial Public Class Frm_Issue
                 count += 1
                 Pline = Pline + 1
                 If isstype = "MACH" Then
-                    strs(count) = rrr.TxtL("Remarks : " & ds.Tables(0).Rows(0).ItemArray(8).ToString, 83)
+                    strs(count) = ks002Lib.TxtL("Remarks : " & ds.Tables(0).Rows(0).ItemArray(8).ToString, 83)
                     count += 1
                     Pline = Pline + 1
                 ElseIf isstype = "DEPT" Then
-                    strs(count) = rrr.TxtL("Remarks : " & ds.Tables(0).Rows(0).ItemArray(7).ToString, 83)
+                    strs(count) = ks002Lib.TxtL("Remarks : " & ds.Tables(0).Rows(0).ItemArray(7).ToString, 83)
                     count += 1
                     Pline = Pline + 1
                 Else
                     If isstype = "FIGD" Then
-                        strs(count) = rrr.TxtL("Remarks : " & ds.Tables(0).Rows(0).ItemArray(8).ToString, 83)
+                        strs(count) = ks002Lib.TxtL("Remarks : " & ds.Tables(0).Rows(0).ItemArray(8).ToString, 83)
                         count += 1
                         Pline = Pline + 1
                     ElseIf isstype = "GTPS" Then
-                        strs(count) = rrr.TxtL("Remarks : " & ds.Tables(0).Rows(0).ItemArray(7).ToString, 83)
+                        strs(count) = ks002Lib.TxtL("Remarks : " & ds.Tables(0).Rows(0).ItemArray(7).ToString, 83)
                         count += 1
                         Pline = Pline + 1
 
@@ -298,20 +298,20 @@ Partial Public Class Frm_Issue
                 count += 1
                 Pline = Pline + 1
                 If isstype = "MACH" Then
-                    strs(count) = rrr.TxtL("Issue By : " & ds.Tables(0).Rows(0).ItemArray(6).ToString, 73) & "Issue To : " & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(7).ToString, 30)
+                    strs(count) = ks002Lib.TxtL("Issue By : " & ds.Tables(0).Rows(0).ItemArray(6).ToString, 73) & "Issue To : " & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(7).ToString, 30)
                     count += 1
                     Pline = Pline + 1
                 Else
                     If isstype = "DEPT" Then
-                        strs(count) = rrr.TxtL("Issue By : " & ds.Tables(0).Rows(0).ItemArray(5).ToString, 73) & "Issue To : " & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(6).ToString, 30)
+                        strs(count) = ks002Lib.TxtL("Issue By : " & ds.Tables(0).Rows(0).ItemArray(5).ToString, 73) & "Issue To : " & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(6).ToString, 30)
                         count += 1
                         Pline = Pline + 1
                     ElseIf isstype = "FIGD" Then
-                        strs(count) = rrr.TxtL("Issue By : " & ds.Tables(0).Rows(0).ItemArray(6).ToString, 73) & "Issue To : " & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(7).ToString, 30)
+                        strs(count) = ks002Lib.TxtL("Issue By : " & ds.Tables(0).Rows(0).ItemArray(6).ToString, 73) & "Issue To : " & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(7).ToString, 30)
                         count += 1
                         Pline = Pline + 1
                     ElseIf isstype = "GTPS" Then
-                        strs(count) = rrr.TxtL("Issue By : " & ds.Tables(0).Rows(0).ItemArray(5).ToString, 73) & "Issue To : " & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(6).ToString, 30)
+                        strs(count) = ks002Lib.TxtL("Issue By : " & ds.Tables(0).Rows(0).ItemArray(5).ToString, 73) & "Issue To : " & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(6).ToString, 30)
                         count += 1
                         Pline = Pline + 1
                     End If

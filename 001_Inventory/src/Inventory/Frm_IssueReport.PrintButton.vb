@@ -1105,7 +1105,7 @@ Partial Public Class Frm_IssueReport
             Return
         End If
 
-        rrr.Set_Repot_Format(rs1)
+        ks002Lib.Set_Repot_Format(rs1)
 
         ' The same fixed file paths are used on every run.
         iERepoFileName = "C:\temp1\2.html"
@@ -1115,19 +1115,19 @@ Partial Public Class Frm_IssueReport
         ' recordsets are still closed.
         If ComboBox1.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString() & ""
-            rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString() & ""
-            rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             ' Windows paths ignore case, so C:\Temp1\2.txt names the same file given to Text_Rpt
             ' as C:\temp1\2.txt. The argument string is that path followed by ",,,0".
             System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
 
         ElseIf ComboBox1.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString() & ""
-            rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
         rs.Close()
         rs1.Close()

@@ -180,23 +180,23 @@ Public Class Frm_IssueReturnReport
             MsgBox(" Record Not Found ", MsgBoxStyle.Critical)
             rslttpm.Close() : rslt.Close() : Exit Sub
         End If
-        rrr.Set_Repot_Format(rslttpm)
+        ks002Lib.Set_Repot_Format(rslttpm)
         ' The server time is refreshed here so the print-out stamp reflects this run, not the form
         ' load.
         iERepoFileName = "C:\temp1\2.html" : Call ServerDate()
         ' The combo text must be exactly WIN, DOS or EXCEL; any other text produces no output.
         If ComboBox1.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(rslt, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+            ks002Lib.HTML_Export(rslt, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Text_Rpt(rslt, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rslt, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(rslt, "ret.xlsx", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(rslt, "ret.xlsx", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
         rslt.Close()
         rslttpm.Close()

@@ -4,7 +4,7 @@ Imports Microsoft.VisualBasic.Compatibility
 Namespace Inventory
 ''' <summary>
 ''' Item detail report screen. Show builds an item filter, rebuilds the IDRpt column layout in
-''' R_Set1 and then writes the result through rrr as HTML, text or Excel, depending on ComboBox1.
+''' R_Set1 and then writes the result through ks002Lib as HTML, text or Excel, depending on ComboBox1.
 ''' </summary>
 Public Class Frm_ItemDetail
     Dim t1, t2, t3, t4, t5 As String
@@ -316,7 +316,7 @@ Public Class Frm_ItemDetail
         End If
         '---------------
         '**************************************************************
-        rrr.Set_Repot_Format(rs1)  'DATE FROMAT CHANGE EKA ME FUNCTION
+        ks002Lib.Set_Repot_Format(rs1)  'DATE FROMAT CHANGE EKA ME FUNCTION
         ' This is the same path that HTML_Export writes to below. Keep the two in step.
         iERepoFileName = "C:\temp1\2.html"
 
@@ -328,7 +328,7 @@ Public Class Frm_ItemDetail
             ' ServerDate was refreshed just before, so the print-out time is taken at export
             ' rather than at form load.
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
 
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
@@ -336,11 +336,11 @@ Public Class Frm_ItemDetail
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
             ' The text report is written to C:\temp1\2.txt, and dpnt.exe is then started on that
             ' same file.
-            rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(rs, , t1, t2, t3, t4, t5, "L")
+            ks002Lib.Excel_Export(rs, , t1, t2, t3, t4, t5, "L")
             MsgBox("OK", MsgBoxStyle.Information, MsgTitle)
         End If
         '-------------------------------------------------------------------------------------------------

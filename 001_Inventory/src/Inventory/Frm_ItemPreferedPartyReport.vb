@@ -260,7 +260,7 @@ Public Class Frm_ItemPreferedPartyReport
                 Exit Sub
             End If
 
-            rrr.Set_Repot_Format(rPSet1)
+            ks002Lib.Set_Repot_Format(rPSet1)
 
             iERepoFileName = "C:\temp1\3.html"
 
@@ -270,20 +270,20 @@ Public Class Frm_ItemPreferedPartyReport
             ' nothing, but the recordsets are still closed.
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.HTML_Export(rsRs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 1, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
+                ks002Lib.HTML_Export(rsRs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 1, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
 
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Text_Rpt(rsRs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                ks002Lib.Text_Rpt(rsRs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 ' The DOS printout depends on dpnt.exe and on the text file written to C:\temp1
                 ' just above.
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\3.txt,,,0")
 
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Excel_Export(rsRs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                ks002Lib.Excel_Export(rsRs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
             rsRs.Close()
             rPSet1.Close()

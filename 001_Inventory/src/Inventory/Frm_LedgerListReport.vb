@@ -93,7 +93,7 @@ Public Class Frm_LedgerListReport
                 Else
                     RptName = "Ledger List Report"
 
-                    rrr.Set_Repot_Format(ss2)
+                    ks002Lib.Set_Repot_Format(ss2)
                     iERepoFileName = "C:\temp1\3.html"
 
                     t3 = "ledger report"
@@ -102,18 +102,18 @@ Public Class Frm_LedgerListReport
                     ' The output mode is chosen by comparing ComboBox1.Text exactly. Text that is
                     ' not WIN, DOS or EXCEL matches no branch, so nothing is exported.
                     If ComboBox1.Text = "WIN" Then
-                        Call rrr.HTML_Export(ss1, "C:\temp1\3.html", t1, t2, t3, t4, RptName, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
+                        Call ks002Lib.HTML_Export(ss1, "C:\temp1\3.html", t1, t2, t3, t4, RptName, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
 
                         FrmBrowser.PL = "L"
                         FrmBrowser.Show()
 
                     ElseIf ComboBox1.Text = "DOS" Then
-                        Call rrr.Text_Rpt(ss1, "C:\temp1\3.txt", t1, t2, t3, t4, RptName, 60, 1, 0, 0)
+                        Call ks002Lib.Text_Rpt(ss1, "C:\temp1\3.txt", t1, t2, t3, t4, RptName, 60, 1, 0, 0)
                         ' The path passed here must name the file Text_Rpt just wrote. Only the
                         ' folder's letter case differs, and Windows paths ignore case.
                         Call System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\3.txt,,,0")
                     ElseIf ComboBox1.Text = "EXCEL" Then
-                        Call rrr.Excel_Export(ss1, "", t1, t2, t3, t4, RptName, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                        Call ks002Lib.Excel_Export(ss1, "", t1, t2, t3, t4, RptName, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
 
                     End If
                     ss1.Close()

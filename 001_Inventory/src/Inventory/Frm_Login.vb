@@ -18,7 +18,7 @@ Public Class Frm_Login
     End Sub
 
     Private Sub Frm_Login_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        rrr = New KS002.Class1
+        ks002Lib = New KS002.Class1
         takedata()
         DbName = INIRead(lastpath, "Database", "Database_nm", "")
         DatabaseName = DbName
@@ -64,7 +64,7 @@ Public Class Frm_Login
             cn.Open()
             dr = cmd.ExecuteReader
             If dr.Read Then
-                If rrr.DecryptText(Convert.ToString(dr.GetValue(2)), "ENCRYPTION_KEY_PLACEHOLDER") = txtpassword.Text Then
+                If ks002Lib.DecryptText(Convert.ToString(dr.GetValue(2)), "ENCRYPTION_KEY_PLACEHOLDER") = txtpassword.Text Then
                     code = Convert.ToInt32(dr.GetValue(0))
                     name = dr.GetString(1)
                     ADminlog = (Convert.ToString(dr.GetValue(3)) = "Admin")

@@ -301,24 +301,24 @@ Partial Public Class Frm_MEIssueReport
             End If
             ' The column layout must be applied before any export, because the exporters format rs
             ' by it.
-            rrr.Set_Repot_Format(rs1)
+            ks002Lib.Set_Repot_Format(rs1)
 
             iERepoFileName = "C:\temp1\2.html"
             ServerDate()
 
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
+                ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1)
+                ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1)
                 ' The text printout is sent to dpnt.exe, which is started with the generated file.
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Excel_Export(rs, , t1, t2, t3, t4, t5, "L", , , 0, 0, 0, 0, 0, 1)
+                ks002Lib.Excel_Export(rs, , t1, t2, t3, t4, t5, "L", , , 0, 0, 0, 0, 0, 1)
             End If
             rs.Close()
             rs1.Close()

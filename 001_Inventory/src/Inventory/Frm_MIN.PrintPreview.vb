@@ -140,11 +140,11 @@ Partial Public Class Frm_MIN
             ' Names up to 40 characters use a 40-wide field, up to 48 a 48-wide field between C96
             ' and C80, and longer names the full 80 columns.
             If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40 Then
-                ArrStr(i) = dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
+                ArrStr(i) = dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
             ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48 Then
-                ArrStr(i) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
+                ArrStr(i) = dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
             Else
-                ArrStr(i) = dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
+                ArrStr(i) = dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
             End If
             i += 1
             Pline += 1
@@ -152,18 +152,18 @@ Partial Public Class Frm_MIN
             ' The company name and both address lines each add 2 to Pline but use one array slot.
             ' This shifts the 55-row break test below.
             Pline += 1
-            ArrStr(i) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
+            ArrStr(i) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
             i += 1
             Pline += 1
 
             Pline += 1
-            ArrStr(i) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
+            ArrStr(i) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
             i += 1
             Pline += 1
 
             ' Chr(27) sequences are ESC/P printer codes: underline and bold on around the title,
             ' then off again.
-            ArrStr(i) = rrr.StrCenter(rrr.TxtL(Chr(27) & "-1" & Chr(27) & "EMaterial Inward Note" & Chr(27) & "F" & Chr(27) & "-0", 80), 80)
+            ArrStr(i) = ks002Lib.StrCenter(ks002Lib.TxtL(Chr(27) & "-1" & Chr(27) & "EMaterial Inward Note" & Chr(27) & "F" & Chr(27) & "-0", 80), 80)
             i += 1
             Pline += 1
 
@@ -173,7 +173,7 @@ Partial Public Class Frm_MIN
             Else
                 chaldt = Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
             End If
-            ArrStr(i) = rrr.TxtL("MIN     No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 53) & "Date : " & chaldt
+            ArrStr(i) = ks002Lib.TxtL("MIN     No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 53) & "Date : " & chaldt
             i += 1
             Pline += 1
 
@@ -186,7 +186,7 @@ Partial Public Class Frm_MIN
             ' The challan line is left out only when both the number and the date are empty.
             If DT = "" And ds.Tables(0).Rows(0).ItemArray(3) = "" Then
             Else
-                ArrStr(i) = rrr.TxtL("Challan No : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 53) & "Date : " & DT
+                ArrStr(i) = ks002Lib.TxtL("Challan No : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 53) & "Date : " & DT
                 i += 1
                 Pline += 1
             End If
@@ -230,12 +230,12 @@ Partial Public Class Frm_MIN
             If Indentno = "-" And ind = "-" Then
                 Indentno = "Direct"
                 ind = "-"
-                ArrStr(i) = rrr.TxtL("Indent  No : " & Indentno, 53) & "Date : " & ind
+                ArrStr(i) = ks002Lib.TxtL("Indent  No : " & Indentno, 53) & "Date : " & ind
                 i += 1
                 Pline += 1
             Else
 
-                ArrStr(i) = rrr.TxtL("Indent  No : " & Indentno, 53) & "Date : " & ind
+                ArrStr(i) = ks002Lib.TxtL("Indent  No : " & Indentno, 53) & "Date : " & ind
                 i += 1
                 Pline += 1
             End If
@@ -253,21 +253,21 @@ Partial Public Class Frm_MIN
                 ' With several order rows only the first row's date is known, so the date is left
                 ' off and the number list gets 70 columns.
                 If ds.Tables(0).Rows.Count > 1 Then
-                    ArrStr(i) = rrr.TxtL("P.O.    No : " & Pono, 70)
+                    ArrStr(i) = ks002Lib.TxtL("P.O.    No : " & Pono, 70)
                     i += 1
                     Pline += 1
                 Else
-                    ArrStr(i) = rrr.TxtL("P.O.    No : " & Pono, 53) & "Date : " & PDt
+                    ArrStr(i) = ks002Lib.TxtL("P.O.    No : " & Pono, 53) & "Date : " & PDt
                     i += 1
                     Pline += 1
                 End If
             Else
                 If ds.Tables(0).Rows.Count > 1 Then
-                    ArrStr(i) = rrr.TxtL("P.O.    No : " & Pono, 70)
+                    ArrStr(i) = ks002Lib.TxtL("P.O.    No : " & Pono, 70)
                     i += 1
                     Pline += 1
                 Else
-                    ArrStr(i) = rrr.TxtL("P.O.    No : " & Pono, 53) & "Date : " & PDt
+                    ArrStr(i) = ks002Lib.TxtL("P.O.    No : " & Pono, 53) & "Date : " & PDt
                     i += 1
                     Pline += 1
                 End If
@@ -282,7 +282,7 @@ Partial Public Class Frm_MIN
 
             If billdate = "" And ds.Tables(0).Rows(0).ItemArray(11) = "" Then
             Else
-                ArrStr(i) = rrr.TxtL("Bill    No : " & ds.Tables(0).Rows(0).ItemArray(11).ToString, 53) & "Date : " & billdate
+                ArrStr(i) = ks002Lib.TxtL("Bill    No : " & ds.Tables(0).Rows(0).ItemArray(11).ToString, 53) & "Date : " & billdate
                 i += 1
                 Pline += 1
             End If
@@ -296,19 +296,19 @@ Partial Public Class Frm_MIN
 
             If Getentdt = "" And ds.Tables(0).Rows(0).ItemArray(13) = "" Then
             Else
-                ArrStr(i) = rrr.TxtL("GetEnt  No : " & ds.Tables(0).Rows(0).ItemArray(13).ToString, 53) & "Date : " & Getentdt
+                ArrStr(i) = ks002Lib.TxtL("GetEnt  No : " & ds.Tables(0).Rows(0).ItemArray(13).ToString, 53) & "Date : " & Getentdt
                 i += 1
                 Pline += 1
             End If
             If ds.Tables(0).Rows(0).ItemArray(15) = "" And ds.Tables(0).Rows(0).ItemArray(16) = "" Then
             Else
-                ArrStr(i) = rrr.TxtL("Trans. Name : " & ds.Tables(0).Rows(0).ItemArray(15).ToString, 53) & "Vehicle No : " & ds.Tables(0).Rows(0).ItemArray(16).ToString
+                ArrStr(i) = ks002Lib.TxtL("Trans. Name : " & ds.Tables(0).Rows(0).ItemArray(15).ToString, 53) & "Vehicle No : " & ds.Tables(0).Rows(0).ItemArray(16).ToString
                 i += 1
                 Pline += 1
             End If
             If ds.Tables(0).Rows(0).ItemArray(17) = "" Then
             Else
-                ArrStr(i) = rrr.TxtL("LR.     No : " & ds.Tables(0).Rows(0).ItemArray(17).ToString, 53)
+                ArrStr(i) = ks002Lib.TxtL("LR.     No : " & ds.Tables(0).Rows(0).ItemArray(17).ToString, 53)
                 i += 1
                 Pline += 1
             End If
@@ -339,7 +339,7 @@ Partial Public Class Frm_MIN
                     i += 1
                     ' The continuation page is counted as already 7 rows in.
                     Pline = 7
-                    ArrStr(i) = rrr.TxtL("MIN No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 50) & "Date : " & Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
+                    ArrStr(i) = ks002Lib.TxtL("MIN No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 50) & "Date : " & Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
                     i += 1
                     Pline += 1
                     ArrStr(i) = "----------------------------------------------------------------------------------------------------------------------------------------"
@@ -353,20 +353,20 @@ Partial Public Class Frm_MIN
                     Pline += 1
                     ' Must keep the same widths as the normal row below. Fields plus separators
                     ' come to 135 characters. Quantities use 3 decimals and money uses 2.
-                    ArrStr(i) = rrr.TxtL((count + 1), 3) & " " & rrr.TxtL(dset.Tables(0).Rows(count).ItemArray(8), 8) & " " & rrr.TxtL(dset.Tables(0).Rows(count).ItemArray(0), 30) & " " & _
-                     rrr.TxtR(dset.Tables(0).Rows(count).ItemArray(10), 7) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(9).ToString, "0.000"), 11) & " " & _
-                     rrr.TxtR(dset.Tables(0).Rows(count).ItemArray(1), 6) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(2).ToString, "0.000"), 16) & " " & _
-                     rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(3).ToString, "0.000"), 13) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(4).ToString, "0.000"), 10) & " " & _
-                     rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(6).ToString, "0.00"), 10) & "  " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(7).ToString, "0.00"), 10)
+                    ArrStr(i) = ks002Lib.TxtL((count + 1), 3) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(count).ItemArray(8), 8) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(count).ItemArray(0), 30) & " " & _
+                     ks002Lib.TxtR(dset.Tables(0).Rows(count).ItemArray(10), 7) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(9).ToString, "0.000"), 11) & " " & _
+                     ks002Lib.TxtR(dset.Tables(0).Rows(count).ItemArray(1), 6) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(2).ToString, "0.000"), 16) & " " & _
+                     ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(3).ToString, "0.000"), 13) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(4).ToString, "0.000"), 10) & " " & _
+                     ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(6).ToString, "0.00"), 10) & "  " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(7).ToString, "0.00"), 10)
                     i += 1
                     Pline += 1
 
                 Else
-                    ArrStr(i) = rrr.TxtL(count + 1, 3) & " " & rrr.TxtL(dset.Tables(0).Rows(count).ItemArray(8), 8) & " " & rrr.TxtL(dset.Tables(0).Rows(count).ItemArray(0), 30) & " " & _
-                      rrr.TxtR(dset.Tables(0).Rows(count).ItemArray(10), 7) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(9).ToString, "0.000"), 11) & " " & _
-                     rrr.TxtR(dset.Tables(0).Rows(count).ItemArray(1), 6) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(2).ToString, "0.000"), 16) & " " & _
-                     rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(3).ToString, "0.000"), 13) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(4).ToString, "0.000"), 10) & " " & _
-                     rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(6).ToString, "0.00"), 10) & "  " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(7).ToString, "0.00"), 10)
+                    ArrStr(i) = ks002Lib.TxtL(count + 1, 3) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(count).ItemArray(8), 8) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(count).ItemArray(0), 30) & " " & _
+                      ks002Lib.TxtR(dset.Tables(0).Rows(count).ItemArray(10), 7) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(9).ToString, "0.000"), 11) & " " & _
+                     ks002Lib.TxtR(dset.Tables(0).Rows(count).ItemArray(1), 6) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(2).ToString, "0.000"), 16) & " " & _
+                     ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(3).ToString, "0.000"), 13) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(4).ToString, "0.000"), 10) & " " & _
+                     ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(6).ToString, "0.00"), 10) & "  " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(count).ItemArray(7).ToString, "0.00"), 10)
                     i += 1
                     Pline += 1
                 End If
@@ -389,7 +389,7 @@ Partial Public Class Frm_MIN
             Pline += 1
 
             ' The total is written in words in a 91-wide field and in figures right-aligned in 20.
-            ArrStr(i) = "Total Amount Rs.       " & rrr.TxtL(rrr.NumToText(Stot), 91) & " " & rrr.TxtR(VB6.Format(Stot.ToString, "0.00"), 20)
+            ArrStr(i) = "Total Amount Rs.       " & ks002Lib.TxtL(ks002Lib.NumToText(Stot), 91) & " " & ks002Lib.TxtR(VB6.Format(Stot.ToString, "0.00"), 20)
             i += 1
             Pline += 1
 
@@ -411,7 +411,7 @@ Partial Public Class Frm_MIN
             Pline += 1
             ' In VB6 Format, "mm" not following an hour token means month, so this prints
             ' day/month/year then hour:minute. The line ends the page with Coff and a form feed.
-            ArrStr(i) = "" & rrr.TxtL(VB6.Format(ServerDateTime, " dd/mm/yy H:mm"), 17) & "" & dchr.Coff & vbFormFeed
+            ArrStr(i) = "" & ks002Lib.TxtL(VB6.Format(ServerDateTime, " dd/mm/yy H:mm"), 17) & "" & dchr.Coff & vbFormFeed
 
             ' i still points at the footer slot, so this keeps it and drops the unused slots that
             ' would otherwise print as blank lines.

@@ -512,7 +512,7 @@ Namespace Inventory
                     sw.WriteLine("<tr>")
                     ' The amount in words comes from the same totAmt as the figure printed in the
                     ' next cell.
-                    sw.WriteLine("<td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-top: black thin solid; border-bottom: black thin solid""><b>Total Amount : </b>" & rrr.NumToText(totAmt) & "</td>")
+                    sw.WriteLine("<td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-top: black thin solid; border-bottom: black thin solid""><b>Total Amount : </b>" & ks002Lib.NumToText(totAmt) & "</td>")
                     sw.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px; border-top: black thin solid ; border-bottom: black thin solid"" align=""Right"">" & VB6.Format(totAmt.ToString, "0.00") & "</td></tr><tr>")
                     lint += 1
                     Pline += 1

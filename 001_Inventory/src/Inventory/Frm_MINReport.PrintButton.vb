@@ -535,7 +535,7 @@ Partial Public Class Frm_MINReport
                     End If
                     ' The layout must be set before any export call, since the exports receive
                     ' only the data recordset.
-                    rrr.Set_Repot_Format(rsRep)
+                    ks002Lib.Set_Repot_Format(rsRep)
                     ' The viewer path is set to the same file the WIN export writes.
                     iERepoFileName = "C:\temp1\2.html"
 
@@ -546,20 +546,20 @@ Partial Public Class Frm_MINReport
                     ' text builds the layout but produces no output.
                     If ComboBox1.Text = "WIN" Then
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                        ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                         FrmBrowser.PL = "L"
                         FrmBrowser.Show()
                     ElseIf ComboBox1.Text = "DOS" Then
 
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                        ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                         ' dpnt.exe is started on the text file written by Text_Rpt just above,
                         ' using the same path.
                         Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
                     ElseIf ComboBox1.Text = "EXCEL" Then
 
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.Excel_Export(rs, "C:\temp1\2.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                        ks002Lib.Excel_Export(rs, "C:\temp1\2.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                     End If
 
                     rs.Close()
@@ -768,24 +768,24 @@ Partial Public Class Frm_MINReport
                     rs.Close()
                     Exit Sub
                 End If
-                rrr.Set_Repot_Format(rsRep)
+                ks002Lib.Set_Repot_Format(rsRep)
                 iERepoFileName = "C:\temp1\2.html"
 
                 ServerDate()
                 If ComboBox1.Text = "WIN" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                    ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                     FrmBrowser.PL = "L"
                     FrmBrowser.Show()
                 ElseIf ComboBox1.Text = "DOS" Then
 
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     Process.Start("C:\Temp1\dpnt.exe", "C:\temp1\2.txt,,,0")
                 ElseIf ComboBox1.Text = "EXCEL" Then
 
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Excel_Export(rs, "C:\temp1\2.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rs, "C:\temp1\2.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
 
                 End If
 
@@ -805,24 +805,24 @@ Partial Public Class Frm_MINReport
                     rs.Close()
                     Exit Sub
                 End If
-                rrr.Set_Repot_Format(rsRep)
+                ks002Lib.Set_Repot_Format(rsRep)
                 iERepoFileName = "C:\temp1\2.html"
 
                 ServerDate()
                 If ComboBox1.Text = "WIN" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                    ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                     FrmBrowser.PL = "L"
                     FrmBrowser.Show()
                 ElseIf ComboBox1.Text = "DOS" Then
 
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     Process.Start("C:\Temp1\dpnt.exe", "C:\temp1\2.txt,,,0")
                 ElseIf ComboBox1.Text = "EXCEL" Then
 
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Excel_Export(rs, "C:\Temp1\2.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rs, "C:\Temp1\2.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
 
                 End If
 

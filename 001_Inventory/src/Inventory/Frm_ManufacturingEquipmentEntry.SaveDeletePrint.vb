@@ -219,22 +219,22 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                 Exit Sub
             End If
 
-            rrr.Set_Repot_Format(rs)
+            ks002Lib.Set_Repot_Format(rs)
 
             iERepoFileName = "C:\temp1\2.html"
             ServerDate()
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.HTML_Export(rs1, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, NoOfBlankLine:=0, NoOfNewLine:=0, ReportFooter1:="", ReportFooter2:="", FontName1:=Nothing, FontName2:=Nothing, FontName3:=Nothing, FontSize:=8, PL:="L")
+                ks002Lib.HTML_Export(rs1, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, NoOfBlankLine:=0, NoOfNewLine:=0, ReportFooter1:="", ReportFooter2:="", FontName1:=Nothing, FontName2:=Nothing, FontName3:=Nothing, FontSize:=8, PL:="L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Text_Rpt(rs1, "C:\temp1\2.txt", t1, t2, t3, t4, t5, MaxLine, 1, 0, 0)
+                ks002Lib.Text_Rpt(rs1, "C:\temp1\2.txt", t1, t2, t3, t4, t5, MaxLine, 1, 0, 0)
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                rrr.Excel_Export(rs1, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                ks002Lib.Excel_Export(rs1, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
 
             rs1.Close()

@@ -214,7 +214,7 @@ Public Class Frm_MinimumItemStockReport
             Exit Sub
         End If
 
-        rrr.Set_Repot_Format(rs1)
+        ks002Lib.Set_Repot_Format(rs1)
         iERepoFileName = "C:\temp1\2.html"
         t4 = "Minimum Item Stock Report"
         ServerDate()
@@ -227,17 +227,17 @@ Public Class Frm_MinimumItemStockReport
         ' are still closed.
         If Me.ComboBox1.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & Date.Now.ToString & ""
-            rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf Me.ComboBox1.Text = "DOS" Then
             t3 = "Print-Out Date Time : " & Date.Now.ToString & ""
-            rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             ' The text report is handed to dpnt.exe in C:\Temp1 for printing.
             Shell("C:\Temp1\dpnt.exe C:\Temp1\2.txt,,,0", AppWinStyle.NormalFocus)
         ElseIf Me.ComboBox1.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & Date.Now.ToString & ""
-            rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, , , , 1)
+            ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, , , , 1)
         End If
 
         rs.Close()

@@ -77,7 +77,7 @@ Public Class Frm_MisMatchReport
                     rsT2.Close()
                     rs.Close()
                 Else
-                    rrr.Set_Repot_Format(rsT2)
+                    ks002Lib.Set_Repot_Format(rsT2)
                     iERepoFileName = "C:\temp1\2.html"
                     Call ServerDate()
                     ' Only the exact texts WIN, DOS and EXCEL produce output; any other text typed
@@ -85,16 +85,16 @@ Public Class Frm_MisMatchReport
                     ' the server time.
                     If ComboBox1.Text = "WIN" Then
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, hcode, "", , , , 8, "L")
+                        ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, hcode, "", , , , 8, "L")
                         FrmBrowser.PL = "L"
                         FrmBrowser.Show()
                     ElseIf ComboBox1.Text = "DOS" Then
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                        ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                         System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
                     ElseIf ComboBox1.Text = "EXCEL" Then
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, , , , , )
+                        ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, , , , , )
                     End If
                     rs.Close()
                     rsT2.Close()
@@ -457,21 +457,21 @@ Public Class Frm_MisMatchReport
                     rs4.Close()
                     rs1.Close()
                 Else
-                    rrr.Set_Repot_Format(rs4)
+                    ks002Lib.Set_Repot_Format(rs4)
                     iERepoFileName = "C:\temp1\2.html"
                     Call ServerDate()
                     If ComboBox1.Text = "WIN" Then
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.HTML_Export(rs1, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, hcode, "", , , , 8, "L")
+                        ks002Lib.HTML_Export(rs1, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, hcode, "", , , , 8, "L")
                         FrmBrowser.PL = "L"
                         FrmBrowser.Show()
                     ElseIf ComboBox1.Text = "DOS" Then
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.Text_Rpt(rs1, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                        ks002Lib.Text_Rpt(rs1, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                         System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
                     ElseIf ComboBox1.Text = "EXCEL" Then
                         t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                        rrr.Excel_Export(rs1, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, , , , , )
+                        ks002Lib.Excel_Export(rs1, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, , , , , )
                     End If
                     rs1.Close()
                     rs4.Close()

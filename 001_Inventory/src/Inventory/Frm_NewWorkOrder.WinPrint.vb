@@ -342,7 +342,7 @@ Partial Public Class Frm_NewWorkOrder
 
                 ' The total in words and in figures both come from row 0's Totamt, formatted to
                 ' two decimals. The Amount values printed above are not summed here.
-                Fs.WriteLine("<tr><td class =""lbl"" colspan =""5""  style=""width: 500px; height: 14px; border-top: black thin Solid""><b>Total Amount : </b> " & rrr.NumToText(VB6.Format(ds5.Tables("ItmDtl").Rows(0)("totamt"), "0.00")) & "</td><td class =""digit""  align=""right"" style="" width: 200px;height: 14px; border-top: black thin Solid"" colspan =""2""><p>" & VB6.Format(ds5.Tables("ItmDtl").Rows(0)("totamt"), "0.00") & "</p></td></tr>")
+                Fs.WriteLine("<tr><td class =""lbl"" colspan =""5""  style=""width: 500px; height: 14px; border-top: black thin Solid""><b>Total Amount : </b> " & ks002Lib.NumToText(VB6.Format(ds5.Tables("ItmDtl").Rows(0)("totamt"), "0.00")) & "</td><td class =""digit""  align=""right"" style="" width: 200px;height: 14px; border-top: black thin Solid"" colspan =""2""><p>" & VB6.Format(ds5.Tables("ItmDtl").Rows(0)("totamt"), "0.00") & "</p></td></tr>")
                 PathPos = PathPos + 1
                 Pline = Pline + 1
 

@@ -105,17 +105,17 @@ Public Class Frm_POReport
             Exit Sub
         End If
         rs1.Open("select * from R_Set1 where ReportName='PORegister' order By AutoNo", cn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-        rrr.Set_Repot_Format(rs1)
+        ks002Lib.Set_Repot_Format(rs1)
         iERepoFileName = "C:\temp1\2.html"
         ServerDate()
         t3 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
         If ComboBox1.Text = "DOS" Then
-            rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
-            rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, , , , , )
+            ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, , , , , )
         Else
-            rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         End If

@@ -85,25 +85,25 @@ Partial Public Class Frm_PaymentReceipt
             ' two shorter widths are wrapped in BBon/BBoff. The 48 width also switches C96 before
             ' and C80 after, so later lines print at the normal setting again.
             If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40 Then
-                adv(t) = dchr.BBon + rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), (40)), (40)) + dchr.BBoff
+                adv(t) = dchr.BBon + ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), (40)), (40)) + dchr.BBoff
             ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48 Then
-                adv(t) = dchr.C96 + dchr.BBon + rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), (48)), (48)) + dchr.BBoff + dchr.C80
+                adv(t) = dchr.C96 + dchr.BBon + ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), (48)), (48)) + dchr.BBoff + dchr.C80
             Else
-                adv(t) = dchr.Bon + rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), (80)), (80)) + dchr.Boff
+                adv(t) = dchr.Bon + ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), (80)), (80)) + dchr.Boff
             End If
 
             t = t + 1
             Pline = Pline + 1
 
-            adv(t) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), (80)), (80))
+            adv(t) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), (80)), (80))
             t = t + 1
             Pline = Pline + 1
 
-            adv(t) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), (80)), (80))
+            adv(t) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), (80)), (80))
             t = t + 1
             Pline = Pline + 1
 
-            adv(t) = "Print-Out Date Time : " & rrr.TxtL(ServerDateTime, 30) & ""
+            adv(t) = "Print-Out Date Time : " & ks002Lib.TxtL(ServerDateTime, 30) & ""
             t = t + 1
             Pline = Pline + 1
 
@@ -189,7 +189,7 @@ Partial Public Class Frm_PaymentReceipt
             Pline = Pline + 1
 
             ' The amount in words is printed between Con and Coff.
-            adv(t) = (dchr.Con + rrr.NumToText(dsetV.Tables(0).Rows(0).ItemArray(6)) + dchr.Coff)
+            adv(t) = (dchr.Con + ks002Lib.NumToText(dsetV.Tables(0).Rows(0).ItemArray(6)) + dchr.Coff)
             t = t + 1
             Pline = Pline + 1
 
@@ -395,7 +395,7 @@ Partial Public Class Frm_PaymentReceipt
         ' The amount is prefixed with *** on the cheque form.
         FrmChequePrint.lblamtnum.Text = "***" & VB6.Format(dgvsearch.Rows(iRowCnt).Cells(5).Value.ToString, "0.00")
         FrmChequePrint.lblremark.Text = IIf(IsDBNull(dgvsearch.Rows(iRowCnt).Cells(6).Value.ToString), "", dgvsearch.Rows(iRowCnt).Cells(6).Value.ToString)
-        FrmChequePrint.lblamtword.Text = rrr.NumToText(dgvsearch.Rows(iRowCnt).Cells(5).Value.ToString.Trim)
+        FrmChequePrint.lblamtword.Text = ks002Lib.NumToText(dgvsearch.Rows(iRowCnt).Cells(5).Value.ToString.Trim)
         FrmChequePrint.lbldate.Text = dgvsearch.Rows(iRowCnt).Cells(3).Value.ToString
         ' The "not over" figure is the amount plus 1, so 1500 prints as "Not Over Rs.1501.00".
         FrmChequePrint.lblntover.Text = " Not Over Rs." & VB6.Format((dgvsearch.Rows(iRowCnt).Cells(5).Value + 1).ToString, "0.00")

@@ -387,7 +387,7 @@ Partial Public Class Frm_PaymentReceipt
             sw.WriteLine("&nbsp; With Rupees<strong><span style='text-align : center ; font-family:Arial; font-size: 10pt;'>&nbsp;&nbsp; ")
             ' The amount in words is built from the same text that is shown in figures above, so
             ' both always print the same value.
-            sw.WriteLine(rrr.NumToText(amt.ToString()) & "</span></strong>")
+            sw.WriteLine(ks002Lib.NumToText(amt.ToString()) & "</span></strong>")
             sw.WriteLine("</td>")
             sw.WriteLine("</tr>")
 

@@ -437,7 +437,7 @@ Partial Public Class Frm_PaymentReceipt
             fh.WriteLine("&nbsp; With Rupees<strong><span style='text-align : center ; font-family:Arial; font-size: 12pt;'>&nbsp;&nbsp; ")
             ' CDbl needs amtpay1 to be numeric. An empty column 14 leaves "" here, and no
             ' words are written.
-            fh.WriteLine(If(amtpay1 = "", "", rrr.NumToText(CDbl(amtpay1.ToString))) & "</span></strong>")
+            fh.WriteLine(If(amtpay1 = "", "", ks002Lib.NumToText(CDbl(amtpay1.ToString))) & "</span></strong>")
             fh.WriteLine("</td>")
             fh.WriteLine("</tr>")
 

@@ -310,9 +310,9 @@ Partial Public Class Frm_PaymentReceipt
                 fs.WriteLine("<b>&nbsp  Amount In Word : </b> ")
                 fs.WriteLine("<br />")
                 fs.WriteLine("<strong><span style=' font-size: 12pt; font-family: Arial; '>&nbsp Rs.</span></strong>")
-                ' rrr.NumToText gets the raw column text. The figure beside it uses Format "0.00",
+                ' ks002Lib.NumToText gets the raw column text. The figure beside it uses Format "0.00",
                 ' so 1500 prints as 1500.00.
-                fs.WriteLine("<strong><span style='text-align : center ; font-family:Arial; font-size: 12pt;'>&nbsp; &nbsp; &nbsp;  " + rrr.NumToText(narrdesc.ToString) + " </span></strong>")
+                fs.WriteLine("<strong><span style='text-align : center ; font-family:Arial; font-size: 12pt;'>&nbsp; &nbsp; &nbsp;  " + ks002Lib.NumToText(narrdesc.ToString) + " </span></strong>")
                 fs.WriteLine("</td>")
                 fs.WriteLine("<td  style='text-align :right;font-size: 12pt; font-family: Arial;'>")
                 fs.WriteLine("<b>" + VB6.Format(narrdesc.ToString, "0.00") + "</b>")

@@ -89,24 +89,24 @@ Partial Public Class Frm_PaymentReceipt
             ' 48, and anything longer at 80 columns. Rows(0) assumes MstCmp has a row for the
             ' branch; if it has none, the exception ends in the Catch.
             If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40 Then
-                lines(z) = dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
+                lines(z) = dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
             ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48 Then
-                lines(z) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
+                lines(z) = dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
             Else
-                lines(z) = dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
+                lines(z) = dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
             End If
 
             z = z + 1
             Pline = Pline + 1
-            lines(z) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
+            lines(z) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
 
             z = z + 1
             Pline = Pline + 1
-            lines(z) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
+            lines(z) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
 
             z = z + 1
             Pline = Pline + 1
-            lines(z) = "Print-Out Date Time : " & rrr.TxtL(ServerDateTime, 30) & ""
+            lines(z) = "Print-Out Date Time : " & ks002Lib.TxtL(ServerDateTime, 30) & ""
 
             z = z + 1
             Pline = Pline + 1
@@ -116,7 +116,7 @@ Partial Public Class Frm_PaymentReceipt
             Pline = Pline + 1
             ' ESC/P codes: "ESC -1" and "ESC E" turn underline and bold on, and "ESC F" and "ESC
             ' -0" turn them off again after the title.
-            lines(z) = rrr.StrCenter(rrr.TxtL(ESC & "-1" & ESC & "ECASH VOUCHAR" & ESC & "F" & ESC & "-0", 80), 80)
+            lines(z) = ks002Lib.StrCenter(ks002Lib.TxtL(ESC & "-1" & ESC & "ECASH VOUCHAR" & ESC & "F" & ESC & "-0", 80), 80)
 
             '----------------------------------
             z = z + 1
@@ -175,7 +175,7 @@ Partial Public Class Frm_PaymentReceipt
 
             z = z + 1
             Pline = Pline + 1
-            lines(z) = " Amount In Word : " & dchr.Bon & rrr.NumToText(dsetV.Tables(0).Rows(0).ItemArray(2)) & dchr.Boff
+            lines(z) = " Amount In Word : " & dchr.Bon & ks002Lib.NumToText(dsetV.Tables(0).Rows(0).ItemArray(2)) & dchr.Boff
 
             z = z + 1
             Pline = Pline + 1
@@ -290,24 +290,24 @@ Partial Public Class Frm_PaymentReceipt
             Pline = Pline + 1
 
             If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40 Then
-                lines(z) = dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
+                lines(z) = dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
             ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48 Then
-                lines(z) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
+                lines(z) = dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
             Else
-                lines(z) = dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
+                lines(z) = dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
             End If
 
             z = z + 1
             Pline = Pline + 1
-            lines(z) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
+            lines(z) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 80), 80)
 
             z = z + 1
             Pline = Pline + 1
-            lines(z) = rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
+            lines(z) = ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 80), 80)
 
             z = z + 1
             Pline = Pline + 1
-            lines(z) = "Print-Out Date Time : " & rrr.TxtL(ServerDateTime, 30) & ""
+            lines(z) = "Print-Out Date Time : " & ks002Lib.TxtL(ServerDateTime, 30) & ""
 
             z = z + 1
             Pline = Pline + 1
@@ -315,7 +315,7 @@ Partial Public Class Frm_PaymentReceipt
 
             z = z + 1
             Pline = Pline + 1
-            lines(z) = rrr.StrCenter(rrr.TxtL(ESC & "-1" & ESC & "EPAYMENT RECEIPT" & ESC & "F" & ESC & "-0", 80), 80)
+            lines(z) = ks002Lib.StrCenter(ks002Lib.TxtL(ESC & "-1" & ESC & "EPAYMENT RECEIPT" & ESC & "F" & ESC & "-0", 80), 80)
 
             '----------------------------------
             z = z + 1
@@ -359,7 +359,7 @@ Partial Public Class Frm_PaymentReceipt
             Pline = Pline + 1
             ' The amount in words is taken from the same Amt column as the figure above, so the
             ' two always agree.
-            lines(z) = dchr.Con & rrr.NumToText(dsetV.Tables(0).Rows(0).ItemArray(4)) & dchr.Coff
+            lines(z) = dchr.Con & ks002Lib.NumToText(dsetV.Tables(0).Rows(0).ItemArray(4)) & dchr.Coff
 
             z = z + 1
             Pline = Pline + 1

@@ -90,15 +90,15 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 ' in 40 columns inside BBon/BBoff. Up to 48 it is centred in 48 between C96 and
                 ' C80. Anything longer is centred in 80 with Bon/Boff.
                 If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40 Then
-                    Ps(J) = dchr.BBon & rrr.StrCenter(rrr.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 40), 40) & dchr.BBoff
-                    Pb(J) = dchr.BBon & rrr.StrCenter(rrr.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 40), 40) & dchr.BBoff
+                    Ps(J) = dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 40), 40) & dchr.BBoff
+                    Pb(J) = dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 40), 40) & dchr.BBoff
                 Else
                     If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48 Then
-                        Ps(J) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 48), 48) & dchr.BBoff & dchr.C80
-                        Pb(J) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 48), 48) & dchr.BBoff & dchr.C80
+                        Ps(J) = dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 48), 48) & dchr.BBoff & dchr.C80
+                        Pb(J) = dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 48), 48) & dchr.BBoff & dchr.C80
                     Else
-                        Ps(J) = dchr.Bon & rrr.StrCenter(rrr.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 80), 80) & dchr.Boff
-                        Pb(J) = dchr.Bon & rrr.StrCenter(rrr.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 80), 80) & dchr.Boff
+                        Ps(J) = dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 80), 80) & dchr.Boff
+                        Pb(J) = dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(0)), 80), 80) & dchr.Boff
                     End If
                 End If
 
@@ -107,22 +107,22 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 ' two lines.
                 Pline = Pline + 1
                 Pline = Pline + 1
-                Ps(J) = rrr.StrCenter(rrr.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(1)), 80), 80)
-                Pb(J) = rrr.StrCenter(rrr.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(1)), 80), 80)
+                Ps(J) = ks002Lib.StrCenter(ks002Lib.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(1)), 80), 80)
+                Pb(J) = ks002Lib.StrCenter(ks002Lib.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(1)), 80), 80)
                 J = J + 1
                 Pline = Pline + 1
                 Pline = Pline + 1
-                Ps(J) = rrr.StrCenter(rrr.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(2)), 80), 80)
-                Pb(J) = rrr.StrCenter(rrr.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(2)), 80), 80)
+                Ps(J) = ks002Lib.StrCenter(ks002Lib.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(2)), 80), 80)
+                Pb(J) = ks002Lib.StrCenter(ks002Lib.TxtL(CStr(dsCname.Tables(0).Rows(0).ItemArray(2)), 80), 80)
                 J = J + 1
                 Pline = Pline + 1
-                Ps(J) = ("Print-Out Date Time : " + rrr.TxtL(ServerDateTime, 25) + " ( " + UserNm.ToString + " )")
-                Pb(J) = ("Print-Out Date Time : " + rrr.TxtL(ServerDateTime, 25) + " ( " + UserNm.ToString + " )")
+                Ps(J) = ("Print-Out Date Time : " + ks002Lib.TxtL(ServerDateTime, 25) + " ( " + UserNm.ToString + " )")
+                Pb(J) = ("Print-Out Date Time : " + ks002Lib.TxtL(ServerDateTime, 25) + " ( " + UserNm.ToString + " )")
                 J = J + 1
                 Pline = Pline + 1
                 ' This title is the only line where Ps and Pb differ.
-                Ps(J) = rrr.StrCenter(rrr.TxtL((dchr.Bon + "PHYSICAL DISPATCH" + dchr.Boff), 80), 80)
-                Pb(J) = rrr.StrCenter(rrr.TxtL((dchr.Bon + "GATE PASS PHYSICAL DISPATCH" + dchr.Boff), 80), 80)
+                Ps(J) = ks002Lib.StrCenter(ks002Lib.TxtL((dchr.Bon + "PHYSICAL DISPATCH" + dchr.Boff), 80), 80)
+                Pb(J) = ks002Lib.StrCenter(ks002Lib.TxtL((dchr.Bon + "GATE PASS PHYSICAL DISPATCH" + dchr.Boff), 80), 80)
                 J = J + 1
                 Pline = Pline + 1
                 Ps(J) = "" : Pb(J) = ""
@@ -135,8 +135,8 @@ Partial Public Class Frm_PhysicalDispatchMachine
                     dt = (Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy"))
                 End If
                 ' Labels are padded to 53 columns so the "Date :" fields line up.
-                Ps(J) = rrr.TxtL("PhysicalDispatch No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 53) + "Date : " + dt
-                Pb(J) = rrr.TxtL("PhysicalDispatch No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 53) + "Date : " + dt
+                Ps(J) = ks002Lib.TxtL("PhysicalDispatch No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 53) + "Date : " + dt
+                Pb(J) = ks002Lib.TxtL("PhysicalDispatch No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 53) + "Date : " + dt
                 J = J + 1
                 Pline = Pline + 1
 
@@ -148,8 +148,8 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 ' The DispatchNo line is skipped only when both it and the date are empty.
                 If D1 = "" And ds.Tables(0).Rows(0).ItemArray(3) = "" Then
                 Else
-                    Ps(J) = rrr.TxtL("Machine  No : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 53) + "Date : " + D1
-                    Pb(J) = rrr.TxtL("Machine  No : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 53) + "Date : " + D1
+                    Ps(J) = ks002Lib.TxtL("Machine  No : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 53) + "Date : " + D1
+                    Pb(J) = ks002Lib.TxtL("Machine  No : " & ds.Tables(0).Rows(0).ItemArray(3).ToString, 53) + "Date : " + D1
                     J = J + 1
                     Pline = Pline + 1
                 End If
@@ -157,24 +157,24 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 ' Printed when either the item number or name is set, but only the name is shown.
                 If ds.Tables(0).Rows(0).ItemArray(5) = "" And ds.Tables(0).Rows(0).ItemArray(6) = "" Then
                 Else
-                    Ps(J) = rrr.TxtL(("EQP Name   : " + ds.Tables(0).Rows(0).ItemArray(6).ToString), 53)
-                    Pb(J) = rrr.TxtL(("EQP Name   : " + ds.Tables(0).Rows(0).ItemArray(6).ToString), 53)
+                    Ps(J) = ks002Lib.TxtL(("EQP Name   : " + ds.Tables(0).Rows(0).ItemArray(6).ToString), 53)
+                    Pb(J) = ks002Lib.TxtL(("EQP Name   : " + ds.Tables(0).Rows(0).ItemArray(6).ToString), 53)
                     J = J + 1
                     Pline = Pline + 1
                 End If
 
                 If ds.Tables(0).Rows(0).ItemArray(7) = "" And ds.Tables(0).Rows(0).ItemArray(8) = "" Then
                 Else
-                    Ps(J) = rrr.TxtL(("Trans. Name : " + ds.Tables(0).Rows(0).ItemArray(7).ToString), 53) + "Vehicle No : " + ds.Tables(0).Rows(0).ItemArray(8).ToString
-                    Pb(J) = rrr.TxtL(("Trans. Name : " + ds.Tables(0).Rows(0).ItemArray(7).ToString), 53) + "Vehicle No : " + ds.Tables(0).Rows(0).ItemArray(8).ToString
+                    Ps(J) = ks002Lib.TxtL(("Trans. Name : " + ds.Tables(0).Rows(0).ItemArray(7).ToString), 53) + "Vehicle No : " + ds.Tables(0).Rows(0).ItemArray(8).ToString
+                    Pb(J) = ks002Lib.TxtL(("Trans. Name : " + ds.Tables(0).Rows(0).ItemArray(7).ToString), 53) + "Vehicle No : " + ds.Tables(0).Rows(0).ItemArray(8).ToString
                     J = J + 1
                     Pline = Pline + 1
                 End If
 
                 If ds.Tables(0).Rows(0).ItemArray(9) = "" And ds.Tables(0).Rows(0).ItemArray(10) = "" Then
                 Else
-                    Ps(J) = rrr.TxtL(("Driver Name : " + ds.Tables(0).Rows(0).ItemArray(9).ToString), 53) + "Contact No : " + ds.Tables(0).Rows(0).ItemArray(10).ToString
-                    Pb(J) = rrr.TxtL(("Driver Name : " + ds.Tables(0).Rows(0).ItemArray(9).ToString), 53) + "Contact No : " + ds.Tables(0).Rows(0).ItemArray(10).ToString
+                    Ps(J) = ks002Lib.TxtL(("Driver Name : " + ds.Tables(0).Rows(0).ItemArray(9).ToString), 53) + "Contact No : " + ds.Tables(0).Rows(0).ItemArray(10).ToString
+                    Pb(J) = ks002Lib.TxtL(("Driver Name : " + ds.Tables(0).Rows(0).ItemArray(9).ToString), 53) + "Contact No : " + ds.Tables(0).Rows(0).ItemArray(10).ToString
                     J = J + 1
                     Pline = Pline + 1
                 End If
@@ -186,12 +186,12 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 If ds.Tables(0).Rows(0).ItemArray(11) = "" Then
                 Else
                     ' The party block is indented 12 spaces under its label.
-                    Ps(J) = rrr.TxtL("Party Name : ", 53)
-                    Pb(J) = rrr.TxtL("Party Name : ", 53)
+                    Ps(J) = ks002Lib.TxtL("Party Name : ", 53)
+                    Pb(J) = ks002Lib.TxtL("Party Name : ", 53)
                     J = J + 1
                     Pline = Pline + 1
-                    Ps(J) = Space(12) & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(11).ToString, 53)
-                    Pb(J) = Space(12) & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(11).ToString, 53)
+                    Ps(J) = Space(12) & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(11).ToString, 53)
+                    Pb(J) = Space(12) & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(11).ToString, 53)
                     J = J + 1
                     Pline = Pline + 1
                 End If
@@ -201,21 +201,21 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 If ds.Tables(0).Rows(0).ItemArray(12) = "" Then
                     Ps(J) = "" : Pb(J) = "" : J = J + 1 : Pline = Pline + 1
                 Else
-                    Ps(J) = Space(12) & rrr.TxtL((ds.Tables(0).Rows(0).ItemArray(12).ToString) & ", ", 53)
-                    Pb(J) = Space(12) & rrr.TxtL((ds.Tables(0).Rows(0).ItemArray(12).ToString) & ", ", 53)
+                    Ps(J) = Space(12) & ks002Lib.TxtL((ds.Tables(0).Rows(0).ItemArray(12).ToString) & ", ", 53)
+                    Pb(J) = Space(12) & ks002Lib.TxtL((ds.Tables(0).Rows(0).ItemArray(12).ToString) & ", ", 53)
                     J = J + 1
                     Pline = Pline + 1
                 End If
 
                 If ds.Tables(0).Rows(0).ItemArray(13) <> "" Then
-                    Ps(J) = Space(12) & rrr.TxtL((ds.Tables(0).Rows(0).ItemArray(13).ToString) & ", ", 53)
-                    Pb(J) = Space(12) & rrr.TxtL((ds.Tables(0).Rows(0).ItemArray(13).ToString) & ", ", 53)
+                    Ps(J) = Space(12) & ks002Lib.TxtL((ds.Tables(0).Rows(0).ItemArray(13).ToString) & ", ", 53)
+                    Pb(J) = Space(12) & ks002Lib.TxtL((ds.Tables(0).Rows(0).ItemArray(13).ToString) & ", ", 53)
                     J = J + 1
                     Pline = Pline + 1
                 End If
                 If ds.Tables(0).Rows(0).ItemArray(14) <> "" Then
-                    Ps(J) = Space(12) & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(14).ToString, 53)
-                    Pb(J) = Space(12) & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(14).ToString, 53)
+                    Ps(J) = Space(12) & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(14).ToString, 53)
+                    Pb(J) = Space(12) & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(14).ToString, 53)
                     J = J + 1
                     Pline = Pline + 1
                 Else
@@ -241,8 +241,8 @@ Partial Public Class Frm_PhysicalDispatchMachine
                         ' Pline restarts at 7 on the new page. The extra J step leaves one slot
                         ' unset.
                         J = J + 1 : Pline = 7
-                        Ps(J) = rrr.TxtL("PhysicalDispatch No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 50) + "Date : " + dt
-                        Pb(J) = rrr.TxtL("PhysicalDispatch No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 50) + "Date : " + dt
+                        Ps(J) = ks002Lib.TxtL("PhysicalDispatch No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 50) + "Date : " + dt
+                        Pb(J) = ks002Lib.TxtL("PhysicalDispatch No : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString, 50) + "Date : " + dt
                         J = J + 1 : Pline = Pline + 1
                         J = J + 1 : Pline = Pline + 1
                         Ps(J) = "-------------------------------------------------------------------------------------------------------------------------" : Pb(J) = "-------------------------------------------------------------------------------------------------------------------------" : J = J + 1 : Pline = Pline + 1
@@ -250,15 +250,15 @@ Partial Public Class Frm_PhysicalDispatchMachine
                         Ps(J) = "-------------------------------------------------------------------------------------------------------------------------" : Pb(J) = "-------------------------------------------------------------------------------------------------------------------------" : J = J + 1 : Pline = Pline + 1
                         ' Row widths: 3 + 50 + 30 + 7 + 10 + 16 plus five separator spaces = 121,
                         ' matching the rule lines.
-                        Ps(J) = rrr.TxtL(CStr(rowcount + 1), 3) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
+                        Ps(J) = ks002Lib.TxtL(CStr(rowcount + 1), 3) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + ks002Lib.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + ks002Lib.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
 
-                        Pb(J) = rrr.TxtL(CStr(rowcount + 1), 3) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
+                        Pb(J) = ks002Lib.TxtL(CStr(rowcount + 1), 3) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + ks002Lib.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + ks002Lib.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
 
                         J = J + 1
                         Pline = Pline + 1
                     Else
-                        Ps(J) = rrr.TxtL(CStr(rowcount + 1), 3) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
-                        Pb(J) = rrr.TxtL(CStr(rowcount + 1), 3) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + rrr.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + rrr.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
+                        Ps(J) = ks002Lib.TxtL(CStr(rowcount + 1), 3) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + ks002Lib.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + ks002Lib.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
+                        Pb(J) = ks002Lib.TxtL(CStr(rowcount + 1), 3) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(1)), 50) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(7)), 30) + " " + ks002Lib.TxtL(CStr(dset.Tables(0).Rows(rowcount).ItemArray(2)), 7) + " " + ks002Lib.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(4)).ToString), "0.00"), 10) + " " + ks002Lib.TxtR(VB6.Format(((dset.Tables(0).Rows(rowcount).ItemArray(6)).ToString), "0.00"), 16)
                         J = J + 1
                         Pline = Pline + 1
                     End If
@@ -275,7 +275,7 @@ Partial Public Class Frm_PhysicalDispatchMachine
                 End If
                 Ps(J) = "-------------------------------------------------------------------------------------------------------------------------" : Pb(J) = "-------------------------------------------------------------------------------------------------------------------------" : J = J + 1 : Pline = Pline + 1
 
-                Ps(J) = rrr.TxtR("Total Weight        " + VB6.Format((T.ToString), "0.00"), 121) : Pb(J) = rrr.TxtR("Total Weight        " + VB6.Format((T.ToString), "0.00"), 121) : J = J + 1 : Pline = Pline + 1
+                Ps(J) = ks002Lib.TxtR("Total Weight        " + VB6.Format((T.ToString), "0.00"), 121) : Pb(J) = ks002Lib.TxtR("Total Weight        " + VB6.Format((T.ToString), "0.00"), 121) : J = J + 1 : Pline = Pline + 1
                 Ps(J) = "-------------------------------------------------------------------------------------------------------------------------" : Pb(J) = "-------------------------------------------------------------------------------------------------------------------------" : J = J + 1 : Pline = Pline + 1
                 Ps(J) = "" : Pb(J) = "" : J = J + 1 : Pline = Pline + 1
                 Ps(J) = "" : Pb(J) = "" : J = J + 1 : Pline = Pline + 1

@@ -560,24 +560,24 @@ OneStepAhead:
             rs.Close()
             Exit Sub
         Else
-            rrr.Set_Repot_Format(rs1)
+            ks002Lib.Set_Repot_Format(rs1)
             iERepoFileName = "C:\temp1\2.html"
             Call ServerDate() 'server date and time for the print-out
             ' Any text other than WIN, DOS or EXCEL produces no output, though both recordsets are
             ' still closed.
             If ComboBox1.Text = "WIN" Then
                 t4 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
-                rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 1, "", "", Nothing, Nothing, Nothing, 8, "L")
+                ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 1, "", "", Nothing, Nothing, Nothing, 8, "L")
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t4 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
-                rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 ' DOS output is a plain text file handed to dpnt.exe in C:\Temp1.
                 Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t4 = "Print-Out Date Time : " + ServerDateTime.ToString + ""
-                rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
             rs.Close()
             rs1.Close()

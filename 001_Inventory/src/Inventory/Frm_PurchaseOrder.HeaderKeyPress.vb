@@ -44,7 +44,7 @@ Partial Public Class Frm_PurchaseOrder
         cn.Open()
         dr = cmd.ExecuteReader()
         While dr.Read = True
-            lbllastthreeratedisplay.Text = lbllastthreeratedisplay.Text + "PartyName : " + rrr.TxtL(dr.GetString(0), 40) + "Date : " + rrr.TxtL(dr.GetDateTime(1), 13) + "Rate : " + rrr.TxtL(dr.GetDouble(2), 10) + vbCrLf
+            lbllastthreeratedisplay.Text = lbllastthreeratedisplay.Text + "PartyName : " + ks002Lib.TxtL(dr.GetString(0), 40) + "Date : " + ks002Lib.TxtL(dr.GetDateTime(1), 13) + "Rate : " + ks002Lib.TxtL(dr.GetDouble(2), 10) + vbCrLf
         End While
         cn.Close()
     End Sub

@@ -57,17 +57,17 @@ Partial Public Class Frm_PurchaseOrder
                 ReDim prints((PageSz + 1) * (ds5.Tables("podtl").Rows.Count + 1))
             End If
             i = 8 : PLine = 8
-            prints(i) = dchr.C96 & rrr.TxtL(ds5.Tables("tbl01").Rows(0).Item("lednme"), 30) : i += 1 : PLine += 1
-            prints(i) = rrr.TxtL(ds5.Tables("tbl01").Rows(0).Item("address1"), 40) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("PoNo") : i += 1 : PLine += 1
-            prints(i) = rrr.TxtL(ds5.Tables("tbl01").Rows(0).Item("address2"), 40) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("podate") : i += 1 : PLine += 1
-            prints(i) = rrr.TxtL("City :" + ds5.Tables("tbl01").Rows(0).Item("city"), 20) & "Distric :" + ds5.Tables("tbl01").Rows(0).Item("District") : i += 1 : PLine += 1
-            prints(i) = rrr.TxtL("Mobile No.:" + ds5.Tables("tbl01").Rows(0).Item("mobile"), 30) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("refno") : i += 1 : PLine += 1
+            prints(i) = dchr.C96 & ks002Lib.TxtL(ds5.Tables("tbl01").Rows(0).Item("lednme"), 30) : i += 1 : PLine += 1
+            prints(i) = ks002Lib.TxtL(ds5.Tables("tbl01").Rows(0).Item("address1"), 40) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("PoNo") : i += 1 : PLine += 1
+            prints(i) = ks002Lib.TxtL(ds5.Tables("tbl01").Rows(0).Item("address2"), 40) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("podate") : i += 1 : PLine += 1
+            prints(i) = ks002Lib.TxtL("City :" + ds5.Tables("tbl01").Rows(0).Item("city"), 20) & "Distric :" + ds5.Tables("tbl01").Rows(0).Item("District") : i += 1 : PLine += 1
+            prints(i) = ks002Lib.TxtL("Mobile No.:" + ds5.Tables("tbl01").Rows(0).Item("mobile"), 30) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("refno") : i += 1 : PLine += 1
             i += 1 : PLine += 1
             i += 1 : PLine += 1
             ' The width is 8 plus the length of ItemArray(5), which is the Mobile column by its
             ' place in the header SELECT. A 10-character mobile gives a width of 18. Reordering
             ' that SELECT changes this width.
-            prints(i) = rrr.TxtL(".       " + ds5.Tables("tbl01").Rows(0).Item("panno"), 8 + ds5.Tables("tbl01").Rows(0).ItemArray(5).ToString.Length) : i += 1 : PLine += 1
+            prints(i) = ks002Lib.TxtL(".       " + ds5.Tables("tbl01").Rows(0).Item("panno"), 8 + ds5.Tables("tbl01").Rows(0).ItemArray(5).ToString.Length) : i += 1 : PLine += 1
             i += 1 : PLine += 1
             i += 1 : PLine += 1
             i += 1 : PLine += 1
@@ -91,26 +91,26 @@ Partial Public Class Frm_PurchaseOrder
                         p = i
                         i = 7
                         lpage = "Page : " & Prow.ToString
-                        prints(i) = rrr.TxtR(lpage, 93) : i = p
+                        prints(i) = ks002Lib.TxtR(lpage, 93) : i = p
                     End If
                     Prow = Prow + 1
                 End If
                 If pb = True Then
-                    StrInWord = "In Words (" & rrr.NumToText(Amt) & ")"
+                    StrInWord = "In Words (" & ks002Lib.NumToText(Amt) & ")"
                     ' The width works out to 64 whatever the text length. The running total is
                     ' printed in words and figures, and Chr(12) ends the page. The page number
                     ' goes 7 lines later and the repeated header 5 lines after that.
-                    prints(i) = rrr.TxtL(".      " + StrInWord, StrInWord.Length + (64 - StrInWord.Length)) + " " + rrr.TxtR(VB6.Format(Amt.ToString, "0.00"), 28) + dchr.Coff + Chr(12) : i += 7 : PLine = 12
+                    prints(i) = ks002Lib.TxtL(".      " + StrInWord, StrInWord.Length + (64 - StrInWord.Length)) + " " + ks002Lib.TxtR(VB6.Format(Amt.ToString, "0.00"), 28) + dchr.Coff + Chr(12) : i += 7 : PLine = 12
                     lpage = "Page : " & Prow.ToString
-                    prints(i) = rrr.TxtR(lpage, 93) : i += 5
-                    prints(i) = dchr.C96 & rrr.TxtL(ds5.Tables("tbl01").Rows(0).Item("lednme"), 30) : i += 1 : PLine += 1
-                    prints(i) = rrr.TxtL(ds5.Tables("tbl01").Rows(0).Item("address1"), 40) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("PoNo") : i += 1 : PLine += 1
-                    prints(i) = rrr.TxtL(ds5.Tables("tbl01").Rows(0).Item("address2"), 40) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("podate") : i += 1 : PLine += 1
-                    prints(i) = rrr.TxtL("City :" + ds5.Tables("tbl01").Rows(0).Item("city"), 20) & "Distric :" + ds5.Tables("tbl01").Rows(0).Item("District") : i += 1 : PLine += 1
-                    prints(i) = rrr.TxtL("Mobile No.:" + ds5.Tables("tbl01").Rows(0).Item("mobile"), 30) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("refno") : i += 1 : PLine += 1
+                    prints(i) = ks002Lib.TxtR(lpage, 93) : i += 5
+                    prints(i) = dchr.C96 & ks002Lib.TxtL(ds5.Tables("tbl01").Rows(0).Item("lednme"), 30) : i += 1 : PLine += 1
+                    prints(i) = ks002Lib.TxtL(ds5.Tables("tbl01").Rows(0).Item("address1"), 40) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("PoNo") : i += 1 : PLine += 1
+                    prints(i) = ks002Lib.TxtL(ds5.Tables("tbl01").Rows(0).Item("address2"), 40) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("podate") : i += 1 : PLine += 1
+                    prints(i) = ks002Lib.TxtL("City :" + ds5.Tables("tbl01").Rows(0).Item("city"), 20) & "Distric :" + ds5.Tables("tbl01").Rows(0).Item("District") : i += 1 : PLine += 1
+                    prints(i) = ks002Lib.TxtL("Mobile No.:" + ds5.Tables("tbl01").Rows(0).Item("mobile"), 30) & "                                    " + ds5.Tables("tbl01").Rows(0).Item("refno") : i += 1 : PLine += 1
                     i += 1 : PLine += 1
                     i += 1 : PLine += 1
-                    prints(i) = rrr.TxtL(".       " + ds5.Tables("tbl01").Rows(0).Item("panno"), 8 + ds5.Tables("tbl01").Rows(0).ItemArray(5).ToString.Length) : i += 1 : PLine += 1
+                    prints(i) = ks002Lib.TxtL(".       " + ds5.Tables("tbl01").Rows(0).Item("panno"), 8 + ds5.Tables("tbl01").Rows(0).ItemArray(5).ToString.Length) : i += 1 : PLine += 1
                     i += 1 : PLine += 1
                     i += 1 : PLine += 1
                     i += 1 : PLine += 1
@@ -118,11 +118,11 @@ Partial Public Class Frm_PurchaseOrder
                     pb = False
                     ' Column widths are 3, 45, 5, 7, 10, 7 and 11. A discount above 9999 gets one
                     ' decimal so it fits 7 characters: 12345.0 fits, 12345.00 would not.
-                    prints(i) = rrr.TxtL(irw + 1, 3) & " " + rrr.TxtL(ds5.Tables("podtl").Rows(irw).Item("ItemNme"), 45) & " " + rrr.TxtR(ds5.Tables("podtl").Rows(irw).Item("unit"), 5) & " " + rrr.TxtR(ds5.Tables("podtl").Rows(irw).Item("poqty"), 7) & " " + rrr.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("rate"), "0.00"), 10) & " " + IIf(ds5.Tables("podtl").Rows(irw).Item("disc") > 9999, rrr.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("disc"), "0.0"), 7), rrr.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("disc"), "0.00"), 7)) + "  " + rrr.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("amt"), "0.00"), 11)
+                    prints(i) = ks002Lib.TxtL(irw + 1, 3) & " " + ks002Lib.TxtL(ds5.Tables("podtl").Rows(irw).Item("ItemNme"), 45) & " " + ks002Lib.TxtR(ds5.Tables("podtl").Rows(irw).Item("unit"), 5) & " " + ks002Lib.TxtR(ds5.Tables("podtl").Rows(irw).Item("poqty"), 7) & " " + ks002Lib.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("rate"), "0.00"), 10) & " " + IIf(ds5.Tables("podtl").Rows(irw).Item("disc") > 9999, ks002Lib.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("disc"), "0.0"), 7), ks002Lib.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("disc"), "0.00"), 7)) + "  " + ks002Lib.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("amt"), "0.00"), 11)
                     i += 1 : PLine += 1
                     p += 1
                     If ds5.Tables("podtl").Rows(irw).Item("descript").ToString.Trim.Length > 0 Then
-                        prints(i) = rrr.TxtL(".    " + ds5.Tables("podtl").Rows(irw).Item("descript"), ds5.Tables("podtl").Rows(irw).Item("descript").ToString.Length + 5) : i += 1 : PLine += 1
+                        prints(i) = ks002Lib.TxtL(".    " + ds5.Tables("podtl").Rows(irw).Item("descript"), ds5.Tables("podtl").Rows(irw).Item("descript").ToString.Length + 5) : i += 1 : PLine += 1
                         p += 1
                     End If
                     Amt = Amt + ds5.Tables("podtl").Rows(irw).Item("amt")
@@ -130,11 +130,11 @@ Partial Public Class Frm_PurchaseOrder
                     ' Rows are printed only while PLine is below 51. Amt is still added below, so
                     ' the total covers every row.
                     If PLine < 51 Then
-                        prints(i) = rrr.TxtL(irw + 1, 3) & " " + rrr.TxtL(ds5.Tables("podtl").Rows(irw).Item("ItemNme"), 45) & " " + rrr.TxtR(ds5.Tables("podtl").Rows(irw).Item("unit"), 5) & " " + rrr.TxtR(ds5.Tables("podtl").Rows(irw).Item("poqty"), 7) & " " + rrr.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("rate"), "0.00"), 10) & " " + IIf(ds5.Tables("podtl").Rows(irw).Item("disc") > 9999, rrr.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("disc"), "0.0"), 7), rrr.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("disc"), "0.00"), 7)) + "  " + rrr.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("amt"), "0.00"), 11)
+                        prints(i) = ks002Lib.TxtL(irw + 1, 3) & " " + ks002Lib.TxtL(ds5.Tables("podtl").Rows(irw).Item("ItemNme"), 45) & " " + ks002Lib.TxtR(ds5.Tables("podtl").Rows(irw).Item("unit"), 5) & " " + ks002Lib.TxtR(ds5.Tables("podtl").Rows(irw).Item("poqty"), 7) & " " + ks002Lib.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("rate"), "0.00"), 10) & " " + IIf(ds5.Tables("podtl").Rows(irw).Item("disc") > 9999, ks002Lib.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("disc"), "0.0"), 7), ks002Lib.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("disc"), "0.00"), 7)) + "  " + ks002Lib.TxtR(VB6.Format(ds5.Tables("podtl").Rows(irw).Item("amt"), "0.00"), 11)
                         i += 1 : PLine += 1
                         p += 1
                         If ds5.Tables("podtl").Rows(irw).Item("descript").ToString.Trim.Length > 0 Then
-                            prints(i) = rrr.TxtL(".    " + ds5.Tables("podtl").Rows(irw).Item("descript"), ds5.Tables("podtl").Rows(irw).Item("descript").ToString.Length + 5) : i += 1 : PLine += 1
+                            prints(i) = ks002Lib.TxtL(".    " + ds5.Tables("podtl").Rows(irw).Item("descript"), ds5.Tables("podtl").Rows(irw).Item("descript").ToString.Length + 5) : i += 1 : PLine += 1
                             p += 1
                         End If
                     End If
@@ -146,17 +146,17 @@ Partial Public Class Frm_PurchaseOrder
                     prints(i) = "" : i += 1 : PLine += 1
                 Next
             End If
-            StrInWord = "In Words (" & rrr.NumToText(Amt) & ")"
+            StrInWord = "In Words (" & ks002Lib.NumToText(Amt) & ")"
             ' The padded width is always 77, wider than the 64 used at page breaks.
-            prints(i) = rrr.TxtL(".      " + StrInWord, StrInWord.Length + (77 - StrInWord.Length)) + " " + rrr.TxtR(VB6.Format(Amt.ToString, "0.00"), 15) : i += 1 : PLine += 1
+            prints(i) = ks002Lib.TxtL(".      " + StrInWord, StrInWord.Length + (77 - StrInWord.Length)) + " " + ks002Lib.TxtR(VB6.Format(Amt.ToString, "0.00"), 15) : i += 1 : PLine += 1
             i += 1 : PLine += 1
             ' T1 to T5 fill a 68-character left column, and T6 to T10 follow on the same lines.
-            prints(i) = rrr.TxtL(".      " + ds5.Tables("tbl01").Rows(0).Item("t1"), 68) + "" + ds5.Tables("tbl01").Rows(0).Item("t6") : i += 1 : PLine += 1
-            prints(i) = rrr.TxtL(".      " + ds5.Tables("tbl01").Rows(0).Item("t2"), 68) + "" + ds5.Tables("tbl01").Rows(0).Item("t7") : i += 1 : PLine += 1
-            prints(i) = rrr.TxtL(".      " + ds5.Tables("tbl01").Rows(0).Item("t3"), 68) + "" + ds5.Tables("tbl01").Rows(0).Item("t8") : i += 1 : PLine += 1
-            prints(i) = rrr.TxtL(".      " + ds5.Tables("tbl01").Rows(0).Item("t4"), 68) + "" + ds5.Tables("tbl01").Rows(0).Item("t9") : i += 1 : PLine += 1
+            prints(i) = ks002Lib.TxtL(".      " + ds5.Tables("tbl01").Rows(0).Item("t1"), 68) + "" + ds5.Tables("tbl01").Rows(0).Item("t6") : i += 1 : PLine += 1
+            prints(i) = ks002Lib.TxtL(".      " + ds5.Tables("tbl01").Rows(0).Item("t2"), 68) + "" + ds5.Tables("tbl01").Rows(0).Item("t7") : i += 1 : PLine += 1
+            prints(i) = ks002Lib.TxtL(".      " + ds5.Tables("tbl01").Rows(0).Item("t3"), 68) + "" + ds5.Tables("tbl01").Rows(0).Item("t8") : i += 1 : PLine += 1
+            prints(i) = ks002Lib.TxtL(".      " + ds5.Tables("tbl01").Rows(0).Item("t4"), 68) + "" + ds5.Tables("tbl01").Rows(0).Item("t9") : i += 1 : PLine += 1
             ' Chr(12) ends the last page.
-            prints(i) = rrr.TxtL(".      " + ds5.Tables("tbl01").Rows(0).Item("t5"), 68) + "" + ds5.Tables("tbl01").Rows(0).Item("t10") + Chr(12) : i += 1
+            prints(i) = ks002Lib.TxtL(".      " + ds5.Tables("tbl01").Rows(0).Item("t5"), 68) + "" + ds5.Tables("tbl01").Rows(0).Item("t10") + Chr(12) : i += 1
             ' This marker lets the scan below find the last real line.
             prints(i) = "End Report"
             i = 0 : PLine = 0

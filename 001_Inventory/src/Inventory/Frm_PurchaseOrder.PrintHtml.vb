@@ -547,7 +547,7 @@ Partial Public Class Frm_PurchaseOrder
                 Next
             End If
             ' colspan 6 plus 2 matches the eight header columns.
-            f1.WriteLine("<tr><td class =""lbl"" colspan =""6""  style=""width: 500px; height: 14px; border-top: black thin Solid""><b>Total Amount : </b> " & rrr.NumToText(lblTotal) & "</td><td class =""digit""  align=""right"" style="" width: 200px;height: 14px; border-top: black thin Solid"" colspan =""2""><p>" & VB6.Format(lblTotal.ToString, "0.00") & "</p></td></tr>")
+            f1.WriteLine("<tr><td class =""lbl"" colspan =""6""  style=""width: 500px; height: 14px; border-top: black thin Solid""><b>Total Amount : </b> " & ks002Lib.NumToText(lblTotal) & "</td><td class =""digit""  align=""right"" style="" width: 200px;height: 14px; border-top: black thin Solid"" colspan =""2""><p>" & VB6.Format(lblTotal.ToString, "0.00") & "</p></td></tr>")
             lctr = lctr + 1
             Pline = Pline + 1
             f1.WriteLine("</table>")

@@ -331,9 +331,9 @@ Partial Public Class Frm_PurchaseOrder
                         Page = Page + 1 : Pline = Pline + 1
                     Next
                 End If
-                ' The total in words comes from rrr.NumToText(a), and the figure is formatted from
+                ' The total in words comes from ks002Lib.NumToText(a), and the figure is formatted from
                 ' the same a.
-                f1.WriteLine("<tr><td class =""lbl"" colspan =""8""  style=""width: 472px; height: 14px; border-top: black thin Solid""><b>Total Amount : </b> " + rrr.NumToText(a) + "</td><td class =""digit""  align=""right"" style="" width: 200px;height: 14px; border-top: black thin Solid"" colspan =""2""><p>" + VB6.Format(a.ToString, "0.00") + "</p></td></tr>")
+                f1.WriteLine("<tr><td class =""lbl"" colspan =""8""  style=""width: 472px; height: 14px; border-top: black thin Solid""><b>Total Amount : </b> " + ks002Lib.NumToText(a) + "</td><td class =""digit""  align=""right"" style="" width: 200px;height: 14px; border-top: black thin Solid"" colspan =""2""><p>" + VB6.Format(a.ToString, "0.00") + "</p></td></tr>")
                 Page = Page + 1 : Pline = Pline + 1
                 f1.WriteLine("</table>")
                 f1.WriteLine("<table style=""width: 635px; border-Top: black thin Solid"">")

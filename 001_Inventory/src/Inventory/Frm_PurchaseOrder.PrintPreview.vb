@@ -147,26 +147,26 @@ Partial Public Class Frm_PurchaseOrder
             ' The width given to StrCenter goes with the control code sent before it: 40, 48 or 80
             ' characters, by name length.
             If (dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40) Then
-                rowfile(i) = dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
+                rowfile(i) = dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
             ElseIf (dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48) Then
-                rowfile(i) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
+                rowfile(i) = dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
             Else
-                rowfile(i) = dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
+                rowfile(i) = dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
             End If
             i += 1
             Pline += 1
 
             Pline += 1
-            rowfile(i) = dchr.C96 & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 96), 96)
+            rowfile(i) = dchr.C96 & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 96), 96)
             i += 1
             Pline += 1
 
             Pline += 1
-            rowfile(i) = dchr.C96 & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 96), 96)
+            rowfile(i) = dchr.C96 & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 96), 96)
             i += 1
 
             Pline += 1
-            rowfile(i) = "Print-Out Date Time : " & rrr.TxtL(ServerDateTime, 30) & ""
+            rowfile(i) = "Print-Out Date Time : " & ks002Lib.TxtL(ServerDateTime, 30) & ""
             i += 1
             Pline += 1
             rowfile(i) = ""
@@ -181,18 +181,18 @@ Partial Public Class Frm_PurchaseOrder
             rowfile(i) = "To,                                     "
             i += 1
             Pline += 1
-            rowfile(i) = rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(14).ToString, 40) & "                         P.O. No. : " _
+            rowfile(i) = ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(14).ToString, 40) & "                         P.O. No. : " _
                                     & ds.Tables(0).Rows(0).ItemArray(0).ToString _
                                     & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString
             i += 1
             Pline += 1
 
-            rowfile(i) = rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(15).ToString, 40) & "                         Date     : " _
+            rowfile(i) = ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(15).ToString, 40) & "                         Date     : " _
                                    & Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
             i += 1
             Pline += 1
 
-            rowfile(i) = rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(16).ToString, 40) & "                         Ref. No. : " _
+            rowfile(i) = ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(16).ToString, 40) & "                         Ref. No. : " _
                                    & ds.Tables(0).Rows(0).ItemArray(3).ToString
             i += 1
             Pline += 1
@@ -200,7 +200,7 @@ Partial Public Class Frm_PurchaseOrder
             i += 1
             Pline += 1
 
-            rowfile(i) = "Mobile No.:" & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(17).ToString, 10) & "              And subsequent discussion held with you."
+            rowfile(i) = "Mobile No.:" & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(17).ToString, 10) & "              And subsequent discussion held with you."
             i += 1
             Pline += 1
             rowfile(i) = "-------------------------------------------------------------------------------------------------------"
@@ -243,10 +243,10 @@ Partial Public Class Frm_PurchaseOrder
                 ' ejects the page. The next page starts with the PO number, date and column
                 ' heading, which leaves Pline at 4.
                 If (Pline >= 45) Then
-                    rowfile(i) = rrr.TxtL(b + 1, 3) & " " & rrr.TxtL(dset.Tables(0).Rows(b).ItemArray(0), 30) & " " & rrr.TxtR(dset.Tables(0).Rows(b).ItemArray(6).ToString, 4) & " " & rrr.TxtR(dset.Tables(0).Rows(b).ItemArray(7).ToString, 9) & " " & rrr.TxtR(dset.Tables(0).Rows(b).ItemArray(1).ToString, 7) & " " & rrr.TxtR(dset.Tables(0).Rows(b).ItemArray(2).ToString, 7) & " " _
-                     & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(3).ToString, "0.00"), 7) & " " _
-                     & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(4).ToString, "0.00"), 6) & "  " _
-                     & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(5).ToString, "0.00"), 10) & vbFormFeed
+                    rowfile(i) = ks002Lib.TxtL(b + 1, 3) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(b).ItemArray(0), 30) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(b).ItemArray(6).ToString, 4) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(b).ItemArray(7).ToString, 9) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(b).ItemArray(1).ToString, 7) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(b).ItemArray(2).ToString, 7) & " " _
+                     & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(3).ToString, "0.00"), 7) & " " _
+                     & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(4).ToString, "0.00"), 6) & "  " _
+                     & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(5).ToString, "0.00"), 10) & vbFormFeed
                     i += 1
                     Pline = 0
                     rowfile(i) = "P.O. No. : " + ds.Tables(0).Rows(0).ItemArray(0).ToString _
@@ -265,11 +265,11 @@ Partial Public Class Frm_PurchaseOrder
                     i += 1
                     Pline += 1
                 Else
-                    rowfile(i) = rrr.TxtL((b + 1), 3) & " " & rrr.TxtL(dset.Tables(0).Rows(b).ItemArray(0).ToString, 30) & " " & rrr.TxtR(dset.Tables(0).Rows(b).ItemArray(6).ToString, 4) & " " & rrr.TxtR(Format(Val(dset.Tables(0).Rows(b).ItemArray(7).ToString), "0.00"), 9) & " " _
-                    & rrr.TxtR(dset.Tables(0).Rows(b).ItemArray(1).ToString, 7) & " " & rrr.TxtR(dset.Tables(0).Rows(b).ItemArray(2).ToString, 7) & " " _
-                    & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(3).ToString, "0.00"), 7) & " " _
-                    & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(4).ToString, "0.00"), 6) & "  " _
-                    & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(5).ToString, "0.00"), 10)
+                    rowfile(i) = ks002Lib.TxtL((b + 1), 3) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(b).ItemArray(0).ToString, 30) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(b).ItemArray(6).ToString, 4) & " " & ks002Lib.TxtR(Format(Val(dset.Tables(0).Rows(b).ItemArray(7).ToString), "0.00"), 9) & " " _
+                    & ks002Lib.TxtR(dset.Tables(0).Rows(b).ItemArray(1).ToString, 7) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(b).ItemArray(2).ToString, 7) & " " _
+                    & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(3).ToString, "0.00"), 7) & " " _
+                    & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(4).ToString, "0.00"), 6) & "  " _
+                    & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(b).ItemArray(5).ToString, "0.00"), 10)
                     i += 1
                     Pline += 1
                 End If
@@ -289,7 +289,7 @@ Partial Public Class Frm_PurchaseOrder
             rowfile(i) = "-------------------------------------------------------------------------------------------------------"
             i += 1
             Pline += 1
-            rowfile(i) = "Total Amount Rs. " & rrr.TxtR(VB6.Format(Total.ToString, "0.00"), 75)
+            rowfile(i) = "Total Amount Rs. " & ks002Lib.TxtR(VB6.Format(Total.ToString, "0.00"), 75)
             i += 1
             Pline += 1
 
@@ -299,19 +299,19 @@ Partial Public Class Frm_PurchaseOrder
 
             ' dchr.Con here pairs with dchr.Coff on the last line around the terms block. Each
             ' term is padded to 65 characters, which puts two terms on each line.
-            rowfile(i) = dchr.Con & rrr.TxtL("(1) Delivery Terms : " & ds.Tables(0).Rows(0).ItemArray(4).ToString, 65) & rrr.TxtL("  (6) Payment Terms : " & ds.Tables(0).Rows(0).ItemArray(9).ToString, 65)
+            rowfile(i) = dchr.Con & ks002Lib.TxtL("(1) Delivery Terms : " & ds.Tables(0).Rows(0).ItemArray(4).ToString, 65) & ks002Lib.TxtL("  (6) Payment Terms : " & ds.Tables(0).Rows(0).ItemArray(9).ToString, 65)
             i += 1
             Pline += 1
-            rowfile(i) = rrr.TxtL("(2) P & F : " & ds.Tables(0).Rows(0).ItemArray(5).ToString, 65) & rrr.TxtL("  (7) Insurance : " & ds.Tables(0).Rows(0).ItemArray(10).ToString, 65)
+            rowfile(i) = ks002Lib.TxtL("(2) P & F : " & ds.Tables(0).Rows(0).ItemArray(5).ToString, 65) & ks002Lib.TxtL("  (7) Insurance : " & ds.Tables(0).Rows(0).ItemArray(10).ToString, 65)
             i += 1
             Pline += 1
-            rowfile(i) = rrr.TxtL("(3) Excise Duty : " & ds.Tables(0).Rows(0).ItemArray(6).ToString, 65) & rrr.TxtL("  (8) Despatch Instruction : " & ds.Tables(0).Rows(0).ItemArray(11).ToString, 65)
+            rowfile(i) = ks002Lib.TxtL("(3) Excise Duty : " & ds.Tables(0).Rows(0).ItemArray(6).ToString, 65) & ks002Lib.TxtL("  (8) Despatch Instruction : " & ds.Tables(0).Rows(0).ItemArray(11).ToString, 65)
             i += 1
             Pline += 1
-            rowfile(i) = rrr.TxtL("(4) CST/VAT : " & ds.Tables(0).Rows(0).ItemArray(7).ToString, 65) & rrr.TxtL("  (9) The Above Prices are : " & ds.Tables(0).Rows(0).ItemArray(12).ToString, 65)
+            rowfile(i) = ks002Lib.TxtL("(4) CST/VAT : " & ds.Tables(0).Rows(0).ItemArray(7).ToString, 65) & ks002Lib.TxtL("  (9) The Above Prices are : " & ds.Tables(0).Rows(0).ItemArray(12).ToString, 65)
             i += 1
             Pline += 1
-            rowfile(i) = rrr.TxtL("(5) Fright :  " & ds.Tables(0).Rows(0).ItemArray(8).ToString, 65) & rrr.TxtL("  (10) Other : " & ds.Tables(0).Rows(0).ItemArray(13).ToString, 45)
+            rowfile(i) = ks002Lib.TxtL("(5) Fright :  " & ds.Tables(0).Rows(0).ItemArray(8).ToString, 65) & ks002Lib.TxtL("  (10) Other : " & ds.Tables(0).Rows(0).ItemArray(13).ToString, 45)
             i += 1
             Pline += 1
 

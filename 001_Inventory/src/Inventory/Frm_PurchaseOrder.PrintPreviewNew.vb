@@ -133,24 +133,24 @@ Partial Public Class Frm_PurchaseOrder
                 ' columns, up to 48 switches to C96 and back to C80, and longer names use 80
                 ' columns.
                 If dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 40 Then
-                    Plines(i) = dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
+                    Plines(i) = dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 40), 40) & dchr.BBoff
                 ElseIf dsCname.Tables(0).Rows(0).ItemArray(0).ToString.Length <= 48 Then
-                    Plines(i) = dchr.C96 & dchr.BBon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
+                    Plines(i) = dchr.C96 & dchr.BBon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 48), 48) & dchr.BBoff & dchr.C80
                 Else
-                    Plines(i) = dchr.Bon & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
+                    Plines(i) = dchr.Bon & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(0), 80), 80) & dchr.Boff
                 End If
                 i = i + 1
                 Pline = Pline + 1
                 Pline = Pline + 1
-                Plines(i) = dchr.C96 & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 96), 96)
+                Plines(i) = dchr.C96 & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(1), 96), 96)
                 i = i + 1
                 Pline = Pline + 1
                 Pline = Pline + 1
-                Plines(i) = dchr.C96 & rrr.StrCenter(rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 96), 96)
+                Plines(i) = dchr.C96 & ks002Lib.StrCenter(ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(2), 96), 96)
                 i = i + 1
                 Pline = Pline + 1
                 ' The GST number is printed under the "Tin No." label.
-                Plines(i) = "E mail :  " & rrr.TxtL(dsCname.Tables(0).Rows(0).ItemArray(6), 40) & "Tin No. : " & dsCname.Tables(0).Rows(0).ItemArray(9).ToString.Trim & Space(2) & "Date : " & rrr.TxtR(dsCname.Tables(0).Rows(0).ItemArray(10), 10)
+                Plines(i) = "E mail :  " & ks002Lib.TxtL(dsCname.Tables(0).Rows(0).ItemArray(6), 40) & "Tin No. : " & dsCname.Tables(0).Rows(0).ItemArray(9).ToString.Trim & Space(2) & "Date : " & ks002Lib.TxtR(dsCname.Tables(0).Rows(0).ItemArray(10), 10)
 
                 i = i + 1
                 Pline = Pline + 1
@@ -166,14 +166,14 @@ Partial Public Class Frm_PurchaseOrder
                 i = i + 1
                 Pline = Pline + 1
                 ' The order number prints as Series-CdPoNo, e.g. "A" and 12 give "A-12".
-                Plines(i) = rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(14).ToString, 40) & "                         P.O. No. : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString
+                Plines(i) = ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(14).ToString, 40) & "                         P.O. No. : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString
                 i = i + 1
                 Pline = Pline + 1
-                Plines(i) = rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(15).ToString, 40) & "                         Date     : " & Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
+                Plines(i) = ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(15).ToString, 40) & "                         Date     : " & Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
 
                 i = i + 1
                 Pline = Pline + 1
-                Plines(i) = rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(16).ToString, 40) & "                         Ref. No. : " & ds.Tables(0).Rows(0).ItemArray(3).ToString
+                Plines(i) = ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(16).ToString, 40) & "                         Ref. No. : " & ds.Tables(0).Rows(0).ItemArray(3).ToString
 
 
                 i = i + 1
@@ -181,7 +181,7 @@ Partial Public Class Frm_PurchaseOrder
                 Plines(i) = ""
                 i = i + 1
                 Pline = Pline + 1
-                Plines(i) = "Mobile No.:" & rrr.TxtL(ds.Tables(0).Rows(0).ItemArray(17).ToString, 10) & "              And subsequent discussion held with you."
+                Plines(i) = "Mobile No.:" & ks002Lib.TxtL(ds.Tables(0).Rows(0).ItemArray(17).ToString, 10) & "              And subsequent discussion held with you."
 
                 i = i + 1
                 Pline = Pline + 1
@@ -224,10 +224,10 @@ Partial Public Class Frm_PurchaseOrder
                 For j = 0 To dset.Tables(0).Rows.Count - 1
 
                     If Pline >= 41 Then
-                        Plines(i) = rrr.TxtL(j + 1, 3) & " " & rrr.TxtL(dset.Tables(0).Rows(j).ItemArray(0), 30) & " " & rrr.TxtR(dset.Tables(0).Rows(j).ItemArray(6).ToString, 4) & " " & rrr.TxtR(dset.Tables(0).Rows(j).ItemArray(7).ToString, 9) & " " & rrr.TxtR(dset.Tables(0).Rows(j).ItemArray(1).ToString, 7) & " " & rrr.TxtR(dset.Tables(0).Rows(j).ItemArray(2).ToString, 7) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(3).ToString, "0.00"), 10) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(4).ToString, "0.00"), 6) & "  " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(5).ToString, "0.00"), 10) & Chr(12)
+                        Plines(i) = ks002Lib.TxtL(j + 1, 3) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(j).ItemArray(0), 30) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(j).ItemArray(6).ToString, 4) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(j).ItemArray(7).ToString, 9) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(j).ItemArray(1).ToString, 7) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(j).ItemArray(2).ToString, 7) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(3).ToString, "0.00"), 10) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(4).ToString, "0.00"), 6) & "  " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(5).ToString, "0.00"), 10) & Chr(12)
                         i = i + 1
                         Pline = 0
-                        Plines(i) = rrr.TxtR("Print-Out Date Time : " & ServerDateTime.ToString, 30)
+                        Plines(i) = ks002Lib.TxtR("Print-Out Date Time : " & ServerDateTime.ToString, 30)
                         i = i + 1
                         Pline = Pline + 1
                         Plines(i) = "P.O. No. : " & ds.Tables(0).Rows(0).ItemArray(0).ToString & "-" & ds.Tables(0).Rows(0).ItemArray(1).ToString & "  Date : " & Format(ds.Tables(0).Rows(0).ItemArray(2), "dd/MM/yyyy")
@@ -244,7 +244,7 @@ Partial Public Class Frm_PurchaseOrder
                         i = i + 1
                         Pline = Pline + 1
                     Else
-                        Plines(i) = rrr.TxtL(j + 1, 3) & " " & rrr.TxtL(dset.Tables(0).Rows(j).ItemArray(0).ToString, 45) & " " & rrr.TxtR(dset.Tables(0).Rows(j).ItemArray(1).ToString, 7) & " " & rrr.TxtR(dset.Tables(0).Rows(j).ItemArray(2).ToString, 7) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(3).ToString, "0.00"), 10) & " " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(4).ToString, "0.00"), 6) & "  " & rrr.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(5).ToString, "0.00"), 10)
+                        Plines(i) = ks002Lib.TxtL(j + 1, 3) & " " & ks002Lib.TxtL(dset.Tables(0).Rows(j).ItemArray(0).ToString, 45) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(j).ItemArray(1).ToString, 7) & " " & ks002Lib.TxtR(dset.Tables(0).Rows(j).ItemArray(2).ToString, 7) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(3).ToString, "0.00"), 10) & " " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(4).ToString, "0.00"), 6) & "  " & ks002Lib.TxtR(VB6.Format(dset.Tables(0).Rows(j).ItemArray(5).ToString, "0.00"), 10)
                         i = i + 1
                         Pline = Pline + 1
                     End If
@@ -274,7 +274,7 @@ Partial Public Class Frm_PurchaseOrder
 
 
                 ' The total is right-aligned in 75 columns after the 17-character label.
-                Plines(i) = "Total Amount Rs. " & rrr.TxtR(VB6.Format(tt.ToString, "0.00"), 75)
+                Plines(i) = "Total Amount Rs. " & ks002Lib.TxtR(VB6.Format(tt.ToString, "0.00"), 75)
                 i = i + 1
                 Pline = Pline + 1
                 Plines(i) = "-----------------------------------------------------------------------------------------------"
@@ -284,22 +284,22 @@ Partial Public Class Frm_PurchaseOrder
 
                 ' The terms block is wrapped in Con/Coff, which turn off only after term (4). Each
                 ' row holds two 65-column halves, 130 characters in all.
-                Plines(i) = dchr.Con & rrr.TxtL("(1) Delivery Terms : " & ds.Tables(0).Rows(0).ItemArray(4).ToString, 65) & rrr.TxtL("  (6) Payment Terms : " & ds.Tables(0).Rows(0).ItemArray(9).ToString, 65)
+                Plines(i) = dchr.Con & ks002Lib.TxtL("(1) Delivery Terms : " & ds.Tables(0).Rows(0).ItemArray(4).ToString, 65) & ks002Lib.TxtL("  (6) Payment Terms : " & ds.Tables(0).Rows(0).ItemArray(9).ToString, 65)
                 i = i + 1
                 Pline = Pline + 1
 
-                Plines(i) = rrr.TxtL("(2) P & F : " & ds.Tables(0).Rows(0).ItemArray(5).ToString, 65) & rrr.TxtL("  (7) Insurance : " & ds.Tables(0).Rows(0).ItemArray(10).ToString, 65)
+                Plines(i) = ks002Lib.TxtL("(2) P & F : " & ds.Tables(0).Rows(0).ItemArray(5).ToString, 65) & ks002Lib.TxtL("  (7) Insurance : " & ds.Tables(0).Rows(0).ItemArray(10).ToString, 65)
 
 
                 i = i + 1
                 Pline = Pline + 1
-                Plines(i) = rrr.TxtL("(3) Excise Duty : " & ds.Tables(0).Rows(0).ItemArray(6).ToString, 65) & rrr.TxtL("  (8) Despatch Instruction : " & ds.Tables(0).Rows(0).ItemArray(11).ToString, 65)
+                Plines(i) = ks002Lib.TxtL("(3) Excise Duty : " & ds.Tables(0).Rows(0).ItemArray(6).ToString, 65) & ks002Lib.TxtL("  (8) Despatch Instruction : " & ds.Tables(0).Rows(0).ItemArray(11).ToString, 65)
                 i = i + 1
                 Pline = Pline + 1
-                Plines(i) = rrr.TxtL("(4) CST/VAT : " & ds.Tables(0).Rows(0).ItemArray(7).ToString, 65) & rrr.TxtL("  (9) The Above Prices are : " & ds.Tables(0).Rows(0).ItemArray(12).ToString, 65)
+                Plines(i) = ks002Lib.TxtL("(4) CST/VAT : " & ds.Tables(0).Rows(0).ItemArray(7).ToString, 65) & ks002Lib.TxtL("  (9) The Above Prices are : " & ds.Tables(0).Rows(0).ItemArray(12).ToString, 65)
                 i = i + 1
                 Pline = Pline + 1
-                Plines(i) = rrr.TxtL("(5) Fright :  " & ds.Tables(0).Rows(0).ItemArray(8).ToString, 65) & rrr.TxtL("  (10) Other : " & ds.Tables(0).Rows(0).ItemArray(13).ToString, 45)
+                Plines(i) = ks002Lib.TxtL("(5) Fright :  " & ds.Tables(0).Rows(0).ItemArray(8).ToString, 65) & ks002Lib.TxtL("  (10) Other : " & ds.Tables(0).Rows(0).ItemArray(13).ToString, 45)
                 i = i + 1
                 Pline = Pline + 1
 
@@ -333,7 +333,7 @@ Partial Public Class Frm_PurchaseOrder
                 Plines(i) = ""
                 i = i + 1
                 Pline = Pline + 1
-                Plines(i) = rrr.TxtL("Prepared By ", 26) & Space(10) & rrr.TxtL("Approved By ", 26) & Space(10) & rrr.TxtL("Authorised Signatory ", 20)
+                Plines(i) = ks002Lib.TxtL("Prepared By ", 26) & Space(10) & ks002Lib.TxtL("Approved By ", 26) & Space(10) & ks002Lib.TxtL("Authorised Signatory ", 20)
 
                 i = i + 1
                 Pline = Pline + 1
@@ -341,7 +341,7 @@ Partial Public Class Frm_PurchaseOrder
                 i = i + 1
                 Pline = Pline + 1
                 ' The final form feed ejects the last page.
-                Plines(i) = "Print-Out Date Time : " & rrr.TxtL(ServerDateTime, 30) & Chr(12)
+                Plines(i) = "Print-Out Date Time : " & ks002Lib.TxtL(ServerDateTime, 30) & Chr(12)
                 ' Resetting the counters leaves Pline at 0 for the next call, which sets it to 1
                 ' anyway.
                 i = 0

@@ -917,21 +917,21 @@ Partial Public Class Frm_Purchasereport
         End If
         ' The layout is applied before export, so the exporters read rs using the R_Set1 column
         ' rows.
-        rrr.Set_Repot_Format(rs1)
+        ks002Lib.Set_Repot_Format(rs1)
         ' The same fixed paths under C:\temp1 are used on every run.
         iERepoFileName = "C:\temp1\2.html"
         ServerDate()
         ' Only the exact texts WIN, DOS and EXCEL produce output. Any other value skips export but
         ' still closes both recordsets.
         If ComboBox1.Text = "WIN" Then
-            rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" Then
-            rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\temp1\2.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
-            rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
         ' rs stays open until here because each exporter reads from it.
         rs.Close()

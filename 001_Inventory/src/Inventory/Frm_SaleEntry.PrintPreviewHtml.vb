@@ -562,7 +562,7 @@ Sub PrintPreviewHtml()
             strw.WriteLine(" <table cellpadding=""0"" cellspacing=""0"" style=""width: 635px"">")
 
             strw.WriteLine(" <tr>")
-            strw.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-top: black thin solid; border-bottom: black thin solid""><b>Total Amount : </b>" + rrr.NumToText(CType(TAm.ToString, Double)) + "</td>")
+            strw.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-top: black thin solid; border-bottom: black thin solid""><b>Total Amount : </b>" + ks002Lib.NumToText(CType(TAm.ToString, Double)) + "</td>")
             strw.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px; border-top: black thin solid ; border-bottom: black thin solid"" align=""right""  >" + VB6.Format(TAm.ToString, "0.00") + "</td>")
             strw.WriteLine(" </tr>")
             Page += 1
@@ -849,21 +849,21 @@ Sub PrintPreviewHtml()
             strw.WriteLine(" <tr> ")
             ' These three totals come from the stored GRN header (TotAmt, PassingAmt and BillAmt),
             ' not from the line items.
-            strw.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid;border-Top: black thin solid""><b>Total Amount : </b>" + rrr.NumToText(CType(ds.Tables(0).Rows(0).ItemArray(6), Double)) + "</td>")
+            strw.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid;border-Top: black thin solid""><b>Total Amount : </b>" + ks002Lib.NumToText(CType(ds.Tables(0).Rows(0).ItemArray(6), Double)) + "</td>")
             strw.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px;border-bottom: black thin solid;border-Top: black thin solid;border-Top: black thin solid"" align=""right""  >" + VB6.Format(ds.Tables(0).Rows(0).ItemArray(6).ToString, "0.00") + "</td>")
             strw.WriteLine(" </tr>")
             Page += 1
             Pline += 1
 
             strw.WriteLine(" <tr> ")
-            strw.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Passing Amount : </b>" + rrr.NumToText(CType(ds.Tables(0).Rows(0).ItemArray(7), Double)) + "</td>")
+            strw.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Passing Amount : </b>" + ks002Lib.NumToText(CType(ds.Tables(0).Rows(0).ItemArray(7), Double)) + "</td>")
             strw.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px;border-bottom: black thin solid"" align=""right""  >" + VB6.Format(ds.Tables(0).Rows(0).ItemArray(7).ToString, "0.00") + "</td>")
             strw.WriteLine(" </tr>")
             Page += 1
             Pline += 1
 
             strw.WriteLine(" <tr> ")
-            strw.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Bill Amount : </b>" + rrr.NumToText(NullNum(ds.Tables(0).Rows(0).ItemArray(12))) + "</td>")
+            strw.WriteLine(" <td align=""left"" colspan=""4"" class =""lbl"" style=""width: 449px; height: 18px; border-bottom: black thin solid""><b>Bill Amount : </b>" + ks002Lib.NumToText(NullNum(ds.Tables(0).Rows(0).ItemArray(12))) + "</td>")
             strw.WriteLine(" <td class =""digit"" style=""width: 272px; height: 18px;border-bottom: black thin solid"" align=""right""  >" + VB6.Format(ds.Tables(0).Rows(0).ItemArray(12).ToString, "0.00") + "</td>")
             strw.WriteLine(" </tr>")
             Page += 1

@@ -1158,26 +1158,26 @@ autono1:
         End If
 
         ' The layout is applied before any export call, each of which then reads rs11.
-        rrr.Set_Repot_Format(rs12)
+        ks002Lib.Set_Repot_Format(rs12)
 
         iERepoFileName = "C:\temp1\2.html"
         ServerDate()
         ' ComboBox1 must read exactly WIN, DOS or EXCEL to produce output; the HTML and text
         ' outputs go to fixed paths under C:\temp1.
         If ComboBox1.Text = "WIN" Then
-            rrr.HTML_Export(rs11, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+            ks002Lib.HTML_Export(rs11, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
 
         ElseIf ComboBox1.Text = "DOS" Then
             ' The text file is passed to dpnt.exe in the same folder, with the file path as the
             ' first comma-separated part of its argument.
-            rrr.Text_Rpt(rs11, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs11, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\temp1\2.txt,,,0")
 
 
         ElseIf ComboBox1.Text = "EXCEL" Then
-            rrr.Excel_Export(rs11, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(rs11, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
 
         End If
 

@@ -367,7 +367,7 @@ Public Class Frm_StockItemClass
             Exit Sub
         End If
         ' The layout is set from R_Set1 before any export uses it.
-        rrr.Set_Repot_Format(Rspat) '                                                                              Define Report Pattern
+        ks002Lib.Set_Repot_Format(Rspat) '                                                                              Define Report Pattern
         iERepoFileName = "C:\temp1\5.html"
 
         Call ServerDate()
@@ -375,16 +375,16 @@ Public Class Frm_StockItemClass
         ' and EXCEL writes an .xls file. Any other text produces no output.
         If ComboBox1.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(rs, "C:\temp1\5.html", t1, t2, t3, t4, t5, 1, 0, 0, , , , , , 8, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\5.html", t1, t2, t3, t4, t5, 1, 0, 0, , , , , , 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Text_Rpt(rs, "C:\temp1\5.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\5.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\5.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(rs, "C:\temp1\5.xls", t1, t2, t3, t4, t5, "L")
+            ks002Lib.Excel_Export(rs, "C:\temp1\5.xls", t1, t2, t3, t4, t5, "L")
         End If
 
         rs.Close()

@@ -128,29 +128,29 @@ Partial Public Class Frm_StockWiseItemReport
                 Rs1.Close()
                 Rsttitle.Close()
             Else
-                rrr.Set_Repot_Format(Rs1)
+                ks002Lib.Set_Repot_Format(Rs1)
                 iERepoFileName = "C:\temp1\2.html"
                 ServerDate()
                 ' The combo text must match WIN, DOS or EXCEL exactly. Any other value exports
                 ' nothing, but both recordsets are still closed below.
                 If ComboBox1.Text = "WIN" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.HTML_Export(Rsttitle, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
+                    ks002Lib.HTML_Export(Rsttitle, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", , , , 8, "L")
                     FrmBrowser.PL = "L"
                     FrmBrowser.Show()
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
                     ' WIN also writes the text report after the browser is shown, so 2.txt is
                     ' refreshed in both WIN and DOS modes.
-                    rrr.Text_Rpt(Rsttitle, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(Rsttitle, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 ElseIf ComboBox1.Text = "DOS" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Text_Rpt(Rsttitle, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(Rsttitle, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     ' The DOS printer program receives the text file path followed by its extra
                     ' arguments in a single string.
                     Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
                 ElseIf ComboBox1.Text = "EXCEL" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Excel_Export(Rsttitle, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1)
+                    ks002Lib.Excel_Export(Rsttitle, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1)
                 End If
                 Rsttitle.Close()
                 Rs1.Close()

@@ -396,24 +396,24 @@ Partial Public Class Frm_StockWiseItemReport
                     rs.Close()
                     Exit Sub
                 End If
-                rrr.Set_Repot_Format(rs1)
+                ks002Lib.Set_Repot_Format(rs1)
                 iERepoFileName = "C:\temp1\2.html"
                 ServerDate()
                 ' ComboBox1 picks the output. WIN writes HTML and shows it in frmBrowser, DOS
-                ' writes a text file and passes it to dpnt.exe, and EXCEL exports through rrr. Any
+                ' writes a text file and passes it to dpnt.exe, and EXCEL exports through ks002Lib. Any
                 ' other text produces no output, though the rows stay in Rpt_TStock.
                 If ComboBox1.Text = "WIN" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, Chr(0), vbLf, Nothing, Nothing, Nothing, 8, "L")
+                    ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, Chr(0), vbLf, Nothing, Nothing, Nothing, 8, "L")
                     frmBrowser.PL = "L"
                     frmBrowser.Show()
                 ElseIf ComboBox1.Text = "DOS" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
                 ElseIf ComboBox1.Text = "EXCEL" Then
                     t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-                    rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
                 rs.Close()
                 rs1.Close()

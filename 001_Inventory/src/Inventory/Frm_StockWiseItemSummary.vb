@@ -407,7 +407,7 @@ Public Class Frm_StockWiseItemSummary
             rs.Close()
             Exit Sub
         End If
-        rrr.Set_Repot_Format(rs6)
+        ks002Lib.Set_Repot_Format(rs6)
         iERepoFileName = "C:\temp1\2.html"
 
         ' The date is read again so the printout time reflects when the report was made.
@@ -417,16 +417,16 @@ Public Class Frm_StockWiseItemSummary
         ' output.
         If ComboBox1.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1)
+            ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1)
         End If
         rs.Close()
         rs6.Close()
@@ -807,21 +807,21 @@ Public Class Frm_StockWiseItemSummary
             rs.Close()
             Exit Sub
         End If
-        rrr.Set_Repot_Format(rs2)
+        ks002Lib.Set_Repot_Format(rs2)
         iERepoFileName = "C:\temp1\2.html"
         ServerDate()
         If ComboBox1.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1)
+            ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1)
         End If
         rs.Close()
         rs2.Close()
@@ -1383,21 +1383,21 @@ Public Class Frm_StockWiseItemSummary
             rs.Close()
             Exit Sub
         End If
-        rrr.Set_Repot_Format(rs2)
+        ks002Lib.Set_Repot_Format(rs2)
         iERepoFileName = "C:\temp1\2.html"
         ServerDate()
         If ComboBox1.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+            ks002Lib.HTML_Export(rs, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1)
+            ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1)
         End If
         rs.Close()
         rs2.Close()

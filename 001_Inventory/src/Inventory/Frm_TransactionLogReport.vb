@@ -621,7 +621,7 @@ Public Class Frm_TransactionLogReport
             Exit Sub
         End If
 
-        rrr.Set_Repot_Format(rs)
+        ks002Lib.Set_Repot_Format(rs)
 
         ' Output goes to fixed paths under C:\temp1, so that folder must exist. WIN writes HTML
         ' and shows it in FrmBrowser. DOS writes a text file and hands it to dpnt.exe in the same
@@ -631,20 +631,20 @@ Public Class Frm_TransactionLogReport
 
         If ComboBox1.Text = "WIN" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(rscmd, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+            ks002Lib.HTML_Export(rscmd, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
 
         ElseIf ComboBox1.Text = "DOS" Then
 
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Text_Rpt(rscmd, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(rscmd, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\temp1\2.txt,,,0")
 
         ElseIf ComboBox1.Text = "EXCEL" Then
 
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(rscmd, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(rscmd, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
 
         End If
 

@@ -212,22 +212,22 @@ Public Class Frm_TrdMfgPNL
                     rst.Close()
                     Exit Sub
                 End If
-                rrr.Set_Repot_Format(rst)
+                ks002Lib.Set_Repot_Format(rst)
                 iERepoFileName = "C:\temp1\3.html"
 
                 guj = gujfontnm
                 num = gujfontdigit
                 ServerDate()
                 If ComboBox1.Text = "WIN" Then
-                    rrr.HTML_Export(rs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", , , , 10, "L")
+                    ks002Lib.HTML_Export(rs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", , , , 10, "L")
                     FrmBrowser.PL = "L"
                     FrmBrowser.Show()
                 ElseIf ComboBox1.Text = "DOS" Then
                     ' The DOS option writes a text file and passes its path to dpnt.exe.
-                    rrr.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\3.txt,,,0")
                 ElseIf ComboBox1.Text = "EXCEL" Then
-                    rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", , , , , , 1, , , , , )
+                    ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", , , , , , 1, , , , , )
                 End If
                 rs.Close()
                 rst.Close()

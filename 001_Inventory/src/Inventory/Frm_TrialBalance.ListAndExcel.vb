@@ -53,7 +53,7 @@ Partial Public Class Frm_TrialBalance
         sql = " select * From R_Set1 where reportname='TRPLBL' order by autono "
         rs1.Open(sql, cn1, 1, 1)
 
-        rrr.Set_Repot_Format(rs1)
+        ks002Lib.Set_Repot_Format(rs1)
         iERepoFileName = "C:\temp1\5.html"
 
         t1 = compannm
@@ -61,17 +61,17 @@ Partial Public Class Frm_TrialBalance
 
         ' Any other combo text exports nothing, but both recordsets are still closed.
         If ComboBox1.Text = "WIN" Then
-            rrr.HTML_Export(rs, "C:\temp1\5.html", t1, t2, t3, t4, t5, 0, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "P")
+            ks002Lib.HTML_Export(rs, "C:\temp1\5.html", t1, t2, t3, t4, t5, 0, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "P")
 
             FrmBrowser.PL = "P"
             FrmBrowser.Show()
 
         ElseIf ComboBox1.Text = "DOS" Then
-            rrr.Text_Rpt(rs, "C:\temp1\5.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
+            ks002Lib.Text_Rpt(rs, "C:\temp1\5.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\5.txt,,,0")
 
         ElseIf ComboBox1.Text = "EXCEL" Then
-            rrr.Excel_Export(rs, "C:\temp1\5.xls", t1, t2, t3, t4, t5, "P", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(rs, "C:\temp1\5.xls", t1, t2, t3, t4, t5, "P", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
 
         End If
         rs.Close()

@@ -228,7 +228,7 @@ Partial Public Class Frm_TrialBalance
             RS.Close()
             Exit Sub
         End If
-        rrr.Set_Repot_Format(rs1)
+        ks002Lib.Set_Repot_Format(rs1)
         iERepoFileName = "C:\temp1\3.html"
 
         guj = gujfontnm
@@ -237,14 +237,14 @@ Partial Public Class Frm_TrialBalance
         Call ServerDate() 'Assign server date
         ' Only WIN, DOS and EXCEL produce output; any other text shows nothing.
         If ComboBox1.Text = "WIN" Then
-            rrr.HTML_Export(RS, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
+            ks002Lib.HTML_Export(RS, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" Then
-            rrr.Text_Rpt(RS, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(RS, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\3.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" Then
-            rrr.Excel_Export(RS, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(RS, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
         RS.Close()
         rs1.Close()

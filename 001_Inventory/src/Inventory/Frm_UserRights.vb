@@ -53,7 +53,7 @@ Public Class Frm_UserRights
         cn.Open()
         dr = cmd.ExecuteReader
         Do While dr.Read
-            cmbusername.Items.Add(rrr.TxtL(dr.GetString(0), 80) & "- " & rrr.TxtL(Format(dr.GetInt32(1), "00000"), 5))
+            cmbusername.Items.Add(ks002Lib.TxtL(dr.GetString(0), 80) & "- " & ks002Lib.TxtL(Format(dr.GetInt32(1), "00000"), 5))
         Loop
         cn.Close()
     End Sub
@@ -69,7 +69,7 @@ Public Class Frm_UserRights
         cn.Open()
         dr = cmd.ExecuteReader
         Do While dr.Read
-            cmbcmpname.Items.Add(rrr.TxtL(dr.GetString(0), 80) & "- " & rrr.TxtL(Format(dr.GetInt32(1), "000"), 3))
+            cmbcmpname.Items.Add(ks002Lib.TxtL(dr.GetString(0), 80) & "- " & ks002Lib.TxtL(Format(dr.GetInt32(1), "000"), 3))
         Loop
         cn.Close()
     End Sub
@@ -94,7 +94,7 @@ Public Class Frm_UserRights
         dr = cmd.ExecuteReader
         Do While dr.Read
             String1 = Str(MSF.Row) & dr.GetString(1)
-            MSF.TextMatrix(MSF.Row, 0) = rrr.TxtR(Space(3) & Str(MSF.Row), 3) & ".{" & dr.GetString(1) & "}"
+            MSF.TextMatrix(MSF.Row, 0) = ks002Lib.TxtR(Space(3) & Str(MSF.Row), 3) & ".{" & dr.GetString(1) & "}"
             MSF.TextMatrix(MSF.Row, 1) = dr.GetString(2)
             MSF.TextMatrix(MSF.Row, 2) = "NO"
             MSF.TextMatrix(MSF.Row, 3) = "NO"
@@ -215,7 +215,7 @@ Public Class Frm_UserRights
             T1.MoveFirst()
             MSF.Row = 1
             Do While Not T1.EOF
-                MSF.TextMatrix(MSF.Row, 0) = rrr.TxtR(Space(3) & Str(MSF.Row), 3) + ".{" + T1.Fields("MenuMain").Value + "}"
+                MSF.TextMatrix(MSF.Row, 0) = ks002Lib.TxtR(Space(3) & Str(MSF.Row), 3) + ".{" + T1.Fields("MenuMain").Value + "}"
                 MSF.TextMatrix(MSF.Row, 1) = T1.Fields("SubMenu").Value
                 MSF.TextMatrix(MSF.Row, 8) = T1.Fields("ID").Value
                 Debug.Print(T1.Fields("id").Value)

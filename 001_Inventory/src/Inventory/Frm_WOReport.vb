@@ -662,23 +662,23 @@ Public Class Frm_WOReport
                 End If
 
 
-                rrr.Set_Repot_Format(rsrpt1)
+                ks002Lib.Set_Repot_Format(rsrpt1)
                 iERepoFileName = "C:\temp1\2.html"
                 Call ServerDate()
                 ' The output follows the text of ComboBox1. WIN writes C:\temp1\2.html and shows
                 ' it in FrmBrowser. DOS writes C:\temp1\2.txt and passes it to dpnt.exe. EXCEL
                 ' exports directly. Any other text produces no output.
                 If ComboBox1.Text = "WIN" Then
-                    rrr.HTML_Export(rsrpt, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                    ks002Lib.HTML_Export(rsrpt, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                     FrmBrowser.PL = "L"
                     FrmBrowser.Show()
                 ElseIf ComboBox1.Text = "DOS" Then
-                    rrr.Text_Rpt(rsrpt, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rsrpt, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     ' Process.Start returns at once, so the form goes on and closes its recordsets
                     ' while the text file is being handled.
                     System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\temp1\2.txt,,,0")
                 ElseIf ComboBox1.Text = "EXCEL" Then
-                    rrr.Excel_Export(rsrpt, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rsrpt, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
             ElseIf TabControl1.SelectedIndex = 1 Then
                 ' On this tab the report type still comes from the radio buttons of the first tab.
@@ -916,18 +916,18 @@ Public Class Frm_WOReport
                 End If
 
 
-                rrr.Set_Repot_Format(rsrpt1)
+                ks002Lib.Set_Repot_Format(rsrpt1)
                 iERepoFileName = "C:\temp1\2.html"
                 Call ServerDate()
                 If ComboBox1.Text = "WIN" Then
-                    rrr.HTML_Export(rsrpt, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                    ks002Lib.HTML_Export(rsrpt, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
                     FrmBrowser.PL = "L"
                     FrmBrowser.Show()
                 ElseIf ComboBox1.Text = "DOS" Then
-                    rrr.Text_Rpt(rsrpt, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rsrpt, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\temp1\2.txt,,,0")
                 ElseIf ComboBox1.Text = "EXCEL" Then
-                    rrr.Excel_Export(rsrpt, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rsrpt, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
             End If
             ' This is reached only on the normal path. Each early exit above closes its own

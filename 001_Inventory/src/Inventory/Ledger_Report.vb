@@ -386,7 +386,7 @@ Public Class Ledger_Report
             End If
             ' The R_Set1 rows for 'LedRPT' are replaced on every run, one row per output column,
             ' in the order of the fourth argument. They are read back by AutoNo and handed to
-            ' rrr.Set_Repot_Format before exporting.
+            ' ks002Lib.Set_Repot_Format before exporting.
             cn1.Execute("Delete From R_Set1 where reportname='LedRPT'")
             Inst_RSet1("Lednm", "Ledger Name", 18, 1, "T", "L", 1, "", "", "", "", "", "N", "", "", "LedRPT", "N", "")
             Inst_RSet1("Balop", "Opening", 15, 2, "N", "R", 1, "0.00", "", "", "", "", "Y", "", "", "LedRPT", "N", "")
@@ -401,7 +401,7 @@ Public Class Ledger_Report
                 rs.Close()
                 Exit Sub
             End If
-            rrr.Set_Repot_Format(rselq)
+            ks002Lib.Set_Repot_Format(rselq)
             iERepoFileName = "C:\temp1\3.html"
             guj = gujfontnm
             num = gujfontdigit
@@ -412,26 +412,26 @@ Public Class Ledger_Report
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
                 If chksrno.Checked = True Then
-                    rrr.HTML_Export(rs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 1, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
+                    ks002Lib.HTML_Export(rs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 1, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
                 Else
-                    rrr.HTML_Export(rs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
+                    ks002Lib.HTML_Export(rs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 1, "", "", Nothing, Nothing, Nothing, 10, "L")
                 End If
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
                 If chksrno.Checked = True Then
-                    rrr.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 Else
-                    rrr.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
+                    ks002Lib.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
                 End If
                 System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\3.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
                 If chksrno.Checked = True Then
-                    rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 Else
-                    rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
 
             End If
@@ -825,7 +825,7 @@ Public Class Ledger_Report
                 rs.Close()
                 Exit Sub
             End If
-            rrr.Set_Repot_Format(rselq)
+            ks002Lib.Set_Repot_Format(rselq)
             iERepoFileName = "C:\temp1\3.html"
             guj = gujfontnm
             num = gujfontdigit
@@ -833,26 +833,26 @@ Public Class Ledger_Report
             If ComboBox1.Text = "WIN" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
                 If chksrno.Checked = True Then
-                    rrr.HTML_Export(rs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 10, "L")
+                    ks002Lib.HTML_Export(rs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 10, "L")
                 Else
-                    rrr.HTML_Export(rs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 0, "", "", Nothing, Nothing, Nothing, 10, "L")
+                    ks002Lib.HTML_Export(rs, "C:\temp1\3.html", t1, t2, t3, t4, t5, 0, 0, 0, "", "", Nothing, Nothing, Nothing, 10, "L")
                 End If
                 FrmBrowser.PL = "L"
                 FrmBrowser.Show()
             ElseIf ComboBox1.Text = "DOS" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
                 If chksrno.Checked = True Then
-                    rrr.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                 Else
-                    rrr.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
+                    ks002Lib.Text_Rpt(rs, "C:\temp1\3.txt", t1, t2, t3, t4, t5, 60, 0, 0, 0)
                 End If
                 System.Diagnostics.Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\3.txt,,,0")
             ElseIf ComboBox1.Text = "EXCEL" Then
                 t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
                 If chksrno.Checked = True Then
-                    rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
                 Else
-                    rrr.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rs, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 0, Nothing, Nothing, Nothing, Nothing, Nothing)
                 End If
 
             End If

@@ -66,7 +66,7 @@ Partial Module Module1
     Private Declare Function ExitWindowsEx Lib "user32.dll" (ByVal uFlags As Long, ByVal dwReserved As Long) As Long
     Private Declare Function SwapMouseButton Lib "user32.dll" (ByVal bSwap As Long) As Long
 
-    Public rrr As KS002.Class1
+    Public ks002Lib As KS002.Class1
     Public rrr1 As KS002.Class1
     Public id As String
     Public iGuid As String
@@ -316,8 +316,8 @@ Partial Module Module1
         Dim ComputerName As String = Space(255)
         Dim UserName As String = Space(255)
 
-        ComputerName = rrr.Get_CoputerName
-        UserName = rrr.Get_UserName
+        ComputerName = ks002Lib.Get_CoputerName
+        UserName = ks002Lib.Get_UserName
         GetCoputerNameUserName = Replace(Trim(ComputerName) + "\" + Trim(UserName), Chr(0), "")
         If OnlyName = 1 Then GetCoputerNameUserName = Replace(Trim(ComputerName), Chr(0), "")
     End Function

@@ -353,7 +353,7 @@ Public Class NEWRep
                 rc2.Close()
                 rc1.Close()
             Else
-                rrr.Set_Repot_Format(rc2)
+                ks002Lib.Set_Repot_Format(rc2)
                 iERepoFileName = "C:\temp1\2.html"
 
 
@@ -361,7 +361,7 @@ Public Class NEWRep
 
                 If ComboBox1.Text = "WIN" Then
                     t4 = "Print-Out Date Time : " & ServerDateTime.ToString() & ""
-                    rrr.HTML_Export(rc1, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
+                    ks002Lib.HTML_Export(rc1, "C:\temp1\2.html", t1, t2, t3, t4, t5, 1, 0, 0, "", "", Nothing, Nothing, Nothing, 8, "L")
 
                     FrmBrowser.PL = "L"
                     FrmBrowser.Show()
@@ -369,12 +369,12 @@ Public Class NEWRep
                 ElseIf ComboBox1.Text = "DOS" Then
                     t4 = "Print-Out Date Time : " & ServerDateTime.ToString() & ""
 
-                    rrr.Text_Rpt(rc1, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+                    ks002Lib.Text_Rpt(rc1, "C:\temp1\2.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
                     Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\2.txt,,,0")
                 ElseIf ComboBox1.Text = "EXCEL" Then
                     t4 = "Print-Out Date Time : " & ServerDateTime.ToString() & ""
 
-                    rrr.Excel_Export(rc1, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+                    ks002Lib.Excel_Export(rc1, "", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
 
                 End If
             End If

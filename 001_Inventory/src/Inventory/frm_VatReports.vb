@@ -56,7 +56,7 @@ Public Class frm_VatReports
         Rs4.Open(sql, cn1, 1, 1)
         If Rs4.EOF Then MsgBox(" Record Not Found ", MsgBoxStyle.Critical) : Rs4.Close() : Exit Sub
 
-        rrr.Set_Repot_Format(Rs4)
+        ks002Lib.Set_Repot_Format(Rs4)
 
         iERepoFileName = "C:\temp1\5.html"
         t5 = "VAT Report"
@@ -68,16 +68,16 @@ Public Class frm_VatReports
         ' value, produces nothing, but both recordsets are still closed.
         If ComboBox1.Text = "WIN" And Not ComboBox1.Text = "" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.HTML_Export(Rs, iERepoFileName, t1, t2, t3, t4, t5, 1, blankLines, newLines, "", "", Nothing, Nothing, Nothing, 8, "L")
+            ks002Lib.HTML_Export(Rs, iERepoFileName, t1, t2, t3, t4, t5, 1, blankLines, newLines, "", "", Nothing, Nothing, Nothing, 8, "L")
             FrmBrowser.PL = "L"
             FrmBrowser.Show()
         ElseIf ComboBox1.Text = "DOS" And Not ComboBox1.Text = "" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Text_Rpt(Rs, "C:\temp1\5.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
+            ks002Lib.Text_Rpt(Rs, "C:\temp1\5.txt", t1, t2, t3, t4, t5, 60, 1, 0, 0)
             Process.Start("C:\Temp1\dpnt.exe", "C:\Temp1\5.txt,,,0")
         ElseIf ComboBox1.Text = "EXCEL" And Not ComboBox1.Text = "" Then
             t3 = "Print-Out Date Time : " & ServerDateTime.ToString & ""
-            rrr.Excel_Export(Rs, "C:\temp1\5.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
+            ks002Lib.Excel_Export(Rs, "C:\temp1\5.xls", t1, t2, t3, t4, t5, "L", "", "", 0, 0, 0, 0, 0, 1, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
         Rs.Close()
         Rs4.Close()
