@@ -67,7 +67,6 @@ Partial Module Module1
     Private Declare Function SwapMouseButton Lib "user32.dll" (ByVal bSwap As Long) As Long
 
     Public rrr As KS002.Class1
-    Public rrr1 As KS002.Class1
     Public id As String
     Public iGuid As String
     Public iUser_Host As String
@@ -121,9 +120,6 @@ Partial Module Module1
     Public hostname As String
 
     Public MenuItm As System.Windows.Forms.ToolStripMenuItem
-    Public ModeXX As String
-    Public MonthXX As String
-    Public YearXX As String
 
 
     '_______Y/N please enter here__________
