@@ -168,21 +168,20 @@ Partial Public Class Frm_PurchaseOrder
     ''' </summary>
     Public Sub showdata()
 
-        Dim h, j, k, l, pono2, VpoNoserial, vrefno2, vref01, pre01, pre02, pre03, Vsel_trnnno2, Vse_trnno2 As String
-        Dim i, VTRNNo2, typeno2, vrowno2, Vrow_no2, ino, inoo, VTRNNo1 As Integer
+        Dim h, j, k, l, VpoNoserial As String
+        Dim i, ino, inoo As Integer
         Dim itemcod As String
         Dim qty As Double
-        Dim pono, Vindentno1, typeno, trnNo, rateon12, pre04 As String
-        Dim jj, kk, vdtentnm, Series, strndtype, serial As String
-        Dim srate1, qty1, discamt, dispervalue, calamt1, Vindentqty, VseleindentQty, VVindentQty, VseleindentQty2, Vtotapproved, VtotinPO As Double
-        Dim pter, Partcode, mainp, Vsaveindentno, InDate As String
-        Dim j1, val1, Vammend, vrow, ActualPoEntNo, inp_Entryno, p, i2, k2, p2, entpartdet, addr2 As Integer
+        Dim pono, typeno, trnNo As String
+        Dim Series, strndtype, serial As String
+        Dim discamt, dispervalue, Vindentqty, VseleindentQty, VVindentQty, Vtotapproved, VtotinPO As Double
+        Dim Partcode, mainp, Vsaveindentno, InDate As String
+        Dim val1, Vammend, vrow, ActualPoEntNo, inp_Entryno, p, i2, entpartdet As Integer
         Dim match As Boolean
         Dim points() As Char
         Dim pInd
         Dim sr_ind() As String
         Dim indentQty As String
-        Dim complettrnno1, complettrnno2 As String
         Dim namedate1 As Date
 
 
@@ -278,7 +277,6 @@ Partial Public Class Frm_PurchaseOrder
                 If cmbpotype.Text = "Indent" Then
                     msf2.Visible = True
                     Dim i1, indstrlenght, srno As Integer
-                    Dim tott As String
                     Dim selcindcheck As String
                     Dim indtot, indno, indSeries As String
                     i1 = 0
@@ -303,7 +301,6 @@ Partial Public Class Frm_PurchaseOrder
                     End If
                     For cc = 0 To val1 - 1
                         Dim indno1 As String
-                        Dim indseries1 As String
 
                         If cc <= val1 Then
 
@@ -359,7 +356,6 @@ Partial Public Class Frm_PurchaseOrder
                     End If
                     For cc = 0 To val1 - 1
                         Dim indno1 As String
-                        Dim indseries1 As String
 
                         If cc <= val1 Then
 
