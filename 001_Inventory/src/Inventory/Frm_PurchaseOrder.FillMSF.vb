@@ -689,8 +689,6 @@ Partial Public Class Frm_PurchaseOrder
 
                     If Not Convert.ToString(dr.GetValue(1)) = " " And Not IsDBNull(dr.GetValue(1)) Then
                         ar1 = dr.GetInt64(1)
-                        Dim increm As String
-                        increm = dr.GetInt64(1)
 
                         MSF3.set_TextMatrix(MSF3.Row, 2, ar1.ToString)
 

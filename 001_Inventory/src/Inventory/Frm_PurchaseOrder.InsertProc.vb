@@ -448,8 +448,7 @@ er1:
             ' this order.
             CmdCommit.CommandText = "Update Trnpol set RRecQty=0 Where RRecQty is null"
             CmdCommit.Connection = ConCommit
-            Dim ssi As Integer
-            ssi = CmdCommit.ExecuteNonQuery
+            CmdCommit.ExecuteNonQuery()
 
             Trans.Commit()
             If i > 0 Then

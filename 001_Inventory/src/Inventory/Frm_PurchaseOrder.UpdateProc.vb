@@ -147,7 +147,6 @@ Partial Public Class Frm_PurchaseOrder
             End If
             cn.Close()
 
-            Dim kgc1 As String = VB6.Format(Module1.ServerDateTime, "dd-mmm-yyyy hh:mm:ss")
             Dim entrydate As String = VB6.Format(mktextboxdt.Text, "dd/mmm/yyyy")
             ' The current entry number is captured before codegenerate replaces txtpocode. The
             ' UPDATE below must mark this old entry, while the inserts use the new one.
