@@ -22,7 +22,7 @@ Partial Public Class Frm_SaleEntry
         Dim Icount, Rsp As Integer
         Dim cdComi As Integer
         Dim ItemRate() As Double, ItemVatAmt() As Double, RegNo As Integer
-        Dim Tcs, Isrt, i As Integer
+        Dim Tcs, i As Integer
         Dim ItmCd As String, EQPDetailCode As String, Itmsplit() As String
 
         If ConCommit.State = ConnectionState.Closed Then
@@ -110,12 +110,6 @@ Partial Public Class Frm_SaleEntry
 
                     End If
                     cn.Close()
-                End If
-
-                If chkinttran.Checked = True Then
-                    Isrt = "1"
-                Else
-                    Isrt = "0"
                 End If
 
 
