@@ -14,7 +14,7 @@ Partial Public Class Frm_MIN
     Private Sub updateproc1()
         Dim comm_code As String = ""
         Dim mintype As String = ""
-        Dim mindate, fromdate, todate, ikndate As String
+        Dim mindate As String
         Dim intMsg As Integer
         Dim i, j, ser, intValue1, intValue2, intValue3, gatepass_cd As Integer
         Dim rtnval, rtnval1 As Integer
@@ -39,34 +39,14 @@ Partial Public Class Frm_MIN
                 Exit Sub
             End If
             cn.Close()
-            ikndate = VB6.Format(mtbbilldate.Text, "dd/MMM/yyyy")
             mindate = VB6.Format(mtbmindate.Text, "dd/MMM/yyyy")
-            fromdate = VB6.Format(mtbchlndate.Text, "dd/MMM/yyyy")
-            todate = VB6.Format(mtbgateentrydate.Text, "dd/MMM/yyyy")
 
             ' An empty masked date trims to "/  /" and is treated as no date. The insert below
             ' tests the same mask on its own and writes NULL.
-            If mtbbilldate.Text.Trim = "/  /" Then
-                ikndate = ""
-            Else
-                ikndate = VB6.Format(mtbbilldate.Text, "dd/MMM/yyyy")
-            End If
-
             If mtbmindate.Text.Trim = "/  /" Then
                 mindate = ""
             Else
                 mindate = VB6.Format(mtbmindate.Text, "dd/MMM/yyyy")
-            End If
-
-            If mtbchlndate.Text.Trim = "/  /" Then
-                fromdate = ""
-            Else
-                fromdate = VB6.Format(mtbchlndate.Text, "dd/MMM/yyyy")
-            End If
-            If mtbgateentrydate.Text.Trim = "/  /" Then
-                todate = ""
-            Else
-                todate = VB6.Format(mtbgateentrydate.Text, "dd/MMM/yyyy")
             End If
 
             If cbimtoimvat.Checked = True Then
