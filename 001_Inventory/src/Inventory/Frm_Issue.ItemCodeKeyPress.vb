@@ -14,14 +14,13 @@ Partial Public Class Frm_Issue
     Private Sub gridtxtitemcode_TKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles gridtxtitemcode.TKeyPress
         Dim Mat As Integer
         Dim rowOffset As Integer
-        Dim KKL As Integer
         Dim lr As Integer
         Dim cp As String
         Dim i As Integer
         Dim j As Integer
         Dim gm As Integer
         Dim gm1 As Integer
-        Dim ee As Integer
+        Dim lotRow As Integer
         Dim rt1 As Integer
         Dim sn1 As Integer
         Dim gg5 As Double
@@ -30,9 +29,7 @@ Partial Public Class Frm_Issue
         Dim s8 As String
         Dim stockQty, issuedQty, issueQty, rate, balanceQty, returnQty, recdQty, newRate, purchIssueQty As Double
         Dim docDate, docNo, itemCode, poNo, entNo, poEntNo As String
-        Dim KK2 As Integer
-        Dim radd, rtt, rabs, radnew, rd, rsf, rfs, rbf, rnn, rrr As Double
-        Dim rsq, rpp, r21, rvw, rr, ro As String
+        Dim restoredStock, priorIssued As Double
 
         If Asc(e.KeyChar) = 13 Then
 
@@ -320,13 +317,13 @@ Partial Public Class Frm_Issue
                     cn.Close()
 
                     gm1 = Val(MSF1.TextMatrix(MSF1.Row, 9))
-                    ee = 1
+                    lotRow = 1
                     ' Lots already held in MSF3 for this item are copied into MSF2 first. They are
                     ' matched on the internal item code in column 16 of the item row. The last row
                     ' of MSF3 is not read.
                     For i = 1 To MSF3.Rows - 2
                         If MSF3.TextMatrix(i, 2) = MSF1.TextMatrix(MSF1.Row, 16) Then
-                            If ee = 1 Then
+                            If lotRow = 1 Then
                                 MSF2.Rows = 1
                                 MSF2.Rows = 2
                             End If
@@ -362,32 +359,32 @@ Partial Public Class Frm_Issue
                             If i = 1 Then
                                 rowOffset = MSF2.Rows - 2
                             End If
-                            MSF2.TextMatrix(ee + rowOffset, 2) = stockQty.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 4) = issuedQty.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 6) = issueQty.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 7) = issueQty.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 8) = rate.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 10) = docDate.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 12) = docNo.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 14) = balanceQty.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 15) = itemCode.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 17) = poNo.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 19) = returnQty
-                            MSF2.TextMatrix(ee + rowOffset, 20) = entNo.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 21) = poEntNo.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 2) = stockQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 4) = issuedQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 6) = issueQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 7) = issueQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 8) = rate.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 10) = docDate.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 12) = docNo.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 14) = balanceQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 15) = itemCode.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 17) = poNo.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 19) = returnQty
+                            MSF2.TextMatrix(lotRow + rowOffset, 20) = entNo.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 21) = poEntNo.ToString
 
-                            MSF2.TextMatrix(ee + rowOffset, 22) = recdQty.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 23) = newRate.ToString
-                            MSF2.TextMatrix(ee + rowOffset, 24) = purchIssueQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 22) = recdQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 23) = newRate.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 24) = purchIssueQty.ToString
                             MSF2.Rows = MSF2.Rows + 1
                             MSF2.Row = MSF2.Row + 1
 
 
-                            ee = ee + 1
+                            lotRow = lotRow + 1
                         End If
                     Next i
 
-                    If ee = 0 Then
+                    If lotRow = 0 Then
                         MSF2.Row = 1
                         MSF2.Col = 6
                         SetTextBox1()
@@ -789,71 +786,71 @@ Partial Public Class Frm_Issue
                 ElseIf lblmode.Text = "EDIT MODE" Then
                     MSF2.Rows = 1
                     MSF2.Rows = 2
-                    KK2 = 1
+                    lotRow = 1
                     For j = 1 To MSF3.Rows - 2
                         If MSF1.TextMatrix(MSF1.Row, 16) = MSF3.TextMatrix(j, 2) Then
-                            radd = Val(MSF3.TextMatrix(j, 4))
-                            rtt = Val(MSF3.TextMatrix(j, 6))
-                            rabs = Val(MSF3.TextMatrix(j, 8))
-                            radnew = Val(MSF3.TextMatrix(j, 10))
-                            rsq = MSF3.TextMatrix(j, 12)
+                            stockQty = Val(MSF3.TextMatrix(j, 4))
+                            issuedQty = Val(MSF3.TextMatrix(j, 6))
+                            issueQty = Val(MSF3.TextMatrix(j, 8))
+                            rate = Val(MSF3.TextMatrix(j, 10))
+                            docDate = MSF3.TextMatrix(j, 12)
 
-                            rpp = MSF3.TextMatrix(j, 14)
-                            r21 = MSF3.TextMatrix(j, 2)
-                            rvw = MSF3.TextMatrix(j, 18)
-                            rr = MSF3.TextMatrix(j, 17)
+                            docNo = MSF3.TextMatrix(j, 14)
+                            itemCode = MSF3.TextMatrix(j, 2)
+                            poNo = MSF3.TextMatrix(j, 18)
+                            entNo = MSF3.TextMatrix(j, 17)
 
-                            rd = Val(MSF3.TextMatrix(j, 19))
-                            ro = MSF3.TextMatrix(j, 20)
+                            returnQty = Val(MSF3.TextMatrix(j, 19))
+                            poEntNo = MSF3.TextMatrix(j, 20)
 
-                            rsf = Val(MSF3.TextMatrix(j, 21))
-                            rfs = Val(MSF3.TextMatrix(j, 22))
+                            recdQty = Val(MSF3.TextMatrix(j, 21))
+                            newRate = Val(MSF3.TextMatrix(j, 22))
 
-                            rbf = Val(MSF3.TextMatrix(j, 23))
+                            purchIssueQty = Val(MSF3.TextMatrix(j, 23))
 
-                            ' As in insert mode, KKL works out to 0, so the n-th matching lot
+                            ' As in insert mode, rowOffset works out to 0, so the n-th matching lot
                             ' lands on row n.
                             If j = 1 Then
-                                KKL = MSF2.Rows - 2
+                                rowOffset = MSF2.Rows - 2
                             End If
-                            MSF2.TextMatrix(KK2 + KKL, 2) = radd.ToString
-                            MSF2.TextMatrix(KK2 + KKL, 4) = rtt.ToString
-                            MSF2.TextMatrix(KK2 + KKL, 6) = rabs.ToString
-                            MSF2.TextMatrix(KK2 + KKL, 7) = rabs.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 2) = stockQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 4) = issuedQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 6) = issueQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 7) = issueQty.ToString
 
                             ' Edit mode puts back the quantity issued by this document. Column 2
                             ' becomes stock plus issue, column 4 becomes issued minus issue, and
                             ' column 14 is their difference. Stock 30, issued 70 and this issue 20
                             ' give 50, 50 and 0.
-                            rnn = Val(MSF2.TextMatrix(KK2 + KKL, 2)) + Val(MSF2.TextMatrix(KK2 + KKL, 6))
+                            restoredStock = Val(MSF2.TextMatrix(lotRow + rowOffset, 2)) + Val(MSF2.TextMatrix(lotRow + rowOffset, 6))
 
-                            MSF2.TextMatrix(KK2 + KKL, 2) = rnn.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 2) = restoredStock.ToString
                             ' LET1 collects the restored stock of every matching lot and is not
                             ' reset in this method.
-                            LET1 = LET1 + rnn
-                            rrr = Val(MSF2.TextMatrix(KK2 + KKL, 4)) - Val(MSF2.TextMatrix(KK2 + KKL, 6))
-                            MSF2.TextMatrix(KK2 + KKL, 4) = rrr.ToString
+                            LET1 = LET1 + restoredStock
+                            priorIssued = Val(MSF2.TextMatrix(lotRow + rowOffset, 4)) - Val(MSF2.TextMatrix(lotRow + rowOffset, 6))
+                            MSF2.TextMatrix(lotRow + rowOffset, 4) = priorIssued.ToString
 
 
-                            MSF2.TextMatrix(KK2 + KKL, 8) = radnew.ToString
-                            MSF2.TextMatrix(KK2 + KKL, 10) = rsq.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 8) = rate.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 10) = docDate.ToString
 
-                            MSF2.TextMatrix(KK2 + KKL, 12) = rpp.ToString
-                            rrr = Val(MSF2.TextMatrix(KK2 + KKL, 2)) - Val(MSF2.TextMatrix(KK2 + KKL, 4))
-                            MSF2.TextMatrix(KK2 + KKL, 14) = rrr.ToString
-                            MSF2.TextMatrix(KK2 + KKL, 15) = r21.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 12) = docNo.ToString
+                            balanceQty = Val(MSF2.TextMatrix(lotRow + rowOffset, 2)) - Val(MSF2.TextMatrix(lotRow + rowOffset, 4))
+                            MSF2.TextMatrix(lotRow + rowOffset, 14) = balanceQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 15) = itemCode.ToString
 
 
-                            MSF2.TextMatrix(KK2 + KKL, 17) = rvw.ToString
-                            MSF2.TextMatrix(KK2 + KKL, 19) = rd
-                            MSF2.TextMatrix(KK2 + KKL, 20) = rr.ToString
-                            MSF2.TextMatrix(KK2 + KKL, 21) = ro.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 17) = poNo.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 19) = returnQty
+                            MSF2.TextMatrix(lotRow + rowOffset, 20) = entNo.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 21) = poEntNo.ToString
 
-                            MSF2.TextMatrix(KK2 + KKL, 22) = rsf.ToString
-                            MSF2.TextMatrix(KK2 + KKL, 23) = rfs.ToString
-                            MSF2.TextMatrix(KK2 + KKL, 24) = rbf.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 22) = recdQty.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 23) = newRate.ToString
+                            MSF2.TextMatrix(lotRow + rowOffset, 24) = purchIssueQty.ToString
 
-                            KK2 = KK2 + 1
+                            lotRow = lotRow + 1
 
                             MSF2.Rows = MSF2.Rows + 1
                             MSF2.Row = MSF2.Row + 1
