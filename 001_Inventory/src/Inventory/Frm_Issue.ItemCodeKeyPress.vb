@@ -12,21 +12,21 @@ Partial Public Class Frm_Issue
     ''' compares their total with Stock_Calculation. Other keys do nothing here.
     ''' </summary>
     Private Sub gridtxtitemcode_TKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles gridtxtitemcode.TKeyPress
-        Dim Mat As Integer
+        Dim cdItem As Integer
         Dim rowOffset As Integer
-        Dim lr As Integer
-        Dim cp As String
+        Dim lastFilledRow As Integer
+        Dim rowItemNo As String
         Dim i As Integer
         Dim j As Integer
         Dim gm As Integer
         Dim gm1 As Integer
         Dim lotRow As Integer
         Dim rt1 As Integer
-        Dim sn1 As Integer
-        Dim gg5 As Double
-        Dim tp As Double
-        Dim s7 As String
-        Dim s8 As String
+        Dim lotSerial As Integer
+        Dim recdTotal As Double
+        Dim tot As Double
+        Dim series As String
+        Dim minNo As String
         Dim stockQty, issuedQty, issueQty, rate, balanceQty, returnQty, recdQty, newRate, purchIssueQty As Double
         Dim docDate, docNo, itemCode, poNo, entNo, poEntNo As String
         Dim restoredStock, priorIssued As Double
@@ -91,11 +91,11 @@ Partial Public Class Frm_Issue
                 ' Duplicates are checked only for the last row of the item grid, against every row
                 ' above it. With 5 rows, row 4 is compared with rows 1 to 3. Editing an earlier
                 ' row skips the check.
-                lr = MSF1.Rows - 2
-                If MSF1.Row > lr Then
+                lastFilledRow = MSF1.Rows - 2
+                If MSF1.Row > lastFilledRow Then
                     For i = 1 To MSF1.Rows - 2
-                        cp = MSF1.TextMatrix(i, 2)
-                        If MSF1.TextMatrix(MSF1.Row, 2) = cp Then
+                        rowItemNo = MSF1.TextMatrix(i, 2)
+                        If MSF1.TextMatrix(MSF1.Row, 2) = rowItemNo Then
                             MsgBox("Item No. Can't Be Reapeted", MsgBoxStyle.OkOnly, MsgTitle)
                             gridtxtitemcode.TextBox1.Text = ""
                             gridtxtitemcode.gridvis()
@@ -392,8 +392,8 @@ Partial Public Class Frm_Issue
 
                     End If
 
-                    sn1 = 1
-                    gg5 = 0
+                    lotSerial = 1
+                    recdTotal = 0
 
                     ' Every copied lot adds one row to a grid that starts with two rows. Fewer
                     ' than three rows therefore means MSF3 held no lot for this item, and only
@@ -420,10 +420,10 @@ Partial Public Class Frm_Issue
 
                         ' Lots are appended in AutoNo order. Each one fills the current row, then
                         ' a row is added and the cursor moves down, so a blank row always follows
-                        ' the last lot. sn1 numbers the lots across all three queries.
+                        ' the last lot. lotSerial numbers the lots across all three queries.
                         Do While dr.Read = True
 
-                            MSF2.TextMatrix(MSF2.Row, 0) = sn1.ToString
+                            MSF2.TextMatrix(MSF2.Row, 0) = lotSerial.ToString
                             If Not Convert.ToString(dr.GetValue(0)) = " " And Not dr.IsDBNull(0) Then
                                 MSF2.TextMatrix(MSF2.Row, 2) = dr.GetDouble(0)
                             Else
@@ -494,7 +494,7 @@ Partial Public Class Frm_Issue
                             End If
                             MSF2.Rows = MSF2.Rows + 1
                             MSF2.Row = MSF2.Row + 1
-                            sn1 = sn1 + 1
+                            lotSerial = lotSerial + 1
                         Loop
                         cn.Close()
                         ' Inspected-receipt lots must be inspected on or before the issue date,
@@ -523,7 +523,7 @@ Partial Public Class Frm_Issue
                         dr = cmd.ExecuteReader
                         Do While dr.Read = True
 
-                            MSF2.TextMatrix(MSF2.Row, 0) = sn1.ToString
+                            MSF2.TextMatrix(MSF2.Row, 0) = lotSerial.ToString
 
                             If Not Convert.ToString(dr.GetValue(0)) = " " And Not dr.IsDBNull(0) Then
                                 MSF2.TextMatrix(MSF2.Row, 2) = dr.GetDouble(0)
@@ -536,14 +536,14 @@ Partial Public Class Frm_Issue
                                 MSF2.TextMatrix(MSF2.Row, 10) = ""
                             End If
                             If Not Convert.ToString(dr.GetValue(2)) = " " And Not dr.IsDBNull(2) Then
-                                s7 = dr.GetString(2)
+                                series = dr.GetString(2)
                             Else
-                                s7 = ""
+                                series = ""
                             End If
                             If Not Convert.ToString(dr.GetValue(3)) = " " And Not dr.IsDBNull(3) Then
-                                s8 = dr.GetInt64(3)
+                                minNo = dr.GetInt64(3)
                             Else
-                                s8 = ""
+                                minNo = ""
                             End If
 
                             If Not Convert.ToString(dr.GetValue(4)) = " " And Not dr.IsDBNull(4) Then
@@ -555,7 +555,7 @@ Partial Public Class Frm_Issue
 
                             ' Column 12 shows the series and the MIN number joined by one space;
                             ' either part may be blank.
-                            MSF2.TextMatrix(MSF2.Row, 12) = s7 & Space(1) & s8
+                            MSF2.TextMatrix(MSF2.Row, 12) = series & Space(1) & minNo
 
 
                             If Not Convert.ToString(dr.GetValue(5)) = " " And Not dr.IsDBNull(5) Then
@@ -629,7 +629,7 @@ Partial Public Class Frm_Issue
 
                             MSF2.Rows = MSF2.Rows + 1
                             MSF2.Row = MSF2.Row + 1
-                            sn1 = sn1 + 1
+                            lotSerial = lotSerial + 1
 
                         Loop
                         cn.Close()
@@ -655,7 +655,7 @@ Partial Public Class Frm_Issue
                         cmd.Parameters.AddWithValue("@itemno", gridtxtitemcode.TextBox1.Text)
                         dr = cmd.ExecuteReader
                         Do While dr.Read = True
-                            MSF2.TextMatrix(MSF2.Row, 0) = sn1.ToString
+                            MSF2.TextMatrix(MSF2.Row, 0) = lotSerial.ToString
                             If Not Convert.ToString(dr.GetValue(0)) = " " And Not dr.IsDBNull(0) Then
                                 MSF2.TextMatrix(MSF2.Row, 2) = dr.GetDouble(0)
                             Else
@@ -669,14 +669,14 @@ Partial Public Class Frm_Issue
                             End If
 
                             If Not Convert.ToString(dr.GetValue(2)) = " " And Not dr.IsDBNull(2) Then
-                                s7 = dr.GetString(2)
+                                series = dr.GetString(2)
                             Else
-                                s7 = ""
+                                series = ""
                             End If
                             If Not Convert.ToString(dr.GetValue(3)) = " " And Not dr.IsDBNull(3) Then
-                                s8 = dr.GetInt64(3)
+                                minNo = dr.GetInt64(3)
                             Else
-                                s8 = ""
+                                minNo = ""
                             End If
 
                             If Not Convert.ToString(dr.GetValue(4)) = " " And Not dr.IsDBNull(4) Then
@@ -686,7 +686,7 @@ Partial Public Class Frm_Issue
                             End If
 
 
-                            MSF2.TextMatrix(MSF2.Row, 12) = s7 & Space(1) & s8
+                            MSF2.TextMatrix(MSF2.Row, 12) = series & Space(1) & minNo
 
                             If Not Convert.ToString(dr.GetValue(5)) = " " And Not dr.IsDBNull(5) Then
                                 MSF2.TextMatrix(MSF2.Row, 15) = dr.GetInt64(5)
@@ -739,12 +739,12 @@ Partial Public Class Frm_Issue
                             Else
                                 MSF2.TextMatrix(MSF2.Row, 22) = 0
                             End If
-                            gg5 = gg5 + Val(MSF2.TextMatrix(MSF2.Row, 22))
-                            ' gg5 is zeroed before the opening-lot query and only added to here.
+                            recdTotal = recdTotal + Val(MSF2.TextMatrix(MSF2.Row, 22))
+                            ' recdTotal is zeroed before the opening-lot query and only added to here.
                             ' POQTY5 therefore ends as the sum of received quantities of the
                             ' finished-goods lots when any exist. Otherwise it keeps the value set
                             ' by the inspected-lot loop.
-                            POQTY5 = gg5
+                            POQTY5 = recdTotal
 
                             If Not Convert.ToString(dr.GetValue(13)) = " " And Not dr.IsDBNull(13) Then
                                 MSF2.TextMatrix(MSF2.Row, 23) = dr.GetDouble(13)
@@ -764,7 +764,7 @@ Partial Public Class Frm_Issue
                             End If
                             MSF2.Rows = MSF2.Rows + 1
                             MSF2.Row = MSF2.Row + 1
-                            sn1 = sn1 + 1
+                            lotSerial = lotSerial + 1
 
                         Loop
                         cn.Close()
@@ -776,13 +776,13 @@ Partial Public Class Frm_Issue
                     ' Lots of 40, 25.5 and 10 give 75.5. This sum, not the summary, is what is
                     ' checked against Final_Stock below.
                     rt1 = Val(MSF1.TextMatrix(MSF1.Row, 9))
-                    tp = 0
+                    tot = 0
                     For i = 1 To MSF2.Rows - 2
                         ' getting the textmatrix
-                        tp = tp + Val(MSF2.TextMatrix(i, 2))
+                        tot = tot + Val(MSF2.TextMatrix(i, 2))
                     Next
 
-                    MSF1.TextMatrix(MSF1.Row, 9) = tp
+                    MSF1.TextMatrix(MSF1.Row, 9) = tot
                 ElseIf lblmode.Text = "EDIT MODE" Then
                     MSF2.Rows = 1
                     MSF2.Rows = 2
@@ -874,7 +874,7 @@ Partial Public Class Frm_Issue
 
 
                 ' The internal item code is looked up again from column 2. CInt throws
-                ' OverflowException for values above Int32.MaxValue. If no item matches, Mat stays
+                ' OverflowException for values above Int32.MaxValue. If no item matches, cdItem stays
                 ' 0 and Stock_Calculation still runs with 0.
                 cmd = New SqlClient.SqlCommand("SELECT dbo.MstItm.cditem from Mstitm where itemno=@itemno", cn)
                 cmd.Parameters.AddWithValue("@itemno", MSF1.TextMatrix(MSF1.Row, 2).ToString)
@@ -882,10 +882,10 @@ Partial Public Class Frm_Issue
                 cn.Open()
                 dr = cmd.ExecuteReader()
                 If dr.Read Then
-                    Mat = CInt(dr(0).ToString())
+                    cdItem = CInt(dr(0).ToString())
                 End If
 
-                Stock_Calculation(Mat)
+                Stock_Calculation(cdItem)
                 ' Both sides go through Val and are rounded to two decimals first. A Final_Stock
                 ' of 75.499 formats to "75.50" and matches a grid total of 75.5.
                 If Val(VB6.Format(Val(MSF1.TextMatrix(MSF1.Row, 9)), "0.00").ToString) = Val(VB6.Format(Final_Stock, "0.00").ToString) Then
@@ -895,7 +895,7 @@ Partial Public Class Frm_Issue
                     ' cleared and the editor returns to column 2, so the item must be typed again.
                     ' Column 16 and the lot grid keep their values.
                     If MsgBox("Stock Not Matching .. Want To Generate Stock For This Item..", MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = vbYes Then
-                        GenerateItemFifo(Mat)
+                        GenerateItemFifo(cdItem)
                     End If
 
                     MSF1.TextMatrix(MSF1.Row, 2) = ""
