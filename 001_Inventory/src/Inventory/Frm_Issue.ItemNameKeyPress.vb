@@ -72,16 +72,16 @@ Partial Public Class Frm_Issue
             ' Rows above Rows - 2 hold items already entered. Only a row past them, the entry row,
             ' is checked for repeats; re-entering an existing row skips the check.
             If MSF1.Row > MSF1.Rows - 2 Then
-                Dim ppp As Integer
-                ppp = 1
-                For ppp = 1 To MSF1.Rows - 2
-                    If MSF1.TextMatrix(MSF1.Row, 4) = MSF1.TextMatrix(ppp, 4) Then
+                Dim itemRow As Integer
+                itemRow = 1
+                For itemRow = 1 To MSF1.Rows - 2
+                    If MSF1.TextMatrix(MSF1.Row, 4) = MSF1.TextMatrix(itemRow, 4) Then
                         MsgBox("Item Name Can't Be Reapeted", MsgBoxStyle.OkOnly, MsgTitle)
                         gridtxtitemname.TextBox1.Text = ""
                         gridtxtitemname.gridvis()
                         Exit Sub
                     End If
-                Next ppp
+                Next itemRow
                 ' With FIFO, input moves to quantity column 11 of the item grid. Otherwise it
                 ' moves to column 6 of the lot grid.
                 If cmblifofifo.Text = "FIFO" Then
@@ -252,63 +252,63 @@ Partial Public Class Frm_Issue
                     End If
                 End If
                 Dim ii As Integer
-                Dim jjjj As Integer
-                Dim kkk As Integer
-                jjjj = 1
+                Dim firstLot As Integer
+                Dim rowOffset As Integer
+                firstLot = 1
                 ii = 1
                 ' MSF3 holds lot rows keyed by CdItem in column 2. When any of them match this
                 ' row's CdItem, they are copied back into MSF2 and the database is not read again.
                 For ii = 1 To MSF3.Rows - 2
                     If MSF3.TextMatrix(ii, 2) = MSF1.TextMatrix(MSF1.Row, 16) Then
-                        If jjjj = 1 Then
+                        If firstLot = 1 Then
                             MSF2.Rows = 1
                             MSF2.Rows = 2
                         End If
-                        Dim uqty As Double
-                        Dim uuprice As Double
-                        Dim unqty As Double
-                        Dim uiqty As Double
-                        Dim lif As String
-                        Dim ue As String
-                        uqty = Val(MSF3.TextMatrix(ii, 4))
-                        uuprice = Val(MSF3.TextMatrix(ii, 6))
-                        unqty = Val(MSF3.TextMatrix(ii, 8))
-                        uiqty = Val(MSF3.TextMatrix(ii, 10))
-                        lif = MSF3.TextMatrix(ii, 12)
-                        ue = MSF3.TextMatrix(ii, 14)
-                        Dim urate As Double
-                        Dim upocd As String
-                        Dim main As String
-                        Dim uper As String
-                        Dim udat As Double
-                        urate = Val(uqty - uuprice)
-                        upocd = MSF3.TextMatrix(ii, 2)
-                        main = MSF3.TextMatrix(ii, 18)
-                        uper = MSF3.TextMatrix(ii, 17)
-                        udat = Val(MSF3.TextMatrix(ii, 19))
-                        ' kkk is set for every matching MSF3 row so that the target MSF2 row,
-                        ' ii + kkk, is the last (empty) row of MSF2.
-                        kkk = MSF2.Rows - 1 - ii
-                        MSF2.TextMatrix(ii + kkk, 2) = uqty.ToString
-                        MSF2.TextMatrix(ii + kkk, 4) = uuprice.ToString
-                        MSF2.TextMatrix(ii + kkk, 6) = unqty.ToString
-                        MSF2.TextMatrix(ii + kkk, 7) = unqty.ToString
-                        MSF2.TextMatrix(ii + kkk, 8) = uiqty.ToString
-                        MSF2.TextMatrix(ii + kkk, 10) = lif.ToString
-                        MSF2.TextMatrix(ii + kkk, 12) = ue.ToString
-                        MSF2.TextMatrix(ii + kkk, 14) = urate.ToString
-                        MSF2.TextMatrix(ii + kkk, 15) = upocd.ToString
-                        MSF2.TextMatrix(ii + kkk, 17) = main.ToString
-                        MSF2.TextMatrix(ii + kkk, 19) = udat
-                        MSF2.TextMatrix(ii + kkk, 20) = uper.ToString
+                        Dim stockQty As Double
+                        Dim issuedQty As Double
+                        Dim issueQty As Double
+                        Dim rate As Double
+                        Dim docDate As String
+                        Dim docNo As String
+                        stockQty = Val(MSF3.TextMatrix(ii, 4))
+                        issuedQty = Val(MSF3.TextMatrix(ii, 6))
+                        issueQty = Val(MSF3.TextMatrix(ii, 8))
+                        rate = Val(MSF3.TextMatrix(ii, 10))
+                        docDate = MSF3.TextMatrix(ii, 12)
+                        docNo = MSF3.TextMatrix(ii, 14)
+                        Dim balanceQty As Double
+                        Dim itemCode As String
+                        Dim poNo As String
+                        Dim entNo As String
+                        Dim returnQty As Double
+                        balanceQty = Val(stockQty - issuedQty)
+                        itemCode = MSF3.TextMatrix(ii, 2)
+                        poNo = MSF3.TextMatrix(ii, 18)
+                        entNo = MSF3.TextMatrix(ii, 17)
+                        returnQty = Val(MSF3.TextMatrix(ii, 19))
+                        ' rowOffset is set for every matching MSF3 row so that the target MSF2 row,
+                        ' ii + rowOffset, is the last (empty) row of MSF2.
+                        rowOffset = MSF2.Rows - 1 - ii
+                        MSF2.TextMatrix(ii + rowOffset, 2) = stockQty.ToString
+                        MSF2.TextMatrix(ii + rowOffset, 4) = issuedQty.ToString
+                        MSF2.TextMatrix(ii + rowOffset, 6) = issueQty.ToString
+                        MSF2.TextMatrix(ii + rowOffset, 7) = issueQty.ToString
+                        MSF2.TextMatrix(ii + rowOffset, 8) = rate.ToString
+                        MSF2.TextMatrix(ii + rowOffset, 10) = docDate.ToString
+                        MSF2.TextMatrix(ii + rowOffset, 12) = docNo.ToString
+                        MSF2.TextMatrix(ii + rowOffset, 14) = balanceQty.ToString
+                        MSF2.TextMatrix(ii + rowOffset, 15) = itemCode.ToString
+                        MSF2.TextMatrix(ii + rowOffset, 17) = poNo.ToString
+                        MSF2.TextMatrix(ii + rowOffset, 19) = returnQty
+                        MSF2.TextMatrix(ii + rowOffset, 20) = entNo.ToString
                         MSF2.Rows = MSF2.Rows + 1
                         MSF2.Row = MSF2.Row + 1
-                        jjjj = 0
+                        firstLot = 0
                     End If
                 Next ii
-                ' jjjj drops to 0 only after at least one MSF3 row was copied. In that case focus
+                ' firstLot drops to 0 only after at least one MSF3 row was copied. In that case focus
                 ' goes to the lot grid and the database reload below is skipped.
-                If jjjj = 0 Then
+                If firstLot = 0 Then
                     MSF2.Row = 1
                     MSF2.Col = 6
                     SetTextBox1()
@@ -422,9 +422,9 @@ Partial Public Class Frm_Issue
                             MSF2.TextMatrix(MSF2.Row, 2) = 0
                         End If
                         If (Not System.Convert.ToString(dr.GetValue(1)) = " ") And dr.IsDBNull(1) = False Then
-                            Dim udat As Date
-                            udat = dr.GetDateTime(1)
-                            MSF2.TextMatrix(MSF2.Row, 10) = VB6.Format(udat.Date, "dd/mm/yyyy")
+                            Dim docDate As Date
+                            docDate = dr.GetDateTime(1)
+                            MSF2.TextMatrix(MSF2.Row, 10) = VB6.Format(docDate.Date, "dd/mm/yyyy")
                         Else
                             MSF2.TextMatrix(MSF2.Row, 10) = ""
                         End If
@@ -436,21 +436,21 @@ Partial Public Class Frm_Issue
                             MSF2.TextMatrix(MSF2.Row, 11) = 0
                         End If
 
-                        Dim data As String
-                        Dim datum As String
+                        Dim series As String
+                        Dim minNo As String
                         If (Not System.Convert.ToString(dr.GetValue(2)) = " ") And dr.IsDBNull(2) = False Then
-                            data = dr.GetString(2)
+                            series = dr.GetString(2)
                         Else
-                            data = ""
+                            series = ""
                         End If
                         If (Not System.Convert.ToString(dr.GetValue(3)) = " ") And dr.IsDBNull(3) = False Then
-                            datum = dr.GetInt64(3)
+                            minNo = dr.GetInt64(3)
                         Else
-                            datum = ""
+                            minNo = ""
                         End If
                         ' Column 12 shows MIN series and number joined by one space. Example:
                         ' series A and number 42 give "A 42".
-                        MSF2.TextMatrix(MSF2.Row, 12) = data + Space(1) + datum
+                        MSF2.TextMatrix(MSF2.Row, 12) = series + Space(1) + minNo
                         If (Not System.Convert.ToString(dr.GetValue(4)) = " ") And dr.IsDBNull(4) = False Then
                             MSF2.TextMatrix(MSF2.Row, 8) = Format(dr.GetDouble(4), "0.00")
                         Else
@@ -547,32 +547,32 @@ Partial Public Class Frm_Issue
                             MSF2.TextMatrix(MSF2.Row, 2) = 0
                         End If
                         If (Not System.Convert.ToString(dr.GetValue(1)) = " ") And dr.IsDBNull(1) = False Then
-                            Dim udat As Date
-                            udat = dr.GetDateTime(1)
-                            MSF2.TextMatrix(MSF2.Row, 10) = VB6.Format(udat.Date, "dd/mm/yyyy")
+                            Dim docDate As Date
+                            docDate = dr.GetDateTime(1)
+                            MSF2.TextMatrix(MSF2.Row, 10) = VB6.Format(docDate.Date, "dd/mm/yyyy")
                         Else
                             MSF2.TextMatrix(MSF2.Row, 10) = ""
                         End If
-                        Dim data As String
-                        Dim datum As String
+                        Dim series As String
+                        Dim minNo As String
 
 
                         If (Not System.Convert.ToString(dr.GetValue(2)) = " ") And dr.IsDBNull(2) = False Then
-                            data = dr.GetString(2)
+                            series = dr.GetString(2)
                         Else
-                            data = ""
+                            series = ""
                         End If
                         If (Not System.Convert.ToString(dr.GetValue(3)) = " ") And dr.IsDBNull(3) = False Then
-                            datum = dr.GetInt64(3)
+                            minNo = dr.GetInt64(3)
                         Else
-                            datum = ""
+                            minNo = ""
                         End If
                         If (Not System.Convert.ToString(dr.GetValue(4)) = " ") And dr.IsDBNull(4) = False Then
                             MSF2.TextMatrix(MSF2.Row, 8) = Format(dr.GetDouble(4), "0.00")
                         Else
                             MSF2.TextMatrix(MSF2.Row, 8) = 0
                         End If
-                        MSF2.TextMatrix(MSF2.Row, 12) = data + Space(1) + datum
+                        MSF2.TextMatrix(MSF2.Row, 12) = series + Space(1) + minNo
                         If (Not System.Convert.ToString(dr.GetValue(5)) = " ") And dr.IsDBNull(5) = False Then
                             MSF2.TextMatrix(MSF2.Row, 15) = dr.GetInt64(5)
                         Else
@@ -676,77 +676,77 @@ Partial Public Class Frm_Issue
                 MSF2.Rows = 1
                 MSF2.Rows = 2
                 Dim w As Integer
-                Dim jjj As Integer
-                Dim PPPOQTY As Integer
-                jjj = 1
+                Dim lotRow As Integer
+                Dim rowOffset As Integer
+                lotRow = 1
                 w = 1
                 For w = 1 To MSF3.Rows - 2
                     If MSF1.TextMatrix(MSF1.Row, 16) = MSF3.TextMatrix(w, 2) Then
-                        Dim mqty As Double
-                        Dim mpqty As Double
-                        Dim mnoqty As Double
-                        Dim mnrate As Double
-                        Dim mlifofifo As String
-                        Dim menggm As String
-                        Dim mieggm As String
-                        Dim mpo As String
-                        Dim muqty As Double
-                        Dim mampt As Double
+                        Dim stockQty As Double
+                        Dim issuedQty As Double
+                        Dim issueQty As Double
+                        Dim recdQty As Double
+                        Dim docDate As String
+                        Dim docNo As String
+                        Dim itemCode As String
+                        Dim poNo As String
+                        Dim newRate As Double
+                        Dim rate As Double
                         Dim mamqty As Double
                         Dim ptotal As Double
-                        Dim macmx As String
-                        Dim mnewdat As String
+                        Dim entNo As String
+                        Dim poEntNo As String
                         Dim mnewper As String
-                        Dim mudat As Double
-                        Dim mampts As Double
+                        Dim returnQty As Double
+                        Dim purchIssueQty As Double
                         Dim mamqtys As Double
 
 
-                        mqty = Val(MSF3.TextMatrix(w, 4))
-                        mpqty = Val(MSF3.TextMatrix(w, 6))
-                        mnoqty = Val(MSF3.TextMatrix(w, 8))
-                        mampt = Val(MSF3.TextMatrix(w, 10))
-                        mlifofifo = MSF3.TextMatrix(w, 12)
-                        menggm = MSF3.TextMatrix(w, 14)
-                        mieggm = MSF3.TextMatrix(w, 2)
-                        mpo = MSF3.TextMatrix(w, 18)
-                        macmx = MSF3.TextMatrix(w, 17)
-                        mudat = Val(MSF3.TextMatrix(w, 19))
-                        mnewdat = MSF3.TextMatrix(w, 20)
-                        mnrate = Val(MSF3.TextMatrix(w, 21))
-                        muqty = Val(MSF3.TextMatrix(w, 22))
-                        mampts = Val(MSF3.TextMatrix(w, 23))
+                        stockQty = Val(MSF3.TextMatrix(w, 4))
+                        issuedQty = Val(MSF3.TextMatrix(w, 6))
+                        issueQty = Val(MSF3.TextMatrix(w, 8))
+                        rate = Val(MSF3.TextMatrix(w, 10))
+                        docDate = MSF3.TextMatrix(w, 12)
+                        docNo = MSF3.TextMatrix(w, 14)
+                        itemCode = MSF3.TextMatrix(w, 2)
+                        poNo = MSF3.TextMatrix(w, 18)
+                        entNo = MSF3.TextMatrix(w, 17)
+                        returnQty = Val(MSF3.TextMatrix(w, 19))
+                        poEntNo = MSF3.TextMatrix(w, 20)
+                        recdQty = Val(MSF3.TextMatrix(w, 21))
+                        newRate = Val(MSF3.TextMatrix(w, 22))
+                        purchIssueQty = Val(MSF3.TextMatrix(w, 23))
                         If w = 1 Then
-                            PPPOQTY = MSF2.Rows - 2
+                            rowOffset = MSF2.Rows - 2
                         End If
                         ' This row's own issued quantity (column 6) is added back to stock (column
                         ' 2) and taken off column 4. The current issue's quantity therefore counts
                         ' as available again while it is edited. Example: stock 40, column 4 60,
                         ' issued here 10 gives 50 and 50.
-                        MSF2.TextMatrix(jjj + PPPOQTY, 2) = mqty.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 4) = mpqty.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 6) = mnoqty.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 7) = mnoqty.ToString
-                        Dim zz As Double
-                        zz = Val(MSF2.TextMatrix(jjj + PPPOQTY, 2)) + Val(MSF2.TextMatrix(jjj + PPPOQTY, 6))
-                        MSF2.TextMatrix(jjj + PPPOQTY, 2) = zz.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 2) = stockQty.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 4) = issuedQty.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 6) = issueQty.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 7) = issueQty.ToString
+                        Dim restoredStock As Double
+                        restoredStock = Val(MSF2.TextMatrix(lotRow + rowOffset, 2)) + Val(MSF2.TextMatrix(lotRow + rowOffset, 6))
+                        MSF2.TextMatrix(lotRow + rowOffset, 2) = restoredStock.ToString
                         ' let1 is never reset in this handler, so it keeps adding the restored
                         ' stock across every row and every Enter press.
-                        let1 = let1 + zz
-                        MSF2.TextMatrix(jjj + PPPOQTY, 4) = (Val(MSF2.TextMatrix(jjj + PPPOQTY, 4)) - Val(MSF2.TextMatrix(jjj + PPPOQTY, 6))).ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 8) = mampt.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 10) = mlifofifo.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 12) = menggm.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 14) = (Val(MSF2.TextMatrix(jjj + PPPOQTY, 2)) - Val(MSF2.TextMatrix(jjj + PPPOQTY, 6))).ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 15) = mieggm.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 17) = mpo.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 19) = mudat
-                        MSF2.TextMatrix(jjj + PPPOQTY, 20) = macmx.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 21) = mnewdat.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 22) = mnrate.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 23) = muqty.ToString
-                        MSF2.TextMatrix(jjj + PPPOQTY, 24) = mampts.ToString
-                        jjj = jjj + 1
+                        let1 = let1 + restoredStock
+                        MSF2.TextMatrix(lotRow + rowOffset, 4) = (Val(MSF2.TextMatrix(lotRow + rowOffset, 4)) - Val(MSF2.TextMatrix(lotRow + rowOffset, 6))).ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 8) = rate.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 10) = docDate.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 12) = docNo.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 14) = (Val(MSF2.TextMatrix(lotRow + rowOffset, 2)) - Val(MSF2.TextMatrix(lotRow + rowOffset, 6))).ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 15) = itemCode.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 17) = poNo.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 19) = returnQty
+                        MSF2.TextMatrix(lotRow + rowOffset, 20) = entNo.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 21) = poEntNo.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 22) = recdQty.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 23) = newRate.ToString
+                        MSF2.TextMatrix(lotRow + rowOffset, 24) = purchIssueQty.ToString
+                        lotRow = lotRow + 1
                         MSF2.Rows = MSF2.Rows + 1
                         MSF2.Row = MSF2.Row + 1
                     End If
@@ -763,18 +763,18 @@ Partial Public Class Frm_Issue
                 MSF2.Col = 6
                 SetTextBox1()
             End If
-            Dim cd2 As Integer
+            Dim cdItem As Integer
             cmd = New SqlCommand("SELECT dbo.MstItm.cditem from Mstitm where itemnme=@itemname", cn)
             cmd.Parameters.AddWithValue("@itemname", MSF1.TextMatrix(MSF1.Row, 4).ToString)
             cn.Close()
             cn.Open()
             dr = cmd.ExecuteReader()
             If dr.Read() = True Then
-                ' If the name is not found, cd2 stays 0 and Stock_Calculation still runs with 0.
-                cd2 = CInt(dr.Item(0).ToString)
+                ' If the name is not found, cdItem stays 0 and Stock_Calculation still runs with 0.
+                cdItem = CInt(dr.Item(0).ToString)
 
             End If
-            Call Stock_Calculation(cd2)
+            Call Stock_Calculation(cdItem)
             Dim MBResult As MsgBoxResult
             ' Grid stock is compared with Final_Stock rounded to two decimals. Example: 75.004
             ' becomes 75.00 and matches a grid value of 75.00.
@@ -784,7 +784,7 @@ Partial Public Class Frm_Issue
                 ' The row is cleared whether or not the user chooses to regenerate, so the item
                 ' must be entered again to pick up new figures.
                 If MBResult = MsgBoxResult.Yes Then
-                    Call GenerateItemFifo(cd2)
+                    Call GenerateItemFifo(cdItem)
                 End If
                 MSF1.TextMatrix(MSF1.Row, 2) = ""
                 MSF1.TextMatrix(MSF1.Row, 4) = ""
