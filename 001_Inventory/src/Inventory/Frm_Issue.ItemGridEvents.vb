@@ -297,9 +297,9 @@ Partial Public Class Frm_Issue
         MSF2.Rows = 1
         MSF2.Rows = 2
 
-        Dim Rowcounter As Integer = 1
+        Dim firstLot As Integer = 1
         Dim ColCounter As Integer = 1
-        Dim rw As Integer = 1
+        Dim lotRow As Integer = 1
 
         ' Rows 1 to Rows - 2 skip the header and the trailing blank row. A receipt line matches
         ' when its column 2 equals column 16 of the selected MSF1 row.
@@ -307,92 +307,92 @@ Partial Public Class Frm_Issue
 
             If MSF3.TextMatrix(i, 2) = MSF1.TextMatrix(MSF1.Row, 16) Then
 
-                If Rowcounter = 1 Then
+                If firstLot = 1 Then
                     ' Setting Rows to 1 and then 2 drops the rows left from an earlier item before
                     ' the first match is written. With no match, MSF2 is left with no data rows.
                     MSF2.Rows = 1
                     MSF2.Rows = 2
                 End If
-                Dim rte As Integer
+                Dim rowOffset As Integer
                 ' Columns 4, 6, 8, 10 and 19 are converted to Double implicitly, so an empty or
                 ' non-numeric cell in any of them throws InvalidCastException. Columns 21 to 23 go
                 ' through Val and read as 0 instead.
-                Dim amt As Double = MSF3.TextMatrix(i, 4)
-                Dim price As Double = MSF3.TextMatrix(i, 6)
-                Dim Qty As Double = MSF3.TextMatrix(i, 8)
+                Dim stockQty As Double = MSF3.TextMatrix(i, 4)
+                Dim issuedQty As Double = MSF3.TextMatrix(i, 6)
+                Dim issueQty As Double = MSF3.TextMatrix(i, 8)
                 Dim rate As Double = MSF3.TextMatrix(i, 10)
-                Dim cst As String = MSF3.TextMatrix(i, 12)
-                Dim CMPCODE As String = MSF3.TextMatrix(i, 14)
-                Dim acqty As Double
-                Dim ActQty As String
-                Dim ICODE As String
-                ActQty = MSF3.TextMatrix(i, 17)
-                ICODE = MSF3.TextMatrix(i, 2)
+                Dim docDate As String = MSF3.TextMatrix(i, 12)
+                Dim docNo As String = MSF3.TextMatrix(i, 14)
+                Dim balanceQty As Double
+                Dim entNo As String
+                Dim itemCode As String
+                entNo = MSF3.TextMatrix(i, 17)
+                itemCode = MSF3.TextMatrix(i, 2)
 
-                Dim UNITCODE As String
-                UNITCODE = MSF3.TextMatrix(i, 18)
-                Dim SOID As Double
-                Dim SOBRID As String
-                Dim QTY1 As Double
-                Dim QTY2 As Double
-                Dim QTY3 As Double
-
-
-                QTY1 = Val(MSF3.TextMatrix(i, 21))
-                QTY2 = Val(MSF3.TextMatrix(i, 22))
-                QTY3 = Val(MSF3.TextMatrix(i, 23))
+                Dim poNo As String
+                poNo = MSF3.TextMatrix(i, 18)
+                Dim returnQty As Double
+                Dim poEntNo As String
+                Dim recdQty As Double
+                Dim newRate As Double
+                Dim purchIssueQty As Double
 
 
-                SOBRID = MSF3.TextMatrix(i, 20)
-                SOID = MSF3.TextMatrix(i, 19)
+                recdQty = Val(MSF3.TextMatrix(i, 21))
+                newRate = Val(MSF3.TextMatrix(i, 22))
+                purchIssueQty = Val(MSF3.TextMatrix(i, 23))
 
-                ' acqty is column 4 minus column 8 and lands in MSF2 column 14. For example, 100 -
+
+                poEntNo = MSF3.TextMatrix(i, 20)
+                returnQty = MSF3.TextMatrix(i, 19)
+
+                ' balanceQty is column 4 minus column 8 and lands in MSF2 column 14. For example, 100 -
                 ' 30 gives 70.
-                acqty = amt - Qty
+                balanceQty = stockQty - issueQty
 
                 If i = 1 Then
 
-                    ' MSF2 has just been reset to two rows, so rte works out to 0 and rows are
-                    ' written from row 1 down. If i = 1 does not match, rte keeps its default of
+                    ' MSF2 has just been reset to two rows, so rowOffset works out to 0 and rows are
+                    ' written from row 1 down. If i = 1 does not match, rowOffset keeps its default of
                     ' 0.
-                    rte = MSF2.Rows - 2
+                    rowOffset = MSF2.Rows - 2
 
                 End If
 
-                MSF2.TextMatrix(rw + rte, 2) = amt.ToString
-                MSF2.TextMatrix(rw + rte, 4) = price.ToString
-                MSF2.TextMatrix(rw + rte, 6) = Qty.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 2) = stockQty.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 4) = issuedQty.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 6) = issueQty.ToString
                 ' Column 7 gets the same quantity as column 6. Only column 6 is made current for
                 ' editing below.
-                MSF2.TextMatrix(rw + rte, 7) = Qty.ToString
-                MSF2.TextMatrix(rw + rte, 8) = rate.ToString
-                MSF2.TextMatrix(rw + rte, 10) = cst.ToString
-                MSF2.TextMatrix(rw + rte, 12) = CMPCODE
-                MSF2.TextMatrix(rw + rte, 14) = acqty.ToString
-                MSF2.TextMatrix(rw + rte, 15) = ICODE.ToString
-                MSF2.TextMatrix(rw + rte, 17) = UNITCODE.ToString
-                MSF2.TextMatrix(rw + rte, 19) = SOID
+                MSF2.TextMatrix(lotRow + rowOffset, 7) = issueQty.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 8) = rate.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 10) = docDate.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 12) = docNo
+                MSF2.TextMatrix(lotRow + rowOffset, 14) = balanceQty.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 15) = itemCode.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 17) = poNo.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 19) = returnQty
 
-                MSF2.TextMatrix(rw + rte, 20) = ActQty.ToString
-                MSF2.TextMatrix(rw + rte, 21) = SOBRID.ToString
-                MSF2.TextMatrix(rw + rte, 22) = QTY1.ToString
-                MSF2.TextMatrix(rw + rte, 23) = QTY2.ToString
-                MSF2.TextMatrix(rw + rte, 24) = QTY3.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 20) = entNo.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 21) = poEntNo.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 22) = recdQty.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 23) = newRate.ToString
+                MSF2.TextMatrix(lotRow + rowOffset, 24) = purchIssueQty.ToString
 
                 ' Each match adds a row, so one blank row always trails the data. Three matches
                 ' leave MSF2.Rows at 5: the header, three data rows and the blank row.
                 MSF2.Rows = MSF2.Rows + 1
                 MSF2.Row = MSF2.Row + 1
 
-                Rowcounter = 0
-                rw = rw + 1
+                firstLot = 0
+                lotRow = lotRow + 1
             End If
         Next
 
 
-        ' Rowcounter is 0 only after at least one match, so the first MSF2 quantity cell opens for
+        ' firstLot is 0 only after at least one match, so the first MSF2 quantity cell opens for
         ' editing only when lines were found.
-        If Rowcounter = 0 Then
+        If firstLot = 0 Then
             MSF2.Row = 1
             MSF2.Col = 6
 
