@@ -67,23 +67,23 @@ Namespace Inventory
                     Next
                     ''''''''''''' Total amount issue '''''''''
                     If MSF1.get_TextMatrix(MSF1.Row, 6) <> MSF1.get_TextMatrix(MSF1.Row, 7) Then
-                        Dim bp As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 24))
+                        Dim purchIssueQty As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 24))
                         ' When column 24 is zero or blank, column 22's current value is scaled by
                         ' issue over column 2; otherwise column 24 is the base. For example, base
                         ' 50, issue 3 and column 2 of 10 give 15.00.
-                        If bp = 0 Or bp = 0 Then
-                            Dim ba As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 22))
-                            Dim ar As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 6))
-                            Dim pr As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 2))
+                        If purchIssueQty = 0 Or purchIssueQty = 0 Then
+                            Dim recdQty As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 22))
+                            Dim issueQty As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 6))
+                            Dim stockQty As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 2))
                             ' Format rounds to two decimals as text, and that text is converted
                             ' back to Double.
-                            Dim ss As Double = Format(ba * ar / pr, "0.00")
+                            Dim ss As Double = Format(recdQty * issueQty / stockQty, "0.00")
                             MSF2.set_TextMatrix(MSF2.Row, 22, ss)
                         Else
                             Dim bar As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 24))
-                            Dim arr As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 6))
-                            Dim prr As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 2))
-                            Dim ssr As Double = Format(bar * arr / prr, "0.00")
+                            Dim issueQty As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 6))
+                            Dim stockQty As Double = Val(MSF2.get_TextMatrix(MSF2.Row, 2))
+                            Dim ssr As Double = Format(bar * issueQty / stockQty, "0.00")
                             MSF2.set_TextMatrix(MSF2.Row, 22, ssr)
                         End If
                     Else
@@ -100,60 +100,60 @@ Namespace Inventory
                     ' The MSF3 rebuild and the MSF1 totals run only on Enter in the last data row.
                     ' Other rows fall through to the move to the next MSF2 row.
                     If MSF2.Row = MSF2.Rows - 2 Then
-                        Dim ind As Integer
+                        Dim cdItem As Integer
                         Dim t As Integer = 1
                         Dim u As Integer = MSF2.Rows - 2
                         Dim s As Integer
-                        ' Only row 1's indent serial is removed. MSF3 rows for any other serial
+                        ' Only row 1's item code is removed. MSF3 rows for any other item code
                         ' present in MSF2 keep their earlier copies.
                         For s = 1 To u
-                            ind = MSF2.get_TextMatrix(s, 15) 'indent serial 
-                            Remo_Data(ind)
+                            cdItem = MSF2.get_TextMatrix(s, 15)
+                            Remo_Data(cdItem)
                             Exit For
                         Next
 
                         For t = 1 To MSF2.Rows - 2
-                            Dim isser, ico, code, des, uom, pqty, ts, ind1, aa, bod, dept As String
-                            Dim susp, rqty, capr, selp As Double
-                            ind1 = MSF2.get_TextMatrix(t, 15) 'indent serial 
-                            isser = MSF2.get_TextMatrix(t, 2) 'issue sno
-                            ico = MSF2.get_TextMatrix(t, 4) 'item code
-                            code = MSF2.get_TextMatrix(t, 6) 'item code
-                            des = MSF2.get_TextMatrix(t, 8) 'description
-                            uom = MSF2.get_TextMatrix(t, 10) 'uom
-                            ts = MSF2.get_TextMatrix(t, 12) 'uspp
-                            aa = MSF2.get_TextMatrix(t, 18) 'bodcode
-                            bod = MSF2.get_TextMatrix(t, 20) 'bodname
-                            dept = MSF2.get_TextMatrix(t, 17) 'dept
-                            susp = Val(MSF2.get_TextMatrix(t, 19)) 'susp
-                            pqty = MSF2.get_TextMatrix(t, 21)
-                            rqty = Val(MSF2.get_TextMatrix(t, 22))
-                            capr = Val(MSF2.get_TextMatrix(t, 23))
-                            selp = Val(MSF2.get_TextMatrix(t, 24))
-                            ' Po has no initializer, so Visual Basic keeps its value from one loop
+                            Dim stockQty, issuedQty, issueQty, rate, docDate, poEntNo, docNo, itemCode, inspectionEntNo, entNo, poNo As String
+                            Dim returnQty, recdQty, newRate, purchIssueQty As Double
+                            itemCode = MSF2.get_TextMatrix(t, 15)
+                            stockQty = MSF2.get_TextMatrix(t, 2)
+                            issuedQty = MSF2.get_TextMatrix(t, 4)
+                            issueQty = MSF2.get_TextMatrix(t, 6)
+                            rate = MSF2.get_TextMatrix(t, 8)
+                            docDate = MSF2.get_TextMatrix(t, 10)
+                            docNo = MSF2.get_TextMatrix(t, 12)
+                            inspectionEntNo = MSF2.get_TextMatrix(t, 18)
+                            entNo = MSF2.get_TextMatrix(t, 20)
+                            poNo = MSF2.get_TextMatrix(t, 17)
+                            returnQty = Val(MSF2.get_TextMatrix(t, 19))
+                            poEntNo = MSF2.get_TextMatrix(t, 21)
+                            recdQty = Val(MSF2.get_TextMatrix(t, 22))
+                            newRate = Val(MSF2.get_TextMatrix(t, 23))
+                            purchIssueQty = Val(MSF2.get_TextMatrix(t, 24))
+                            ' rowOffset has no initializer, so Visual Basic keeps its value from one loop
                             ' pass to the next. It is set once, at t = 1, to MSF3.Rows - 2.
-                            ' Because a row is added on every pass, t + po always lands on MSF3's
+                            ' Because a row is added on every pass, t + rowOffset always lands on MSF3's
                             ' trailing empty row.
-                            Dim po As Integer
+                            Dim rowOffset As Integer
                             If t = 1 Then
-                                po = MSF3.Rows - 2
+                                rowOffset = MSF3.Rows - 2
                             End If
-                            MSF3.set_TextMatrix(t + po, 0, seri)
-                            MSF3.set_TextMatrix(t + po, 2, ind1)
-                            MSF3.set_TextMatrix(t + po, 4, isser)
-                            MSF3.set_TextMatrix(t + po, 6, ico)
-                            MSF3.set_TextMatrix(t + po, 8, code)
-                            MSF3.set_TextMatrix(t + po, 10, des)
-                            MSF3.set_TextMatrix(t + po, 12, uom)
-                            MSF3.set_TextMatrix(t + po, 14, ts)
-                            MSF3.set_TextMatrix(t + po, 16, aa)
-                            MSF3.set_TextMatrix(t + po, 17, bod)
-                            MSF3.set_TextMatrix(t + po, 18, dept)
-                            MSF3.set_TextMatrix(t + po, 19, susp)
-                            MSF3.set_TextMatrix(t + po, 20, pqty)
-                            MSF3.set_TextMatrix(t + po, 21, rqty)
-                            MSF3.set_TextMatrix(t + po, 22, capr)
-                            MSF3.set_TextMatrix(t + po, 23, selp)
+                            MSF3.set_TextMatrix(t + rowOffset, 0, seri)
+                            MSF3.set_TextMatrix(t + rowOffset, 2, itemCode)
+                            MSF3.set_TextMatrix(t + rowOffset, 4, stockQty)
+                            MSF3.set_TextMatrix(t + rowOffset, 6, issuedQty)
+                            MSF3.set_TextMatrix(t + rowOffset, 8, issueQty)
+                            MSF3.set_TextMatrix(t + rowOffset, 10, rate)
+                            MSF3.set_TextMatrix(t + rowOffset, 12, docDate)
+                            MSF3.set_TextMatrix(t + rowOffset, 14, docNo)
+                            MSF3.set_TextMatrix(t + rowOffset, 16, inspectionEntNo)
+                            MSF3.set_TextMatrix(t + rowOffset, 17, entNo)
+                            MSF3.set_TextMatrix(t + rowOffset, 18, poNo)
+                            MSF3.set_TextMatrix(t + rowOffset, 19, returnQty)
+                            MSF3.set_TextMatrix(t + rowOffset, 20, poEntNo)
+                            MSF3.set_TextMatrix(t + rowOffset, 21, recdQty)
+                            MSF3.set_TextMatrix(t + rowOffset, 22, newRate)
+                            MSF3.set_TextMatrix(t + rowOffset, 23, purchIssueQty)
                             MSF3.Rows = MSF3.Rows + 1
                             MSF3.Row = MSF3.Row + 1
                             ' Seri is a form-level counter that is never reset here, so the column
@@ -183,55 +183,55 @@ Namespace Inventory
                         totissue = totissue + Val(MSF2.get_TextMatrix(j, 6))
                     Next
                     If MSF2.Row = MSF2.Rows - 2 Then
-                        Dim ind As Integer
+                        Dim cdItem As Integer
                         Dim t As Integer = 1
                         Dim u As Integer = MSF2.Rows - 2
                         Dim s As Integer
                         For s = 1 To u
-                            ind = MSF2.get_TextMatrix(s, 15) 'indent serial 
-                            Remo_Data(ind)
+                            cdItem = MSF2.get_TextMatrix(s, 15)
+                            Remo_Data(cdItem)
                             Exit For
                         Next
 
                         For t = 1 To MSF2.Rows - 2
-                            Dim isser, ico, code, des, uom, ts, ind1, aa, bod, dept As String
+                            Dim stockQty, issuedQty, issueQty, rate, docDate, docNo, itemCode, inspectionEntNo, entNo, poNo As String
                             Dim susp As String
-                            Dim price As Double
-                            ind1 = MSF2.get_TextMatrix(t, 15) 'indent serial 
-                            isser = MSF2.get_TextMatrix(t, 2) 'issue sno
-                            ico = MSF2.get_TextMatrix(t, 4) 'item code
-                            code = MSF2.get_TextMatrix(t, 6) 'item code
-                            des = MSF2.get_TextMatrix(t, 8) 'description
-                            uom = MSF2.get_TextMatrix(t, 10) 'uom
-                            ts = MSF2.get_TextMatrix(t, 12) 'uspp
-                            aa = MSF2.get_TextMatrix(t, 18) 'bodcode
-                            bod = MSF2.get_TextMatrix(t, 20) 'bodname
-                            dept = MSF2.get_TextMatrix(t, 17) 'dept
+                            Dim returnQty As Double
+                            itemCode = MSF2.get_TextMatrix(t, 15)
+                            stockQty = MSF2.get_TextMatrix(t, 2)
+                            issuedQty = MSF2.get_TextMatrix(t, 4)
+                            issueQty = MSF2.get_TextMatrix(t, 6)
+                            rate = MSF2.get_TextMatrix(t, 8)
+                            docDate = MSF2.get_TextMatrix(t, 10)
+                            docNo = MSF2.get_TextMatrix(t, 12)
+                            inspectionEntNo = MSF2.get_TextMatrix(t, 18)
+                            entNo = MSF2.get_TextMatrix(t, 20)
+                            poNo = MSF2.get_TextMatrix(t, 17)
                             ' In edit mode, column 7 is copied into MSF3 column 9 and column 19
                             ' into MSF3 column 19. MSF3 columns 20 to 23 are not written in this
                             ' mode.
                             susp = MSF2.get_TextMatrix(t, 7)
-                            price = MSF2.get_TextMatrix(t, 19)
-                            ' As in insert mode, po keeps its t = 1 value for the whole loop, so
+                            returnQty = MSF2.get_TextMatrix(t, 19)
+                            ' As in insert mode, rowOffset keeps its t = 1 value for the whole loop, so
                             ' each copy goes into the trailing row just before a new row is added.
-                            Dim po As Integer
+                            Dim rowOffset As Integer
                             If t = 1 Then
-                                po = MSF3.Rows - 2
+                                rowOffset = MSF3.Rows - 2
                             End If
 
-                            MSF3.set_TextMatrix(t + po, 0, seri)
-                            MSF3.set_TextMatrix(t + po, 2, ind1)
-                            MSF3.set_TextMatrix(t + po, 4, isser)
-                            MSF3.set_TextMatrix(t + po, 6, ico)
-                            MSF3.set_TextMatrix(t + po, 8, code)
-                            MSF3.set_TextMatrix(t + po, 9, susp)
-                            MSF3.set_TextMatrix(t + po, 10, des)
-                            MSF3.set_TextMatrix(t + po, 12, uom)
-                            MSF3.set_TextMatrix(t + po, 14, ts)
-                            MSF3.set_TextMatrix(t + po, 16, aa)
-                            MSF3.set_TextMatrix(t + po, 17, bod)
-                            MSF3.set_TextMatrix(t + po, 18, dept)
-                            MSF3.set_TextMatrix(t + po, 19, price)
+                            MSF3.set_TextMatrix(t + rowOffset, 0, seri)
+                            MSF3.set_TextMatrix(t + rowOffset, 2, itemCode)
+                            MSF3.set_TextMatrix(t + rowOffset, 4, stockQty)
+                            MSF3.set_TextMatrix(t + rowOffset, 6, issuedQty)
+                            MSF3.set_TextMatrix(t + rowOffset, 8, issueQty)
+                            MSF3.set_TextMatrix(t + rowOffset, 9, susp)
+                            MSF3.set_TextMatrix(t + rowOffset, 10, rate)
+                            MSF3.set_TextMatrix(t + rowOffset, 12, docDate)
+                            MSF3.set_TextMatrix(t + rowOffset, 14, docNo)
+                            MSF3.set_TextMatrix(t + rowOffset, 16, inspectionEntNo)
+                            MSF3.set_TextMatrix(t + rowOffset, 17, entNo)
+                            MSF3.set_TextMatrix(t + rowOffset, 18, poNo)
+                            MSF3.set_TextMatrix(t + rowOffset, 19, returnQty)
                             MSF3.Rows = MSF3.Rows + 1
                             MSF3.Row = MSF3.Row + 1
                             seri = seri + 1
@@ -278,14 +278,14 @@ Namespace Inventory
             End If
         End Sub
 
-        Private Sub Remo_Data(ByVal sno As Long)
+        Private Sub Remo_Data(ByVal cdItem As Long)
             Dim i As Long
             Dim j As Long
 Again:
 
             For i = 1 To MSF3.Rows - 1
                 j = MSF3.Rows - 1
-                If Val(MSF3.get_TextMatrix(i, 2)) = sno Then
+                If Val(MSF3.get_TextMatrix(i, 2)) = cdItem Then
 
                     ' With only the header and one data row, FlexGrid will not remove the last
                     ' non-fixed row. The grid is therefore shrunk to the header and grown again to
