@@ -18,13 +18,13 @@ Partial Public Class Frm_Issue
         If Asc(e.KeyChar) = Keys.Enter Then
             Dim Isquantity As Double : Dim Issuequantity As Double : Dim MinisIssue As Double
             Dim k, s, r As Integer
-            Dim Isb2, Isb1, Isb0, Isrem As Double
+            Dim Isb2, Isb1, lotBalance, Isrem As Double
             Dim Tamt As Double
-            Dim chk As Double
-            Dim Regular As Double
+            Dim totalAmt As Double
+            Dim balanceQty As Double
             Dim p As Double
             Dim Rate As Double
-            Dim isb9 As Double
+            Dim issueQty As Double
 
             ' The typed value goes into the cell before any check, so column 11 keeps it even when
             ' the check below rejects it.
@@ -68,31 +68,31 @@ Partial Public Class Frm_Issue
                         Exit Sub
                     End If
                     Dim LastIssueQtyStockdetail As Double
-                    k = 1 : Isb0 = 0
+                    k = 1 : lotBalance = 0
                     LastIssueQtyStockdetail = Val(MSF1.TextMatrix(MSF1.Row, 11))
                     ' Spreads the issue over the lots in row order, taking whole lots until the
                     ' rest fits in one. With lots of 10, 5 and 8 and 12 issued, the lots give 10,
                     ' 2 and 0, and keep balances of 0, 3 and 8.
                     For k = 1 To MSF2.Rows - 2
-                        Isb0 = Val(MSF2.TextMatrix(k, 2))
-                        If LastIssueQtyStockdetail >= Isb0 Then
-                            LastIssueQtyStockdetail = LastIssueQtyStockdetail - Isb0
-                            Isb0 = 0
-                            MSF2.TextMatrix(k, 6) = Isb0.ToString
+                        lotBalance = Val(MSF2.TextMatrix(k, 2))
+                        If LastIssueQtyStockdetail >= lotBalance Then
+                            LastIssueQtyStockdetail = LastIssueQtyStockdetail - lotBalance
+                            lotBalance = 0
+                            MSF2.TextMatrix(k, 6) = lotBalance.ToString
                         Else
-                            LastIssueQtyStockdetail = Isb0 - LastIssueQtyStockdetail
-                            Isb0 = LastIssueQtyStockdetail
-                            MSF2.TextMatrix(k, 6) = Isb0.ToString
+                            LastIssueQtyStockdetail = lotBalance - LastIssueQtyStockdetail
+                            lotBalance = LastIssueQtyStockdetail
+                            MSF2.TextMatrix(k, 6) = lotBalance.ToString
                             LastIssueQtyStockdetail = 0
                         End If
                         ' Up to here column 6 held what stays in the lot. From here it holds the
                         ' amount issued from the lot, copied to column 4, and column 14 gets the
                         ' balance left.
-                        isb9 = Val(MSF2.TextMatrix(k, 2)) - Val(MSF2.TextMatrix(k, 6))
-                        MSF2.TextMatrix(k, 6) = isb9.ToString
-                        MSF2.TextMatrix(k, 4) = isb9.ToString
-                        Regular = Val(MSF2.TextMatrix(k, 2)) - Val(MSF2.TextMatrix(k, 6))
-                        MSF2.TextMatrix(k, 14) = Regular.ToString
+                        issueQty = Val(MSF2.TextMatrix(k, 2)) - Val(MSF2.TextMatrix(k, 6))
+                        MSF2.TextMatrix(k, 6) = issueQty.ToString
+                        MSF2.TextMatrix(k, 4) = issueQty.ToString
+                        balanceQty = Val(MSF2.TextMatrix(k, 2)) - Val(MSF2.TextMatrix(k, 6))
+                        MSF2.TextMatrix(k, 14) = balanceQty.ToString
                     Next
 
                     ''----->. IF mapped issue record then check special condition
@@ -125,20 +125,20 @@ Partial Public Class Frm_Issue
                     MSF1.TextMatrix(MSF1.Row, 15) = Rtiss
 
                     '' Add Value
-                    Dim Isb8, Ratedet, valdet1, valdet2, Valdetail, lotQty, qty1 As Double
+                    Dim purchIssueQty, Ratedet, recdQty, valdet2, Valdetail, lotQty, qty1 As Double
                     '' Add Value
                     If MSF1.TextMatrix(MSF1.Row, 6) <> MSF1.TextMatrix(MSF1.Row, 7) Then
                         For p = 1 To MSF2.Rows - 2
                             '' Incorporated Additional Conditions For Values— 0= 0 & .00= 0
-                            Isb8 = Val(MSF2.TextMatrix(p, 24))
+                            purchIssueQty = Val(MSF2.TextMatrix(p, 24))
                             ' A zero in column 24 falls back to column 25. Either one is scaled by
                             ' the share of the lot that is issued, so 100 with 4 of 10 issued
                             ' gives 40.00.
-                            If Isb8 = 0 Or Isb8 = 0 Then
-                                valdet1 = Val(MSF2.TextMatrix(p, 25))
+                            If purchIssueQty = 0 Or purchIssueQty = 0 Then
+                                recdQty = Val(MSF2.TextMatrix(p, 25))
                                 qty1 = Val(MSF2.TextMatrix(p, 6))
                                 lotQty = Val(MSF2.TextMatrix(p, 2))
-                                Valdetail = Format(((valdet1 * qty1) / lotQty), "0.00")
+                                Valdetail = Format(((recdQty * qty1) / lotQty), "0.00")
                                 MSF2.TextMatrix(p, 22) = Valdetail
                             Else
                                 Rate = Val(MSF2.TextMatrix(p, 24))
@@ -159,19 +159,19 @@ Partial Public Class Frm_Issue
                     End If ' For Valued Category
 
                     ' IF Budget Permission is on 
-                    chk = 0
+                    totalAmt = 0
 
                     ' This totals column 15 over every MSF1 row, so the budget check sees the
                     ' whole entry.
                     For t = 1 To MSF1.Rows - 1
                         If Not IsDBNull(MSF1.TextMatrix(t, 15)) And MSF1.TextMatrix(t, 15) <> "" Then
-                            chk = chk + MSF1.TextMatrix(t, 15)
+                            totalAmt = totalAmt + MSF1.TextMatrix(t, 15)
                         End If
                     Next
 
                     ' Changed The Condition 
                     If Budget001 = 1 Then
-                        ChkBud_Val = ChkBud(Chk)
+                        ChkBud_Val = ChkBud(totalAmt)
                         ' Any positive result blocks the entry. Only 1 shows a message here.
                         If ChkBud_Val > 0 Then
                             If ChkBud_Val = 1 Then
@@ -215,68 +215,68 @@ Partial Public Class Frm_Issue
         ' passed to Remo_Data.
         Dim l As Integer
         Dim i As Integer
-        Dim R As Integer
+        Dim cdItem As Integer
         For i = 1 To MSF2.Rows - 2
-            R = Val(MSF2.TextMatrix(i, 15))
-            Call Remo_Data(R)
+            cdItem = Val(MSF2.TextMatrix(i, 15))
+            Call Remo_Data(cdItem)
         Next
         For i = 1 To MSF2.Rows - 2
-            Dim aItem2, accuracy, RecQty, BalRqty, Issueqty, uom As String
-            Dim ATotal, Arate As Double
-            Dim RamountB, amt As String
-            Dim last, cstprice, nop As Double
+            Dim itemCode, stockQty, issuedQty, rate, Issueqty, docNo As String
+            Dim inspectionEntNo, returnQty As Double
+            Dim poNo, docDate As String
+            Dim last, poEntNo, autoNo As Double
             Dim oldrate As Double
-            Dim a As Integer
+            Dim rowOffset As Integer
             '' ---> Changed
-            aItem2 = MSF2.TextMatrix(i, 15)
-            accuracy = MSF2.TextMatrix(i, 2)
-            RecQty = MSF2.TextMatrix(i, 4)
+            itemCode = MSF2.TextMatrix(i, 15)
+            stockQty = MSF2.TextMatrix(i, 2)
+            issuedQty = MSF2.TextMatrix(i, 4)
             Issueqty = MSF2.TextMatrix(i, 6)
-            BalRqty = MSF2.TextMatrix(i, 8)
-            amt = MSF2.TextMatrix(i, 10)
-            uom = MSF2.TextMatrix(i, 12)
+            rate = MSF2.TextMatrix(i, 8)
+            docDate = MSF2.TextMatrix(i, 10)
+            docNo = MSF2.TextMatrix(i, 12)
 
-            Arate = Val(MSF2.TextMatrix(i, 19))
+            returnQty = Val(MSF2.TextMatrix(i, 19))
 
             last = Val(MSF2.TextMatrix(i, 23))
             oldrate = Val(MSF2.TextMatrix(i, 22))
-            RamountB = MSF2.TextMatrix(i, 17)
+            poNo = MSF2.TextMatrix(i, 17)
             ' Columns 18 and 21 are converted without Val, so they must hold numbers, and this
             ' routine has no handler.
-            ATotal = MSF2.TextMatrix(i, 18)
-            cstprice = MSF2.TextMatrix(i, 21)
-            nop = Val(MSF2.TextMatrix(i, 11))
+            inspectionEntNo = MSF2.TextMatrix(i, 18)
+            poEntNo = MSF2.TextMatrix(i, 21)
+            autoNo = Val(MSF2.TextMatrix(i, 11))
 
             If i = 1 Then
-                ' a is set on the first pass only, because a local declared inside a VB loop
+                ' rowOffset is set on the first pass only, because a local declared inside a VB loop
                 ' without an initializer keeps its value between passes. Starting from Rows - 2
-                ' puts the first lot on the grid's last row: with 3 rows, a = 1 and lot 1 goes to
+                ' puts the first lot on the grid's last row: with 3 rows, rowOffset = 1 and lot 1 goes to
                 ' row 2.
-                a = MSF3.Rows - 2
+                rowOffset = MSF3.Rows - 2
             End If
-            MSF3.TextMatrix(i + a, 0) = MSF3.Row
-            MSF3.TextMatrix(i + a, 2) = aItem2
-            MSF3.TextMatrix(i + a, 4) = accuracy
-            MSF3.TextMatrix(i + a, 6) = RecQty
-            MSF3.TextMatrix(i + a, 8) = Issueqty
-            MSF3.TextMatrix(i + a, 10) = BalRqty
-            MSF3.TextMatrix(i + a, 12) = amt
+            MSF3.TextMatrix(i + rowOffset, 0) = MSF3.Row
+            MSF3.TextMatrix(i + rowOffset, 2) = itemCode
+            MSF3.TextMatrix(i + rowOffset, 4) = stockQty
+            MSF3.TextMatrix(i + rowOffset, 6) = issuedQty
+            MSF3.TextMatrix(i + rowOffset, 8) = Issueqty
+            MSF3.TextMatrix(i + rowOffset, 10) = rate
+            MSF3.TextMatrix(i + rowOffset, 12) = docDate
 
-            MSF3.TextMatrix(i + a, 13) = nop
-            MSF3.TextMatrix(i + a, 14) = uom
+            MSF3.TextMatrix(i + rowOffset, 13) = autoNo
+            MSF3.TextMatrix(i + rowOffset, 14) = docNo
 
-            MSF3.TextMatrix(i + a, 16) = ATotal
-            MSF3.TextMatrix(i + a, 17) = MSF2.TextMatrix(i, 20)
+            MSF3.TextMatrix(i + rowOffset, 16) = inspectionEntNo
+            MSF3.TextMatrix(i + rowOffset, 17) = MSF2.TextMatrix(i, 20)
 
-            MSF3.TextMatrix(i + a, 18) = RamountB
-            MSF3.TextMatrix(i + a, 19) = Arate
-            MSF3.TextMatrix(i + a, 20) = cstprice
+            MSF3.TextMatrix(i + rowOffset, 18) = poNo
+            MSF3.TextMatrix(i + rowOffset, 19) = returnQty
+            MSF3.TextMatrix(i + rowOffset, 20) = poEntNo
 
-            MSF3.TextMatrix(i + a, 21) = last
+            MSF3.TextMatrix(i + rowOffset, 21) = last
 
-            MSF3.TextMatrix(i + a, 22) = oldrate
+            MSF3.TextMatrix(i + rowOffset, 22) = oldrate
 
-            MSF3.TextMatrix(i + a, 23) = nop
+            MSF3.TextMatrix(i + rowOffset, 23) = autoNo
 
             ' A row is added after each write so that the next lot has a row to go to.
             MSF3.Rows = MSF3.Rows + 1
