@@ -33,20 +33,18 @@ Partial Public Class Frm_MIN
         Dim fnl_Amt As Double
         Dim geyentcode, looktrn As Integer
         Dim gynocode As Integer
-        Dim billdate, chaldate, minno1, minno2, minno3, minno4 As String
+        Dim billdate, chaldate As String
         Dim gypassdate As String
         ' fl is shared state and is set to 1 by the duplicate check below, so it must be reset
         ' before each save.
         chkEntryLock()
         fl = 0
         billdate = VB6.Format(mtbbilldate.Text, "dd/MMM/yyyy")
-        minno1 = VB6.Format(mtbmindate.Text, "dd/MMM/yyyy")
         chaldate = VB6.Format(mtbchlndate.Text, "dd/MMM/yyyy")
         gypassdate = VB6.Format(mtbgateentrydate.Text, "dd/MMM/yyyy")
 
-        Dim flx As Boolean
         Dim n, ipnt, irow, ivatrow, itotrow As Integer
-        Dim str1, ent, ss, ss1, series, sr_num As String
+        Dim ent, series, sr_num As String
         Dim validstr As String
 
         Dim tpr(), tpa As Double
@@ -56,44 +54,35 @@ Partial Public Class Frm_MIN
         Dim rstr As String = ""
         Dim voumst As String
         Dim strar() As String
-        Dim st3(), rstr1 As String
         Dim avlbamt, entvoucamt As Double
         Dim cmdst, Comd As String
-        Dim fnlamt1 As Double
-        Dim tup() As String
         Dim chk As Object
         Dim suppcd, ivtyp, slkcd, mothcode, acccode As Integer
         Dim strin As String
         Dim query As String
-        Dim FinalAmt, xa As Double
+        Dim FinalAmt As Double
         Dim UnitQty As Double
-        Dim Vch_No, Vch_No1, narrdescp, narrdata, qry, grpnt, grpnt1, grptyp1, grptyp As String
+        Dim Vch_No, narrdescp, narrdata, qry, grpnt, grptyp As String
         Dim amt, rate As String
         Dim x, xmst As Integer
         Dim jvno, jvjdt, prdcode As Integer
-        Dim Ent_No, vouno, msg, st4 As String
+        Dim Ent_No, vouno, msg As String
         Dim div_code, debtamt, crdtamt As Integer
         Dim prd_code As Integer
-        Dim tr, x1, x2 As Integer
-        Dim amt1, amt2 As Double
+        Dim tr As Integer
         Dim jvst, jvjdtst As String
         Dim Tranamt As Double
 
-        Dim st1, st2 As String
-        Dim dtc4 As DateTime
         Dim f, s, xt, vatapp As Integer
-        Dim n1 As Integer
-        Dim strin3, invno1, str As String
-        Dim dr3, dr2, dr7 As SqlDataReader
-        Dim dr4 As SqlDataReader
+        Dim str As String
         Dim lcnt As Integer
         Dim pendqty As Double
         Dim billby As Integer
         Dim billrcd As Integer
         Dim rtnno, grpmin As String
         Dim rtnqty As Double
-        Dim trnflg, disentryywise, inst1, currmyr, curmyr As String
-        Dim currmy, advntyr, advntmon, balst, amt3, st5 As String
+        Dim trnflg, disentryywise, currmyr, curmyr As String
+        Dim currmy, advntyr, advntmon, balst As String
         Dim grpinv, grppo, checkinv As String
         Dim virtuamt As Double
         Dim comncd, itmstat, billcheckstorageid As Integer
@@ -106,7 +95,7 @@ Partial Public Class Frm_MIN
         Dim res As Integer
         Dim unitapp As String
         Dim discrate As Double
-        Dim r, pndminst, grpstr1, grpstr2, MinEntno As String
+        Dim r, pndminst, MinEntno As String
         Dim min_type As String = ""
         Dim purgypno, gypno, purgyentno, gyentno As Integer
         Dim issueentno, issueno, iitmcd As Integer
@@ -116,13 +105,12 @@ Partial Public Class Frm_MIN
         Dim srr() As String
         Dim unitdcd As Integer
         Dim iitmst As String
-        Dim ientno, ipono, ipoentno, iitmcd1 As Integer
+        Dim ientno, ipono, ipoentno As Integer
         Dim supp_name, supp_add As String
         Dim rrecqty As Double
         Dim redcmd As String
         Dim recexe As Integer
         Dim sqlcmd As SqlCommand
-        Dim dr8 As SqlDataReader
         Dim chkAmount As Integer
 
         If ConCommit.State = ConnectionState.Closed Then
@@ -652,7 +640,7 @@ Partial Public Class Frm_MIN
                 CmdCommit.Parameters.Clear()
                 CmdCommit.Parameters.AddWithValue("@EntNo", txtcode.Text)
                 CmdCommit.Connection = ConCommit
-                x2 = CmdCommit.ExecuteNonQuery()
+                CmdCommit.ExecuteNonQuery()
 
                 ' This repeats the reset done before the lines were inserted. It now also covers
                 ' the line rows written by this save.
