@@ -24,6 +24,10 @@ Friend Module Session
         Raise(company.DGV, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Dim main As MDIParent1 = Global.My.MyProject.Forms.MDIParent1
         Assert.True(WaitFor(Function() main.Visible), "MDIParent1 did not open")
+        ' The main window's timers first tick a tenth of a second (Timer2) and a second (Timer1) after it opens,
+        ' and each closes the shared connection. Waiting for both keeps those ticks off the readers that the
+        ' test's screens hold open over their questions; Timer1 ticks again a minute later, Timer2 in ten seconds.
+        Assert.True(WaitFor(Function() main.Timer1.Interval = 60000 AndAlso main.Timer2.Interval = 10000), "the main window's timers did not tick")
         Return main
     End Function
 

@@ -22,7 +22,12 @@ Friend Module Ui
         t.IsBackground = True
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
-        If Not t.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("the screen did not finish")
+        If Not t.Join(TimeSpan.FromMinutes(3)) Then
+            ' A thread left waiting in a dialog would go on running its main window's timers, which close the
+            ' shared connection under the tests that follow.
+            t.Abort()
+            Throw New TimeoutException("the screen did not finish")
+        End If
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
     End Sub
 
