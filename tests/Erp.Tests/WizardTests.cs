@@ -241,7 +241,8 @@ namespace Erp.Tests
             Xamarin.Essentials.Connectivity.SetNetworkAccess(Xamarin.Essentials.NetworkAccess.Internet);
             StandInPlatform.Invoke(() => ((MainPage)s.App.MainPage).NavigateTo(MenuItemType.Inicio));
             var home = (HomePage)s.Page;
-            s.Until(() => s.Db.Table<PendingAPIQuery>().CountAsync().Result == 0);
+            // The app retries a post that fails to reach the server after 3, 9 and 27 seconds.
+            s.Until(() => s.Db.Table<PendingAPIQuery>().CountAsync().Result == 0, 60);
             Assert.Equal("BIE despejada", (string)s.Rows("Tarea").First(t => Int(t, "Id") == 501)["Observaciones"]);
             s.Until(() => !home.ViewModel.PendingQueriesEnabled);
         }
