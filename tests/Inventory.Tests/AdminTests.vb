@@ -19,13 +19,7 @@ Public Class AdminTests
         lf.txtpassword.Text = password
         Dim said = Answering(Sub() lf.btnlogin.PerformClick())
         Assert.Empty(said)
-        Dim company As CompanyDetails = Global.My.MyProject.Forms.CompanyDetails
-        Assert.True(WaitFor(Function() company.Visible AndAlso company.DGV.Rows.Count > 0), "CompanyDetails did not list a company")
-        company.DGV.CurrentCell = company.DGV.Rows(0).Cells(0)
-        Raise(company.DGV, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-        Dim main As MDIParent1 = Global.My.MyProject.Forms.MDIParent1
-        Assert.True(WaitFor(Function() main.Visible), "MDIParent1 did not open")
-        Return main
+        Return OpenMain()
     End Function
 
     <Fact>

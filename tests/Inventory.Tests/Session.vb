@@ -18,6 +18,11 @@ Friend Module Session
         lf.txtuserid.Text = "admin"
         lf.txtpassword.Text = "admin"
         lf.btnlogin.PerformClick()
+        Return OpenMain()
+    End Function
+
+    ''' <summary>After a login: picks the first company in CompanyDetails and returns the main window once its timers have first ticked.</summary>
+    Function OpenMain() As MDIParent1
         Dim company As CompanyDetails = Global.My.MyProject.Forms.CompanyDetails
         Assert.True(WaitFor(Function() company.Visible AndAlso company.DGV.Rows.Count > 0), "CompanyDetails did not list a company")
         company.DGV.CurrentCell = company.DGV.Rows(0).Cells(0)
