@@ -551,8 +551,8 @@ Partial Public Class Frm_GetPassReturn
             DateTimePicker1.Enabled = False
             gridtxtentno.Visible = False
         End If
-        btnsave1.Enabled = True
-        btndelete1.Enabled = True
+        btnsave1.Enabled = IIf(URights.Add = UR.NotAllowed, False, True)
+        btndelete1.Enabled = IIf(URights.Del = UR.NotAllowed, False, True)
     End Sub
 
 End Class

@@ -123,7 +123,7 @@ Partial Public Class Frm_Issue
 
         gridtxtissueseries.TextBox1.Focus()
 
-        btnsave1.Enabled = True
+        btnsave1.Enabled = IIf(URights.Add = 0, False, True)
 
 
         MSF2.Visible = False
