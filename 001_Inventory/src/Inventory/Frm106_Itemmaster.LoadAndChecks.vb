@@ -349,7 +349,7 @@ Partial Public Class Frm106_Itemmaster
             If cmbAPA.Text = "Approved" Then
                 sql = "select ItemNo,ItemNme ,cditem from MstItm where Approve=1 and Data='ITM'order by ItemNme "
                 btndelete1.Enabled = IIf(URights.Del = "1", True, False)
-                btnsave1.Enabled = True
+                btnsave1.Enabled = IIf(URights.Add = "1", True, False)
             ElseIf cmbAPA.Text = "Pending" Then
                 ' A NULL Approve counts as pending, not approved.
                 sql = "select ItemNo,ItemNme,cditem  from MstItm where isnull(Approve,0)<>1  and   Data='ITM' order by ItemNme "
