@@ -246,5 +246,33 @@ namespace Erp.Tests
             Assert.Equal("BIE despejada", (string)s.Rows("Tarea").First(t => Int(t, "Id") == 501)["Observaciones"]);
             s.Until(() => !home.ViewModel.PendingQueriesEnabled);
         }
+
+        [Fact]
+        public void AQueuedPostOutlivesAnExpiredSessionAndIsSentAfterTheNextLogin()
+        {
+            using var s = new AppSession();
+            var tabs = OpenTask(s, 501);
+            var details = (UserTaskDetailsViewModel)tabs.Children[0].BindingContext;
+            Xamarin.Essentials.Connectivity.SetNetworkAccess(Xamarin.Essentials.NetworkAccess.None);
+            details.UserTask.Observaciones = "BIE despejada";
+            s.Click(ButtonOf(tabs.Children[0], "Guardar tarea"));
+            s.Until(() => s.Db.Table<PendingAPIQuery>().CountAsync().Result == 1);
+
+            // The session expires while offline: sending the queued post is answered 401 and the app goes back to login.
+            s.Server.EndSessions();
+            Xamarin.Essentials.Connectivity.SetNetworkAccess(Xamarin.Essentials.NetworkAccess.Internet);
+            StandInPlatform.Invoke(() => ((MainPage)s.App.MainPage).NavigateTo(MenuItemType.Inicio));
+            s.Until(() => s.Page is LoginPage, 60);
+            var entries = All(s.Page).OfType<Entry>().ToList();
+            entries[0].Text = "tecnico";
+            entries[1].Text = "secreto";
+            s.Click(ButtonOf(s.Page, "Entrar"));
+            s.Until(() => s.Page is LoadingPage);
+            var loading = (LoadingViewModel)s.Page.BindingContext;
+            s.Until(() => loading.ShowSuccessMessage && loading.IsNotBusy);
+            s.Click(ButtonOf(s.Page, "Continuar"));
+            s.Until(() => s.Page is HomePage);
+            s.Until(() => (string)s.Rows("Tarea").First(t => Int(t, "Id") == 501)["Observaciones"] == "BIE despejada", 60);
+        }
     }
 }

@@ -1414,7 +1414,7 @@ namespace Erp.Services
         #region Check in diferentes casos
 
         /// <summary>
-        /// Este método procesa el código de respuesta de los HTTP de tal forma que si la respuesta es el error de NO AUTORIZADO vacía las tablas y envía un mensaje que nos llevaría a la pantalla de LOGIN.
+        /// Este método procesa el código de respuesta de los HTTP de tal forma que si la respuesta es el error de NO AUTORIZADO vacía las tablas (salvo las peticiones pendientes) y envía un mensaje que nos llevaría a la pantalla de LOGIN.
         /// Si el error es INTERNAL DE SERVER nos dará el error de que el servidor no ha podido procesar nuestra petición.
         /// </summary>
         /// <param name="statusCode"></param>
@@ -1422,8 +1422,8 @@ namespace Erp.Services
         {
             if (statusCode == HttpStatusCode.Unauthorized)
             {
-                //Vaciar todas las tablas
-                Task.Run(async () => await DeleteAllTables());
+                //Vaciar todas las tablas salvo las peticiones pendientes, que se envían al volver a iniciar sesión
+                Task.Run(async () => { await DeleteAllGeneralDataTables(false); await DeleteAllFunctionalTables(); });
 
                 //Devolver al usuario a la pantalla de LOGIN
                 MessagingCenter.Send<object>(this, App.EVENT_LAUNCH_LOGIN_PAGE);
@@ -1437,7 +1437,7 @@ namespace Erp.Services
         }
         
         /// <summary>
-        /// Este método procesa el código de respuesta de los HTTP de tal forma que si la respuesta es el error de NO AUTORIZADO vacía las tablas y envía un mensaje que nos llevaría a la pantalla de LOGIN.
+        /// Este método procesa el código de respuesta de los HTTP de tal forma que si la respuesta es el error de NO AUTORIZADO vacía las tablas (salvo las peticiones pendientes), guarda la petición como pendiente y envía un mensaje que nos llevaría a la pantalla de LOGIN.
         /// Si el error es INTERNAL DE SERVER nos dará el error de que el servidor no ha podido procesar nuestra petición.
         /// En cualquier otro caso de error crea la petición en la base de datos para poder posteriormente enviarla y devuelve el error al llamador.
         /// </summary>
@@ -1448,8 +1448,11 @@ namespace Erp.Services
         {
             if (statusCode == HttpStatusCode.Unauthorized)
             {
-                //Vaciar todas las tablas
-                await DeleteAllTables();
+                //Vaciar todas las tablas salvo las peticiones pendientes, que se envían al volver a iniciar sesión
+                await DeleteAllGeneralDataTables(false);
+                await DeleteAllFunctionalTables();
+                //Guardar la petición en base de datos para enviarla tras volver a iniciar sesión
+                await CreatePendingAPIQuery(urlAPI, parameters);
 
                 //Devolver al usuario a la pantalla de LOGIN
                 MessagingCenter.Send<object>(this, App.EVENT_LAUNCH_LOGIN_PAGE);
@@ -1590,9 +1593,10 @@ namespace Erp.Services
         /// pendingquery, updatedata, survey, brand, model, equipment, equipment, equipmentfamily, equipmenttype, question, answeroption, zone
         /// </summary>
         /// <returns></returns>
-        protected async Task DeleteAllGeneralDataTables()
+        protected async Task DeleteAllGeneralDataTables(bool deletePendingAPIQueries = true)
         {
-            await DbConnection.DeleteAllAsync<PendingAPIQuery>();
+            if (deletePendingAPIQueries)
+                await DbConnection.DeleteAllAsync<PendingAPIQuery>();
             await DbConnection.DeleteAllAsync<UpdateData>();
 
             await DbConnection.DeleteAllAsync<Survey>();
