@@ -30,7 +30,7 @@ Partial Public Class Frm_GRNReport
         cnRep = New ADODB.Connection
         ' cnRep is a separate ADODB connection built from cn1's connection string. It reads the
         ' report data, while R_Set1 changes go through cn1 and cn.
-        cnRep.ConnectionString = cn1.ConnectionString.ToString & ";Password=PASSWORD_PLACEHOLDER;"
+        cnRep.ConnectionString = cn1.ConnectionString.ToString & ";Password=" & Sql_Password & ";"
         ' ADO timeouts are in seconds, so long report queries are allowed 100 seconds.
         cnRep.CommandTimeout = 100
         cnRep.ConnectionTimeout = 100

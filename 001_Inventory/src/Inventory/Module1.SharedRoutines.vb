@@ -142,8 +142,8 @@ Partial Module Module1
 
 
     Public AppName As String = My.Application.Info.Title.ToString
-    Public Sql_USERID As String = "Ralridor"
-    Public Sql_Password As String = "YOUR_SQL_PASSWORD"
+    Public Sql_USERID As String
+    Public Sql_Password As String
     Public devlop As String = "Ralridor Soft"
     Public dbnm01 As String = "tempdb"
     Public AccPeriodFromDt As String = ""
@@ -254,6 +254,8 @@ Partial Module Module1
         End If
 
         ServerName = INIRead(lastpath, "server", "server_nm", "")
+        Sql_USERID = INIRead(lastpath, "server", "user_id", "")
+        Sql_Password = INIRead(lastpath, "server", "password", "")
 
         If ServerName <> "" Then
             pcname = ServerName
