@@ -81,6 +81,21 @@ namespace ErpCommon.Tests
         }
 
         [Fact]
+        public void GridResultIdsListAnEntityWhoseTableNameHasASpace()
+        {
+            _h.Exec("create table [tst Order] (Order_Pid nvarchar(50) not null primary key, Item nvarchar(100))");
+            _h.Exec("insert into tbl_META_Entities (Entity_Pid, EntityName) values ('tst Order', 'Order')");
+            _h.Exec("insert into tbl_META_FieldInfo (FieldInfo_Pid, TableName, FieldName, FieldType, DataType) values ('tst Order.Order_Pid', 'tst Order', 'Order_Pid', 'PrimaryKey', 'nvarchar')");
+            _h.Exec("insert into [tst Order] (Order_Pid, Item) values ('O1', 'Pump'), ('O2', 'Valve')");
+            var o = _h.Run("<x:Property Name=\"Count\" Type=\"OutArgument(x:Int32)\" />",
+                "<Variable x:TypeArguments=\"scg:List(c:ErpEntity)\" Name=\"list\" />",
+                "<a:Entity_List EntityID=\"tst Order\" Result=\"[list]\"><a:Entity_List.GridResult><InArgument x:TypeArguments=\"x:Object\"><x:Array Type=\"x:Object\">" +
+                "<x:String>O1</x:String><x:String>O2</x:String></x:Array></InArgument></a:Entity_List.GridResult></a:Entity_List>" +
+                "<Assign To=\"[Count]\" Value=\"[list.Count]\" />");
+            Assert.Equal(2, o["Count"]);
+        }
+
+        [Fact]
         public void CreateSavesWithAutoCodeAndTriggersAddWorkflows()
         {
             DefineTrigger();

@@ -120,8 +120,8 @@ namespace Erp.Common.Workflow.Actions
                             parameters["@id" + i] = ids[i];
                         }
                         entities_ = entities_.Trim(new char[] { ',', ' ' });
-                        SQL = "select *,'" + entityPidColumn + "' as __pidColumn,'" + EntityID.Get(context) + "' as __entityName from " +
-                            EntityID.Get(context) + " where [" + entityPidColumn + "] in (" + entities_ + ")";
+                        SQL = "select *," + SqlLiteral(entityPidColumn) + " as __pidColumn," + SqlLiteral(EntityID.Get(context)) + " as __entityName from " +
+                            SqlName(EntityID.Get(context)) + " where " + SqlName(entityPidColumn) + " in (" + entities_ + ")";
                     }
                     SQL = SQL.Replace("@Users.CompanyID", "@CompanyID").Replace("@Users.UserID", "@UserID");
                     var dt = Util.GetDataConnection(context);
