@@ -38,9 +38,11 @@ Partial Public Class Frm109_ManufacturingEquipment
 
     ''' <summary>
     ''' Loads the clicked equipment row into the form and refills the raw material, supporting
-    ''' material and packaging grids. Cell 2 of the row holds the CdItem key.
+    ''' material and packaging grids. Cell 2 of the row holds the CdItem key. A click on the header
+    ''' row (RowIndex -1) is ignored.
     ''' </summary>
     Private Sub dgvitem_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvitem.CellClick
+        If e.RowIndex < 0 Then Exit Sub
 
         lblmode.Text = "EDIT MODE"
         TC1.Tag = 0

@@ -4,6 +4,8 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
     Inherits System.Windows.Forms.Form
 
     Private Sub dgvitem_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvitem.CellClick
+        ' A click on the header row (RowIndex -1) is ignored.
+        If e.RowIndex < 0 Then Exit Sub
         ' These settings apply even when the clicked row has no key and nothing is loaded.
         TxtFoot.Text = "" : txts.Text = ""
         lblmode.Text = "EDIT MODE"
