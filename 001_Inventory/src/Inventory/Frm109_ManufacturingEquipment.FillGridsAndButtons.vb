@@ -11,7 +11,7 @@ Partial Public Class Frm109_ManufacturingEquipment
         MSF.Rows = 2
         ' Only raw-material lines ('RMI') whose part number resolves to a 'PRODUCT GROUP' entry in
         ' MstGen are listed; parts without that match do not appear.
-        sql = "SELECT MstEQPL.PartNo, MstGen.Name, MstEQPL.Type, MstGen.Det1Eng, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo FROM MstEQPL INNER JOIN " & _
+        sql = "SELECT MstEQPL.PartNo, MstGen.Name, MstEQPL.Type, MstGen.Det1Eng, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo,MstEQPL.ItemCode FROM MstEQPL INNER JOIN " & _
               "MstGen ON MstEQPL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstEQPL.CdItem = MstItm.CdItem where MstEQPL.Data = 'RMI' AND MstGen.MstName = 'PRODUCT GROUP' and MstEQPL.CdItem='" & CdEqp.ToString & "'"
         cmd = New SqlCommand(sql, cn)
         ' Closing first keeps Open from throwing when the shared connection was left open by an
@@ -26,7 +26,7 @@ Partial Public Class Frm109_ManufacturingEquipment
         Do While dr1.Read
 
             ' Column 0 holds the running serial number; reader column i goes to grid column i + 1,
-            ' so AutoNo ends up in column 7.
+            ' so AutoNo ends up in column 7 and ItemCode, which the save writes back, in column 8.
             MSF.TextMatrix(MSF.Row, 0) = MSF.Row.ToString
             Dim temp As String
             Dim amt As Double
@@ -65,6 +65,11 @@ Partial Public Class Frm109_ManufacturingEquipment
                 temp = srn.ToString
                 MSF.TextMatrix(MSF.Row, 7) = temp.ToString
             End If
+            If Convert.ToString(dr1.GetValue(7)) <> " " And dr1.IsDBNull(7) = False Then
+                srn = dr1.GetInt64(7)
+                temp = srn.ToString
+                MSF.TextMatrix(MSF.Row, 8) = temp.ToString
+            End If
             MSF.Rows = MSF.Rows + 1
             MSF.Row = MSF.Row + 1
 
@@ -74,9 +79,10 @@ Partial Public Class Frm109_ManufacturingEquipment
 
         MSF1.Rows = 1
         MSF1.Rows = 2
-        ' Same layout as the raw-material grid but limited to direct-item lines ('DI').
-        sql = "SELECT MstEQPL.PartNo, MstGen.Name, MstEQPL.Type, MstGen.Det1Eng, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo FROM MstEQPL INNER JOIN " & _
-              "MstGen ON MstEQPL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstEQPL.CdItem = MstItm.CdItem where MstEQPL.Data = 'DI' AND MstGen.MstName = 'PRODUCT GROUP' and MstEQPL.CdItem='" & CdEqp.ToString & "'"
+        ' Direct-item lines ('DI') join MstItm by item number, as the packing lines do, and take
+        ' the unit from MstEQPL.
+        sql = "SELECT MstEQPL.PartNo, MstItm.ItemNmE, MstEQPL.Type, MstEQPL.Unit, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo,MstEQPL.ItemCode FROM MstEQPL INNER JOIN " & _
+              "MstItm ON MstEQPL.PartNo = MstItm.ItemNo where MstEQPL.Data = 'DI' and MstEQPL.CdItem='" & CdEqp.ToString & "'"
         cmd = New SqlCommand(sql, cn)
         cn.Close()
         cn.Open()
@@ -120,6 +126,11 @@ Partial Public Class Frm109_ManufacturingEquipment
                 temp = srn.ToString
                 MSF1.TextMatrix(MSF1.Row, 7) = temp.ToString
             End If
+            If Convert.ToString(dr1.GetValue(7)) <> " " And dr1.IsDBNull(7) = False Then
+                srn = dr1.GetInt64(7)
+                temp = srn.ToString
+                MSF1.TextMatrix(MSF1.Row, 8) = temp.ToString
+            End If
             MSF1.Rows = MSF1.Rows + 1
             MSF1.Row = MSF1.Row + 1
 
@@ -131,7 +142,7 @@ Partial Public Class Frm109_ManufacturingEquipment
         MSF2.Rows = 2
         ' Packing lines ('PAK') join MstItm by item number instead of MstGen, and take the unit
         ' from MstEQPL.
-        sql = "SELECT MstEQPL.PartNo, MstItm.ItemNmE, MstEQPL.Type, MstEQPL.Unit, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo FROM MstEQPL INNER JOIN " & _
+        sql = "SELECT MstEQPL.PartNo, MstItm.ItemNmE, MstEQPL.Type, MstEQPL.Unit, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo,MstEQPL.ItemCode FROM MstEQPL INNER JOIN " & _
               "MstItm ON MstEQPL.PartNo = MstItm.ItemNo where MstEQPL.Data = 'PAK'" & _
               " and MstEQPL.CdItem='" & CdEqp.ToString & "'"
 
@@ -177,6 +188,11 @@ Partial Public Class Frm109_ManufacturingEquipment
                 srn = dr1.GetInt64(6)
                 temp = srn.ToString
                 MSF2.TextMatrix(MSF2.Row, 7) = temp.ToString
+            End If
+            If Convert.ToString(dr1.GetValue(7)) <> " " And dr1.IsDBNull(7) = False Then
+                srn = dr1.GetInt64(7)
+                temp = srn.ToString
+                MSF2.TextMatrix(MSF2.Row, 8) = temp.ToString
             End If
             MSF2.Rows = MSF2.Rows + 1
             MSF2.Row = MSF2.Row + 1
