@@ -11,9 +11,9 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
         msf1.rows = 1
         msf1.rows = 2
         ' Grid columns here are 1 PartNo, 2 name, 3 CalculatingString, 4 Unit, 5 Qty, 6 Amount, 7
-        ' AutoNo and 9 Type. The join on CdItem only keeps parts whose equipment exists in MstItm.
-        ' The name comes from MstItm_1 by PartNo.
-        sql = "SELECT MstEQPL.PartNo, MstItm_1.ItemNmE, MstEQPL.Type, MstItm_1.Unit, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo, MstEQPL.CalculatingString " & _
+        ' AutoNo, 8 ItemCode and 9 Type. The join on CdItem only keeps parts whose equipment exists
+        ' in MstItm. The name comes from MstItm_1 by PartNo.
+        sql = "SELECT MstEQPL.PartNo, MstItm_1.ItemNmE, MstEQPL.Type, MstItm_1.Unit, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo, MstEQPL.CalculatingString, MstEQPL.ItemCode " & _
         "FROM MstEQPL INNER JOIN MstItm ON MstEQPL.CdItem = MstItm.CdItem INNER JOIN MstItm MstItm_1 ON MstEQPL.PartNo = MstItm_1.ItemNo where MstEQPL.Data = 'DI' and MstEQPL.CdItem='" & CdEqp.ToString & "'"
         cmd = New SqlClient.SqlCommand(sql, cn)
         ' Closing first ends any reader still open on the shared connection. Open on a connection
@@ -64,6 +64,11 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
                 str3 = dr1.GetString(7).ToString
                 msf1.TextMatrix(msf1.Row, 3) = str3.ToString
             End If
+            If Convert.ToString(dr1.GetValue(8)) <> " " And Not dr1.IsDBNull(8) Then
+                n = dr1.GetInt64(8)
+                str3 = n.ToString
+                msf1.TextMatrix(msf1.Row, 8) = str3.ToString
+            End If
             msf1.rows = msf1.rows + 1
             msf1.Row = msf1.Row + 1
         Loop
@@ -72,7 +77,7 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
     Private Sub fillgrid3(ByVal CdEqp As Integer)
         msf2.rows = 1
         msf2.rows = 2
-        sql = "SELECT MstEQPL.PartNo, MstItm.ItemNmE, MstEQPL.Type, MstEQPL.Unit, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo, MstEQPL.CalculatingString " & _
+        sql = "SELECT MstEQPL.PartNo, MstItm.ItemNmE, MstEQPL.Type, MstEQPL.Unit, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo, MstEQPL.CalculatingString, MstEQPL.ItemCode " & _
         "FROM MstEQPL INNER JOIN MstItm ON MstEQPL.PartNo = MstItm.ItemNo where MstEQPL.Data = 'PAK' and MstEQPL.CdItem='" & CdEqp.ToString & "'"
         cmd = New SqlClient.SqlCommand(sql, cn)
         cn.Close()
@@ -118,6 +123,11 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
             If Convert.ToString(dr1.GetValue(7)) <> " " And Not dr1.IsDBNull(7) Then
                 str3 = dr1.GetString(7).ToString
                 msf2.TextMatrix(msf2.Row, 3) = str3.ToString
+            End If
+            If Convert.ToString(dr1.GetValue(8)) <> " " And Not dr1.IsDBNull(8) Then
+                n = dr1.GetInt64(8)
+                str3 = n.ToString
+                msf2.TextMatrix(msf2.Row, 8) = str3.ToString
             End If
 
             msf2.rows = msf2.rows + 1

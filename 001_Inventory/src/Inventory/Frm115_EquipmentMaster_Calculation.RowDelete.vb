@@ -334,13 +334,12 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
     End Sub
 
     ''' <summary>
-    ''' This reload reads only seven columns, without ItemCode. Column 8 stays empty on this grid
-    ''' until the item is loaded again with Enter.
+    ''' This reload fills the same columns as loading the item with Enter, ItemCode in column 8.
     ''' </summary>
     Private Sub fillgrid1(ByVal CdEqp As Integer)
         MSF.Rows = 1 : MSF.Rows = 2
         ' CdEqp is an Integer, so the concatenated value can only contain digits.
-        sql = "SELECT MstEQPL.PartNo, MstGen.Name, MstEQPL.Type, MstGen.Det1Eng, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo FROM MstEQPL INNER JOIN MstGen ON MstEQPL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstEQPL.CdItem = MstItm.CdItem where MstEQPL.Data = 'RMI' AND MstGen.MstName = 'PRODUCT GROUP' and MstEQPL.CdItem='" & CdEqp.ToString() & "'"
+        sql = "SELECT MstEQPL.PartNo, MstGen.Name, MstEQPL.Type, MstGen.Det1Eng, MstEQPL.Qty, MstEQPL.Amount,MstEQPL.AutoNo,MstEQPL.ItemCode FROM MstEQPL INNER JOIN MstGen ON MstEQPL.PartNo = MstGen.MstID INNER JOIN MstItm ON MstEQPL.CdItem = MstItm.CdItem where MstEQPL.Data = 'RMI' AND MstGen.MstName = 'PRODUCT GROUP' and MstEQPL.CdItem='" & CdEqp.ToString() & "'"
         cmd = New SqlCommand(sql, cn)
         cn.Close()
         cn.Open()
@@ -357,6 +356,7 @@ Partial Public Class Frm115_EquipmentMaster_Calculation
             If Convert.ToString(dr1.GetValue(4)) <> " " And Not dr1.IsDBNull(4) Then amt = dr1.GetDouble(4) : MSF.set_TextMatrix(MSF.Row, 5, amt.ToString)
             If Convert.ToString(dr1.GetValue(5)) <> " " And Not dr1.IsDBNull(5) Then amt = dr1.GetDouble(5) : MSF.set_TextMatrix(MSF.Row, 6, amt.ToString)
             If Convert.ToString(dr1.GetValue(6)) <> " " And Not dr1.IsDBNull(6) Then strl = dr1.GetInt64(6) : strs = strl.ToString : MSF.set_TextMatrix(MSF.Row, 7, strs.ToString)
+            If Convert.ToString(dr1.GetValue(7)) <> " " And Not dr1.IsDBNull(7) Then strl = dr1.GetInt64(7) : strs = strl.ToString : MSF.set_TextMatrix(MSF.Row, 8, strs.ToString)
             MSF.Rows = MSF.Rows + 1 : MSF.Row = MSF.Row + 1
         End While
     End Sub
