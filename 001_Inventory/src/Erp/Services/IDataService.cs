@@ -37,7 +37,7 @@ namespace Erp.Services
         Task<bool> GetEquipmentDataAsync();
         Task<bool> SaveAllPendingAPIQueryAsync(PendingAPIQuery[] allPendingAPIQueries);
         Task DropAllTables();
-        Task DeleteAllTables();
+        Task DeleteAllTables(bool deletePendingAPIQueries = true);
         Task CreateAllTables();
         Task ResetAllTables();
     }

@@ -1423,7 +1423,7 @@ namespace Erp.Services
             if (statusCode == HttpStatusCode.Unauthorized)
             {
                 //Vaciar todas las tablas salvo las peticiones pendientes, que se envían al volver a iniciar sesión
-                Task.Run(async () => { await DeleteAllGeneralDataTables(false); await DeleteAllFunctionalTables(); });
+                Task.Run(async () => await DeleteAllTables(false));
 
                 //Devolver al usuario a la pantalla de LOGIN
                 MessagingCenter.Send<object>(this, App.EVENT_LAUNCH_LOGIN_PAGE);
@@ -1449,8 +1449,7 @@ namespace Erp.Services
             if (statusCode == HttpStatusCode.Unauthorized)
             {
                 //Vaciar todas las tablas salvo las peticiones pendientes, que se envían al volver a iniciar sesión
-                await DeleteAllGeneralDataTables(false);
-                await DeleteAllFunctionalTables();
+                await DeleteAllTables(false);
                 //Guardar la petición en base de datos para enviarla tras volver a iniciar sesión
                 await CreatePendingAPIQuery(urlAPI, parameters);
 
@@ -1534,9 +1533,9 @@ namespace Erp.Services
         /// Método que VACÍA todas las tablas
         /// </summary>
         /// <returns></returns>
-        public async Task DeleteAllTables()
+        public async Task DeleteAllTables(bool deletePendingAPIQueries = true)
         {
-            await DeleteAllGeneralDataTables();
+            await DeleteAllGeneralDataTables(deletePendingAPIQueries);
 
             await DeleteAllFunctionalTables();
         }
@@ -1593,7 +1592,7 @@ namespace Erp.Services
         /// pendingquery, updatedata, survey, brand, model, equipment, equipment, equipmentfamily, equipmenttype, question, answeroption, zone
         /// </summary>
         /// <returns></returns>
-        protected async Task DeleteAllGeneralDataTables(bool deletePendingAPIQueries = true)
+        protected async Task DeleteAllGeneralDataTables(bool deletePendingAPIQueries)
         {
             if (deletePendingAPIQueries)
                 await DbConnection.DeleteAllAsync<PendingAPIQuery>();
