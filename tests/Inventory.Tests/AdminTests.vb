@@ -22,6 +22,20 @@ Public Class AdminTests
         Return OpenMain()
     End Function
 
+    ''' <summary>
+    ''' Adds clerk user <paramref name="cdUser"/> (password c1) who may open one menu and, when <paramref name="allowed"/>,
+    ''' add, edit, delete and print there; runs <paramref name="body"/> on a screen thread logged in as the clerk; then removes the clerk.
+    ''' </summary>
+    Shared Sub AsClerk(host As InventoryHost, cdUser As Integer, menuId As Integer, allowed As Boolean, body As Action(Of MDIParent1))
+        host.Exec("insert into MstAddUser (CdUser, UserNm, Pwd, UserTy, Desig, Host) values (@p0, @p1, @p2, 'User', 'Clerk', 1)", cdUser, "clerk" & cdUser, New KS002.Class1().EncryptText("c1", "ENCRYPTION_KEY_PLACEHOLDER"))
+        host.Exec("insert into URights (UserID, MenuID, YearID, BranchID, CmpID, Fshow, UAdd, UModify, UDelete, UView, Uprinting, POAppLim, moduletype) values (@p0, @p1, 1, '1', 1, 1, @p2, @p2, @p2, 1, @p2, 0, 1)", cdUser, menuId, If(allowed, 1, 0))
+        Try
+            Ui.Run(Sub() body(LogInAs("clerk" & cdUser, "c1")))
+        Finally
+            host.Exec("delete from MstAddUser where CdUser = @p0; delete from URights where UserID = @p0", cdUser)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Add_user_stores_users_with_the_password_cipher_and_the_user_changes_the_password()
         Ui.Run(Sub()

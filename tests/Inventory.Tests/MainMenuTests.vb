@@ -73,18 +73,12 @@ Public Class MainMenuTests
 
     <Fact>
     Public Sub Tender_does_not_open_the_work_order_screen_for_a_user_without_its_right()
-        host.Exec("insert into MstAddUser (CdUser, UserNm, Pwd, UserTy, Desig, Host) values (9601, 'tenderclerk', @p0, 'User', 'Clerk', 1)", New KS002.Class1().EncryptText("t1", "ENCRYPTION_KEY_PLACEHOLDER"))
         ' The clerk may open the purchase/sale status screen only, so the company is listed at login.
-        host.Exec("insert into URights (UserID, MenuID, YearID, BranchID, CmpID, Fshow, UAdd, UModify, UDelete, UView, Uprinting, POAppLim, moduletype) values (9601, 721, 1, '1', 1, 1, 1, 1, 1, 1, 1, 0, 1)")
-        Try
-            Ui.Run(Sub()
-                       Dim main As MDIParent1 = AdminTests.LogInAs("tenderclerk", "t1")
-                       Messages(Sub() main.TenderToolStripMenuItem.PerformClick())
-                       Assert.Empty(main.MdiChildren.OfType(Of Frm_NewWorkOrder)().Where(Function(f) f.Visible))
-                       LogOff(main)
-                   End Sub)
-        Finally
-            host.Exec("delete from MstAddUser where CdUser = 9601; delete from URights where UserID = 9601")
-        End Try
+        AdminTests.AsClerk(host, 9601, 721, True,
+                           Sub(main)
+                               Messages(Sub() main.TenderToolStripMenuItem.PerformClick())
+                               Assert.Empty(main.MdiChildren.OfType(Of Frm_NewWorkOrder)().Where(Function(f) f.Visible))
+                               LogOff(main)
+                           End Sub)
     End Sub
 End Class

@@ -226,9 +226,14 @@ Friend Module MaskedKeys
     ''' handle), Mono's MaskedTextBox.OnKeyPress skips it; so the event is raised here as .NET raises it.
     ''' </summary>
     Sub MaskedKeyPress(c As MaskedTextBox, ch As Char)
-        Dim key = GetType(Control).GetField("KeyPressEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        Dim events = CType(GetType(ComponentModel.Component).GetProperty("Events", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(c), ComponentModel.EventHandlerList)
-        Dim handler = CType(events(key), KeyPressEventHandler)
+        Dim handler = CType(EventHandlerOf(c, GetType(Control), "KeyPressEvent"), KeyPressEventHandler)
         If handler IsNot Nothing Then handler(c, New KeyPressEventArgs(ch))
     End Sub
+
+    ''' <summary>The handlers attached to a control's event, found by the key field that <paramref name="owner"/> declares for it, for raising an event as .NET raises it where Mono does not.</summary>
+    Function EventHandlerOf(c As Control, owner As Type, keyField As String) As [Delegate]
+        Dim key = owner.GetField(keyField, Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Dim events = CType(GetType(ComponentModel.Component).GetProperty("Events", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(c), ComponentModel.EventHandlerList)
+        Return events(key)
+    End Function
 End Module

@@ -138,21 +138,15 @@ Public Class StoresTests
     <Fact>
     Public Sub Issue_cleared_keeps_save_off_for_a_user_without_the_add_right()
         ' The clerk may open the issue screen only: no add, edit or delete.
-        host.Exec("insert into MstAddUser (CdUser, UserNm, Pwd, UserTy, Desig, Host) values (9611, 'issueviewer', @p0, 'User', 'Clerk', 1)", New KS002.Class1().EncryptText("v1", "ENCRYPTION_KEY_PLACEHOLDER"))
-        host.Exec("insert into URights (UserID, MenuID, YearID, BranchID, CmpID, Fshow, UAdd, UModify, UDelete, UView, Uprinting, POAppLim, moduletype) values (9611, 209, 1, '1', 1, 1, 0, 0, 0, 1, 0, 0, 1)")
-        Try
-            Ui.Run(Sub()
-                       Dim main As MDIParent1 = AdminTests.LogInAs("issueviewer", "v1")
-                       Dim f = Open(Of Frm_Issue)(main, main.IssueToolStripMenuItem1)
-                       Assert.False(f.btnsave1.Enabled)
-                       f.clear()
-                       Assert.False(f.btnsave1.Enabled)
-                       f.Close()
-                       LogOff(main)
-                   End Sub)
-        Finally
-            host.Exec("delete from MstAddUser where CdUser = 9611; delete from URights where UserID = 9611")
-        End Try
+        AdminTests.AsClerk(host, 9611, 209, False,
+                           Sub(main)
+                               Dim f = Open(Of Frm_Issue)(main, main.IssueToolStripMenuItem1)
+                               Assert.False(f.btnsave1.Enabled)
+                               f.clear()
+                               Assert.False(f.btnsave1.Enabled)
+                               f.Close()
+                               LogOff(main)
+                           End Sub)
     End Sub
     <Fact>
     Public Sub Issue_without_a_date_asks_for_the_date()
@@ -235,21 +229,15 @@ Public Class StoresTests
     <Fact>
     Public Sub Gate_pass_new_keeps_save_and_delete_off_for_a_user_without_those_rights()
         ' The clerk may open the gate pass screen only: no add, edit or delete.
-        host.Exec("insert into MstAddUser (CdUser, UserNm, Pwd, UserTy, Desig, Host) values (9612, 'gpviewer', @p0, 'User', 'Clerk', 1)", New KS002.Class1().EncryptText("g1", "ENCRYPTION_KEY_PLACEHOLDER"))
-        host.Exec("insert into URights (UserID, MenuID, YearID, BranchID, CmpID, Fshow, UAdd, UModify, UDelete, UView, Uprinting, POAppLim, moduletype) values (9612, 211, 1, '1', 1, 1, 0, 0, 0, 1, 0, 0, 1)")
-        Try
-            Ui.Run(Sub()
-                       Dim main As MDIParent1 = AdminTests.LogInAs("gpviewer", "g1")
-                       Dim f = Open(Of Frm_GetPassReturn)(main, main.GetPassReturnToolStripMenuItem1)
-                       Messages(Sub() f.btnnew1.PerformClick())
-                       Assert.False(f.btnsave1.Enabled)
-                       Assert.False(f.btndelete1.Enabled)
-                       f.Close()
-                       LogOff(main)
-                   End Sub)
-        Finally
-            host.Exec("delete from MstAddUser where CdUser = 9612; delete from URights where UserID = 9612")
-        End Try
+        AdminTests.AsClerk(host, 9612, 211, False,
+                           Sub(main)
+                               Dim f = Open(Of Frm_GetPassReturn)(main, main.GetPassReturnToolStripMenuItem1)
+                               Messages(Sub() f.btnnew1.PerformClick())
+                               Assert.False(f.btnsave1.Enabled)
+                               Assert.False(f.btndelete1.Enabled)
+                               f.Close()
+                               LogOff(main)
+                           End Sub)
     End Sub
     <Fact>
     Public Sub Gate_pass_clearance_keeps_each_lines_own_pending_status()
