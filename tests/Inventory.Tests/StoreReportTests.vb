@@ -23,8 +23,8 @@ Public Class StoreReportTests
                   "delete from MstGen where MstName = 'COMPANY NAME' and Name = 'ACME'; delete from TrnEQP where EntNo in (-1000001, -1000002); " &
                   "delete from TrnEQPL where EntNo = -1000001; delete from MstEQPL where CdItem = 701; delete from TrnReturn where EntNo = -1000901; " &
                   "delete from TrnReturnL where EntNo = -1000901; delete from TrnPhysicalDispatch where EntNo = -1000801; delete from TrnPhysicalDispatchL where EntNo = -1000801; " &
-                  "delete from TrnGPR where EntNo in (-1000701, -1000702); delete from TrnGPRL where EntNo in (-1000701, -1000702); delete from TrnMIN where EntNo between -1000716 and -1000711; " &
-                  "delete from TrnMINL where EntNo between -1000716 and -1000711; delete from TrnFGIInward where EntNo = -1000601; " &
+                  "delete from TrnGPR where EntNo in (-1000701, -1000702); delete from TrnGPRL where EntNo in (-1000701, -1000702); delete from TrnMIN where EntNo between -1000717 and -1000711; " &
+                  "delete from TrnMINL where EntNo between -1000717 and -1000711; delete from TrnInspection where EntNo = -1000717; delete from TrnGRN where EntNo = -1000717; delete from TrnGRNL where EntNo = -1000717; delete from TrnFGIInward where EntNo = -1000601; " &
                   "delete from TrnFGIInwardL where EntNo = -1000601; delete from TrnScrapReturn where EntNo = -1000501; delete from TrnWorkOrder where EntNo = -1000401; " &
                   "delete from TrnWorkOrderL where EntNo = -1000401; delete from TrnTender where EntNo = -1000301; delete from TrnTenderL where EntNo = -1000301; " &
                   "delete from TrnPur where InvNo in ('91', '92') and PartyNm = 'STEEL TRADERS'")
@@ -90,6 +90,45 @@ Public Class StoreReportTests
         ' Received 4 + 8 + 5; the amount 150 + 150.
         Assert.Contains("17.00", html)
         Assert.Contains("300.00", html)
+    End Sub
+
+    <Fact>
+    Public Sub GRN_report_detail_and_item_summary_list_the_items_GRN_of_the_period()
+        ' A GRN of today on the inspection of a MIN that received 13 WASHER M8 for 130.
+        host.Exec("insert into TrnMIN (EntNo, Series, CdMINNo, MINDt, CdSupplier, Amt, TotAmt, IsEditDel, BranchNo) select top 1 -1000717, 'GM', 17, convert(datetime, convert(varchar(10), getdate(), 120)), 8002, 130, 130, 'C', CmpNo from MstCmp")
+        host.Exec("insert into TrnMINL (EntNo, CdItem, RecdQty) values (-1000717, 601, 13)")
+        host.Exec("insert into TrnInspection (EntNo, MinEntNo, ICSeries, CdICNo, IsEditDel, Branch) select top 1 -1000717, -1000717, 'IC', 17, 'C', CmpNo from MstCmp")
+        host.Exec("insert into TrnGRNL (EntNo, ICENTNo) values (-1000717, -1000717)")
+        host.Exec("insert into TrnGRN (EntNo, series, CdGRNNo, GRNDt, CdSupplier, CdPreparedBy, RegCol, IsEditDel, Branchno) select top 1 -1000717, 'GR', 17, convert(datetime, convert(varchar(10), getdate(), 120)), 8002, 1, 10001, 'C', CmpNo from MstCmp")
+        Dim detail As String = Nothing, html As String = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   detail = Print(main, main.GRNReportToolStripMenuItem,
+                                  Sub(f)
+                                      Dim r = CType(f, Frm_GRNReport)
+                                      r.TabControl1.SelectedIndex = 1
+                                      r.chkitemnm.Checked = True
+                                      r.gridtxtitemnm.TextBox1.Text = "WASHER M8"
+                                      r.chkitemname.Checked = True
+                                      r.chkqty.Checked = True
+                                  End Sub)
+                   html = Print(main, main.GRNReportToolStripMenuItem,
+                                Sub(f)
+                                    Dim r = CType(f, Frm_GRNReport)
+                                    r.TabControl1.SelectedIndex = 1
+                                    r.chksummary.Checked = True
+                                    r.rdbtnitemwise.Checked = True
+                                    r.gridtxtitemnm.TextBox1.Text = "WASHER M8"
+                                    r.chkqty.Checked = True
+                                    r.chkamount.Checked = True
+                                End Sub)
+                   LogOff(main)
+               End Sub)
+        Assert.Contains("WASHER M8", detail)
+        Assert.Contains("13.00", detail)
+        Assert.Contains("WASHER M8", html)
+        Assert.Contains("13.00", html)
+        Assert.Contains("130.00", html)
     End Sub
 
     <Fact>

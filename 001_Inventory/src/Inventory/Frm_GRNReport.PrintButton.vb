@@ -120,9 +120,9 @@ Partial Public Class Frm_GRNReport
             ' BETWEEN includes both end dates.
             If dtpickerto.Text <> "" And dtpickerfrom.Text <> "" Then
                 If hfqry = "" Then
-                    hfqry = " where GRNDt between '" & DtFstr & "' and '" & DtTstr & "'"
+                    hfqry = " where TrnGRN.GRNDt between '" & DtFstr & "' and '" & DtTstr & "'"
                 Else
-                    hfqry = hfqry & " and GRNDt between '" & DtFstr & "' and '" & DtTstr & "'"
+                    hfqry = hfqry & " and TrnGRN.GRNDt between '" & DtFstr & "' and '" & DtTstr & "'"
                 End If
             End If
 
@@ -202,9 +202,10 @@ Partial Public Class Frm_GRNReport
                 ' current branch is included.
                 Sqlstr = Sqlstr & " " & hfqry & " AND TrnGRN.IsEditDel = 'C' And TrnInspection.IsEditDel='C' AND MstGen.MstName = 'REGCOLOUM' And TrnGrn.Branchno='" & branchno.ToString & "'"
             Else
-                ' The summary groups by item name and takes its amounts and taxes from TrnMIN
-                ' rather than TrnGRN.
-                Sqlstr = "SELECT MstItm.ItemNmE AS ItemName,MstItm.Unit, SUM(TrnMINL.RecdQty) AS TotQty, SUM(DISTINCT TrnMIN.Amt) AS Amount, SUM(DISTINCT TrnMIN.TotAmt) AS NetAmount, SUM(TrnMIN.Ta1) AS Ta1, SUM(TrnMIN.Ta2) AS Ta2, SUM(TrnMIN.Ta3) AS Ta3, SUM(TrnMIN.Ta4) AS Ta4, SUM(TrnMIN.Ta5) AS Ta5, SUM(TrnMIN.Ta6) AS Ta6, SUM(TrnMIN.Ta7) AS Ta7, SUM(TrnMIN.Ta8) AS Ta8, SUM(TrnMIN.Ta9) AS Ta9, SUM(TrnMIN.Ta10) AS Ta10, SUM(TrnMIN.Ta11) AS Ta11, SUM(TrnMIN.Ta12) AS Ta12, SUM(TrnMIN.Ta13) AS Ta13, SUM(TrnMIN.Ta14) AS Ta14 FROM TrnMIN INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem" & hfqry & " And TrnGrn.Branchno='" & branchno.ToString & "' GROUP BY MstItm.ItemNmE"
+                ' The summary groups by item name and unit and takes its amounts and taxes from
+                ' TrnMIN rather than TrnGRN. The MIN reaches its GRN through the inspection, as in
+                ' the detail query, so that the GRN, supplier and register filters apply.
+                Sqlstr = "SELECT MstItm.ItemNmE AS ItemName,MstItm.Unit, SUM(TrnMINL.RecdQty) AS TotQty, SUM(DISTINCT TrnMIN.Amt) AS Amount, SUM(DISTINCT TrnMIN.TotAmt) AS NetAmount, SUM(TrnMIN.Ta1) AS Ta1, SUM(TrnMIN.Ta2) AS Ta2, SUM(TrnMIN.Ta3) AS Ta3, SUM(TrnMIN.Ta4) AS Ta4, SUM(TrnMIN.Ta5) AS Ta5, SUM(TrnMIN.Ta6) AS Ta6, SUM(TrnMIN.Ta7) AS Ta7, SUM(TrnMIN.Ta8) AS Ta8, SUM(TrnMIN.Ta9) AS Ta9, SUM(TrnMIN.Ta10) AS Ta10, SUM(TrnMIN.Ta11) AS Ta11, SUM(TrnMIN.Ta12) AS Ta12, SUM(TrnMIN.Ta13) AS Ta13, SUM(TrnMIN.Ta14) AS Ta14 FROM TrnMIN INNER JOIN TrnMINL ON TrnMIN.EntNo = TrnMINL.EntNo INNER JOIN MstItm ON TrnMINL.CdItem = MstItm.CdItem INNER JOIN TrnInspection ON TrnMIN.EntNo = TrnInspection.MinEntNo INNER JOIN TrnGRNL ON TrnInspection.EntNo = TrnGRNL.ICENTNo INNER JOIN TrnGRN ON TrnGRNL.EntNo = TrnGRN.EntNo INNER JOIN MstLedger ON TrnGRN.CdSupplier = MstLedger.CdLed INNER JOIN MstGen ON TrnGRN.RegCol = MstGen.MstID" & hfqry & " AND TrnGRN.IsEditDel = 'C' And TrnInspection.IsEditDel='C' AND MstGen.MstName = 'REGCOLOUM' And TrnGrn.Branchno='" & branchno.ToString & "' GROUP BY MstItm.ItemNmE, MstItm.Unit"
             End If
             ' Sorting puts supplier and/or item first when those filters are on, so rows for the
             ' same party or item are adjacent. The date and GRN number follow.
