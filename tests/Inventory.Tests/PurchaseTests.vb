@@ -540,6 +540,29 @@ Public Class PurchaseTests
                End Sub)
     End Sub
     <Fact>
+    Public Sub MIN_updated_under_a_new_number_saves_its_lines()
+        Dim minNo As Long = 900000 + CLng(host.Scalar("select count(*) from TrnMIN"))
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   Entries.PurchaseOrder(main)
+                   Entries.ApprovePO(main)
+                   Entries.MIN(main)
+                   Dim ent As String = CStr(host.Scalar("select max(EntNo) from TrnMIN"))
+                   Dim f = Open(Of Frm_MIN)(main, main.MaterialInwardNoteToolStripMenuItem)
+                   Messages(Sub() f.btnsearch1.PerformClick())
+                   f.MSF1.Row = Enumerable.Range(1, f.MSF1.Rows - 1).First(Function(r) f.MSF1.TextMatrix(r, 14) = ent)
+                   Messages(Sub() Raise(f.MSF1.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty))
+                   ' Given another number, the note is saved anew under it with its two lines.
+                   f.txtminno.Text = CStr(minNo)
+                   Assert.Contains("Record Is Successfully Updated !!", Answering(Sub() f.btnsave1.PerformClick()))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal(2, CInt(host.Scalar("select count(*) from TrnMINL where IsEditDel = 'C' and EntNo = (select EntNo from TrnMIN where CdMINNo = @p0 and IsEditDel = 'C')", minNo)))
+    End Sub
+    <Fact>
     Public Sub Purchase_bill_passed_above_its_total_posts_the_difference_as_positive_amounts()
         Dim bill As String = "PJ-" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Ui.Run(Sub()

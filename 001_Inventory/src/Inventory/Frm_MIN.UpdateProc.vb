@@ -353,7 +353,7 @@ Partial Public Class Frm_MIN
                         ' code is read from it again for the values.
                         CdItem = dr.GetInt64(0)
                         CmdCommit.Parameters.Clear()
-                        CmdCommit.CommandText = "insert into TrnMINL(EntNo,CdItem,CdPurUnit, ,CdUnit,UnitQty,CdLocation,CdPONo,POQty,ChlnQty,RecdQty,Rate,DisPer,DisAmt,VatPer,VatAmt,AVatPer,AVatAmt,Amount,IsEditDel,PendingMIN,Data,POEntNo,NewRate) " & _
+                        CmdCommit.CommandText = "insert into TrnMINL(EntNo,CdItem,CdPurUnit,PurQty,CdUnit,UnitQty,CdLocation,CdPONo,POQty,ChlnQty,RecdQty,Rate,DisPer,DisAmt,VatPer,VatAmt,AVatPer,AVatAmt,Amount,IsEditDel,PendingMIN,Data,POEntNo,NewRate) " & _
                         "values(@EntNo,'" & Convert.ToString(dr.GetInt64(0)) & "','" & CdUnit.ToString + "',@Col8" & _
                         ",'" & CdLocation.ToString + "','" & Format(Val(MSF.get_TextMatrix(i, 22)), "0.00") & "','" & Location.ToString + "',@Col16" & _
                         ",@Col18,@Col20" & _
