@@ -563,6 +563,27 @@ Public Class PurchaseTests
         Assert.Equal(2, CInt(host.Scalar("select count(*) from TrnMINL where IsEditDel = 'C' and EntNo = (select EntNo from TrnMIN where CdMINNo = @p0 and IsEditDel = 'C')", minNo)))
     End Sub
     <Fact>
+    Public Sub MIN_tax_grid_with_import_VAT_opens_no_editor_on_the_VAT_row()
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_MIN)(main, main.MaterialInwardNoteToolStripMenuItem)
+                   f.cmbcomd.SelectedItem = "GENERAL"
+                   ' Import VAT is ticked with the mouse.
+                   Messages(Sub() Raise(f.cbimtoimvat, "OnClick", EventArgs.Empty))
+                   Assert.True(f.cbimtoimvat.Checked)
+                   Dim grid = f.MSFTax.Controls.OfType(Of DataGridView)().First()
+                   ' The VAT row (slot 7) keeps its rate; the cess row (slot 3) takes one in column 3.
+                   f.MSFTax.Row = Enumerable.Range(1, f.MSFTax.Rows - 1).First(Function(r) f.MSFTax.TextMatrix(r, 7) = "7") : f.MSFTax.Col = 3
+                   Raise(grid, "OnClick", EventArgs.Empty)
+                   Assert.False(f.TxtSet1.Visible)
+                   f.MSFTax.Row = Enumerable.Range(1, f.MSFTax.Rows - 1).First(Function(r) f.MSFTax.TextMatrix(r, 7) = "3") : f.MSFTax.Col = 3
+                   Raise(grid, "OnClick", EventArgs.Empty)
+                   Assert.True(f.TxtSet1.Visible)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
     Public Sub Purchase_bill_passed_above_its_total_posts_the_difference_as_positive_amounts()
         Dim bill As String = "PJ-" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Ui.Run(Sub()

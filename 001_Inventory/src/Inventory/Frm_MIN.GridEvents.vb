@@ -295,7 +295,7 @@ Partial Public Class Frm_MIN
             End If
         Else
             If MSFTax.Col = 3 Then
-                If MSF.get_TextMatrix(MSF.Row, 7) = "2" Or MSF.get_TextMatrix(MSF.Row, 7) = "7" Or MSF.get_TextMatrix(MSF.Row, 7) = "8" Then
+                If MSFTax.get_TextMatrix(MSFTax.Row, 7) = "2" Or MSFTax.get_TextMatrix(MSFTax.Row, 7) = "7" Or MSFTax.get_TextMatrix(MSFTax.Row, 7) = "8" Then
                 Else
                     SetTextBox1()
                 End If
@@ -311,9 +311,9 @@ Partial Public Class Frm_MIN
                 SetTextBox1()
             End If
         Else
-            ' Checked, editing is refused when column 7 of the current item row is "2", "7" or
+            ' Checked, editing is refused when column 7 of the current tax row is "2", "7" or
             ' "8".
-            If MSF.get_TextMatrix(MSF.Row, 7) = "2" Or MSF.get_TextMatrix(MSF.Row, 7) = "7" Or MSF.get_TextMatrix(MSF.Row, 7) = "8" Then
+            If MSFTax.get_TextMatrix(MSFTax.Row, 7) = "2" Or MSFTax.get_TextMatrix(MSFTax.Row, 7) = "7" Or MSFTax.get_TextMatrix(MSFTax.Row, 7) = "8" Then
             Else
                 SetTextBox1()
             End If
