@@ -405,6 +405,37 @@ Public Class StoresTests
     End Sub
 
     <Fact>
+    Public Sub Manufacturing_equipment_entry_found_and_saved_keeps_its_quantity()
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from TrnEQP where EntNo = -947")
+        Dim qty As String = ""
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   ' A job of three pumps, found by its number, is saved again unchanged.
+                   host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, IsEditDel, Branchno, Data) values (-947, 'Q', 947, 'E947', '601', 3, getdate(), 'C', @p0, 'Inv')", branchno)
+                   Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
+                   f.btnsearch1.PerformClick()
+                   f.chkstartdt.Checked = False
+                   f.gridtxtsrcheqpno.TextBox1.Text = "E947"
+                   f.btnfind1.PerformClick()
+                   f.MSFSrch.Row = 1 : f.MSFSrch.Col = 1
+                   Raise(f.MSFSrch.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty)
+                   qty = f.txtqty.Text
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick()))
+                   Answering(Sub() f.Close())
+                   LogOff(main)
+               End Sub)
+        Dim stored As Double = CDbl(host.Scalar("select Qty from TrnEQP where EntNo = -947"))
+        host.Exec("delete from TrnEQP where EntNo = -947")
+        Assert.Equal({"Are U Sure Want To Update", "Record Is Successfully Updated !!"}, said)
+        Assert.Equal(3.0, stored)
+        Assert.Equal("3", qty)
+    End Sub
+
+    <Fact>
     Public Sub Manufacturing_equipment_consumables_take_a_later_date_of_a_smaller_day_and_an_unknown_number_goes_to_the_name()
         Dim said As New List(Of String)
         Ui.Run(Sub()

@@ -64,6 +64,7 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
                 Gridtxtequipmentname.gridvis()
             End If
 
+            If Convert.ToString(dr.GetValue(4)) <> Chr(32) And Not dr.IsDBNull(4) Then txtqty.Text = dr.GetDouble(4)
 
             If Convert.ToString(dr.GetValue(5)) <> Chr(32) And Not dr.IsDBNull(5) Then mtbmestartdate.Text = VB6.Format(dr.GetDateTime(5).Date, "dd/mm/yyyy")
 
