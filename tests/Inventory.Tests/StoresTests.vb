@@ -436,6 +436,34 @@ Public Class StoresTests
     End Sub
 
     <Fact>
+    Public Sub Manufacturing_equipment_entry_refused_an_end_date_is_saved_open()
+        ' A PRESS LINE needs 2 NUT M8 issued straight to the job before it may be closed.
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 606")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (606, 'E606', 'PRESS LINE', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+            host.Exec("insert into MstEQPL (CdItem, PartNo, Unit, Qty, ItemCode, Data) values (606, 'I502', 'NOS', 2, 502, 'DI')")
+        End If
+        Dim no As String = ""
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
+                   f.GridtxtEQPNo.TextBox1.Text = "E606"
+                   KeyPress(f.GridtxtEQPNo.TextBox1, ChrW(13))
+                   KeyPress(f.Gridtxtequipmentname.TextBox1, ChrW(13))
+                   f.txtqty.Text = "1"
+                   no = f.txtdocno.Text
+                   ' Closing it at once is refused and the end date is cleared; the job is then saved open.
+                   f.mtbmeenddate.Text = Date.Today.ToString("dd/MM/yyyy")
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick()))
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick()))
+                   Answering(Sub() f.Close())
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Check Direct List Item is not Enough Issue Qty as Per Required Qty", "Are U Sure Want To Insert", "Record Is Successfully Inserted !!"}, said)
+        Assert.Equal(1, CInt(host.Scalar("select count(*) from TrnEQP where Series = 'A' and DocNo = @p0 and EQPNm = '606' and EndDt is null", no)))
+    End Sub
+
+    <Fact>
     Public Sub Manufacturing_equipment_consumables_take_a_later_date_of_a_smaller_day_and_an_unknown_number_goes_to_the_name()
         Dim said As New List(Of String)
         Ui.Run(Sub()

@@ -45,6 +45,9 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
             eDate = ""
         End If
         maccode = GetMachineCode(Gridtxtequipmentname.TextBox1.Text)
+        ' The shortfall flags hold only what the checks below find for this end date.
+        f = 0
+        fg = 0
         If eDate <> "" Then
             If (Convert.ToDateTime(eDate) < Convert.ToDateTime(sdate)) Then
                 MsgBox("Please Enter End Date is Greter Then Start Date", , MsgTitle)
