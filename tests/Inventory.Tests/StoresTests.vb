@@ -464,6 +464,36 @@ Public Class StoresTests
     End Sub
 
     <Fact>
+    Public Sub Manufacturing_equipment_entry_with_an_issue_is_not_deleted()
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from TrnEQP where EntNo = -948; delete from TrnIssue where EntNo = -948")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   ' Job Q-948 has had material issued to it.
+                   host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, IsEditDel, Branchno, Data) values (-948, 'Q', 948, 'E948', '601', 1, getdate(), 'C', @p0, 'Inv')", branchno)
+                   host.Exec("insert into TrnIssue (EntNo, MachineId, IssueTyp, IsEditDel, Branchno) values (-948, 'Q-948', 'MACH', 'C', @p0)", branchno)
+                   Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
+                   f.btnsearch1.PerformClick()
+                   f.chkstartdt.Checked = False
+                   f.gridtxtsrcheqpno.TextBox1.Text = "E948"
+                   f.btnfind1.PerformClick()
+                   f.MSFSrch.Row = 1 : f.MSFSrch.Col = 1
+                   Raise(f.MSFSrch.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty)
+                   f.mtbmeenddate.Text = Date.Today.ToString("dd/MM/yyyy")
+                   said.AddRange(Answering(Sub() f.btndelete1.PerformClick()))
+                   Answering(Sub() f.Close())
+                   LogOff(main)
+               End Sub)
+        Dim kept As Integer = CInt(host.Scalar("select count(*) from TrnEQP where EntNo = -948"))
+        host.Exec("delete from TrnEQP where EntNo = -948; delete from TrnIssue where EntNo = -948")
+        Assert.Equal({"You Can't Delete because Issue Done Of Given MEE Code"}, said)
+        Assert.Equal(1, kept)
+    End Sub
+
+    <Fact>
     Public Sub Manufacturing_equipment_consumables_take_a_later_date_of_a_smaller_day_and_an_unknown_number_goes_to_the_name()
         Dim said As New List(Of String)
         Ui.Run(Sub()

@@ -97,7 +97,8 @@ Partial Public Class Frm_ManufacturingEquipmentEntry
         If lblmode.Text = "EDIT MODE" Then
             sql = "Select MachineId From TrnIssue where MachineId=@MachineId and IsEditDel='C'" & " and branchNo=@BranchNo"
             cmd = New SqlCommand(sql, cn)
-            cmd.Parameters.AddWithValue("@MachineId", txtmeecode.Text)
+            ' An issue names its job as series-number, as the save's end-date checks do.
+            cmd.Parameters.AddWithValue("@MachineId", gridtxtseries.TextBox1.Text & "-" & txtdocno.Text)
             cmd.Parameters.AddWithValue("@BranchNo", branchno.ToString)
             cn.Close()
             cn.Open()
