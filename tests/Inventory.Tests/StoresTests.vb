@@ -405,6 +405,95 @@ Public Class StoresTests
     End Sub
 
     <Fact>
+    Public Sub Manufacturing_equipment_entry_found_and_saved_keeps_its_quantity()
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from TrnEQP where EntNo = -947")
+        Dim qty As String = ""
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   ' A job of three pumps, found by its number, is saved again unchanged.
+                   host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, IsEditDel, Branchno, Data) values (-947, 'Q', 947, 'E947', '601', 3, getdate(), 'C', @p0, 'Inv')", branchno)
+                   Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
+                   f.btnsearch1.PerformClick()
+                   f.chkstartdt.Checked = False
+                   f.gridtxtsrcheqpno.TextBox1.Text = "E947"
+                   f.btnfind1.PerformClick()
+                   f.MSFSrch.Row = 1 : f.MSFSrch.Col = 1
+                   Raise(f.MSFSrch.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty)
+                   qty = f.txtqty.Text
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick()))
+                   Answering(Sub() f.Close())
+                   LogOff(main)
+               End Sub)
+        Dim stored As Double = CDbl(host.Scalar("select Qty from TrnEQP where EntNo = -947"))
+        host.Exec("delete from TrnEQP where EntNo = -947")
+        Assert.Equal({"Are U Sure Want To Update", "Record Is Successfully Updated !!"}, said)
+        Assert.Equal(3.0, stored)
+        Assert.Equal("3", qty)
+    End Sub
+
+    <Fact>
+    Public Sub Manufacturing_equipment_entry_refused_an_end_date_is_saved_open()
+        ' A PRESS LINE needs 2 NUT M8 issued straight to the job before it may be closed.
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 606")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (606, 'E606', 'PRESS LINE', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+            host.Exec("insert into MstEQPL (CdItem, PartNo, Unit, Qty, ItemCode, Data) values (606, 'I502', 'NOS', 2, 502, 'DI')")
+        End If
+        Dim no As String = ""
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
+                   f.GridtxtEQPNo.TextBox1.Text = "E606"
+                   KeyPress(f.GridtxtEQPNo.TextBox1, ChrW(13))
+                   KeyPress(f.Gridtxtequipmentname.TextBox1, ChrW(13))
+                   f.txtqty.Text = "1"
+                   no = f.txtdocno.Text
+                   ' Closing it at once is refused and the end date is cleared; the job is then saved open.
+                   f.mtbmeenddate.Text = Date.Today.ToString("dd/MM/yyyy")
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick()))
+                   said.AddRange(Answering(Sub() f.btnsave1.PerformClick()))
+                   Answering(Sub() f.Close())
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Check Direct List Item is not Enough Issue Qty as Per Required Qty", "Are U Sure Want To Insert", "Record Is Successfully Inserted !!"}, said)
+        Assert.Equal(1, CInt(host.Scalar("select count(*) from TrnEQP where Series = 'A' and DocNo = @p0 and EQPNm = '606' and EndDt is null", no)))
+    End Sub
+
+    <Fact>
+    Public Sub Manufacturing_equipment_entry_with_an_issue_is_not_deleted()
+        If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
+            host.Exec("insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, PurchaseUnit, ItPGrCd, DeptCd, Data, ChkActInact, Approve) values (601, 'E601', 'PUMP SET', 'NOS', 10001, 10001, 10001, 'EQP', 0, '1')")
+        End If
+        host.Exec("delete from TrnEQP where EntNo = -948; delete from TrnIssue where EntNo = -948")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   ' Job Q-948 has had material issued to it.
+                   host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, IsEditDel, Branchno, Data) values (-948, 'Q', 948, 'E948', '601', 1, getdate(), 'C', @p0, 'Inv')", branchno)
+                   host.Exec("insert into TrnIssue (EntNo, MachineId, IssueTyp, IsEditDel, Branchno) values (-948, 'Q-948', 'MACH', 'C', @p0)", branchno)
+                   Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
+                   f.btnsearch1.PerformClick()
+                   f.chkstartdt.Checked = False
+                   f.gridtxtsrcheqpno.TextBox1.Text = "E948"
+                   f.btnfind1.PerformClick()
+                   f.MSFSrch.Row = 1 : f.MSFSrch.Col = 1
+                   Raise(f.MSFSrch.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty)
+                   f.mtbmeenddate.Text = Date.Today.ToString("dd/MM/yyyy")
+                   said.AddRange(Answering(Sub() f.btndelete1.PerformClick()))
+                   Answering(Sub() f.Close())
+                   LogOff(main)
+               End Sub)
+        Dim kept As Integer = CInt(host.Scalar("select count(*) from TrnEQP where EntNo = -948"))
+        host.Exec("delete from TrnEQP where EntNo = -948; delete from TrnIssue where EntNo = -948")
+        Assert.Equal({"You Can't Delete because Issue Done Of Given MEE Code"}, said)
+        Assert.Equal(1, kept)
+    End Sub
+
+    <Fact>
     Public Sub Manufacturing_equipment_consumables_take_a_later_date_of_a_smaller_day_and_an_unknown_number_goes_to_the_name()
         Dim said As New List(Of String)
         Ui.Run(Sub()
