@@ -700,4 +700,82 @@ Public Class PurchaseTests
         DropPO(po)
         Assert.Equal(1.5, remain)
     End Sub
+    <Fact>
+    Public Sub Approved_indent_found_by_date_is_cancelled_after_a_repeated_item_code()
+        Dim said As New List(Of String)
+        Dim ent As Object = Nothing
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   ent = host.Scalar("select max(EntNo) from TrnIndent i where Status = 'A' and IsEditDel = 'C' and not exists " &
+                                     "(select * from TrnPOL1 l join TrnPurchaseOrder o on o.EntNo = l.EntNo where l.IndentEntno = i.EntNo and o.IsEditDel = 'C')")
+                   Dim no As String = CStr(host.Scalar("select series + '-' + ltrim(str(CdIndNo)) from TrnIndent where EntNo = @p0", ent))
+                   Answering(Sub() main.ApproveIndentToolStripMenuItem1.PerformClick())
+                   Dim f = main.MdiChildren.OfType(Of Frm_Indent)().First()
+                   ' The approved indents of the period, found by date alone.
+                   f.cmbrecords.Text = "Approved"
+                   f.chkdatewise.Checked = True
+                   f.btnfind1.PerformClick()
+                   f.DGV.CurrentCell = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = no).Cells(0)
+                   Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                   ' An item code already on the indent, typed on the trailing row, is refused.
+                   f.MSF.Row = f.MSF.Rows - 1 : f.MSF.Col = 2
+                   f.griditemcode.TextBox1.Text = "I501"
+                   Answering(Sub() KeyPress(f.griditemcode.TextBox1, ChrW(13)))
+                   said = Answering(Sub() f.btndelete1.PerformClick())
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Dim status As String = CStr(host.Scalar("select Status from TrnIndent where EntNo = @p0", ent))
+        Dim approved As Double = CDbl(host.Scalar("select sum(AppQty) from TrnIndentL where EntNo = @p0", ent))
+        ' Set aside, so that the next approval finds its own indent first.
+        host.Exec("update TrnIndent set IsEditDel = 'D' where EntNo = @p0", ent)
+        Assert.Equal({"Are U Sure Want To Cancel"}, said)
+        Assert.Equal("P", status)
+        Assert.Equal(0.0, approved)
+    End Sub
+    <Fact>
+    Public Sub Indent_preview_of_an_indent_whose_employee_is_gone_finds_no_data()
+        Dim clean As String = "delete from TrnIndent where EntNo = -1000901; delete from TrnIndentL where EntNo = -1000901"
+        host.Exec(clean)
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   ' One line of BOLT M8, indented by employee 999, whom the master does not have.
+                   host.Exec("insert into TrnIndent (EntNo, series, CdIndNo, IndDate, CdDept, IndBy, IsEditDel, Branchno, Status) values (-1000901, 'A', 90901, getdate(), 10001, 999, 'C', @p0, 'P')", branchno)
+                   host.Exec("insert into TrnIndentL (EntNo, CdItem, IQty, Days, ReqDate) values (-1000901, 501, 5, 1, getdate())")
+                   Dim f = Open(Of Frm_Indent)(main, main.IndentToolStripMenuItem1)
+                   f.txtcodeno.Text = "-1000901"
+                   f.cmbprint.Text = "1"
+                   said = Answering(Sub() f.btnprint1.PerformClick())
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        host.Exec(clean)
+        Assert.Equal({"No Data Found."}, said)
+    End Sub
+    <Fact>
+    Public Sub Inspection_refuses_on_the_last_line_more_than_its_unit_quantity()
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Entries.Indent(main)
+                   Entries.ApproveIndent(main)
+                   Entries.PurchaseOrder(main)
+                   Entries.ApprovePO(main)
+                   Dim irNo As String = Entries.Intimation(main, Entries.MIN(main))
+                   ' The last line, 8 NUT M8, came to 2 in the item's unit.
+                   host.Exec("update TrnMINL set UnitQty = 2 where CdItem = 502 and EntNo = (select max(EntNo) from TrnMIN)")
+                   Dim f = Open(Of Frm_Inspection_Clearance)(main, main.InspectionClearanceToolStripMenuItem)
+                   f.gridtxtirno.TextBox1.Text = irNo
+                   KeyPress(f.gridtxtirno.TextBox1, ChrW(13))
+                   f.MSF.Row = 2 : f.MSF.Col = 16
+                   f.txtmsf.Text = f.MSF.TextMatrix(2, 14)
+                   said = Answering(Sub() KeyPress(f.txtmsf, ChrW(13)))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"You Can't Enter More Than App.Unit Qty"}, said)
+    End Sub
 End Class
