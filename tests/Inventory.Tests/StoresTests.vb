@@ -404,6 +404,16 @@ Public Class StoresTests
         Assert.Equal(0, CInt(host.Scalar("select count(*) from TrnEQP where Series = 'A' and DocNo = @p0", no)))
     End Sub
 
+    ''' <summary>Opens the entry of an equipment number from the screen's search, whatever its start date.</summary>
+    Shared Sub FindEquipmentEntry(f As Frm_ManufacturingEquipmentEntry, eqpNo As String)
+        f.btnsearch1.PerformClick()
+        f.chkstartdt.Checked = False
+        f.gridtxtsrcheqpno.TextBox1.Text = eqpNo
+        f.btnfind1.PerformClick()
+        f.MSFSrch.Row = 1 : f.MSFSrch.Col = 1
+        Raise(f.MSFSrch.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty)
+    End Sub
+
     <Fact>
     Public Sub Manufacturing_equipment_entry_found_and_saved_keeps_its_quantity()
         If CInt(host.Scalar("select count(*) from MstItm where CdItem = 601")) = 0 Then
@@ -417,12 +427,7 @@ Public Class StoresTests
                    ' A job of three pumps, found by its number, is saved again unchanged.
                    host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, IsEditDel, Branchno, Data) values (-947, 'Q', 947, 'E947', '601', 3, getdate(), 'C', @p0, 'Inv')", branchno)
                    Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
-                   f.btnsearch1.PerformClick()
-                   f.chkstartdt.Checked = False
-                   f.gridtxtsrcheqpno.TextBox1.Text = "E947"
-                   f.btnfind1.PerformClick()
-                   f.MSFSrch.Row = 1 : f.MSFSrch.Col = 1
-                   Raise(f.MSFSrch.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty)
+                   FindEquipmentEntry(f, "E947")
                    qty = f.txtqty.Text
                    said.AddRange(Answering(Sub() f.btnsave1.PerformClick()))
                    Answering(Sub() f.Close())
@@ -476,12 +481,7 @@ Public Class StoresTests
                    host.Exec("insert into TrnEQP (EntNo, Series, DocNo, EQPNo, EQPNm, Qty, StartDt, IsEditDel, Branchno, Data) values (-948, 'Q', 948, 'E948', '601', 1, getdate(), 'C', @p0, 'Inv')", branchno)
                    host.Exec("insert into TrnIssue (EntNo, MachineId, IssueTyp, IsEditDel, Branchno) values (-948, 'Q-948', 'MACH', 'C', @p0)", branchno)
                    Dim f = Open(Of Frm_ManufacturingEquipmentEntry)(main, main.ToolStripMenuItem4)
-                   f.btnsearch1.PerformClick()
-                   f.chkstartdt.Checked = False
-                   f.gridtxtsrcheqpno.TextBox1.Text = "E948"
-                   f.btnfind1.PerformClick()
-                   f.MSFSrch.Row = 1 : f.MSFSrch.Col = 1
-                   Raise(f.MSFSrch.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty)
+                   FindEquipmentEntry(f, "E948")
                    f.mtbmeenddate.Text = Date.Today.ToString("dd/MM/yyyy")
                    said.AddRange(Answering(Sub() f.btndelete1.PerformClick()))
                    Answering(Sub() f.Close())
