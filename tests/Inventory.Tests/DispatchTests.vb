@@ -290,6 +290,29 @@ Public Class DispatchTests
                End Sub)
     End Sub
     <Fact>
+    Public Sub Physical_dispatch_opened_from_the_search_after_its_party_is_gone_loads_nothing()
+        ' A dispatch to GONE BUYERS, listed in the search; the party is then removed from the ledger.
+        host.Exec("delete from MstLedger where CdLed = 8910; delete from TrnPhysicalDispatch where EntNo = -910")
+        host.Exec("insert into MstLedger (LedNmE, CdLed, Approve, TableName, Deactive, AccTy, Other5) values ('GONE BUYERS', 8910, '1', 'Ledger', 'N', 'SD', '')")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   host.Exec("insert into TrnPhysicalDispatch (EntNo, Series, PhysicalDispNo, physicalDispDt, DispatchNo, CdDispatch, TranspoterNm, TruckNo, DriverName, ContactNo, IsEditDel, Data, Branchno, CdParty) " &
+                             "values (-910, 'A', 910, @p1, 'P-910', 601, 'FAST CARRIERS', 'GJ-1', 'SHYAM', '98250', 'C', 'PDP', @p0, 8910)", branchno, Date.Today)
+                   Dim f = Open(Of Frm_PhysicalDispatchMachine)(main, main.PhysicalDispatchMachineToolStripMenuItem)
+                   f.btnsearch1.PerformClick()
+                   f.Gridtxtdspno.TextBox1.Text = "P-910"
+                   f.btnfind1.PerformClick()
+                   host.Exec("delete from MstLedger where CdLed = 8910")
+                   f.MSFSearch.Focus()
+                   f.MSFSearch.Row = 1 : f.MSFSearch.Col = 1
+                   ' The entry is not loaded, and nothing goes on to check or fill a machine.
+                   Assert.Equal({"Record Not Fetch !!"}, Answering(Sub() Raise(f.MSFSearch.Controls.OfType(Of DataGridView)().First(), "OnDoubleClick", EventArgs.Empty)))
+                   Assert.Equal("", f.Gridtxtdispatchno.TextBox1.Text)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+    <Fact>
     Public Sub Physical_dispatch_slip_of_thirty_six_lines_prints_both_copies_whole()
         Dim printed As String = IO.Path.Combine(host.AppDir, "C:\Temp1\Dispatch Detail.txt")
         ' A finished PUMP SET job whose dispatch to PUMP BUYERS lists thirty-six lines of one SPRING S9 of 0.5 KG each.
