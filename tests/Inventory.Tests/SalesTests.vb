@@ -553,6 +553,83 @@ Public Class SalesTests
     End Sub
 
     <Fact>
+    Public Sub Sale_entry_tax_grid_shows_a_tax_line_stored_without_sign_or_formula_as_added_with_no_formula()
+        SaleMasters()
+        host.Exec("delete from MstComTax where EntNo=-901")
+        host.Exec("delete from MstTaxFeild where EntNo=-901")
+        ' An older tax set of the Sale commodity, in force for bills of 1995: its VAT line has no sign and no formula.
+        host.Exec("insert into MstComTax (EntNo, MstID, EffDt, comname) values (-901, 10002, '1990-01-01', 'Sale')")
+        host.Exec("insert into MstTaxFeild (EntNo, taxname, addless, Per, TString, SOrder, Display, DOrder, ReVCal) values (-901, 'VAT', NULL, 5, NULL, 1, 1, 1, 0)")
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_SaleEntry)(main, main.SaleEntryToolStripMenuItem)
+                   f.dtpbilldt.Text = "01/01/1995"
+                   ' New keeps the bill date and loads the tax set in force on it.
+                   Answering(Sub() f.btnnew.PerformClick(), "OK")
+                   Assert.Equal({"VAT", "+", ""}, {f.MSF1.get_TextMatrix(1, 1), f.MSF1.get_TextMatrix(1, 2), f.MSF1.get_TextMatrix(1, 5)})
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Sale_search_total_counts_the_amount_of_a_bill_listed_before_one_without_amount_once()
+        host.Exec("if not exists (select * from MstLedger where CdLed=9504) insert into MstLedger (LedNmE, CdLed, Approve, AccTy, TableName, Deactive) values ('SEARCH CUSTOMER', 9504, '1', 'SD', 'Ledger', 'N')")
+        host.Exec("delete from TrnSale where EntNo in (-9081, -9082)")
+        host.Exec("insert into TrnSale (EntNo, InvNo, InvDT, PTyp, CCtyp, cbSalTyp, CdLed, Ta15, IsEditDel) values (-9081, '9081', @p0, 'T', 'R', 'RL', 9504, 40, 'C'), (-9082, '9082', @p0, 'T', 'R', 'RL', 9504, NULL, 'C')", Date.Today)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_SaleEntry)(main, main.SaleEntryToolStripMenuItem)
+                   Answering(Sub() f.btnsearch.PerformClick(), "OK")
+                   ' The party's bills in the search's order, date then bill number: the one of 40, then the one without an amount.
+                   f.Gridtxtparty.TextBox1.Text = "SEARCH CUSTOMER"
+                   Answering(Sub() f.btnfind.PerformClick(), "OK")
+                   Assert.Equal("40", f.lblassval.Text)
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Sale_edit_saves_a_line_of_an_item_without_unit_after_a_line_sold_with_its_equipment()
+        SaleMasters()
+        host.Exec("if not exists (select * from MstItm where CdItem=9603) insert into MstItm (CdItem, ItemNo, ItemNmE, Unit, Approve, ChkActInact, CurrStock, Data) values (9603, 'P1', 'SALE PART', '', '1', 0, 10, 'RM')")
+        host.Exec("delete from TrnSaleL where EntNo in (select EntNo from TrnSale where InvNo='9091')")
+        host.Exec("delete from TrnSale where InvNo='9091'")
+        host.Exec("delete from TrnEQP where EntNo=-9091")
+        ' A sale head and a party of their own, with balances for the edit to move.
+        host.Exec("if not exists (select * from MstLedger where CdLed=9505) insert into MstLedger (LedNmE, CdLed, Approve, AccTy, TableName, Deactive, SaleBal, PurBal) values ('EDIT SALE ACCOUNT', 9505, '1', 'SB', 'Ledger', 'N', 0, 0), ('EDIT CUSTOMER', 9506, '1', 'SD', 'Ledger', 'N', 0, 0)")
+        host.Exec("insert into TrnEQP (EntNo, Series, DocNo, IsEditDel) values (-9091, 'EQ', 91, 'C')")
+        host.Exec("insert into TrnSale (EntNo, InvNo, InvDT, PTyp, CCtyp, cbSalTyp, SALHead, CdLed, RegCol, NtWt, Ta15, OrderType, IsEditDel) values (-9091, '9091', @p0, 'T', 'R', 'RL', '9505', 9506, 10001, 10, 11, 'D', 'C')", Date.Today)
+        host.Exec("insert into TrnSaleL (EntNo, CdItem, Unit, ItQty, Rate, ItAmt, CdEqpNo) values (-9091, 9601, '10001', 1, 10, 10, -9091)")
+        Dim said As New List(Of String)
+        Ui.Run(Sub()
+                   Dim main As MDIParent1 = LogIn()
+                   Dim f = Open(Of Frm_SaleEntry)(main, main.SaleEntryToolStripMenuItem)
+                   Answering(Sub() f.btnsearch.PerformClick(), "OK")
+                   Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(4).Value) = "9091")
+                   f.DGV.ClearSelection()
+                   row.Selected = True
+                   Answering(Sub() Raise(f.DGV, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)), "OK")
+                   Assert.Equal("EQ-91", f.MSF.get_TextMatrix(1, 19))
+                   ' A second line: an item whose master names no unit or company.
+                   f.MSF.Row = 2
+                   f.MSF.Col = 4
+                   KeyPress(f.MSF.Controls(0), ChrW(13))
+                   f.AtxtSet.TextBox1.Text = "SALE PART"
+                   KeyPress(f.AtxtSet.TextBox1, ChrW(13))
+                   said.AddRange(Answering(Sub() f.btnsave.PerformClick(), "OK"))
+                   f.Close()
+                   LogOff(main)
+               End Sub)
+        Assert.Equal({"Record Is Successfully Updated !!"}, said)
+        ' The edit is saved under a new entry: both lines, and the equipment sold on it.
+        Dim ent As Object = host.Scalar("select EntNo from TrnSale where InvNo='9091' and IsEditDel='C'")
+        Assert.Equal(2, CInt(host.Scalar("select count(*) from TrnSaleL where EntNo=@p0", ent)))
+        Assert.Equal(CLng(ent), CLng(host.Scalar("select CdSale from TrnEQP where EntNo=-9091")))
+    End Sub
+
+    <Fact>
     Public Sub Sale_report_summary_clears_the_region_columns_ticked_for_the_detail()
         host.Exec("if not exists (select * from TrnSale where EntNo=9003032) insert into TrnSale (EntNo, InvNo, InvDT, PTyp, CCtyp, cbSalTyp, RegCol, NtWt, Ta15, IsEditDel) values (9003032, '9062', @p0, 'T', 'R', 'RL', 10001, 10, 10, 'C')", Date.Today)
         Ui.Run(Sub()
