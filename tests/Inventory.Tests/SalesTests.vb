@@ -597,8 +597,9 @@ Public Class SalesTests
         host.Exec("delete from TrnSaleL where EntNo in (select EntNo from TrnSale where InvNo='9091')")
         host.Exec("delete from TrnSale where InvNo='9091'")
         host.Exec("delete from TrnEQP where EntNo=-9091")
-        ' A sale head and a party of their own, with balances for the edit to move.
-        host.Exec("if not exists (select * from MstLedger where CdLed=9505) insert into MstLedger (LedNmE, CdLed, Approve, AccTy, TableName, Deactive, SaleBal, PurBal) values ('EDIT SALE ACCOUNT', 9505, '1', 'SB', 'Ledger', 'N', 0, 0), ('EDIT CUSTOMER', 9506, '1', 'SD', 'Ledger', 'N', 0, 0)")
+        ' A sale head and a party of their own, whose balances are not set yet.
+        host.Exec("if not exists (select * from MstLedger where CdLed=9505) insert into MstLedger (LedNmE, CdLed, Approve, AccTy, TableName, Deactive) values ('EDIT SALE ACCOUNT', 9505, '1', 'SB', 'Ledger', 'N'), ('EDIT CUSTOMER', 9506, '1', 'SD', 'Ledger', 'N')")
+        host.Exec("update MstLedger set SaleBal=NULL, PurBal=NULL where CdLed in (9505, 9506)")
         host.Exec("insert into TrnEQP (EntNo, Series, DocNo, IsEditDel) values (-9091, 'EQ', 91, 'C')")
         host.Exec("insert into TrnSale (EntNo, InvNo, InvDT, PTyp, CCtyp, cbSalTyp, SALHead, CdLed, RegCol, NtWt, Ta15, OrderType, IsEditDel) values (-9091, '9091', @p0, 'T', 'R', 'RL', '9505', 9506, 10001, 10, 11, 'D', 'C')", Date.Today)
         host.Exec("insert into TrnSaleL (EntNo, CdItem, Unit, ItQty, Rate, ItAmt, CdEqpNo) values (-9091, 9601, '10001', 1, 10, 10, -9091)")

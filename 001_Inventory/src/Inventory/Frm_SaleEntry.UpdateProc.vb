@@ -160,7 +160,7 @@ Partial Public Class Frm_SaleEntry
             dr = cmd.ExecuteReader
             If dr.Read Then
                 CdLe = dr.GetInt64(0)
-                SalBal = NullNum(dr(1).ToString)
+                SalBal = NullNum(dr(1))
             End If
             cn.Close()
             ' The previous bill amount in finalamt is taken off here and the new net amount is
@@ -175,7 +175,7 @@ Partial Public Class Frm_SaleEntry
             dr = cmd.ExecuteReader
             If dr.Read Then
                 codeled = dr.GetInt64(0)
-                PurBal = NullNum(dr(1).ToString)
+                PurBal = NullNum(dr(1))
 
             End If
             cn.Close()

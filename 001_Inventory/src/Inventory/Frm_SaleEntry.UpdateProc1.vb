@@ -121,7 +121,7 @@ Partial Public Class Frm_SaleEntry
                 dr = cmd.ExecuteReader
                 If dr.Read Then
                     CdSalHead = dr.GetInt64(0)
-                    Wtg = NullNum(dr(1).ToString)
+                    Wtg = NullNum(dr(1))
                 End If
                 cn.Close()
                 ' The old amount comes off here and the new net amount is added at 299. Example:
@@ -138,7 +138,7 @@ Partial Public Class Frm_SaleEntry
                 dr = cmd.ExecuteReader
                 If dr.Read Then
                     codeled = dr.GetInt64(0)
-                    Wt = NullNum(dr(1).ToString)
+                    Wt = NullNum(dr(1))
                 End If
                 cn.Close()
                 ' The party's PurBal follows the same back-out-then-add rule as SaleBal.
