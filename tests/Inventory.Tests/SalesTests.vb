@@ -18,6 +18,14 @@ Public Class SalesTests
         host.Exec("if not exists (select * from MstTaxFeildM where EntNo=1) insert into MstTaxFeildM (EntNo, TaxName1, Taxper1) values (1, 'VAT', 'VAT')")
     End Sub
 
+    ''' <summary>Opens a bill listed in the search as a double click on its row does.</summary>
+    Sub OpenFromSearch(f As Frm_SaleEntry, bill As String)
+        Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(4).Value) = bill)
+        f.DGV.ClearSelection()
+        row.Selected = True
+        Raise(f.DGV, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+    End Sub
+
     <Fact>
     Public Sub Sale_entry_saves_a_bill_with_its_lines_posts_the_ledger_opens_prints_it_again_and_lists_it_outstanding()
         SaleMasters()
@@ -48,10 +56,7 @@ Public Class SalesTests
                    Assert.Equal({"Record Is Successfully Inserted !!"}, Messages(Sub() f.btnsave.PerformClick()))
                    ' Search lists the bills; a double click on one opens it again.
                    f.btnsearch.PerformClick()
-                   Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(4).Value) = bill)
-                   f.DGV.ClearSelection()
-                   row.Selected = True
-                   Raise(f.DGV, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+                   OpenFromSearch(f, bill)
                    Assert.Equal("SALE WIDGET", f.MSF.get_TextMatrix(1, 4))
                    Assert.Equal("SALE GADGET", f.MSF.get_TextMatrix(2, 4))
                    Assert.Equal("CUSTOMER ONE", f.GridtxtPartyNm.TextBox1.Text)
@@ -539,10 +544,7 @@ Public Class SalesTests
                    Dim f = Open(Of Frm_SaleEntry)(main, main.SaleEntryToolStripMenuItem)
                    f.cmbEntryType.SelectedItem = "Direct"
                    Answering(Sub() f.btnsearch.PerformClick(), "OK")
-                   Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(4).Value) = "9061")
-                   f.DGV.ClearSelection()
-                   row.Selected = True
-                   Answering(Sub() Raise(f.DGV, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)), "OK")
+                   Answering(Sub() OpenFromSearch(f, "9061"), "OK")
                    Assert.Equal("Work Order", f.cmbEntryType.Text)
                    ' A work order bill is not saved again from this screen.
                    Assert.False(f.btnsave.Enabled)
@@ -608,10 +610,7 @@ Public Class SalesTests
                    Dim main As MDIParent1 = LogIn()
                    Dim f = Open(Of Frm_SaleEntry)(main, main.SaleEntryToolStripMenuItem)
                    Answering(Sub() f.btnsearch.PerformClick(), "OK")
-                   Dim row = f.DGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(4).Value) = "9091")
-                   f.DGV.ClearSelection()
-                   row.Selected = True
-                   Answering(Sub() Raise(f.DGV, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)), "OK")
+                   Answering(Sub() OpenFromSearch(f, "9091"), "OK")
                    Assert.Equal("EQ-91", f.MSF.get_TextMatrix(1, 19))
                    ' A second line: an item whose master names no unit or company.
                    f.MSF.Row = 2
