@@ -262,11 +262,13 @@ namespace Erp.Tests
             s.Server.EndSessions();
             Xamarin.Essentials.Connectivity.SetNetworkAccess(Xamarin.Essentials.NetworkAccess.Internet);
             StandInPlatform.Invoke(() => ((MainPage)s.App.MainPage).NavigateTo(MenuItemType.Inicio));
-            s.Until(() => s.Page is LoginPage, 60);
-            var entries = All(s.Page).OfType<Entry>().ToList();
+            // Each refused request sets a new LoginPage, which may still be building when the test looks: log in on one that is whole.
+            s.Until(() => s.Page is LoginPage page && All(page).OfType<Button>().Any(b => b.Text == "Entrar"), 60);
+            var login = s.Page;
+            var entries = All(login).OfType<Entry>().ToList();
             entries[0].Text = "tecnico";
             entries[1].Text = "secreto";
-            s.Click(ButtonOf(s.Page, "Entrar"));
+            s.Click(ButtonOf(login, "Entrar"));
             s.Until(() => s.Page is LoadingPage);
             var loading = (LoadingViewModel)s.Page.BindingContext;
             s.Until(() => loading.ShowSuccessMessage && loading.IsNotBusy);
